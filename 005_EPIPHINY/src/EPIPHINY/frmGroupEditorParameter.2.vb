@@ -1,0 +1,10 @@
+Namespace EPIPHINY
+Partial Public Class frmGroupEditorParameter
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
+End Namespace

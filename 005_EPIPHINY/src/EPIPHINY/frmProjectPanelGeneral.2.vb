@@ -1,0 +1,8 @@
+Imports RapidReport
+
+Namespace EPIPHINY
+Partial Public Class frmProjectPanelGeneral
+    Inherits SYS_frmEmptyPanel
+
+End Class
+End Namespace

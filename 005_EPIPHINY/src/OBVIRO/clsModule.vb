@@ -1,0 +1,7 @@
+Namespace OBVIRO
+''' <summary>
+''' This class has no members. Only the type name is defined here.
+''' </summary>
+Public Class clsModule
+End Class
+End Namespace

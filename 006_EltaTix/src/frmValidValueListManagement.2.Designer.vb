@@ -1,0 +1,66 @@
+Partial Class frmValidValueListManagement
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents stpFront As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpBack As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpMessage As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpNext As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpEnd As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents SplitContainer_All As System.Windows.Forms.SplitContainer
+    Friend WithEvents optShowUM_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowM_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAll_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents cboSelectedFieldFromDB As System.Windows.Forms.ComboBox
+    Friend WithEvents SplitContainer_left_UD As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer_right_UD As System.Windows.Forms.SplitContainer
+    Friend WithEvents optShowUM_VVL As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowM_VVL As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAll_VVL As System.Windows.Forms.RadioButton
+    Friend WithEvents cboFieldNameFromLib As System.Windows.Forms.ComboBox
+    Friend WithEvents lstFieldValueFromVVLLib As System.Windows.Forms.ListBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnSaveGroupWorkingOn As System.Windows.Forms.Button
+
+    Public WithEvents btnSort As System.Windows.Forms.Button
+    Public WithEvents btnDown As System.Windows.Forms.Button
+    Public WithEvents btnAddNew As System.Windows.Forms.Button
+    Public WithEvents btnUp As System.Windows.Forms.Button
+    Public WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents txtValidValueListAsCurrentWorkingOn As System.Windows.Forms.TextBox
+    Friend WithEvents btnOpenVVLTemplateFileAsWorkingOn As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnOpenVVLTemplateFileAsLibrary As System.Windows.Forms.Button
+    Friend WithEvents txtValidValueListAsLibraryPath As System.Windows.Forms.TextBox
+    Public WithEvents btnSelectInverse As System.Windows.Forms.Button
+    Public WithEvents btnSelectAll As System.Windows.Forms.Button
+    Public WithEvents btnSelectNone As System.Windows.Forms.Button
+    Public WithEvents btnAddItems As System.Windows.Forms.Button
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents TableLayoutPanel_overAll As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents lstAllValuesWorkingOn As System.Windows.Forms.ListBox
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ctxWorkingOnItem As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuEdit As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuInsert As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuDelete As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSaveAsNewMetaGroup As System.Windows.Forms.MenuItem
+    Public WithEvents btnAddFiled As System.Windows.Forms.Button
+    Friend WithEvents btnOptions As System.Windows.Forms.Button
+    Friend WithEvents ctxMoreOptions As System.Windows.Forms.ContextMenu
+    Friend WithEvents cmnuOpenOtherVVL As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuWorkWithOneVVL As System.Windows.Forms.MenuItem
+    Friend WithEvents ctxFieldNameLeft As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ChangeTableNameToToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

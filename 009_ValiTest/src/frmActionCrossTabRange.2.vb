@@ -1,0 +1,4 @@
+Partial Public Class frmActionCrossTabRange
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,73 @@
+Option Compare Text
+
+Partial Class frmActionCrossTabRange
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblLogDate As System.Windows.Forms.Label
+    Friend WithEvents lblTotalOrDissolved As System.Windows.Forms.Label
+    Friend WithEvents lblCommet As System.Windows.Forms.Label
+    Friend WithEvents lblSource As System.Windows.Forms.Label
+    Friend WithEvents grpTextBoxColumn2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt26SDG As System.Windows.Forms.TextBox
+    Friend WithEvents txt27LotID As System.Windows.Forms.TextBox
+    Friend WithEvents txt28BatchID As System.Windows.Forms.TextBox
+    Friend WithEvents txt29AnalysisType As System.Windows.Forms.TextBox
+    Friend WithEvents txt30Method As System.Windows.Forms.TextBox
+    Friend WithEvents txt31DilFactor As System.Windows.Forms.TextBox
+    Friend WithEvents txt32Instrument As System.Windows.Forms.TextBox
+    Friend WithEvents txt33ReportableResult As System.Windows.Forms.TextBox
+    Friend WithEvents txt34ResultError As System.Windows.Forms.TextBox
+    Friend WithEvents txt35QCSpikeAdded As System.Windows.Forms.TextBox
+    Friend WithEvents txt36QCSpikeRemoved As System.Windows.Forms.TextBox
+    Friend WithEvents txt37QCSpikeRecovered As System.Windows.Forms.TextBox
+    Friend WithEvents txt38TotalOrDissolved As System.Windows.Forms.TextBox
+    Friend WithEvents txt39OriginalUnits As System.Windows.Forms.TextBox
+    Friend WithEvents txt40ValidationDate As System.Windows.Forms.TextBox
+    Friend WithEvents txt41ValidatedBy As System.Windows.Forms.TextBox
+    Friend WithEvents txt42PreValidationFlag As System.Windows.Forms.TextBox
+    Friend WithEvents txt43PreValidationResult As System.Windows.Forms.TextBox
+    Friend WithEvents txt44Comment As System.Windows.Forms.TextBox
+    Friend WithEvents txt45Source As System.Windows.Forms.TextBox
+    Friend WithEvents txt46CustomDate As System.Windows.Forms.TextBox
+    Friend WithEvents txt47CustomText1 As System.Windows.Forms.TextBox
+    Friend WithEvents txt48CustomNumber1 As System.Windows.Forms.TextBox
+    Friend WithEvents txt49CustomFlag As System.Windows.Forms.TextBox
+    Friend WithEvents txt50LogDateTime As System.Windows.Forms.TextBox
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents lblErrorTab2 As System.Windows.Forms.Label
+    Friend WithEvents lblErrorTab1 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblCustomText2 As System.Windows.Forms.Label
+    Friend WithEvents lblCustomNumber2 As System.Windows.Forms.Label
+    Friend WithEvents txt48CustomNumber2 As System.Windows.Forms.TextBox
+    Friend WithEvents txt47CustomText2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txt51ReportDate As System.Windows.Forms.TextBox
+    Friend WithEvents btnOpenSetup As System.Windows.Forms.Button
+    Friend WithEvents btnSaveSetup As System.Windows.Forms.Button
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents stpFront As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpBack As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpMessage As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpNext As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents tabView As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtC2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtC1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtD2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtD1 As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainer6 As System.Windows.Forms.SplitContainer
+    Friend WithEvents txtR2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtR1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents DataGridColumn As System.Windows.Forms.DataGrid
+    Friend WithEvents SplitContainer5 As System.Windows.Forms.SplitContainer
+    Friend WithEvents DataGridRow As System.Windows.Forms.DataGrid
+End Class

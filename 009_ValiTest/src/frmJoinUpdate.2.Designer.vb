@@ -1,0 +1,4 @@
+Partial Class frmJoinUpdate
+    Inherits System.Windows.Forms.Form
+
+End Class

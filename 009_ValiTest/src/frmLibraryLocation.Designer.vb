@@ -1,0 +1,54 @@
+Partial Class frmLibraryLocation
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnSort As System.Windows.Forms.Button
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents mnuShapefile As System.Windows.Forms.MenuItem
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents txtLocNorth As System.Windows.Forms.TextBox
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tabLib As System.Windows.Forms.TabPage
+    Friend WithEvents tabSource As System.Windows.Forms.TabPage
+    Friend WithEvents txtNewNameV As System.Windows.Forms.TextBox
+    Friend WithEvents txtLocEastV As System.Windows.Forms.TextBox
+    Friend WithEvents treItemAliasV As System.Windows.Forms.TreeView
+    Friend WithEvents txtLocationDescriptionV As System.Windows.Forms.TextBox
+    Friend WithEvents txtLocNorthV As System.Windows.Forms.TextBox
+    Friend WithEvents txtCoorSystem As System.Windows.Forms.TextBox
+    Friend WithEvents txtCoorSystemV As System.Windows.Forms.TextBox
+    Friend WithEvents stpNext As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents stpOptions As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents optShowUML_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowML_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAllL_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowUML_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowML_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAllL_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuFindItem As System.Windows.Forms.MenuItem
+    Friend WithEvents chkCompare_L As System.Windows.Forms.CheckBox
+    Friend WithEvents cmnuDelete As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuExportToAccess As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSaveAsNewGroup As System.Windows.Forms.MenuItem
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btnAddAlias As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel_right As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel_left As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtLocEast As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,67 @@
+Partial Class frmReport
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Splitter7 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel_D_Top As System.Windows.Forms.Panel
+    Friend WithEvents Splitter_D_TopRight As System.Windows.Forms.Splitter
+    Friend WithEvents Panel_D_Right As System.Windows.Forms.Panel
+    Friend WithEvents lblVVL_Unit As System.Windows.Forms.Label
+    Friend WithEvents tabQualifier As System.Windows.Forms.TabPage
+    Friend WithEvents Panel_Q_Top As System.Windows.Forms.Panel
+    Friend WithEvents lblVVL_Qualifier As System.Windows.Forms.Label
+    Friend WithEvents tabDataChecker As System.Windows.Forms.TabPage
+    Friend WithEvents Panel_DC_Top As System.Windows.Forms.Panel
+    Friend WithEvents Panel_DC_Left As System.Windows.Forms.Panel
+    Friend WithEvents grpField As System.Windows.Forms.GroupBox
+    Friend WithEvents optShowUM_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowM_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAll_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents lstAllValuesFromDB As System.Windows.Forms.ListBox
+    Friend WithEvents cboSelectedFieldFromDB As System.Windows.Forms.ComboBox
+    Friend WithEvents Splitter12 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel_DC_Middle As System.Windows.Forms.Panel
+    Friend WithEvents grpVVL As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRenaming_DC As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents lblSelectedValueFrom As System.Windows.Forms.Label
+    Friend WithEvents txtSelectedValueTo As System.Windows.Forms.TextBox
+    Friend WithEvents optShowUMVVL_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowMVVL_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAllVVL_Lib As System.Windows.Forms.RadioButton
+    Friend WithEvents lstFieldValueFromVVLLib As System.Windows.Forms.ListBox
+    Friend WithEvents lblVVLTemplatePath As System.Windows.Forms.Label
+    Friend WithEvents btnOpenVVLTemplateFile As System.Windows.Forms.Button
+    Friend WithEvents cboFieldNameFromLib As System.Windows.Forms.ComboBox
+    Friend WithEvents ctxShowMoreActions_DBField As System.Windows.Forms.ContextMenu
+    Friend WithEvents cmnuDeleteFieldValueFromDB As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmunShowRecordsVVL As System.Windows.Forms.MenuItem
+    Friend WithEvents btnRenameFieldValue As System.Windows.Forms.Button
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSearchMatchingP As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuLocationCoorSystem As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuLocEast As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuLocNorth As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSaveGroupP As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSearchMatchingL As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuSaveGroupL As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem17 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuAddAliasP As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuBatchRenameP As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuAddToLibraryP As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuAddToLibraryL As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuAddAliasL As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuBatchRenameL As System.Windows.Forms.MenuItem
+    Friend WithEvents cmnuMedium As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem18 As System.Windows.Forms.MenuItem
+    Friend WithEvents btnAdvUnitConvert As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents optShowUMQ_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowMQ_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents optShowAllQ_DB As System.Windows.Forms.RadioButton
+    Friend WithEvents lstQualifierFromDB As System.Windows.Forms.ListBox
+    Friend WithEvents Panel_P_Left As System.Windows.Forms.Panel
+
+End Class
