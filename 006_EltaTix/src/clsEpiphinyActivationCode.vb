@@ -297,7 +297,7 @@ Public Class clsEpiphinyActivationCode
     End Function
 
     'Function = Copy Constructor
-    Public Sub CopyFromEpiphinySimpleReg(ByVal objSimpleReg As clsEpiphinySimpleReg)
+    Public Sub CopyFromEpiphinySimpleReg(ByVal objSimpleReg As clsObviroSimpleReg)
         ' Starts from the defaults so that no values from an earlier copy survive.
         InitializeAllInfo()
         m_strLicenseText = objSimpleReg.EPI_ReleasedLicenseName

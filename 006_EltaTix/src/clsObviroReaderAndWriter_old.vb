@@ -26,7 +26,7 @@ Public Class clsObviroReaderAndWriter_old
         MyBase.New()
     End Sub
     'This way will check any given process file and check wehter it's eligible.
-    Public Function ReadAsARF(ByRef objActivationCode As clsObviroActivationCode) As Boolean
+    Public Function ReadAsARF(ByRef objActivationCode As clsEpiphinyActivationCode) As Boolean
         ' Reads the file at FilePath and does not consult or change FileType.
         Return ReadARF(m_strPath, objActivationCode)
     End Function
@@ -51,7 +51,7 @@ Public Class clsObviroReaderAndWriter_old
         End If
         Return False
     End Function
-    Public Function WriteEACFile(ByVal objGivenELF As clsObviroActivationCode, ByRef strReturnActivationCode As String, _
+    Public Function WriteEACFile(ByVal objGivenELF As clsEpiphinyActivationCode, ByRef strReturnActivationCode As String, _
                                  ByVal strGivenEACFolder As String, ByRef strReturnEACFilePath As String) As Boolean
         ' objGivenELF must not be Nothing. Its codes are passed as text to the same creation call
         ' the string overload uses.

@@ -69,7 +69,7 @@ Public Class frmOpenEAC
 
             'copy this information over to objTempActiivation, 
             'to compare it against the .EAC's information latter
-            objTempActiivation.CopyFromObviroSimpleReg(MySimpleReg)
+            objTempActiivation.CopyFromEpiphinySimpleReg(MySimpleReg)
 
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -258,7 +258,7 @@ Public Class frmOpenEAC
     Private intErrMsgCount As Integer
     Private intAllMsgCount As Integer
     Private intMsgIndex As Integer
-    Private objTempActiivation As New clsObviroActivationCode
+    Private objTempActiivation As New clsEpiphinyActivationCode
     Private Sub InsertMessage(ByVal strGivenMessage As String, ByVal blnIsItAError As Boolean)
         ' Wraps to the start once the count passes 39. For example, 40 gives (40 Mod 39) - 1 = 0,
         ' so the oldest message is overwritten.

@@ -9,15 +9,6 @@ Partial Public Class frmValidValueListManagement
 
     '=== collection variable
 
-#Region " properties "
-    Public Property WorkingOnGroupHasBeenChanged() As Boolean
-    Public Property UserCanceled() As Boolean
-    Public Property UserOpenAsSingle() As Boolean
-    Public Property UserCurrentWorkingOnTemplateFilePath As String
-    Public Property SelectedDialogueTitle As String
-    Public Property SelectedLocalAiFolder As clsAiFolder
-#End Region
-
 #Region " Selection "
     Private Sub cboSelectedFieldFromDB_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSelectedFieldFromDB.SelectedIndexChanged
         Try

@@ -279,7 +279,7 @@ Module modSystem_EltaTix
     End Function
 
 
-    Public Function ReadARF(ByVal strGivenARFPath As String, ByRef objReturnEAC As clsObviroActivationCode) As Boolean
+    Public Function ReadARF(ByVal strGivenARFPath As String, ByRef objReturnEAC As clsEpiphinyActivationCode) As Boolean
         'ValiTest5 or later only 
 
         Try
