@@ -49,7 +49,7 @@ Public Class frmCreateNews
     Private intMsgIndex As Integer       'StatusBar
 
     ''' <summary>
-    ''' Holds clsObviroWebNews items, read late-bound through Item.
+    ''' Holds clsEpiphinyWebNews items, read late-bound through Item.
     ''' </summary>
     Private aWebNews As New ArrayList
 
@@ -157,11 +157,11 @@ Public Class frmCreateNews
         Dim objDt As DataTable
         Dim objDr As DataRow
         Dim intRowIndex As Integer
-        Dim objThisWebNews As clsObviroWebNews
+        Dim objThisWebNews As clsEpiphinyWebNews
 
         'read the current settings
         Try
-            ' A missing file, a missing ObviroWebNews table and a table with no rows each return
+            ' A missing file, a missing EpiphinyWebNews table and a table with no rows each return
             ' False before aWebNews is cleared. The list already loaded then stays as it was.
             If System.IO.File.Exists(strGivenPath) = False Then
                 MessageBox.Show("Wrong file path: " & strGivenPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -175,7 +175,7 @@ Public Class frmCreateNews
 
             objDs.Clear()
             objDs.ReadXml(objXmlStream)  ' Reading the xml in to the Dataset 
-            objDt = objDs.Tables("ObviroWebNews")
+            objDt = objDs.Tables("EpiphinyWebNews")
             ' The reader is closed before the checks below, so an early Return does not leave the
             ' file open.
             objXmlStream.Close()
@@ -196,14 +196,14 @@ Public Class frmCreateNews
             For intRowIndex = 0 To objDt.Rows.Count - 1
                 objDr = objDt.Rows(intRowIndex)
 
-                If objDr.Item("ObviroWebNewsID") Is Nothing Then
+                If objDr.Item("EpiphinyWebNewsID") Is Nothing Then
                     Continue For
                 End If
 
                 ' Rows with an empty ID are skipped. An ID is required for a row to be loaded and,
                 ' in SaveWebNews, to be written.
-                If Len(objDr.Item("ObviroWebNewsID").ToString) <> 0 Then
-                    objThisWebNews = New clsObviroWebNews(objDr.Item("ObviroWebNewsID").ToString)
+                If Len(objDr.Item("EpiphinyWebNewsID").ToString) <> 0 Then
+                    objThisWebNews = New clsEpiphinyWebNews(objDr.Item("EpiphinyWebNewsID").ToString)
                     objThisWebNews.NewsCategory = objDr.Item("NewsCategory").ToString
                     objThisWebNews.NewsSubjectName = objDr.Item("NewsSubjectName").ToString
                     objThisWebNews.NewsTime = CDate(objDr.Item("NewsTime").ToString)
@@ -239,7 +239,7 @@ Public Class frmCreateNews
         End If
 
         '========================================
-        lblObviroWebNewsID.Text = CStr(aWebNews.Item(intGlobalCurrentIndex).ObviroWebNewsID)
+        lblObviroWebNewsID.Text = CStr(aWebNews.Item(intGlobalCurrentIndex).EpiphinyWebNewsID)
         txtNewsSubjectName.Text = CStr(aWebNews.Item(intGlobalCurrentIndex).NewsSubjectName)
         txtNewsTitle.Text = CStr(aWebNews.Item(intGlobalCurrentIndex).NewsTitle)
         rtfNewsHeadLine.Text = CStr(aWebNews.Item(intGlobalCurrentIndex).NewsHeadLine)
@@ -286,9 +286,9 @@ Public Class frmCreateNews
     ''' Overwrites every field of the given item with the form's current values, including the ID
     ''' from lblObviroWebNewsID.
     ''' </summary>
-    Private Function ReadNewsFromInput(ByRef objGivenWenNews As clsObviroWebNews) As Boolean
+    Private Function ReadNewsFromInput(ByRef objGivenWenNews As clsEpiphinyWebNews) As Boolean
         '========================================
-        objGivenWenNews.ObviroWebNewsID = lblObviroWebNewsID.Text
+        objGivenWenNews.EpiphinyWebNewsID = lblObviroWebNewsID.Text
         objGivenWenNews.NewsSubjectName = txtNewsSubjectName.Text
         objGivenWenNews.NewsTitle = txtNewsTitle.Text
         objGivenWenNews.NewsHeadLine = rtfNewsHeadLine.Text
@@ -336,10 +336,10 @@ Public Class frmCreateNews
             objXmlStream.XmlResolver = Nothing
 
             objDs.Clear()
-            ' The file is read again only to get the ObviroWebNews table with its columns. Other
+            ' The file is read again only to get the EpiphinyWebNews table with its columns. Other
             ' tables in the file stay in the DataSet and are written back unchanged.
             objDs.ReadXml(objXmlStream)  ' Reading the xml in to the Dataset 
-            objDt = objDs.Tables("ObviroWebNews")
+            objDt = objDs.Tables("EpiphinyWebNews")
             objXmlStream.Close()
 
             If objDt Is Nothing Then
@@ -353,12 +353,12 @@ Public Class frmCreateNews
             For intRowIndex = 0 To aWebNews.Count - 1
                 objDr = objDt.NewRow
 
-                If aWebNews.Item(intRowIndex).ObviroWebNewsID Is Nothing Then
+                If aWebNews.Item(intRowIndex).EpiphinyWebNewsID Is Nothing Then
                     Continue For
                 End If
 
-                If Len(aWebNews.Item(intRowIndex).ObviroWebNewsID) <> 0 Then
-                    objDr.Item("ObviroWebNewsID") = aWebNews.Item(intRowIndex).ObviroWebNewsID
+                If Len(aWebNews.Item(intRowIndex).EpiphinyWebNewsID) <> 0 Then
+                    objDr.Item("EpiphinyWebNewsID") = aWebNews.Item(intRowIndex).EpiphinyWebNewsID
                     objDr.Item("NewsCategory") = aWebNews.Item(intRowIndex).NewsCategory
                     objDr.Item("NewsSubjectName") = aWebNews.Item(intRowIndex).NewsSubjectName
                     objDr.Item("NewsTime") = aWebNews.Item(intRowIndex).NewsTime
@@ -473,12 +473,12 @@ Public Class frmCreateNews
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        Dim oneWebNews As clsObviroWebNews
+        Dim oneWebNews As clsEpiphinyWebNews
 
         ' The new ID must be in the label before ReadNewsFromInput runs. Otherwise the copy would
         ' take the ID of the item being shown.
         lblObviroWebNewsID.Text = MakeStandardTime()
-        oneWebNews = New clsObviroWebNews(lblObviroWebNewsID.Text)
+        oneWebNews = New clsEpiphinyWebNews(lblObviroWebNewsID.Text)
         ' The new item starts as a copy of whatever the form currently shows.
         ReadNewsFromInput(oneWebNews)
 

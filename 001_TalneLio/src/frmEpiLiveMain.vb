@@ -81,9 +81,13 @@ Partial Public Class frmEpiLiveMain
             ' The count includes this process, so more than one match means another instance is
             ' already running and this one quits. Names are compared case-insensitively.
             For Each epi In Process.GetProcesses()
-                If epi.ProcessName.ToUpper = "TalneLio".ToUpper Then
-                    intEpiLiveProcessCount += 1
-                End If
+                Try
+                    If epi.ProcessName.ToUpper = "TalneLio".ToUpper Then
+                        intEpiLiveProcessCount += 1
+                    End If
+                Catch exEnded As InvalidOperationException
+                    ' The process ended while the list was read: it is not a TalneLio running.
+                End Try
             Next
             If intEpiLiveProcessCount > 1 Then
                 NotifyIcon1.Visible = False
@@ -124,7 +128,7 @@ Partial Public Class frmEpiLiveMain
             ' continue. A user launch always continues.
             ReadPreSetValues()
             If Me.CalledByObviroSystemStartUp Then
-                If gRunItWhenObviroStarts = False Then
+                If gRunItWhenEpiphinyStarts = False Then
                     NotifyIcon1.Visible = False
                     End
                 End If
@@ -292,7 +296,7 @@ Partial Public Class frmEpiLiveMain
     ''' </summary>
     Private Function CheckWebNewsNow() As Boolean
         Try
-            If CheckInternetConnection() Then
+            If CheckInternetConnection() = False Then
                 Return False
             End If
 

@@ -18,7 +18,7 @@ Public Class frmSetup
 		Try
 			' Replaces the designer defaults, which start every box checked.
 			chkRunItWhenWindowsStarts.Checked = gRunItWhenWindowsStarts
-			chkRunItWhenObviroStarts.Checked = gRunItWhenObviroStarts
+			chkRunItWhenObviroStarts.Checked = gRunItWhenEpiphinyStarts
 			chkSystemNewsOnly.Checked = gShowSystemNewsOnly
 		Catch ex As Exception
 
@@ -43,7 +43,7 @@ Public Class frmSetup
 		Try
 			If blnUserDecideSave = True Then
 				gRunItWhenWindowsStarts = chkRunItWhenWindowsStarts.Checked
-				gRunItWhenObviroStarts = chkRunItWhenObviroStarts.Checked
+				gRunItWhenEpiphinyStarts = chkRunItWhenObviroStarts.Checked
 				gShowSystemNewsOnly = chkSystemNewsOnly.Checked
 				MakeAllSetupsPermenent()
 			End If

@@ -233,11 +233,11 @@ Module modSystemTalneLio
     REM or FALSE otherwise. 
     REM ********************************************************
     Public Function CheckInternetConnection() As Boolean
-        ' Probe request to a well-known public site. Any exception counts as offline, including a
+        ' Probe request to the internet-check site. Any exception counts as offline, including a
         ' timeout or an error status, because GetResponse throws for those.
         Try
-            REM Try the Google site
-            Dim theSite As Uri = New Uri("http://www.google.com")
+            REM Try the site set as the internet check (Google unless set otherwise)
+            Dim theSite As Uri = New Uri(g_objEpiphiclassConstent.WebUrl_InternetCheck)
             Dim theRequest As Net.WebRequest = Net.WebRequest.Create(theSite)
             Dim theResponse As Net.WebResponse = theRequest.GetResponse
             ' Closing the response releases the connection back to the pool.
@@ -290,17 +290,17 @@ Module modSystemTalneLio
             ' This block builds the year-month-day part on its own. It replaces whatever the block
             ' above produced.
             If Month(Now) < 10 Then
-                If Day(Now) < 10 Then
-                    strTime = Year(Now) & "0" & Month(Now) & "0" & Day(Now)
+                If DateAndTime.Day(Now) < 10 Then
+                    strTime = Year(Now) & "0" & Month(Now) & "0" & DateAndTime.Day(Now)
                 Else
-                    strTime = Year(Now) & "0" & Month(Now) & Day(Now)
+                    strTime = Year(Now) & "0" & Month(Now) & DateAndTime.Day(Now)
                 End If
             Else
-                If Day(Now) < 10 Then
-                    strTime = Year(Now) & Month(Now) & "0" & Day(Now)
+                If DateAndTime.Day(Now) < 10 Then
+                    strTime = Year(Now) & Month(Now) & "0" & DateAndTime.Day(Now)
 
                 Else
-                    strTime = Year(Now) & Month(Now) & Day(Now)
+                    strTime = Year(Now) & Month(Now) & DateAndTime.Day(Now)
 
                 End If
             End If

@@ -10,6 +10,13 @@ Module modSystem
 
             Try
                 Dim intCommandPos As Integer = 0
+                Dim strCommandLine As String = Environment.CommandLine
+                ' Mono gives the command line unquoted: quote the exe and the argument as Windows
+                ' does, so the lengths below hold.
+                If Not strCommandLine.StartsWith("""") Then
+                    strCommandLine = """" & Application.ExecutablePath & """"
+                    If Environment.GetCommandLineArgs().Length > 1 Then strCommandLine = strCommandLine & " """ & Environment.GetCommandLineArgs()(1) & """"
+                End If
 
                 'grab the last parameter, in the format of: 
                 '   "C:\EP\Program\EPLITE.exe" "C:\EDC\TEST1234.EDC"
@@ -18,18 +25,18 @@ Module modSystem
                 'if we are in startup mode by clicking on a shortcut, or some other way.
                 'if it does not exist, "CommandLine" will return the path to the EP7Lite.exe:
                 '   "C:\EP\Program\EPLITE.exe"
-                If Len(Environment.CommandLine) = Len(Application.ExecutablePath) + 2 Or _
-                        Len(Environment.CommandLine) = Len(Application.ExecutablePath) + 3 Then
+                If Len(strCommandLine) = Len(Application.ExecutablePath) + 2 Or _
+                        Len(strCommandLine) = Len(Application.ExecutablePath) + 3 Then
                     ' A command line two or three characters longer than the exe path is just the
                     ' quoted path, with or without a trailing space, so no file was passed.
                     GoTo NormalStartup
                 End If
 
-                strWork1 = Mid$(Environment.CommandLine, Len(Application.ExecutablePath) + 3)
-                ' Drops the first three and the last character. A remainder under four characters
-                ' gives a negative length, which throws into the handler below and ends the
-                ' program.
-                strFilename = Mid$(strWork1, 4, Len(strWork1) - 4)
+                strWork1 = Mid$(strCommandLine, Len(Application.ExecutablePath) + 3)
+                ' Drops the leading space and quote and the closing quote. A remainder under three
+                ' characters gives a negative length, which throws into the handler below and ends
+                ' the program.
+                strFilename = Mid$(strWork1, 3, Len(strWork1) - 3)
                 If Len(strFilename) = 0 Then
                     GoTo NormalStartup
                 End If

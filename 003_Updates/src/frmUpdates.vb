@@ -272,13 +272,17 @@ Partial Public Class frmUpdates
     Private Sub frmUpdates_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
+            ' Mono gives the command line with the exe unquoted: quote it as Windows does, so the
+            ' lengths below hold.
+            Dim strCommandLine As String = Environment.CommandLine
+            If Not strCommandLine.StartsWith("""") Then strCommandLine = """" & Application.ExecutablePath & """" & Mid(strCommandLine, Len(Application.ExecutablePath) + 1)
             ' check call flows
-            If (Len(Environment.CommandLine) = Len(Application.ExecutablePath) + 2) Or (Len(Environment.CommandLine) = Len(Application.ExecutablePath) + 3) Then
+            If (Len(strCommandLine) = Len(Application.ExecutablePath) + 2) Or (Len(strCommandLine) = Len(Application.ExecutablePath) + 3) Then
                 ' Call without any parameters, must be something went wrong.
                 MessageBox.Show("You are not supposed to run it directly here.", "Obviro Updates Error: 1", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             Else
-                Dim strTempCommand As String = Mid(Environment.CommandLine, Len(Application.ExecutablePath) + 4)
+                Dim strTempCommand As String = Mid(strCommandLine, Len(Application.ExecutablePath) + 4)
                 Dim strLocationOfObviroVersionFile As String
 
                 strLocationOfObviroVersionFile = strTempCommand

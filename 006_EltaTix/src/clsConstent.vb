@@ -12,6 +12,12 @@ Public Class clsConstent
         End Get
     End Property
 
+    Public ReadOnly Property WebUrl_InternetCheck() As String
+        Get
+            Return g_strInternetCheckUrl
+        End Get
+    End Property
+
     Public ReadOnly Property WebUrl_ObviroWebSite() As String
         Get
             Return g_strObviroSiteUrl

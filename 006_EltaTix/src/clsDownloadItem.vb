@@ -115,6 +115,7 @@ Public Class clsDownloadItem 'used both for Controller and Account
         m_strLocalPath = ""
         m_blnFlag = False
         m_blnTempExternalFlag = False
+        m_strFileName = ""
 
     End Sub
 

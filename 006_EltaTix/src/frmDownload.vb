@@ -320,7 +320,7 @@ Public Class frmDownload
     ''' </summary>
     Private Function CheckInternetConnection(ByRef strReturnErr As String) As Boolean
         Try
-            Dim uri As New System.Uri("http://www.google.com")
+            Dim uri As New System.Uri(g_strInternetCheckUrl)
             Dim req As System.Net.WebRequest = System.Net.WebRequest.Create(uri)
             Dim resp As System.Net.WebResponse = req.GetResponse()
 

@@ -6,14 +6,25 @@ Imports System.Windows.Forms
 
 Module modSystem_EltaTix
 
-    Public g_strWebDownloadUrl As String = "http://downloads.vendor.example/z01/_downloads/"
+    Public g_strWebDownloadUrl As String = GetWebSetting("EltaTix_WebDownloadUrl", "http://downloads.vendor.example/z01/_downloads/")
     Public g_strWebNews As String = g_strWebDownloadUrl & "WebNews.xml"
+    Public g_strInternetCheckUrl As String = GetWebSetting("EltaTix_InternetCheckUrl", "http://www.google.com")
     Public g_strObviroSiteUrl As String = "http://www.vendor.example"
     Public g_strSupportEmail As String = "support@vendor.example"
 
-    Public g_strObviroSecureLicenseServerSiteUrl As String = "https://www.vendor.example:444/LicenseServer/binSSL/"
+    Public g_strObviroSecureLicenseServerSiteUrl As String = GetWebSetting("EltaTix_SecureLicenseServerSiteUrl", "https://www.vendor.example:444/LicenseServer/binSSL/")
     Public g_strObviroLicenseServerSiteUrl As String = "http://www.vendor.example/LicenseServer/"
 
+    ''' <summary>
+    ''' A web address the host program's .config (appSettings) or the environment may set, so that
+    ''' downloads and checks can go to a server on this machine; otherwise the given default.
+    ''' </summary>
+    Private Function GetWebSetting(ByVal strGivenName As String, ByVal strGivenDefault As String) As String
+        Dim strValue As String = System.Configuration.ConfigurationManager.AppSettings(strGivenName)
+        If Len(strValue) = 0 Then strValue = Environment.GetEnvironmentVariable(strGivenName)
+        If Len(strValue) = 0 Then Return strGivenDefault
+        Return strValue
+    End Function
 
     '///////////////////////////////////////////////////////////////////////////////////////////////////////////////
     'EAC File

@@ -6,19 +6,6 @@ Partial Public Class frmPreView
     Inherits System.Windows.Forms.Form
 
 #Region "Member Variables or Properties"
-    'the property to "pivot out" my all data
-    Public Property TotalOtherPivot() As Integer
-
-    'The flag whether we should apply condition format in export to Excel
-    Public Property ApplyConditionalFormatting() As Boolean
-
-    'provide the flexibility to offset the row or coumn label
-    Public Property LeftSideOffsetValue() As Integer
-    ''' <summary>
-    ''' Both offsets come out of the 256 columns per sheet in the multi-sheet export.
-    ''' LeftSideOffsetValue also shifts every written column to the right.
-    ''' </summary>
-    Public Property RightSideOffsetValue() As Integer
 
 
     'to store the change flags for controlling the font type, size, and special font style etc.

@@ -11,20 +11,6 @@ Partial Public Class frmPreView
 #End Region
 
 #Region "Properties and Fields"
-    ''' <summary>
-    ''' Tested before data-body cells take a number format from dtbAllConditionData.
-    ''' </summary>
-    Public Property ApplyConditionalFormatting As Boolean
-    ''' <summary>
-    ''' The number of columns left empty at the left of every sheet; it is added to each written
-    ''' column index.
-    ''' </summary>
-    Public Property LeftSideOffsetValue As Integer
-    ''' <summary>
-    ''' The number of columns kept free at the right; with the left offset it is subtracted from the
-    ''' 256-column width.
-    ''' </summary>
-    Public Property RightSideOffsetValue As Integer
 #End Region
 
     ''' <summary>

@@ -1615,17 +1615,17 @@ Public Class frmMain_TDFL
         Dim i As Integer
         Try
             If (Month(Now) < 10) Then
-                If Day(Now) < 10 Then
-                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & "0" & Month(Now) & "0" & Day(Now)
+                If DateAndTime.Day(Now) < 10 Then
+                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & "0" & Month(Now) & "0" & DateAndTime.Day(Now)
                 Else
-                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & "0" & Month(Now) & Day(Now)
+                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & "0" & Month(Now) & DateAndTime.Day(Now)
                 End If
 
             Else
-                If (Day(Now) < 10) Then
-                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & Month(Now) & "0" & Day(Now)
+                If (DateAndTime.Day(Now) < 10) Then
+                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & Month(Now) & "0" & DateAndTime.Day(Now)
                 Else
-                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & Month(Now) & Day(Now)
+                    strTempPath = strTempFileName & "_Backup_" & Year(Now) & Month(Now) & DateAndTime.Day(Now)
                 End If
 
             End If

@@ -197,6 +197,19 @@ Public Class frmSystemSetup_TDFL
             MessageBox.Show(Err.Description(), "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+    Private Sub btnSetLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetLog.Click
+        Try
+            With FolderBrowserDialog1
+                .SelectedPath = strCurrentDir
+                .Description = "Choose the directory you want to save your log file"
+            End With
+            If (FolderBrowserDialog1.ShowDialog() = DialogResult.OK) Then
+                lblLog.Text = FolderBrowserDialog1.SelectedPath
+            End If
+        Catch ex As Exception
+            MessageBox.Show(Err.Description(), "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
     Private Sub btnSetDBPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetDBPath.Click
         Try
             With OpenFileDialog1

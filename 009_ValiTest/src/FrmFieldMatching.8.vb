@@ -15,9 +15,7 @@ Partial Public Class frmFieldMatching
     'OutputTableTypeReceived: {"Locations", "DailyAverage", "HourlyAverage", "Analytes", "Events", "Project", "TidalTrimTimes"}
 
 #Region "Variables to store data pass in"
-    Public Property OutputTableType() As String     'table name in, so we don't need to guess 
 
-    Public Property MemoToSaveAndPass() As String       ' buffer for saving coordinator class each time
 #End Region
 
 #Region "UI react"

@@ -183,11 +183,11 @@ Public Class clsPublicVariables
     ''' <summary>
     ''' Replacing the object here replaces it for every user of g_MySimpleReg.
     ''' </summary>
-    Public Property ValiTestSimpleReg() As clsEpiphinySimpleReg
+    Public Property ValiTestSimpleReg() As clsObviroSimpleReg
         Get
             Return g_MySimpleReg
         End Get
-        Set(ByVal value As clsEpiphinySimpleReg)
+        Set(ByVal value As clsObviroSimpleReg)
             g_MySimpleReg = value
         End Set
     End Property

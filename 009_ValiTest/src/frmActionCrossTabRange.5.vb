@@ -10,8 +10,6 @@ Partial Public Class frmActionCrossTabRange
 
 #End Region
 
-    Public Property SelectedRangeColumn() As String
-    Public Property SelectedRangeRow() As String
 
 
     Private Sub lstColumn_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstColumn.DoubleClick

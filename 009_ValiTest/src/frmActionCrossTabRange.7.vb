@@ -10,7 +10,6 @@ Imports System.Xml
 Partial Public Class frmActionCrossTabRange
 	Inherits System.Windows.Forms.Form
 
-	Public Property MemoToSaveAndPass As String
 	
 #Region "NEW Routine:  Header setup"
 	

@@ -34,9 +34,9 @@ Public Class frmExtraDupchecking
     End Property
 
 
-    Private m_objCurrentEpiDB1 As New clsObviroDataset
-    Public Property UserSourceDataset() As clsObviroDataset
-        Set(ByVal Value As clsObviroDataset)
+    Private m_objCurrentEpiDB1 As New clsEpiphinyDataset
+    Public Property UserSourceDataset() As clsEpiphinyDataset
+        Set(ByVal Value As clsEpiphinyDataset)
             m_objCurrentEpiDB1 = Value
         End Set
         Get
@@ -44,9 +44,9 @@ Public Class frmExtraDupchecking
         End Get
     End Property
 
-    Private m_objCurrentEpiDB2 As New clsObviroDataset
-    Public Property UserTargetDataset() As clsObviroDataset
-        Set(ByVal Value As clsObviroDataset)
+    Private m_objCurrentEpiDB2 As New clsEpiphinyDataset
+    Public Property UserTargetDataset() As clsEpiphinyDataset
+        Set(ByVal Value As clsEpiphinyDataset)
             m_objCurrentEpiDB2 = Value
         End Set
         Get

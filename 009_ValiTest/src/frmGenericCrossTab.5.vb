@@ -11,7 +11,6 @@ Imports System.Math
 Partial Public Class frmGenericCrossTab
     Inherits System.Windows.Forms.Form
 
-    Public Property InternalDatabasePath As String
 
 #Region "frmGenericCrossTab Events"
 

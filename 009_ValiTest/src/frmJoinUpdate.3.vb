@@ -275,7 +275,7 @@ Partial Public Class frmJoinUpdate
             Dim aEpiData As clsEpiphinyDataset = New EltaTix.clsEpiphinyDataset
 
             aEpiData.InitializeAll()
-            aEpiData.ConnectionTypeIndex = EltaTix.Globals.eConnectionType.ConnectionAccessDB
+            aEpiData.ConnectionTypeIndex = 0
             aEpiData.EpiAccessDatabase.ConnectionFilePath = txtLinkDBPath.Text
 
             Dim mResult As New ArrayList

@@ -315,7 +315,6 @@ Partial Public Class frmLibraryParameter
     End Sub
 
 
-    Public Property WorkingOnGroupHasBeenChanged As Boolean
     Private Sub btnSort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSort.Click
 
         Try

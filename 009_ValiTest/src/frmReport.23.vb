@@ -116,7 +116,7 @@ Partial Public Class frmReport
 
             Dim strTargetInputDataTableName As String = ""
             Dim strTargetDatabasePath As String = ""
-            Dim TargetTargetDBDeset As New clsObviroDataset()
+            Dim TargetTargetDBDeset As New clsEpiphinyDataset()
             Dim aFiledNamesListFromDB_Dialog As New ArrayList()
 
 
@@ -174,7 +174,7 @@ Partial Public Class frmReport
 
             Dim strDatabasePath As String = ""
             Dim strInputDataTableName As String
-            Dim SourceDBDeset As clsObviroDataset
+            Dim SourceDBDeset As clsEpiphinyDataset
 
             '*********************************************************************************
             '*********************************************************************************
@@ -207,7 +207,7 @@ Partial Public Class frmReport
             If Len(OpenDBSelectTable.SelectedTableName) = 0 Then Exit Sub
             strInputDataTableName = OpenDBSelectTable.SelectedTableName
 
-			SourceDBDeset = New clsObviroDataset()
+			SourceDBDeset = New clsEpiphinyDataset()
 			SourceDBDeset.ConnectionTypeIndex = 0
             SourceDBDeset.EpiAccessDatabase.ConnectionFilePath = strDatabasePath
 

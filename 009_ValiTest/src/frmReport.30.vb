@@ -465,7 +465,7 @@ Partial Public Class frmReport
         End Try
     End Sub
 
-    Private Sub InsertMessage(ByVal strGivenMessage As String, ByVal blnIsItAError As Boolean)
+    Private Sub InsertMessage(ByVal strGivenMessage As String, Optional ByVal blnIsItAError As Boolean = False)
         Try
             If intAllMsgCount > UBound(strAllMsgs) Then
                 ' The ring wraps when the count passes the last slot. With UBound = 99, a count of

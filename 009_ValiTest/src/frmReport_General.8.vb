@@ -4,9 +4,8 @@ Partial Public Class frmReport_General
     Inherits System.Windows.Forms.Form
 
     Public Property CurrentWorkingOnDatabasePath() As String
-    Public Property InputDataTableName() As String
 
-    Public Property SelectedDataset() As EltaTix.clsObviroDataset
+    Public Property SelectedDataset() As EltaTix.clsEpiphinyDataset
 
     ' ==================================== End of File Level Variables ==============================================
 #Region " Methods by feature/topic "

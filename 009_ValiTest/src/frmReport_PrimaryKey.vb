@@ -29,7 +29,7 @@ Public Class frmReport_PrimaryKey
     ''' items.
     ''' </summary>
     Private aFieldValueListAsDups As New ArrayList
-    Private objCurrentDb As New EltaTix.clsObviroDataset
+    Private objCurrentDb As New EltaTix.clsEpiphinyDataset
     Private blnStartReact As Boolean    'start receiving events when listboxes are selected
 
     Public Property UserCanceled() As Boolean

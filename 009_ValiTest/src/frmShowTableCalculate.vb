@@ -1072,7 +1072,7 @@ Public Class frmShowTableCalculate
             ' overwritten.
             Dim aValidValueList As ArrayList
             Dim i As Integer
-            Dim objEpiTempDatabase As New EltaTix.clsObviroDataset
+            Dim objEpiTempDatabase As New EltaTix.clsEpiphinyDataset
 
             objEpiTempDatabase.InitializeAll()
             objEpiTempDatabase.ConnectionTypeIndex = 0

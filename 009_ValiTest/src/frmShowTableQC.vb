@@ -25,9 +25,9 @@ Public Class frmShowTableQC
     Private m_strDefaultGraphicResultValue As String
 
     Private cnnDb As OleDbConnection
-    Private dstShowResult As New DataSet
+    Protected dstShowResult As New DataSet
     Private adpCurrentTable As New OleDbDataAdapter
-    Private blnChanged As Boolean
+    Protected blnChanged As Boolean
 
     ''' <summary>
     ''' A ring of 50 status messages, browsed with the &lt; and &gt; panels.
@@ -264,7 +264,7 @@ Public Class frmShowTableQC
     ''' Loads CurrentSQL_Statement into CurrentTable over a new connection to CurrentDatabasePath
     ''' and binds the grid. On failure it shows the error together with the SQL.
     ''' </summary>
-    Private Sub FillOutDatagrid()
+    Protected Sub FillOutDatagrid()
         Dim cmdBuilder As New OleDbCommandBuilder()
         Dim intCurrentRecordCount As Integer
 

@@ -12,7 +12,7 @@ Imports EltaTix
 ''' </summary>
 Public Class frmShowTableQuickResampling
 
-Private m_objCurrentEpiDB As New clsObviroDataset
+Private m_objCurrentEpiDB As New clsEpiphinyDataset
 Private m_strCurrentDBPath As String
 Private m_strResultTableName As String = ""
 Private m_aFiledNamesListFromDB As ArrayList
@@ -30,11 +30,11 @@ Private intAllMsgCount As Integer
 Private intMsgIndex As Integer
 
 'GETTER & SETTER
-Public Property SelectedDataset() As clsObviroDataset
+Public Property SelectedDataset() As clsEpiphinyDataset
     Get
         Return m_objCurrentEpiDB
     End Get
-    Set(ByVal Value As clsObviroDataset)
+    Set(ByVal Value As clsEpiphinyDataset)
         m_objCurrentEpiDB = Value
     End Set
 End Property

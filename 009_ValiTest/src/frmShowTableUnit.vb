@@ -4,7 +4,7 @@ Imports System.Xml
 
 Public Class frmShowTableUnit
 
-    Private m_objCurrentEpiDB As New EltaTix.clsObviroDataset
+    Private m_objCurrentEpiDB As New EltaTix.clsEpiphinyDataset
     Private m_strCurrentDBPath As String
     Private m_strResultTableName As String = ""
 
@@ -18,11 +18,11 @@ Public Class frmShowTableUnit
     Private m_strDescription As String
     Private m_blnUpdatedChanges As Boolean
     Private m_strDefaultGraphicResultValue As String
-    Public Property SelectedDataset() As EltaTix.clsObviroDataset
+    Public Property SelectedDataset() As EltaTix.clsEpiphinyDataset
         Get
             Return m_objCurrentEpiDB
         End Get
-        Set(ByVal Value As EltaTix.clsObviroDataset)
+        Set(ByVal Value As EltaTix.clsEpiphinyDataset)
             m_objCurrentEpiDB = Value
         End Set
     End Property

@@ -747,7 +747,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "XML template for Valid Value List (xml file) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -784,7 +784,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "XML template for table field definition (xml file) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -819,7 +819,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "EPIPHINY field definition XML template for table (Data) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -853,7 +853,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "EPIPHINY field definition XML template for table (Location) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -887,7 +887,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "EPIPHINY field definition XML template for table (Layer) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -921,7 +921,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "EPIPHINY field definition XML template for table (Limits) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 
@@ -955,7 +955,7 @@ UnantipicatedExit:
                 myItem.SetValuesByLocalPath(strSource, "")
                 nfrmDownload.UserSelectedDownloadItem = myItem
                 nfrmDownload.StatusMessage = "EPIPHINY field definition XML template for table (ValidValueList) is missing, please download it from our web site."
-                nfrmDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+                nfrmDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
 
                 nfrmDownload.ShowDialog()
 

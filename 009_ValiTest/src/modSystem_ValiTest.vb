@@ -980,16 +980,16 @@ Module modSystem_ValiTest
             ' Month and day are zero-padded to two digits, so the base name is "uD_" plus eight
             ' digits in year, month, day order.
             If Month(Now) < 10 Then
-                If Day(Now) < 10 Then
-                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(Day(Now))
+                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             Else
-                If Day(Now) < 10 Then
-                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(Day(Now))
+                    strTemplateNewName = g_strUserTempFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             End If
             strTemplateNewTempName = strTemplateNewName
@@ -1065,16 +1065,16 @@ Module modSystem_ValiTest
                 System.IO.Directory.CreateDirectory(strTemplateFolder)
             End If
             If Month(Now) < 10 Then
-                If Day(Now) < 10 Then
-                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(Day(Now))
+                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             Else
-                If Day(Now) < 10 Then
-                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(Day(Now))
+                    strTemplateNewName = strTemplateFolder & "\uD_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             End If
             strTemplateNewTempName = strTemplateNewName
@@ -1119,16 +1119,16 @@ Module modSystem_ValiTest
             strReturnStdName = ""
             strInitialOfReturned = ""
             If Month(Now) < 10 Then
-                If Day(Now) < 10 Then
-                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(Day(Now))
+                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & "0" & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             Else
-                If Day(Now) < 10 Then
-                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(Day(Now))
+                If DateAndTime.Day(Now) < 10 Then
+                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & CStr(Month(Now)) & "0" & CStr(DateAndTime.Day(Now))
                 Else
-                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(Day(Now))
+                    strInitialOfReturned = strGivenFolder & "\" & strGivenFileName & "_" & CStr(Year(Now)) & CStr(Month(Now)) & CStr(DateAndTime.Day(Now))
                 End If
             End If
             strReturnStdName = strInitialOfReturned & strGivenExtName

@@ -36,7 +36,7 @@ Module modWeb
         objDummyItem.SetValuesByLocalPath(strTemplateFile, "")
         objDownload.UserSelectedDownloadItem = objDummyItem
         objDownload.StatusMessage = "The general Valid Value List template (xml file) is missing, please download it from our web site."
-        objDownload.UserURL = gValiTestConst.WebUrl_EpiphinyWebSite
+        objDownload.UserURL = gValiTestConst.WebUrl_ObviroWebSite
         objDownload.ShowDialog()
 
         If objDownload.SuccessfullyDone = False Then

@@ -1,11 +1,226 @@
+Imports System.Collections.Generic
+Imports System.Windows.Forms
 Imports Xunit
 
 Public Class EltaTixTests
+    ''' <summary>The shipped blank templates (EltaTix Templates\, beside the build output).</summary>
+    Private Shared ReadOnly strShippedTemplates As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates")
+
+    Private Shared Function CopyOfTemplate(ByVal strName As String) As String
+        Dim strPath As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & "_" & strName)
+        IO.File.Copy(IO.Path.Combine(strShippedTemplates, strName), strPath)
+        Return strPath
+    End Function
+
+    Private Shared Function ClickButton(ByVal frmGiven As Form, ByVal strButtonName As String) As Button
+        Dim btnTheButton As Button = CType(frmGiven.Controls.Find(strButtonName, True)(0), Button)
+        btnTheButton.PerformClick()
+        Return btnTheButton
+    End Function
+
     <Fact>
     Public Sub ConnectionSpellsNamesPerDatabase()
         Dim objConn As New EltaTix.clsConnectionOleDB
         Dim strSQL As String = "SELECT [a] FROM [t]"
         objConn.TableAndFieldNameHandler(2, strSQL)
         Assert.Equal("SELECT `a` FROM `t`", strSQL)
+    End Sub
+
+    <Fact>
+    Public Sub MissingTemplateIsDownloadedFromTheDownloadSiteSetting()
+        ' frmDownload offers the missing template and saves it in <program>\Templates. The
+        ' download site and the internet check are settings, here a server on this machine.
+        Using objServer As New LocalWebServer(AppDomain.CurrentDomain.BaseDirectory)
+            Dim strFolder As String = NewProgramFolder("EltaTix.Tests.exe", "EltaTix.dll")
+            Dim dicEnv As New Dictionary(Of String, String) From {
+                {"ELTATIX_DRIVER", "Download"},
+                {"EltaTix_WebDownloadUrl", objServer.BaseUrl},
+                {"EltaTix_InternetCheckUrl", objServer.BaseUrl}}
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "EltaTix.Tests.exe"), "", dicEnv)
+            Dim blnEnded As Boolean = objRun.WaitForExit(60000)
+            StopProgram(objRun)
+            Assert.True(blnEnded, "the download dialog did not finish")
+            Assert.Equal(0, objRun.ExitCode)
+            Assert.Equal(IO.File.ReadAllText(IO.Path.Combine(strShippedTemplates, "Connection.xml")),
+                         IO.File.ReadAllText(IO.Path.Combine(strFolder, "Templates", "Connection.xml")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionProfilesAreSavedAndFoundAgain()
+        Dim strFile As String = CopyOfTemplate("Connection.xml")
+        Dim objConn As New EltaTix.clsConnectionSQL
+        objConn.ConnectionTypeIndex = 0
+        objConn.ConnectionName = "Lab"
+        objConn.ServerName = "SRV1"
+        objConn.DatabaseName = "Results"
+        objConn.WindowsAuthentication = False
+        objConn.UserName = "analyst"
+        objConn.Password = "s3cret"
+        objConn.SystemFlag = True
+        Dim objActions As New EltaTix.clsTemplateActions
+        Assert.True(objActions.SaveCurrentAsTemplate_Connection(New ArrayList From {objConn}, False, strFile))
+        ' The password is kept encrypted with the user name as key.
+        Assert.DoesNotContain("s3cret", IO.File.ReadAllText(strFile))
+
+        ' A system profile is found again by type, server and database (case ignored), with the
+        ' password decrypted.
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(strFolder)
+        IO.File.Copy(strFile, IO.Path.Combine(strFolder, "Connection.xml"))
+        Dim objWanted As New EltaTix.clsConnectionSQL
+        objWanted.ConnectionTypeIndex = 0
+        objWanted.ServerName = "srv1"
+        objWanted.DatabaseName = "RESULTS"
+        Assert.True(objActions.PopulateConnectionByReadTemplate(strFolder.Replace("/", "\"), objWanted))
+        Assert.Equal("Lab", objWanted.ConnectionName)
+        Assert.Equal("s3cret", objWanted.Password)
+        Assert.False(objWanted.WindowsAuthentication)
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListsAreSavedMergedAndRemoved()
+        Dim strFile As String = CopyOfTemplate("ValidValueListTemplate.xml")
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Dim aList As New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "milligram per litre", True),
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "ug/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Medium", "Text", "Water", "", False)}
+        Assert.True(objOps.SaveValidValueListCollection(aList, False, strFile))
+
+        ' Merging a list for one field replaces that field's values and keeps the others.
+        Assert.True(objOps.MergeValidValueListCollection(New ArrayList From {New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/kg", "", False)}, False, strFile, "tData", "Unit"))
+        Dim aRead As New ArrayList
+        Assert.True(objOps.OpenGeneralValidValueListCollection(strFile, aRead))
+        Dim lstValues As New List(Of String)
+        For Each objItem As EltaTix.clsValidValueList In aRead
+            lstValues.Add(objItem.FieldName & "=" & objItem.FieldValidValue)
+        Next
+        lstValues.Sort()
+        Assert.Equal(New String() {"Medium=Water", "Unit=mg/kg"}, lstValues.ToArray())
+
+        ' Removing a field leaves the other field.
+        Assert.True(objOps.RemoveTableAndFieldFromValidValueListTemplateFile(strFile, "tData", "Unit", False))
+        Assert.True(objOps.OpenGeneralValidValueListCollection(strFile, aRead))
+        Assert.Equal(1, aRead.Count)
+        Assert.Equal("Medium", CType(aRead(0), EltaTix.clsValidValueList).FieldName)
+    End Sub
+
+    <Fact>
+    Public Sub LimitsGroupIsSavedIntoTheLimitsTemplate()
+        Dim strFile As String = CopyOfTemplate("StandardLimits.xml")
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Dim aLimits As New ArrayList From {
+            New EltaTix.clsLimitsItem("MCL", "Benzene", "71-43-2", 5.0, "Water", "ug/L", "<", "Final", "")}
+        Assert.True(objOps.SaveLimitsGroupSingle(aLimits, False, strFile))
+        Dim dsRead As New DataSet
+        dsRead.ReadXml(strFile)
+        Dim drLimit As DataRow = dsRead.Tables("LimitsItem").Rows(0)
+        Assert.Equal(1, dsRead.Tables("LimitsItem").Rows.Count)
+        Assert.Equal("Benzene", drLimit("ParameterName"))
+        Assert.Equal(5.0, CDbl(drLimit("LimitsValue")))
+        Assert.Equal("ug/L", drLimit("LimitsUnit"))
+    End Sub
+
+    <Fact>
+    Public Sub ParameterAndLocationGroupsKeepAliasesAndTheirHeader()
+        Dim objOps As New EltaTix.clsGroupOperation
+        Dim strParameters As String = CopyOfTemplate("Parameter.xml")
+        Dim objBenzene As New EltaTix.clsParameter("Benzene", "71-43-2")
+        objBenzene.AddAliasParameterName("Benzol")
+        objBenzene.AddAliasParameterName("Cyclohexatriene")
+        objBenzene.Unit = "ug/L"
+        Assert.True(objOps.SaveParameterGroupSingleX(New ArrayList From {objBenzene}, False, strParameters))
+        Dim aParameters As New ArrayList
+        Assert.True(objOps.ReadParameterGroupAndPopulateArrayList(strParameters, aParameters))
+        Dim objRead As EltaTix.clsParameter = CType(aParameters(0), EltaTix.clsParameter)
+        Assert.Equal("71-43-2", objRead.CasNum)
+        Assert.Equal(New String() {"Benzol", "Cyclohexatriene"}, objRead.AltNames)
+
+        Dim strLocations As String = CopyOfTemplate("Location.xml")
+        Dim objWell As New EltaTix.clsLocation("MW-1")
+        objWell.AddAliasLocationName("MW1")
+        objWell.LocationEast = 100.5
+        Assert.True(objOps.SaveLocationGroupSingleX(New ArrayList From {objWell}, False, strLocations))
+        Dim aLocations As New ArrayList
+        Assert.True(objOps.ReadLocationGroupAndPopulateArrayList(strLocations, aLocations))
+        Assert.Equal("MW-1", CType(aLocations(0), EltaTix.clsLocation).LocationName)
+        Assert.Equal(New String() {"MW1"}, CType(aLocations(0), EltaTix.clsLocation).AltNames)
+
+        ' The group header (dataset, description) is written into the group file and read back.
+        Dim objGroup As New EltaTix.clsGeneralGroup("Wells", strLocations, "tester")
+        objGroup.GroupDescription = "Site wells"
+        objGroup.DataSetPath = strParameters
+        Assert.True(objOps.SetAssociatedInfoToAnySingleGroupFile(strLocations, "", objGroup))
+        Dim objReadGroup As New EltaTix.clsGeneralGroup
+        Assert.True(objOps.ReadAssociatedInfoFromAnySingleGroupFile(strLocations, objReadGroup))
+        Assert.Equal("Site wells", objReadGroup.GroupDescription)
+        Assert.Equal(strParameters, objReadGroup.DataSetPath)
+    End Sub
+
+    <Fact>
+    Public Sub LicenceDialogsKeepTheChecksInForce()
+        ' Without a licence file beside EltaTix the licence class asks for one (frmOpenELF); the
+        ' user takes the default trial, which EltaTix writes itself. The activation dialog then
+        ' refuses a typed code: no activation code is stored on this machine.
+        Dim tmrAnswer As New Timer With {.Interval = 200}
+        AddHandler tmrAnswer.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms
+                    If TypeOf frmOpen Is EltaTix.frmOpenELF Then
+                        tmrAnswer.Stop()
+                        CType(frmOpen.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                        ClickButton(frmOpen, "btnOK")
+                        Exit For
+                    End If
+                Next
+            End Sub
+        tmrAnswer.Start()
+        Dim frmEAC As New EltaTix.frmOpenEAC
+        tmrAnswer.Stop()
+        Assert.Equal("stdTrial", frmEAC.MySimpleReg.EPI_ReleasedLicenseName)
+        Assert.False(frmEAC.MySimpleReg.Actived)
+        Assert.True(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EltaTix.frmOpenEAC).Assembly.Location), "Obviro.elf")))
+
+        frmEAC.Show()
+        frmEAC.Controls.Find("txtActivationCode", True)(0).Text = "867867464517501891"
+        ClickButton(frmEAC, "btnOK")
+        Assert.False(frmEAC.PassExam)
+        frmEAC.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListEditorOpensAListFile()
+        Dim strFile As String = CopyOfTemplate("ValidValueListTemplate.xml")
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "ug/L", "", False)}, False, strFile))
+        Dim frmVVL As New EltaTix.frmValidValueListManagement
+        frmVVL.UserOpenAsSingle = True
+        frmVVL.UserCurrentWorkingOnTemplateFilePath = strFile
+        frmVVL.SelectedDialogueTitle = "Valid Value List"
+        frmVVL.Show()
+        Application.DoEvents()
+        Assert.False(frmVVL.UserCanceled)
+        Dim cboFields As ComboBox = CType(frmVVL.Controls.Find("cboSelectedFieldFromDB", True)(0), ComboBox)
+        Assert.Contains("tData.Unit", cboFields.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        Dim lstValues As ListBox = CType(frmVVL.Controls.Find("lstAllValuesWorkingOn", True)(0), ListBox)
+        Assert.Equal(2, lstValues.Items.Count)
+        frmVVL.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SmallDialogsOpen()
+        ' Each dialog loads its resources (a .resx with blank art) and opens.
+        Dim frmAll As Form() = {New EltaTix.frmAskForClick, New EltaTix.frmAskForUserTextInput,
+            New EltaTix.frmAskForUserTwoTextInputs, New EltaTix.frmConfirmReplace,
+            New EltaTix.frmMessageWithTiming}
+        For Each frmOne As Form In frmAll
+            frmOne.Show()
+            Application.DoEvents()
+            Assert.True(frmOne.Visible, frmOne.Name)
+            frmOne.Dispose()
+        Next
     End Sub
 End Class

@@ -104,7 +104,7 @@ Public Class frmEditDateItem
         MyEventList.Item(PositionInList).copyAnEventFrom(objSelectedEvent)
     End Sub
 
-    Private Sub chkAsEvent_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkAsEvent_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAsEvent.CheckedChanged
         If chkAsEvent.Checked = True Then
             chkDefault.Enabled = False
             chkDefault.Checked = False

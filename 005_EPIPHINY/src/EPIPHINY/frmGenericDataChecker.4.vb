@@ -5,11 +5,8 @@ Namespace EPIPHINY
 Partial Public Class frmGenericDataChecker
     Inherits System.Windows.Forms.Form
 
-    Public Property CurrentWorkingOnDatabasePath() As String
 
-    Public Property InputDataTableName() As String
 
-    Public Property SelectedDataset() As EltaTix.clsEpiphinyDataset
 
     ''' <summary>
     ''' This method updates the selected field for every row matching the filters built by

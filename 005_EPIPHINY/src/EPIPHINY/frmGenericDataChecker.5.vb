@@ -372,7 +372,7 @@ Partial Public Class frmGenericDataChecker
     ''' overwrites the oldest entry. intErrMsgCount is not reset on wrap, so error numbers keep
     ''' rising.
     ''' </summary>
-    Private Sub InsertMessage(ByVal strGivenMessage As String, ByVal blnIsItAError As Boolean)
+    Private Sub InsertMessage(ByVal strGivenMessage As String, Optional ByVal blnIsItAError As Boolean = False)
         If intAllMsgCount > UBound(strAllMsgs) Then
             intAllMsgCount = intAllMsgCount Mod UBound(strAllMsgs) - 1
         End If

@@ -25,13 +25,9 @@ Partial Public Class frmGenericDataChecker
 
 #Region "  Properties  "
 
-    Public Property CurrentWorkingOnDatabasePath() As String
 
-    Public Property InputDataTableName() As String
 
-    Public Property SelectedDataset() As EltaTix.clsEpiphinyDataset
 
-    Public Property QueryCurrent() As clsQuerySqlStatement
 
 
 #End Region

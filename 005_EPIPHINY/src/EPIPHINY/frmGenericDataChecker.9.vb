@@ -5,8 +5,6 @@ Namespace EPIPHINY
 Partial Public Class frmGenericDataChecker
     Inherits System.Windows.Forms.Form
 
-   Public Property InputDataTableName() As String
-   Public Property SelectedDataset As clsEpiphinyDataset
 
    Private Sub cmnuExportSelectedRowsAsLocGroup_Click( _
       ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuExportSelectedRowsAsLocGroup.Click

@@ -6,13 +6,8 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
 #Region "Enumeration, internal variables and Properities Zone"
     
-    Public Property CurrentWorkingOnDatabasePath() As String
-    Public Property InputDataTableName() As String
-    Public Property FieldAsPrimaryKey() As String
 
-    Public Property SelectedDataset() As EltaTix.clsEpiphinyDataset
 
-    Public Property QueryCurrent As clsQuerySqlStatement
 
 #End Region
 

@@ -333,9 +333,9 @@ Partial Public Class frmGraphView_Normal
 
             btnReset.Enabled = True
 
-            ' DirectCast throws if EpiphinyReg is not a clsEpiphinySimpleReg. The outer catch then
+            ' DirectCast throws if EpiphinyReg is not a clsObviroSimpleReg. The outer catch then
             ' skips the rest of the load.
-            If DirectCast(modRegistry.EpiphinyReg, clsEpiphinySimpleReg).Actived = True Then
+            If DirectCast(modRegistry.EpiphinyReg, clsObviroSimpleReg).Actived = True Then
                 btnReset.Enabled = True
             Else
                 Me.InsertMessage("As a trial edition, the feature to reset subsets is disabled, please activate your EPIPHINY to use its full functions.", False)

@@ -365,7 +365,7 @@ Partial Public Class frmGraphView_Normal
     End Function
 
 
-    Private Sub txtMaxSubcharts_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMaxSubcharts_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaxSubcharts.TextChanged
         Try
             ' CInt throws on empty or non-numeric text, so clearing the box to retype also shows
             ' the invalid-input message. Decimal text is rounded, not rejected.

@@ -119,7 +119,7 @@ Partial Public Class frmGroupEditorLocation
             aLocationGroupMeta.Add(objGroupMeta)
             ' If the meta list cannot be written, the form keeps working on the old group and no
             ' change signal is sent.
-            If SaveGeneralGroupMeta("LocationListMeta", aLocationGroupMeta, My.MetaLocationTemplate) = False Then Exit Sub
+            If SaveGeneralGroupMeta("LocationListMeta", aLocationGroupMeta, MyProject.MetaLocationTemplate) = False Then Exit Sub
             SendSignal_WhenLocationChanges()
 
             ' The form now works on the new file, and all change flags are cleared because its

@@ -6,7 +6,6 @@ Namespace EPIPHINY
 Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 
-    Public Property QueryCurrent() As clsQuerySqlStatement
 
     ''' <summary>
     ''' Copies each parameter's limit name and weighted value from the selected limits file into the

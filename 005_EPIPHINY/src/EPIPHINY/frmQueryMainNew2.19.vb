@@ -8,19 +8,7 @@ Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 
 
-    ''' <summary>
-    ''' Holds a note for each template saved in this window, one per line.
-    ''' </summary>
-    Public Property MemoToSaveAndPass As String
 
-    ''' <summary>
-    ''' Copied into the UIUsingCustomerParameter flag of templates added to the list.
-    ''' </summary>
-    Public Property UsingPartialParameterGroup As Boolean
-    ''' <summary>
-    ''' Copied into the UIUsingCustomerLocation flag of templates added to the list.
-    ''' </summary>
-    Public Property UsingPartialLocationGroup As Boolean
 
     Private Sub TryToFixGroupInfo_Parameter()
         Try
@@ -497,7 +485,7 @@ Partial Public Class frmQueryMainNew2
         End Try
     End Sub
 
-    Private Sub cmnuTemplateFullPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmnuTemplateFullPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTemplateUI_Query.DoubleClick
         Try
             Dim strFullPath As String
             strFullPath = "File://" & cboQueryTemplate.Items(cboQueryTemplate.SelectedIndex).UITemplatePath.ToString

@@ -198,8 +198,8 @@ Partial Public Class frmQueryMainNew2
     Private m_blnShowPanel As Boolean
 
 
-    Private m_CurrentQuery As clsQuerySqlStatement
-    Private m_PreviousQuery As clsQuerySqlStatement
+    Private m_CurrentQuery As New clsQuerySqlStatement
+    Private m_PreviousQuery As New clsQuerySqlStatement
     ''' <summary>
     ''' Public and Nothing until assigned. Other code may replace either list, so a reference read
     ''' earlier can go stale.

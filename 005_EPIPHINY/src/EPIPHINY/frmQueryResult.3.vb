@@ -385,7 +385,7 @@ Partial Public Class frmQueryResult
             datStart = Now
 
             ' The Actived flag only decides whether the trial message is added after the fill.
-            If CType(EpiphinyReg, EltaTix.clsEpiphinySimpleReg).Actived = True Then
+            If CType(EpiphinyReg, EltaTix.clsObviroSimpleReg).Actived = True Then
                 adpCurrentQueryResult.Fill(dstShowResult, "CurrentQueryResult")
             Else
                 'Showing the reminding window here

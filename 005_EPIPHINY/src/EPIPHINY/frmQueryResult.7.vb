@@ -13,11 +13,6 @@ Partial Public Class frmQueryResult
 
 #Region " Properties"
 
-    ''' <summary>
-    ''' Supplies SQL_SingleFromSource, which seeds the table prefix before any list item supplies
-    ''' one.
-    ''' </summary>
-    Public Property QueryCurrent() As clsQuerySqlStatement
 
 #End Region
 

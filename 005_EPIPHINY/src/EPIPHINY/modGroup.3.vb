@@ -481,12 +481,12 @@ Partial Module modGroup
                 objDownloadItem.SetValuesByLocalPath(intGivenFilePath, "")
                 frmDownloader.UserSelectedDownloadItem = objDownloadItem
                 frmDownloader.StatusMessage = "XSLT template file is missing, please download it from our web site."
-                frmDownloader.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownloader.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownloader.ShowDialog()
                 ' Success is taken from the dialog's SuccessfullyDone flag. The file is not
                 ' checked again here.
                 If frmDownloader.SuccessfullyDone = False Then
-                    MessageBox.Show("The critical component is missing, please contact customer service (" & gEpiphinyConst.Web_EpiphinySupportEmail & ") for trouble shooting.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("The critical component is missing, please contact customer service (" & gObviroConst.Web_ObviroSupportEmail & ") for trouble shooting.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
                 End If
             End If
@@ -512,7 +512,7 @@ Partial Module modGroup
                 objDownloadItem.SetValuesByLocalPath(strTemplate, "")
                 frmDownloader.UserSelectedDownloadItem = objDownloadItem
                 frmDownloader.StatusMessage = "ParameterGroup template (xml file) is missing, please download it from our web site."
-                frmDownloader.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownloader.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownloader.ShowDialog()
                 If frmDownloader.SuccessfullyDone = False Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -543,7 +543,7 @@ Partial Module modGroup
                 objDownloadItem.SetValuesByLocalPath(strTemplate, "")
                 frmDownloader.UserSelectedDownloadItem = objDownloadItem
                 frmDownloader.StatusMessage = "Parameter template (xml file) is missing, please download it from our web site."
-                frmDownloader.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownloader.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownloader.ShowDialog()
                 If frmDownloader.SuccessfullyDone = False Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)

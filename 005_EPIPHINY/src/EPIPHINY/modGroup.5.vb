@@ -76,7 +76,7 @@ Partial Module modGroup
 
 
                 frmDownpload.StatusMessage = "XML template for Meta Valid Value List (xml file) is missing, please download it from our web site."
-                frmDownpload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownpload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownpload.ShowDialog()
                 ' Only a completed download lets the copy go ahead. A cancelled or failed one
                 ' returns False.
@@ -118,7 +118,7 @@ Partial Module modGroup
 
 
                 frmDownpload.StatusMessage = "XML template for Valid Value List (xml file) is missing, please download it from our web site."
-                frmDownpload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownpload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownpload.ShowDialog()
                 If frmDownpload.SuccessfullyDone = False Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", _
@@ -601,7 +601,7 @@ Partial Module modGroup
 
 
                 frmDownpload.StatusMessage = "The Statistics lookup table (Mann-Whitney-U) file is missing, please download it from our web site."
-                frmDownpload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownpload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownpload.ShowDialog()
                 ' Only a completed download lets loading go ahead.
                 If frmDownpload.SuccessfullyDone = False Then

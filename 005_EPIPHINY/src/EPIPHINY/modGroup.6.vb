@@ -24,7 +24,7 @@ Partial Module modGroup
                 objDownLoadItem.SetValuesByLocalPath(strTemplatePath, "")
                 fDownload.UserSelectedDownloadItem = objDownLoadItem
                 fDownload.StatusMessage = "The Meta Import UI Template (xml file) is missing, please download it from our web site."
-                fDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                fDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 fDownload.ShowDialog()
                 If Not fDownload.SuccessfullyDone Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", "ERROR", _
@@ -245,7 +245,7 @@ Partial Module modGroup
                 objDownLoadItem.SetValuesByLocalPath(strEDBTemplatePath, "")
                 fDownload.UserSelectedDownloadItem = objDownLoadItem
                 fDownload.StatusMessage = "Internal Access template is missing, please download it from our web site."
-                fDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                fDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 fDownload.ShowDialog()
                 If Not fDownload.SuccessfullyDone Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", "ERROR", _

@@ -236,7 +236,7 @@ Partial Module modGroup
                 item.SetValuesByLocalPath(strTemplatePath, "")
                 frmDownload.UserSelectedDownloadItem = item
                 frmDownload.StatusMessage = "EPIPHINY configuration template (xml file) is missing, please download it from our web site."
-                frmDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownload.ShowDialog()
                 ' When SuccessfullyDone is False the copy is skipped and False is returned.
                 If frmDownload.SuccessfullyDone = False Then
@@ -371,7 +371,7 @@ Partial Module modGroup
                 item.SetValuesByLocalPath(strTemplatePath, "")
                 frmDownload.UserSelectedDownloadItem = item
                 frmDownload.StatusMessage = "XML template for EPIPHINY Project is missing, please download it from our web site."
-                frmDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownload.ShowDialog()
                 If frmDownload.SuccessfullyDone = False Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", _
@@ -405,7 +405,7 @@ Partial Module modGroup
                 item.SetValuesByLocalPath(strTemplatePath, "")
                 frmDownload.UserSelectedDownloadItem = item
                 frmDownload.StatusMessage = "XML template for Dataset (xml file) is missing, please download it from our web site."
-                frmDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                frmDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 frmDownload.ShowDialog()
                 If frmDownload.SuccessfullyDone = False Then
                     MessageBox.Show("The critical component is missing, please contact customer service for trouble shooting.", _

@@ -417,7 +417,7 @@ Module modMainUserInterface
                 objItem.SetValuesByLocalPath(strSourceTemplate, "")
                 aFrmDownload.UserSelectedDownloadItem = objItem
                 aFrmDownload.StatusMessage = "ModuleShortcut template (xml file) is missing, please download it from our web site."
-                aFrmDownload.UserURL = gEpiphinyConst.WebUrl_EpiphinyWebSite
+                aFrmDownload.UserURL = gObviroConst.WebUrl_ObviroWebSite
                 ' ShowDialog blocks until the download window closes. Only SuccessfullyDone lets
                 ' the copy go ahead. If the file is still absent afterwards, File.Copy throws and
                 ' the Catch returns False.

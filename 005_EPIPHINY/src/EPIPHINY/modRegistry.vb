@@ -10,7 +10,7 @@ Module modRegistry
     ''' Shared by every routine in this module. The expiration check reads and writes its trial
     ''' counters, and the admin routines write through its ProductReg.
     ''' </summary>
-    Public EpiphinyReg As New clsEpiphinyReg
+    Public EpiphinyReg As New clsObviroReg
 
     ''' <summary>
     ''' Returns True when the product is activated or the trial counters were written back. Returns

@@ -12,7 +12,7 @@ Module modSystem
 	''' dwData is passed as a String, so SHARD_PATH is the flag that matches this declaration.
 	''' </summary>
 	Declare Function SHAddToRecentDocs Lib "shell32" (ByVal dwFlags As Integer, ByVal dwDate As String) As Integer
-	Public g_objPublic As New clsEpiphinyPublicVariables
+	Public g_objPublic As New clsObviroPublicVariables
 	Public g_objConnString As New clsConnectionOleDB
 	Public g_objEpiphinyConfig As New clsEpiphinyConfigurations
 	Public g_objAiFolder As New clsAiFolder
@@ -64,7 +64,7 @@ Module modSystem
 			Dim strExpirationDate As String = ""
 			blnRegistrationNeeded = False
 			'------------ retail registration keys were set
-			If EpiphinyReg.EpiphinySystemRegistrationSetupAndCheckout(blnRegistrationNeeded, strExpirationDate) = False Then
+			If EpiphinyReg.ObviroSystemRegistrationSetupAndCheckout(blnRegistrationNeeded, strExpirationDate) = False Then
 				Exit Sub
 			End If
 

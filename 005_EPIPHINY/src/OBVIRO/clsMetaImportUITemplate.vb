@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
     Public Class clsMetaImportUITemplate
         '--template object
         '++added 07/01/2010

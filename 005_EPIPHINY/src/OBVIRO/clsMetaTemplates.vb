@@ -2,7 +2,7 @@ Option Strict On
 
 Imports System.IO
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Record for one UI template. It counts as available only while its file exists on disk.
 ''' </summary>

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' This class has no members. Only the type name is defined here.
 ''' </summary>

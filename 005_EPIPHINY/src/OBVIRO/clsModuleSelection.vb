@@ -1,7 +1,7 @@
 Option Strict On
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Record for one selectable module. A new instance holds empty strings and False until values are
 ''' assigned.

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmAbout
 
     Private strAllMsgs(49) As String
@@ -55,7 +55,7 @@ Public Class frmAbout
             Me.TextBoxDescription.Text = My.Application.Info.Description
 
             'Check reg
-            If ObviroReg.SystemFailure Then
+            If EpiphinyReg.SystemFailure Then
                 MessageBox.Show("System Error (Error# H001)", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
             End If
@@ -71,25 +71,25 @@ Public Class frmAbout
     Private Sub ShowStatus()
         Me.SuspendLayout()
 
-        Me.lblProductID.Text = "Product ID: " + ObviroReg.EPI_ReleasedLicenseName
-        Me.lblUser.Text = "User Name: " + g_objObviroConfig.DefaultUserName
-        Me.lblInstallID.Text = "Installation ID: " & ObviroReg.InstallationCode
+        Me.lblProductID.Text = "Product ID: " + EpiphinyReg.EPI_ReleasedLicenseName
+        Me.lblUser.Text = "User Name: " + g_objEpiphinyConfig.DefaultUserName
+        Me.lblInstallID.Text = "Installation ID: " & EpiphinyReg.InstallationCode
         Me.lblActiveID.Text = "Activation number: "
         Try
-            If ObviroReg.ActivationCodeCheck = True Then
-                If ObviroReg.Actived = True Then
+            If EpiphinyReg.ActivationCodeCheck = True Then
+                If EpiphinyReg.Actived = True Then
                     Me.btnActivate.Visible = False
                     Me.btnUpdate.Visible = True
 
                     InsertMessage("Current status: Activated", False)
                     Me.lblMain.Text = "Current status: Activated"
-                    Me.lblActiveID.Text = "Activation number: " & ObviroReg.ActivationCode
+                    Me.lblActiveID.Text = "Activation number: " & EpiphinyReg.ActivationCode
                     Me.btnActivate.Enabled = False
                     Me.btnUpdate.Enabled = True
 
                 Else
                     InsertMessage("Current status: Not activated yet", False)
-                    Me.lblMain.Text = "Current status: Not activated yet (" & ObviroReg.LEFTDAYS & " days | " & ObviroReg.LEFTUSAGE & " usages left)"
+                    Me.lblMain.Text = "Current status: Not activated yet (" & EpiphinyReg.LEFTDAYS & " days | " & EpiphinyReg.LEFTUSAGE & " usages left)"
                     Me.lblActiveID.Text = "Activation number: "
                     Me.btnActivate.Visible = True
                     Me.btnActivate.Enabled = True
@@ -123,18 +123,18 @@ Public Class frmAbout
 
     Private Sub btnActivate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnActivate.Click
         Try
-            If ObviroReg.ActivationCodeCheck = True Then
-                If ObviroReg.Actived Then
+            If EpiphinyReg.ActivationCodeCheck = True Then
+                If EpiphinyReg.Actived Then
                     MsgBox("Your " + g_objPublic.EPI_PRODUCTNAME + " is actived.")
                 Else
 
                     Dim objOpenEAC As EltaTix.frmOpenEAC
 
                     objOpenEAC = New EltaTix.frmOpenEAC
-                    objOpenEAC.MySimpleReg = ObviroReg
+                    objOpenEAC.MySimpleReg = EpiphinyReg
                     objOpenEAC.ShowDialog()
 
-                    If objOpenEAC.PassExam = True AndAlso ObviroReg.ClientCreateActivationCode Then
+                    If objOpenEAC.PassExam = True AndAlso EpiphinyReg.ClientCreateActivationCode Then
                         Me.ShowStatus()
                     Else
                         MessageBox.Show("Activation canceled or failed", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)

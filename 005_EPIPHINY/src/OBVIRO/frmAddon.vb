@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmAddon
 
     Private m_strTitle As String = ""

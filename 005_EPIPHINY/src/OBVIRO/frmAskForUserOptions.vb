@@ -1,7 +1,7 @@
 Option Explicit On
 Imports System.Windows.Forms
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' The caller sets the count, captions and checkbox flag before showing the form, then reads
 ''' UserCanceled, UserOptionIndex and UserRequestAskAgain after it closes.

@@ -1,7 +1,7 @@
 #Region " Imports "
 #End Region
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmAskForUserTextInput_Advanced
 
     Private m_aobjArrayList As New ArrayList

@@ -1,6 +1,6 @@
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Collects pasted names in a list box and, on closing, saves them as a parameter or location group
 ''' file and adds that group to the project's group list.
@@ -175,8 +175,8 @@ Public Class frmClipBoard
             objGroup.GroupListName = System.IO.Path.GetFileNameWithoutExtension(strGroupPath)
             objGroup.GroupListPath = strGroupPath
             objGroup.GroupDescription = "Copied from system clipboard by user."
-            objGroup.CreatedBy = g_objObviroConfig.DefaultUserName
-            objGroup.LastModifiedBy = g_objObviroConfig.DefaultUserName
+            objGroup.CreatedBy = g_objEpiphinyConfig.DefaultUserName
+            objGroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
             objGroup.CreatedOn = Now()
             objGroup.LastModifiedOn = Now()
 

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports System.IO
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' This dialog collects group values from the clipboard, from caller-supplied text or lists, or
 ''' from a template file. The caller should read UserCancel before using UserFinalTextArrayList.

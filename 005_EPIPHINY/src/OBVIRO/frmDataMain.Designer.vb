@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Class frmDataMain
 #Region "Windows Form Designer generated code "
     'Form overrides dispose to clean up the component list.

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports ValiTest
 Imports EltaTix
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Data management window. Tabs on the left pick one of several panel forms, created once and
 ''' docked into pnlData on the right, and the status bar keeps a ring of 20 messages that can be
@@ -440,17 +440,17 @@ Public Class frmDataMain
             ' directly call the DLL function : 
             Dim clsValiTestPublicVariables As New clsPublicVariables
             With clsValiTestPublicVariables
-                .SystemUserName = g_objObviroConfig.DefaultUserName
+                .SystemUserName = g_objEpiphinyConfig.DefaultUserName
                 .UserSetProjectName = MyProject.ProjectName
                 .ApplicationPath = g_strApplPath
-                .MyDocumentFolder = g_objObviroConfig.DefaultMyDocumentFolder
-                .SystemTempFolder = g_objObviroConfig.DefaultTempFolder
-                .ProjectFixedWorkingPath = g_objObviroConfig.DefaultWorkingOnFolder
+                .MyDocumentFolder = g_objEpiphinyConfig.DefaultMyDocumentFolder
+                .SystemTempFolder = g_objEpiphinyConfig.DefaultTempFolder
+                .ProjectFixedWorkingPath = g_objEpiphinyConfig.DefaultWorkingOnFolder
                 .AiFolder = g_objAiFolder
                 ' controling the behavior of the valitest
                 .OpenAsDll = True
                 .OpenAsQA = True
-                .ValiTestSimpleReg = ObviroReg.SimpleReg
+                .ValiTestSimpleReg = EpiphinyReg.SimpleReg
                 .OutsideCallerConfigurationTemplate = ""
                 .SkipScanDB = blnSkipScanDB
                 .LibraryParameterTemplatePath = GetParameterLibrary()
@@ -1066,7 +1066,7 @@ Public Class frmDataMain
                 Exit Sub
             End If
             ' The dataset is built only for checker choices 3 to 5.
-            Dim objEpiDataset1 As New clsObviroDataset
+            Dim objEpiDataset1 As New clsEpiphinyDataset
             InitializeEpiDatasetByEpiProject(objEpiDataset1, MyProject)
 
             If cboDataQA.SelectedIndex = 3 Then

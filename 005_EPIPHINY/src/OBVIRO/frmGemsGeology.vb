@@ -7,7 +7,7 @@ Imports ValiTest
 Imports EltaTix
 Imports System.Security.Permissions
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Browse and edit form for the boring layers of one site in tBoringLog. View mode is read-only
 ''' with the template lists collapsed. Edit mode saves the shown record when the user moves off it
@@ -1496,7 +1496,7 @@ Public Class frmGemsGeology
 
 
             ' Used when neither the database folder nor the project folder exists.
-            strFolder = g_objObviroConfig.DefaultTempFolder
+            strFolder = g_objEpiphinyConfig.DefaultTempFolder
             If System.IO.Directory.Exists(strFolder) = True Then
                 System.Diagnostics.Process.Start(strFolder)
                 Exit Sub

@@ -6,49 +6,18 @@ Imports ValiTest
 Imports System.IO
 Imports ADODB
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGenericDataChecker
     Inherits System.Windows.Forms.Form
 
-    Private blnUserMadeChanges As Boolean
-    Private blnStartReact As Boolean
-    Private blnOpenVVLTemplateAsMetaTemplate As Boolean
 
-    Private aFiledNamesListFromDB As ArrayList
-    Private aReservedField() As String
-    Private aFieldValueVVLFromDB As ArrayList
-    Private aFieldValueVVLFromLib As ArrayList
 
     '////////////////////////////////////////////////////////////////////////////
     ' ValiTest_Actions (for File/Database Data Scan - Actions)
     ' Description: Data Forensics component
     '/////////////////////////////////////////////////////////////////////////
-    Private objValiTestActions As ValiTest.clsValiTestActions
 
-    Friend WithEvents tabDataChecker As System.Windows.Forms.TabPage
-    Friend WithEvents txtSelectedValueTo As System.Windows.Forms.TextBox
-    Friend WithEvents cboSelectedFieldFromDB2 As System.Windows.Forms.ComboBox
-    Friend WithEvents lblSelectedValueFrom As System.Windows.Forms.Label
-    Friend WithEvents cboFieldNameFromLib As System.Windows.Forms.ComboBox
-    Friend WithEvents lstFieldValueFromVVLLib As System.Windows.Forms.ListBox
-    Friend WithEvents lstAllValuesFromDB As System.Windows.Forms.ListBox
-    Friend WithEvents cboSelectedFieldFromDB As System.Windows.Forms.ComboBox
-    Friend WithEvents lblVVLTemplatePath As System.Windows.Forms.Label
-    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents tabQuery As System.Windows.Forms.TabPage
-    Friend WithEvents cboSortItem3 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboSortItem4 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboSortItem1 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboSortItem2 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName1 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName3 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName4 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName2 As System.Windows.Forms.ComboBox
 
-    Public Property InputDataTableName As String
-    Public Property SelectedDataset As EltaTix.clsObviroDataset
 
     Private Sub btnRenameFieldValue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRenameFieldValue.Click
         If cboSelectedFieldFromDB.SelectedIndex = -1 Then

@@ -5,25 +5,15 @@ Imports System.Windows.Forms
 Imports EltaTix
 Imports ValiTest
 Imports adodb
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGenericDataCheckerWithGroup
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboSelectedFieldFromDB2 As System.Windows.Forms.ComboBox
 
 
-    ''' <summary>
-    ''' Holds the user filters that appear in cboFilters from index 3 onward, in the same order they
-    ''' were added.
-    ''' </summary>
-    Private aFieldValueFilters As ArrayList
-    Private strAllMsgs() As String
 
-    Public Property CurrentWorkingOnDatabasePath As String
 
-    Public Property InputDataTableName As String
 
-    Public Property SelectedDataset() As clsObviroDataset
 
 
     Private Sub cmnuTruncate_Field_Click(sender As Object, e As EventArgs) Handles cmnuTruncate_Field.Click
@@ -411,7 +401,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
             ' Confirmation is asked before the filter condition is built, so cancelling never
             ' touches the database.
-            Dim frmConfirmDelete As New frmConfirmDelete
+            Dim frmConfirmDelete As New ValiTest.frmConfirmDelete
             With frmConfirmDelete
                 .PreSetAsk = True
                 .PreSetAsQA = True
@@ -547,7 +537,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
             End If
             ' Reached when no database or dataset folder could be opened. The default temp folder
             ' is the fallback.
-            strDefaultFolder = g_objObviroConfig.DefaultTempFolder
+            strDefaultFolder = g_objEpiphinyConfig.DefaultTempFolder
             If Directory.Exists(strDefaultFolder) Then Process.Start(strDefaultFolder)
 
         Catch exp As Exception

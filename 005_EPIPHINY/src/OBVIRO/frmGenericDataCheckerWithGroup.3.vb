@@ -10,7 +10,7 @@ Imports Microsoft.Win32
 Imports Microsoft.VisualBasic
 Imports EltaTix.clsIO
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGenericDataCheckerWithGroup
     Inherits System.Windows.Forms.Form
 

@@ -1,17 +1,10 @@
 Option Explicit On
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGenericDataCheckerWithGroup
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboFFFieldValue1 As System.Windows.Forms.ComboBox
-    Friend WithEvents optShowUM_Group As System.Windows.Forms.RadioButton
-    Friend WithEvents optShowM_Group As System.Windows.Forms.RadioButton
-    Friend WithEvents optShowAll_Group As System.Windows.Forms.RadioButton
-    Friend WithEvents cmnuFilterNow As System.Windows.Forms.MenuItem
 
-    Public Property FieldAsPrimaryKey As String
-    Public Property QueryCurrent As clsQuerySqlStatement
 
     Private Sub cmnuCopyToClipboard_Group_Click(sender As System.Object, e As System.EventArgs) Handles cmnuCopyToClipboard_Group.Click
 

@@ -1,72 +1,34 @@
 Imports System.data.oledb
-Imports OBVIRO.modGeneralDatabase
+Imports EPIPHINY.modGeneralDatabase
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports OBVIRO.modSystem
+Imports EPIPHINY.modSystem
 Imports System.ComponentModel
 Imports System.Xml
 Imports ValiTest.clsValiTestActions
-Imports EltaTix.clsObviroDataset.clsVVLItem
+Imports EltaTix.clsEpiphinyDataset.clsVVLItem
 Imports EltaTix.clsValidValueList
 Imports EltaTix.clsRegularExpression
 Imports System.Configuration.Install
 Imports System.Xml.XPath
 Imports System.Text
 Imports ValiTest
-Imports EltaTix.clsObviroDataset
-Namespace OBVIRO
+Imports EltaTix.clsEpiphinyDataset
+Namespace EPIPHINY
 Partial Public Class frmGenericDataCheckerWithGroup
     Inherits System.Windows.Forms.Form
 
 #Region " Class/Form level variables "
-    Private blnUserMadeChanges As Boolean
-
-    Private adpCurrentTableNew As OleDbDataAdapter      'for filters tab
-    Private dstShowResultNew As DataSet                 'for filters result
-
-    Dim blnStartReact As Boolean
 
 
-    Private datTimeStampWhenDataFromDBChanged As Date
 
-    Private aFiledNamesListFromDB As ArrayList         'record down all field names from database
 
-    Private aFieldValueVVLFromLib As ArrayList         'record down all vvl items
 
-    Private objValiTestActions As clsValiTestActions      'for data filter
+
+
 #End Region
 
 #Region " Controls "
-    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
-    Friend WithEvents stpMessage As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents tabDataChecker As System.Windows.Forms.TabPage
-    Friend WithEvents cboFilters As System.Windows.Forms.ComboBox
-    Friend WithEvents txtSelectedValueTo As System.Windows.Forms.TextBox
-    Friend WithEvents lblSelectedValueFrom As System.Windows.Forms.Label
-    Friend WithEvents cboFieldNameFromLib As System.Windows.Forms.ComboBox
-    Friend WithEvents lstFieldValueFromVVLLib As System.Windows.Forms.ListBox
-    Friend WithEvents lstAllValuesFromDB As System.Windows.Forms.ListBox
-    Friend WithEvents cboSelectedFieldFromDB As System.Windows.Forms.ComboBox
-    Friend WithEvents lblVVLTemplatePath As System.Windows.Forms.Label
-    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
-    Friend WithEvents ctxShowMoreActions_Filters As System.Windows.Forms.ContextMenu
-    Friend WithEvents ctxShowMoreActions_DBField As System.Windows.Forms.ContextMenu
-    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
-    Friend WithEvents tabQuery As System.Windows.Forms.TabPage
-    Friend WithEvents cboFFFieldName1 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName3 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName4 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboFFFieldName2 As System.Windows.Forms.ComboBox
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
-    Friend WithEvents ctxSelectFFField As System.Windows.Forms.ContextMenu
-    Friend WithEvents ctxShowMoreInfo_VVL As System.Windows.Forms.ContextMenu
-    Friend WithEvents lstTableRecords As System.Windows.Forms.ListBox
-    Friend WithEvents lstGroupItems As System.Windows.Forms.ListBox
-    Friend WithEvents ctxShowMoreInfo_Group As System.Windows.Forms.ContextMenu
-    Friend WithEvents ctxShowMoreInfo_DB As System.Windows.Forms.ContextMenu
 #End Region
 
 #Region " Form Load Sub"

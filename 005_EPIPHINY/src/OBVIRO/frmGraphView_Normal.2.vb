@@ -5,21 +5,12 @@ Imports System.Drawing.Printing
 Imports Gigasoft.ProEssentials
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGraphView_Normal
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents lstParameter As System.Windows.Forms.ListBox
-    Friend WithEvents lstLocation As System.Windows.Forms.ListBox
 
-    Private intListSelectedIndex_SubSet4 As Integer
-    Private intListSelectedIndex_SubSet5 As Integer
-    Private intListSelectedIndex_SubSet6 As Integer
 
-    ''' <summary>
-    ''' These are the items that lstParameter and lstLocation are refilled from.
-    ''' </summary>
-    Private aSubItem_P, aSubItem_L As ArrayList
 
 
 #Region "Subset List Drag Start near subsitem 4,5,6"
@@ -527,7 +518,7 @@ Partial Public Class frmGraphView_Normal
     ''' Rebuilds the parameter list from aSubItem_P. If that list is empty, the current list is kept
     ''' unchanged.
     ''' </summary>
-    Private Sub lblDistinctParameter_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblDistinctParameter_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDistinctParameter.DoubleClick
         Dim i As Integer
         Try
             If aSubItem_P.Count = 0 Then Exit Sub
@@ -546,7 +537,7 @@ Partial Public Class frmGraphView_Normal
     ''' Rebuilds the location list from aSubItem_L. If that list is empty, the current list is kept
     ''' unchanged.
     ''' </summary>
-    Private Sub lblDistinctLocation_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblDistinctLocation_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDistinctLocation.DoubleClick
         Dim i As Integer
         Try
             If aSubItem_L.Count = 0 Then Exit Sub

@@ -2,7 +2,7 @@ Imports Gigasoft.ProEssentials.Enums
 Imports EltaTix
 Imports System.Runtime.InteropServices.Marshal
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGraphView_Normal
     Inherits System.Windows.Forms.Form
 

@@ -11,25 +11,11 @@ Imports Obviro_Functions
 Imports EltaTix
 Imports System.Threading.Thread
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmGraphView_Normal
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents lstSubset5 As System.Windows.Forms.ListBox
-    Friend WithEvents lstSubset4 As System.Windows.Forms.ListBox
-    Friend WithEvents lstSubset3 As System.Windows.Forms.ListBox
-    Friend WithEvents lstSubset2 As System.Windows.Forms.ListBox
-    Friend WithEvents lstSubset1 As System.Windows.Forms.ListBox
-    Friend WithEvents lstSubsetAll As System.Windows.Forms.ListBox
-    Friend WithEvents cmnuMultiplePlotMethod As System.Windows.Forms.MenuItem
-    Friend WithEvents lstSubset6 As System.Windows.Forms.ListBox
 
-    Dim intListSelectedIndex_SubSetAll As Integer
-    Dim intListSelectedIndex_SubSet2 As Integer
-    Dim intListSelectedIndex_SubSet3 As Integer
-    Dim intListSourceIndex As Integer
-    Dim intListTargetIndex As Integer
-    Dim intMaxChartPerPage As Integer
 
     Private Sub InsertToTargetListbox()
         Try

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Class frmGraphWebMg
     Inherits SYS_frmWebExcge
 

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmGraphWebMg
     Inherits SYS_frmWebExcge
 

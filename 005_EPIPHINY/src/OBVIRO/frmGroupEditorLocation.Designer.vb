@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Class frmGroupEditorLocation
     Inherits System.Windows.Forms.Form
 

@@ -1,29 +1,10 @@
 Option Strict Off
 Option Explicit On
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmMain
 	Inherits Form
 
-    ''' <summary>
-    ''' Late-bound link descriptors (Option Strict Off): FieldValidValue holds the shown caption and
-    ''' FieldName the command key.
-    ''' </summary>
-    Private aUnselectedLinkList As ArrayList
-    Private aSelectedLinkList As ArrayList
-    ''' <summary>
-    ''' Tab page that UserAddTaskTabBack puts back when only one tab is left.
-    ''' </summary>
-    Dim tabTaskHide As System.Windows.Forms.TabPage
-    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents btnAction7 As System.Windows.Forms.Button
-    Friend WithEvents btnAction4 As System.Windows.Forms.Button
-    Friend WithEvents btnAction2 As System.Windows.Forms.Button
-    Friend WithEvents btnAction0 As System.Windows.Forms.Button
-    Friend WithEvents btnAction3 As System.Windows.Forms.Button
-    Friend WithEvents btnAction5 As System.Windows.Forms.Button
-    Friend WithEvents btnAction1 As System.Windows.Forms.Button
-    Friend WithEvents btnAction6 As System.Windows.Forms.Button
 
     ''' <summary>
     ''' Maps the clicked item's caption back to its command key and runs it. Both lists are searched
@@ -245,10 +226,10 @@ Partial Public Class frmMain
             ' The install directory is the parent of g_strApplPath: C:\App\Bin gives C:\App, but
             ' C:\App\Bin\ with a trailing backslash gives C:\App\Bin.
             Dim InstallDirectory As String = System.IO.Directory.GetParent(g_strApplPath).FullName
-            If Len(g_objObviroConfig.ExeSamplingOptimizer) = 0 Then
+            If Len(g_objEpiphinyConfig.ExeSamplingOptimizer) = 0 Then
                 strDefaultExePath = InstallDirectory & "\Monitoring Tools\SamplingOptimizer.exe"
             Else
-                strDefaultExePath = g_objObviroConfig.ExeSamplingOptimizer
+                strDefaultExePath = g_objEpiphinyConfig.ExeSamplingOptimizer
             End If
             strExeName = "SampleOptimizer™"
             strTitle = strExeName & " is a special OBVIRO module, please contact OBVIRO for purchase information."
@@ -259,8 +240,8 @@ Partial Public Class frmMain
             ' Paths are compared ignoring case, as Windows paths are. A result that differs from
             ' the default is saved, so the next launch starts from it.
             If strFinalExePath.ToLower <> strDefaultExePath.ToLower Then
-                g_objObviroConfig.ExeSamplingOptimizer = strFinalExePath
-                WriteObviroConfigurationTemplateFile()
+                g_objEpiphinyConfig.ExeSamplingOptimizer = strFinalExePath
+                WriteEpiphinyConfigurationTemplateFile()
             End If
             aProcess = New System.Diagnostics.Process()
             aProcess.StartInfo.FileName = strFinalExePath
@@ -295,17 +276,17 @@ Partial Public Class frmMain
             strExeName = strDefaultKey
             strTitle = strExeName & " is a special OBVIRO module, please contact OBVIRO for purchase information."
             Dim InstallDirectory As String = System.IO.Directory.GetParent(g_strApplPath).FullName
-            If Len(g_objObviroConfig.ExeAquaTrueVue) = 0 Then
+            If Len(g_objEpiphinyConfig.ExeAquaTrueVue) = 0 Then
                 strDefaultExePath = InstallDirectory & "\AquaTrueVue\AquaTrueVue.exe"
             Else
-                strDefaultExePath = g_objObviroConfig.ExeAquaTrueVue
+                strDefaultExePath = g_objEpiphinyConfig.ExeAquaTrueVue
             End If
 
             If Not modGeneralDatabase.FindDefaultExePath(strDefaultKey, strFinalExePath, strDefaultExePath, strExeName, strTitle) Then Return False
 
             If strFinalExePath.ToLower <> strDefaultExePath.ToLower Then
-                g_objObviroConfig.ExeAquaTrueVue = strFinalExePath
-                WriteObviroConfigurationTemplateFile()
+                g_objEpiphinyConfig.ExeAquaTrueVue = strFinalExePath
+                WriteEpiphinyConfigurationTemplateFile()
             End If
             aProcess = New System.Diagnostics.Process()
             aProcess.StartInfo.FileName = strFinalExePath
@@ -357,17 +338,17 @@ Partial Public Class frmMain
             strExeName = strDefaultKey
             strTitle = strExeName & " is a special OBVIRO module, please contact OBVIRO for purchase information."
             Dim InstallDirectory As String = System.IO.Directory.GetParent(g_strApplPath).FullName
-            If Len(g_objObviroConfig.ExeSensorDataFastLane) = 0 Then
+            If Len(g_objEpiphinyConfig.ExeSensorDataFastLane) = 0 Then
                 strDefaultExePath = InstallDirectory & "\Sensor Data Fast Lane\SensorDataFastLane.exe"
             Else
-                strDefaultExePath = g_objObviroConfig.ExeSensorDataFastLane
+                strDefaultExePath = g_objEpiphinyConfig.ExeSensorDataFastLane
             End If
 
             If Not modGeneralDatabase.FindDefaultExePath(strDefaultKey, strFinalExePath, strDefaultExePath, strExeName, strTitle) Then Return False
 
             If strFinalExePath.ToLower <> strDefaultExePath.ToLower Then
-                g_objObviroConfig.ExeSensorDataFastLane = strFinalExePath
-                WriteObviroConfigurationTemplateFile()
+                g_objEpiphinyConfig.ExeSensorDataFastLane = strFinalExePath
+                WriteEpiphinyConfigurationTemplateFile()
             End If
             aProcess = New System.Diagnostics.Process()
             aProcess.StartInfo.FileName = strFinalExePath
@@ -388,8 +369,8 @@ Partial Public Class frmMain
     Private Sub mnuRecentProjectList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim nindex As Integer
-            Dim objSelectedProject As clsObviroProject
-            objSelectedProject = New clsObviroProject
+            Dim objSelectedProject As clsEpiphinyProject
+            objSelectedProject = New clsEpiphinyProject
             nindex = 0
             If sender.text Is Nothing OrElse Len(sender.text) = 0 Then Exit Sub
             Dim selectProjectPath As String = sender.text

@@ -1,6 +1,6 @@
 Option Strict On
 
-Namespace OBVIRO
+Namespace EPIPHINY
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -11,42 +11,8 @@ Partial Public Class frmMain
 
 #Region "Public declarations"
 
-    ''' <summary>
-    ''' Ring buffer of status messages; the slots still Nothing are ones never written, and the
-    ''' navigation code stops when it reaches one.
-    ''' </summary>
-    Private strAllMsgs() As String
-    ''' <summary>
-    ''' Running count of error messages, used to number them. It is never reset, not even when the
-    ''' buffer wraps.
-    ''' </summary>
-    Private intErrMsgCount As Integer
-    ''' <summary>
-    ''' Slot the next message is written to.
-    ''' </summary>
-    Private intAllMsgCount As Integer
-    ''' <summary>
-    ''' Slot whose text the message panel shows now.
-    ''' </summary>
-    Private intMsgIndex As Integer
 #End Region
 
-    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
-    Friend WithEvents stpBack As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents stpNext As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents stpFront As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents stpMessage As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents stpEnd As System.Windows.Forms.StatusBarPanel
-    Friend WithEvents lnkTask1 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask2 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask3 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask4 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask5 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask6 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTask7 As System.Windows.Forms.LinkLabel
-    Friend WithEvents lnkTaskMore As System.Windows.Forms.LinkLabel
-    Friend WithEvents ctxMoreShoucuts As System.Windows.Forms.ContextMenu
-    Friend WithEvents ctxStatusBar As System.Windows.Forms.ContextMenu
 
 #Region "Myfunctions"
 

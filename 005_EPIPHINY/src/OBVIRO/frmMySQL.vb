@@ -1,6 +1,6 @@
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmMySQL
 #Region "Private File Level Variables"
     ' This form is used to create a connection string, check its validity and then 

@@ -1,7 +1,7 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPanelSampleLocationProperties
-    Inherits OBVIRO.SYS_frmPanelWithTreeView
+    Inherits EPIPHINY.SYS_frmPanelWithTreeView
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,6 +1,6 @@
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmPanelSampleLocationProperties
     Inherits SYS_frmPanelWithTreeView
     ''' <summary>
@@ -162,7 +162,7 @@ Public Class frmPanelSampleLocationProperties
                     ' The list entry is found by the node's own index.
                     If intParentIndex = 0 Then
                         aGroupInfoOfLocationProperty(intChildIndex).GroupListName = strAlternativeName
-                        aGroupInfoOfLocationProperty(intChildIndex).LastModifiedBy = g_objObviroConfig.DefaultUserName
+                        aGroupInfoOfLocationProperty(intChildIndex).LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
                         aGroupInfoOfLocationProperty(intChildIndex).LastModifiedOn = Now
 
                         ' After a save, the tree is rebuilt from the file, so the node's new text
@@ -174,7 +174,7 @@ Public Class frmPanelSampleLocationProperties
                         End If
                     Else
                         aGroupInfoOfLayerProperty(intChildIndex).GroupListName = strAlternativeName
-                        aGroupInfoOfLayerProperty(intChildIndex).LastModifiedBy = g_objObviroConfig.DefaultUserName
+                        aGroupInfoOfLayerProperty(intChildIndex).LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
                         aGroupInfoOfLayerProperty(intChildIndex).LastModifiedOn = Now
 
                         If SaveGeneralGroupMeta("LayerPropertyMeta", aGroupInfoOfLayerProperty, _
@@ -633,7 +633,7 @@ Public Class frmPanelSampleLocationProperties
             treShowAll.SelectedNode.Tag = strFullPath
 
             ' The file name without extension becomes the initial set name.
-            theGeneralGroup = New clsGeneralGroup(strFileName, strFullPath, g_objObviroConfig.DefaultUserName)
+            theGeneralGroup = New clsGeneralGroup(strFileName, strFullPath, g_objEpiphinyConfig.DefaultUserName)
             theGeneralGroup.GroupListAsLibrary = False
 
             aGroupInfoOfLocationProperty.Add(theGeneralGroup)
@@ -680,7 +680,7 @@ Public Class frmPanelSampleLocationProperties
             treShowAll.Nodes(1).Nodes().Add(strFileName)
             treShowAll.SelectedNode = treShowAll.Nodes(1).LastNode
             treShowAll.SelectedNode.Tag = strFullPath
-            theGeneralGroup = New clsGeneralGroup(strFileName, strFullPath, g_objObviroConfig.DefaultUserName)
+            theGeneralGroup = New clsGeneralGroup(strFileName, strFullPath, g_objEpiphinyConfig.DefaultUserName)
             theGeneralGroup.GroupListAsLibrary = False
             aGroupInfoOfLayerProperty.Add(theGeneralGroup)
 
@@ -940,7 +940,7 @@ Public Class frmPanelSampleLocationProperties
                 RefreshList()
             Else
                 ' Refreshlist is done previously
-                MyProject.SaveObviroProjectTemplate()
+                MyProject.SaveEpiphinyProjectTemplate()
                 SendSignalToQueryWindowAsLocationGroupChanged()
                 treShowAll.SelectedNode = treShowAll.Nodes(0).LastNode
             End If
@@ -1213,16 +1213,16 @@ Public Class frmPanelSampleLocationProperties
             frmFieldEditor_Me = New ValiTest.frmFieldEditor
             g_objValiTestPublicVariables = New ValiTest.clsPublicVariables
             With g_objValiTestPublicVariables
-                .SystemUserName = g_objObviroConfig.DefaultUserName
+                .SystemUserName = g_objEpiphinyConfig.DefaultUserName
                 .UserSetProjectName = MyProject.ProjectName
                 .ApplicationPath = g_strApplPath
-                .MyDocumentFolder = g_objObviroConfig.DefaultMyDocumentFolder
-                .SystemTempFolder = g_objObviroConfig.DefaultTempFolder
-                .ProjectFixedWorkingPath = g_objObviroConfig.DefaultWorkingOnFolder
+                .MyDocumentFolder = g_objEpiphinyConfig.DefaultMyDocumentFolder
+                .SystemTempFolder = g_objEpiphinyConfig.DefaultTempFolder
+                .ProjectFixedWorkingPath = g_objEpiphinyConfig.DefaultWorkingOnFolder
                 .AiFolder = g_objAiFolder
                 .OpenAsDll = True
                 .OpenAsQA = False
-                .ValiTestSimpleReg = ObviroReg.SimpleReg
+                .ValiTestSimpleReg = EpiphinyReg.SimpleReg
                 .OutsideCallerConfigurationTemplate = ""
                 .LibraryParameterTemplatePath = GetParameterLibrary()
                 .LibraryLocationTemplatePath = GetLocationLibrary()

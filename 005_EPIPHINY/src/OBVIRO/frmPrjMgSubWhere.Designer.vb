@@ -1,7 +1,7 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPrjMgSubWhere
-    Inherits OBVIRO.SYS_frmEmptyPanel
+    Inherits EPIPHINY.SYS_frmEmptyPanel
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmPrjMgSubWhere
     Inherits SYS_frmEmptyPanel
 

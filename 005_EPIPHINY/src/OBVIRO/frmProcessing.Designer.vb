@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Class frmProcessing
     Inherits System.Windows.Forms.Form
 

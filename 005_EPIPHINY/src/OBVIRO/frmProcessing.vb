@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Topmost, centred wait dialog with no control box, so users cannot close it themselves.
 ''' </summary>

@@ -5,7 +5,7 @@ Option Explicit On
 Imports ADODB
 #End Region
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmProjectMain
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Xml
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' The tree has "All Log" at node 0, then one node per entry of astrUserName, so user i sits at
 ''' node i + 1.
@@ -16,9 +16,9 @@ Public Class frmProjectPaneLog
 		' I add log file to the tree, interesting part
 		' log files are locally stored with worklog and entry sheet in
 		'	worklogdefault folder path.
-		' smallest info is worklog folder, given by g_objObviroConfig.DefaultWorklogFolder
+		' smallest info is worklog folder, given by g_objEpiphinyConfig.DefaultWorklogFolder
 		Dim strDefaultWorklogFolder, strGlobalLogPath As String
-		strDefaultWorklogFolder = g_objObviroConfig.DefaultWorklogFolder
+		strDefaultWorklogFolder = g_objEpiphinyConfig.DefaultWorklogFolder
 		strGlobalLogPath = strDefaultWorklogFolder & "\" & "OBVIRO.log"
 
 		' when the global log does not exist yet, it is copied from the template

@@ -1,5 +1,5 @@
 Imports System.IO
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmQueryAdvancedFilterFlag
 #Region "class variable"
     Dim m_blnDatabaseIsOracle As Boolean = False

@@ -1,29 +1,9 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 
 #Region "Date Group Controls"
 #Region "Variables"
-    ''' <summary>
-    ''' Guard flag for the whole date group. Each handler saves it, returns at once when it is
-    ''' False, sets it False before writing the pickers and restores the saved value in Finally. The
-    ''' restore also runs on the early Exit Sub, where it puts back the unchanged value.
-    ''' </summary>
-    Private blnDateTimePickerReactNow As Boolean
-    Friend WithEvents cboDateSelect As System.Windows.Forms.ComboBox
-    Friend WithEvents dtpStart As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dtpEnd As System.Windows.Forms.DateTimePicker
-    Friend WithEvents cboDay As System.Windows.Forms.ComboBox
-    Friend WithEvents cboYear As System.Windows.Forms.ComboBox
-    Friend WithEvents cboMonth As System.Windows.Forms.ComboBox
-    Friend WithEvents txtStartDate As System.Windows.Forms.TextBox
-    Friend WithEvents cboDay2 As System.Windows.Forms.ComboBox
-    Friend WithEvents txtEndDate As System.Windows.Forms.TextBox
-    Friend WithEvents cboYear2 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboMonth2 As System.Windows.Forms.ComboBox
-    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
-    Friend WithEvents cmnuShowDateAndTime As System.Windows.Forms.MenuItem
-    Friend WithEvents cmnuShowDateOnly As System.Windows.Forms.MenuItem
 #End Region
 
 #Region "Routines"

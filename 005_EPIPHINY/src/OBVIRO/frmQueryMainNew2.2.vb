@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 

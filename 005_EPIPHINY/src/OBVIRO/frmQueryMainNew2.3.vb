@@ -1,26 +1,10 @@
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents cboMedium As System.Windows.Forms.ComboBox
-    Friend WithEvents optParameterGroup As System.Windows.Forms.RadioButton
-    Friend WithEvents optParameter As System.Windows.Forms.RadioButton
-    Friend WithEvents cboParameter As System.Windows.Forms.ComboBox
-    Friend WithEvents cboParameterGroup As System.Windows.Forms.ComboBox
-    Friend WithEvents chkLimitsWeight As System.Windows.Forms.CheckBox
-    Friend WithEvents cboLimitsMedium As System.Windows.Forms.ComboBox
-    Friend WithEvents txtLimitsWeight As System.Windows.Forms.TextBox
-    Friend WithEvents cboLimitsName As System.Windows.Forms.ComboBox
-    Friend WithEvents optLimitsPotential As System.Windows.Forms.RadioButton
-    Friend WithEvents optLimitsActual As System.Windows.Forms.RadioButton
 
-    Public Property QueryCurrent() As clsQuerySqlStatement
-    Public Property QueryPrevious() As clsQuerySqlStatement
-    Public Property SelectedParameterGroupNameCurrent() As String
-    Public Property SelectedParameterGroupPathCurrent() As String
-    Public Property SelectedLimitsPathCurrent() As String
 
     ''' <summary>
     ''' Returns "PASS" when the limit filter has been appended to QueryCurrent. Any other value is

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryMainNew2
     Inherits System.Windows.Forms.Form
 

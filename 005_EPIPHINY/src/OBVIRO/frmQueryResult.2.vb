@@ -7,23 +7,17 @@ Imports System.Data.OleDb
 Imports System.IO
 Imports System.Reflection
 
-Imports OBVIRO.modSystem
+Imports EPIPHINY.modSystem
 
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryResult
 
     Inherits System.Windows.Forms.Form
 
-    Private strConnection_localPublic As String
-    Public dtbResult As DataTable
-    Public intTotalFinalRecordsReturned As Integer
 
-    Public intTotalColumns As Integer
-    Private blnTabVistiedP As Boolean
 
-    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
 
 
     Private Sub TempExportToEnviroInsite()
@@ -40,10 +34,10 @@ Partial Public Class frmQueryResult
             ' The default install folder is looked for two levels above the application folder.
             Dim strParentFolderPath As String = System.IO.Directory.GetParent(g_strApplPath).Parent.FullName
 
-            If Len(g_objObviroConfig.ExeEnviroInsite) = 0 Then
+            If Len(g_objEpiphinyConfig.ExeEnviroInsite) = 0 Then
                 strDefaultPath = strParentFolderPath + "\Environmental Insite\insite.exe"
             Else
-                strDefaultPath = g_objObviroConfig.ExeEnviroInsite
+                strDefaultPath = g_objEpiphinyConfig.ExeEnviroInsite
             End If
 
             strAppTitle_forUserDialog = "EnviroInsite"
@@ -54,8 +48,8 @@ Partial Public Class frmQueryResult
             ' The path is written back to the config only when it differs from the default,
             ' ignoring case. A typed path that matches the default is not saved.
             If strExePath.ToLower <> strDefaultPath.ToLower Then
-                g_objObviroConfig.ExeEnviroInsite = strExePath
-                WriteObviroConfigurationTemplateFile()
+                g_objEpiphinyConfig.ExeEnviroInsite = strExePath
+                WriteEpiphinyConfigurationTemplateFile()
             End If
 
             Dim strTemplateDb As String
@@ -67,7 +61,7 @@ Partial Public Class frmQueryResult
                 Exit Sub
             End If
 
-            ResetCurrentDirectory_AfterFileReturned(g_objObviroConfig.DefaultTempFolder, False)
+            ResetCurrentDirectory_AfterFileReturned(g_objEpiphinyConfig.DefaultTempFolder, False)
             With SaveFileDialog1
                 .InitialDirectory = g_objAiFolder.SelectFolder
                 .Title = "Export query result to EnviroInsite"
@@ -263,7 +257,7 @@ Partial Public Class frmQueryResult
                 End If
             End If
 
-            ResetCurrentDirectory_AfterFileReturned(g_objObviroConfig.DefaultTempFolder, False)
+            ResetCurrentDirectory_AfterFileReturned(g_objEpiphinyConfig.DefaultTempFolder, False)
             With SaveFileDialog1
                 .InitialDirectory = g_objAiFolder.SelectFolder
                 .Title = "Export query result to EQuIS"
@@ -558,8 +552,8 @@ Partial Public Class frmQueryResult
             objParameterGroup.GroupListAsShared = True
             objParameterGroup.DataSetPath = SelectedDataset.EpiDatasetPath
             objParameterGroup.GroupDescription = "Based on query result"
-            objParameterGroup.CreatedBy = g_objObviroConfig.DefaultUserName
-            objParameterGroup.LastModifiedBy = g_objObviroConfig.DefaultUserName
+            objParameterGroup.CreatedBy = g_objEpiphinyConfig.DefaultUserName
+            objParameterGroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
 
             ' The meta entry is added only after the group file is saved. The message and the
             ' change signal happen only when both steps succeed.

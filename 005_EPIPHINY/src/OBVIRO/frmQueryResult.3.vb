@@ -1,9 +1,7 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmQueryResult
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents ctxCalculation As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents cmnuFieldName As System.Windows.Forms.ToolStripMenuItem
 
     Private Sub cmnuRunQAQC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuRunQAQC.Click
         Try
@@ -29,8 +27,8 @@ Partial Public Class frmQueryResult
 
             Me.Cursor = Cursors.WaitCursor
 
-            '''A1. Make "ResultQA.mdb" from dummy and save database at: g_objObviroConfig.DefaultTempFolder
-            strResultQAQuery = g_objObviroConfig.DefaultTempFolder & "\" & "ResultQA.mdb"
+            '''A1. Make "ResultQA.mdb" from dummy and save database at: g_objEpiphinyConfig.DefaultTempFolder
+            strResultQAQuery = g_objEpiphinyConfig.DefaultTempFolder & "\" & "ResultQA.mdb"
 
             ' If the template copy fails, nothing in the dataset has been touched yet.
             If MakeCopyFromLatestTemplate_DummyMDB(strResultQAQuery) = False Then
@@ -90,16 +88,16 @@ Partial Public Class frmQueryResult
 
             psubUsrInputForValitest = New ValiTest.clsPublicVariables
             With psubUsrInputForValitest
-                .SystemUserName = g_objObviroConfig.DefaultUserName
+                .SystemUserName = g_objEpiphinyConfig.DefaultUserName
                 .UserSetProjectName = MyProject.ProjectName
                 .ApplicationPath = g_strApplPath
-                .MyDocumentFolder = g_objObviroConfig.DefaultMyDocumentFolder
-                .SystemTempFolder = g_objObviroConfig.DefaultTempFolder
-                .ProjectFixedWorkingPath = g_objObviroConfig.DefaultWorkingOnFolder
+                .MyDocumentFolder = g_objEpiphinyConfig.DefaultMyDocumentFolder
+                .SystemTempFolder = g_objEpiphinyConfig.DefaultTempFolder
+                .ProjectFixedWorkingPath = g_objEpiphinyConfig.DefaultWorkingOnFolder
                 .AiFolder = g_objAiFolder
                 .OpenAsDll = True
                 .OpenAsQA = True
-                .ValiTestSimpleReg = ObviroReg.SimpleReg
+                .ValiTestSimpleReg = EpiphinyReg.SimpleReg
                 .OutsideCallerConfigurationTemplate = ""
 
                 ' These flags open ValiTest as a DLL in query-result QA mode rather than as a
@@ -414,7 +412,7 @@ Partial Public Class frmQueryResult
             Dim strTempQueryExport As String
             ' The name only changes once a minute, so a second export in the same minute reuses
             ' it; the existing file is deleted first.
-            strTempQueryExport = g_objObviroConfig.DefaultTempFolder & "\" & "SI_" & FormatNowAsYYYYMMDD_HHMM() & ".csv"
+            strTempQueryExport = g_objEpiphinyConfig.DefaultTempFolder & "\" & "SI_" & FormatNowAsYYYYMMDD_HHMM() & ".csv"
 
             If System.IO.File.Exists(strTempQueryExport) Then
                 System.IO.File.Delete(strTempQueryExport)

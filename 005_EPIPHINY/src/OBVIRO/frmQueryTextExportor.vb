@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmQueryTextExportor
 
     Private m_blnContinue As Boolean

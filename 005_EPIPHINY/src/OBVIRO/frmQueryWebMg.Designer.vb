@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmQueryWebMg
     Inherits SYS_frmWebExcge

@@ -1,9 +1,9 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Controls come from SYS_frmWebExcge; this form only adds the connect tooltip.
 ''' </summary>
 Public Class frmQueryWebMg
-    Inherits OBVIRO.SYS_frmWebExcge
+    Inherits EPIPHINY.SYS_frmWebExcge
 
     Private Sub frmQueryWebMg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -1,6 +1,6 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Class frmReportWebMg
-    Inherits OBVIRO.SYS_frmWebExcge
+    Inherits EPIPHINY.SYS_frmWebExcge
 
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

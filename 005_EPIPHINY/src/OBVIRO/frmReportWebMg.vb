@@ -1,6 +1,6 @@
 Option Strict On
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmReportWebMg
     Public Sub New()
         InitializeComponent()

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmSelectOtherFields
     Inherits System.Windows.Forms.Form
 

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' Dialog for picking fields of the joined table and building its filter. After it closes, callers
 ''' read UserCanceled, SelectedTableFields, JoinWherePhase and JoinConditionsList.

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmSimpleLogicFieldsSelector
     Inherits System.Windows.Forms.Form
 

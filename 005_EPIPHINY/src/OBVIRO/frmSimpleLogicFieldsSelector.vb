@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Xml
 Imports EltaTix
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmSimpleLogicFieldsSelector
 
     Public Sub New()

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Public Class frmSimpleLogicFieldsSelectorWithRestriction
     Inherits System.Windows.Forms.Form
 

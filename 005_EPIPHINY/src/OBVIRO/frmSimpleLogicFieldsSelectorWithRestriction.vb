@@ -4,7 +4,7 @@ Imports EltaTix
 
 #End Region
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmSimpleLogicFieldsSelectorWithRestriction
 
 #Region "Properties"

@@ -2,7 +2,7 @@ Imports System.Drawing.Drawing2D
 Imports System.Data.OleDb
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Public Class frmTempUITest
     Public Property ShowSidePanel() As Boolean
         Get

@@ -1,4 +1,4 @@
-Namespace OBVIRO
+Namespace EPIPHINY
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmTrendsAnalysis_Temp
     Inherits System.Windows.Forms.Form

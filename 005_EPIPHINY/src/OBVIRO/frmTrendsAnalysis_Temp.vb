@@ -2,7 +2,7 @@ Imports EltaTix
 Imports System.Data.OleDb
 Imports System.IO
 
-Namespace OBVIRO
+Namespace EPIPHINY
 ''' <summary>
 ''' The analysis window holds one tab per location, each with a pivoted result grid, a profile chart
 ''' and a link that appends rank sum rows per date group.

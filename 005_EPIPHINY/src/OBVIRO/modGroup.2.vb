@@ -7,7 +7,7 @@ Imports System.Xml
 Imports System.Xml.Xsl
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
    ''' <summary>
    ''' Appends one parameter to the XML group list at strGivenPath and rewrites the file. Returns

@@ -14,7 +14,7 @@ Imports System.Security.Cryptography
 Imports System.Windows.Forms
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
 
 #Region "Group - Location (Sr.)"

@@ -6,7 +6,7 @@ Imports EltaTix.EpiSystem
 
 Imports EltaTix.modVersionOnLine
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
 
     ''' <summary>

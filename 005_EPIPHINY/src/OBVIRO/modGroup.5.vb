@@ -3,7 +3,7 @@ Imports System.Xml
 Imports System.Math
 Imports System.Data
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
 
 #Region "SaveSampleDateMeta (stores dates meta data in xml file)"

@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports System.Xml.Xsl
 Imports EltaTix.clsLimitsFile
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
 #Region "[Functions] Single Limits File"
     Public Function MakeCopyFromTemplate_LimitsSingle(ByVal strGivenDestinationPath As String) As Boolean

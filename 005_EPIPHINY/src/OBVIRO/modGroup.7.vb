@@ -9,19 +9,15 @@ Imports System.Xml
 Imports System.Math
 Imports System.Collections
 Imports System.ComponentModel
-Imports Interop.ADOX
+Imports ADOX
 Imports ADODB
 Imports SensorDataFastLane
 Imports System.Data
 Imports System.Data.OleDb
 Imports ValiTest.GFun_Conv
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
-    ''' <summary>
-    ''' The data table name read by InitializeFieldsSelector; it is shared module-wide.
-    ''' </summary>
-    Public gTDATA As String
 
     '# 2011-02-04, 0.6.3646; copied from old source newly revised
     Public Function SaveContacts(ByVal aGivenArrayListSavedContacts As ArrayList, ByVal blnUsingEmptyTemplate As Boolean, ByVal strGivenDestinationPath As String) As Boolean

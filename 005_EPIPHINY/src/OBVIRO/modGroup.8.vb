@@ -5,7 +5,7 @@ Imports System.IO
 
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
     ''' <summary>
     ''' Open XML group file or valid value list file in specific format

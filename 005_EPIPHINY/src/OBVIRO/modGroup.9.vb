@@ -9,7 +9,7 @@ Imports System.Data.DataTable
 Imports System.Xml
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
 
     ''' <summary>

@@ -6,7 +6,7 @@ Imports System.Xml
 Imports System.Data.OleDb
 Imports EltaTix.clsUtility
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Partial Module modGroup
     ' Pulic Dataset
     Public Function SaveDatasetMeta(ByVal aGivenArrayListSavedGroupInfo As System.Collections.ArrayList, ByVal blnUsingEmptyTemplate As Boolean, ByVal strGivenDestinationPath As String) As Boolean

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports EltaTix
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Module modLog
 
     Private aAllLogs As New ArrayList
@@ -69,7 +69,7 @@ Module modLog
                 Return False
             End If
 
-            strTargetLogFileName = g_objObviroConfig.DefaultWorklogFolder & "\" & "OBVIRO.log"
+            strTargetLogFileName = g_objEpiphinyConfig.DefaultWorklogFolder & "\" & "OBVIRO.log"
 
             If WriteGlobalLogFile(strTargetLogFileName) = False Then
                 Return False
@@ -299,7 +299,7 @@ Module modLog
             strLog = ""
             strLog = "Project Name: " & MyProject.ProjectName & ControlChars.NewLine
             strLog &= ControlChars.NewLine & "Project Template Path: " & MyProject.ProjectTemplatePath
-            strLog &= ControlChars.NewLine & "User Name: " & g_objObviroConfig.DefaultUserName
+            strLog &= ControlChars.NewLine & "User Name: " & g_objEpiphinyConfig.DefaultUserName
             strLog &= ControlChars.NewLine & "Project Database: " & MyProject.ProjectCurrentSelectedDB
             strLog &= ControlChars.NewLine & "Project Parameter Meta List: " & MyProject.MetaParameterTemplate
             strLog &= ControlChars.NewLine & "Project Location Meta List: " & MyProject.MetaLocationTemplate

@@ -4,7 +4,7 @@ Imports System.Web
 Imports System.Xml
 
 
-Namespace OBVIRO
+Namespace EPIPHINY
 Module modVersionOnLine
     Public gObviroConst As New EltaTix.clsConstent
 
@@ -15,7 +15,7 @@ Module modVersionOnLine
                 Return False
             End If
 
-            Dim strLicenseKey As String = DirectCast(ObviroReg, EltaTix.clsObviroSimpleReg).EPI_ReleasedLicenseName
+            Dim strLicenseKey As String = DirectCast(EpiphinyReg, EltaTix.clsObviroSimpleReg).EPI_ReleasedLicenseName
             Dim strRegCodeSafe As String = HttpUtility.UrlEncode(strLicenseKey)
             Dim strUrl As String = gObviroConst.WebUrl_ObviroLicenseServerSiteUrl & "EpiOnlineUpdatesValidation.aspx?LicenseKey=" & strRegCodeSafe
             Dim req As WebRequest = WebRequest.Create(strUrl)

@@ -1,0 +1,313 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The query, graph and record jobs of EPIPHINY (area c), run behind the licence check: each test
+''' sets the globals the start would have set (the project and its dataset) and drives the forms the
+''' query window opens. The dataset is an "Access file" (a SQLite file read through the OleDb
+''' stand-in) made here: two parameters at two locations, with two results on one date.
+''' </summary>
+<Collection("EPIPHINY")>
+Public Class QueryTests
+    Private Shared ReadOnly s_strRoot As String = Path.Combine(Path.GetTempPath(), "EpiphinyQueryTests")
+    Private Shared ReadOnly s_asmApp As Assembly = GetType(EPIPHINY.frmQueryMainNew2).Assembly
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+#Region "Helpers"
+    Private Shared Function ModuleType(ByVal strName As String) As Type
+        Return s_asmApp.GetType("EPIPHINY." & strName)
+    End Function
+
+    Private Shared Function GetGlobal(ByVal strModule As String, ByVal strName As String) As Object
+        Return ModuleType(strModule).GetField(strName, Flags).GetValue(Nothing)
+    End Function
+
+    Private Shared Sub SetGlobal(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
+        ModuleType(strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
+    End Sub
+
+    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
+        Dim p As PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
+        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
+        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
+    End Function
+
+    Private Shared Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        Return objForm.GetType().GetMethod(strName, Flags).Invoke(objForm, aArgs)
+    End Function
+
+    Private Shared Sub Click(ByVal objForm As Object, ByVal strHandler As String)
+        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Closes any modal window (message boxes) the code opens and keeps its text.</summary>
+    Private Class DialogWatcher
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Private WithEvents m_objTimer As New Timer
+
+        Public Sub New()
+            m_objTimer.Interval = 200
+            m_objTimer.Start()
+        End Sub
+
+        Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
+            For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                If objForm.Modal Then
+                    Dim strText As String = objForm.Text
+                    For Each objControl As Control In objForm.Controls
+                        strText &= " | " & objControl.Text
+                    Next
+                    Messages.Add(strText)
+                    objForm.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_objTimer.Stop()
+            m_objTimer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                For i As Integer = 0 To aValues.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' A tData table with the reserved fields: Benzene and Lead at MW-1 and MW-2; Benzene at MW-1 has
+    ''' two results on 2020-01-01 (three rows, two distinct dates). The project points at it.
+    ''' </summary>
+    Private Shared Function MakeDataset(ByVal strName As String) As String
+        Directory.CreateDirectory(s_strRoot)
+        Dim strPath As String = Path.Combine(s_strRoot, strName & ".mdb")
+        If File.Exists(strPath) Then File.Delete(strPath)
+        Exec(strPath, "CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, " &
+                      "Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, RDL DOUBLE, PQL DOUBLE, " &
+                      "Modifier TEXT, Source TEXT, CustomFlag TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, ReportDate DATETIME)")
+        Dim aRows(,) As Object = {{"2020-01-01 00:00:00", "MW-1", "Benzene", 1.5}, {"2020-01-01 00:00:00", "MW-1", "Benzene", 2.5},
+                                  {"2020-03-01 00:00:00", "MW-1", "Benzene", 3.0}, {"2020-02-01 00:00:00", "MW-2", "Benzene", 4.0},
+                                  {"2020-01-15 00:00:00", "MW-1", "Lead", 10.0}, {"2020-06-30 00:00:00", "MW-2", "Lead", 20.0}}
+        For i As Integer = 0 To aRows.GetUpperBound(0)
+            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, Medium, Units, GraphicResult, NumericResult) VALUES (@p0, @p1, @p2, 'Water', 'ug/L', @p3, @p3)",
+                 aRows(i, 0), aRows(i, 1), aRows(i, 2), aRows(i, 3))
+        Next
+
+        ' What the start sets before any window opens (behind the licence check).
+        CallModuleSub("modTableStructure", "InitializeReservedFields_tData")
+        Dim objProject As New EPIPHINY.clsEpiphinyProject()
+        objProject.ProjectCurrentSelectedDBTypeIndex = 0
+        objProject.ProjectCurrentSelectedDB = strPath
+        SetGlobal("modSystem", "MyProject", objProject)
+        Return strPath
+    End Function
+
+    Private Shared Sub CallModuleSub(ByVal strModule As String, ByVal strName As String)
+        ModuleType(strModule).GetMethod(strName, Flags, Nothing, Type.EmptyTypes, Nothing).Invoke(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>A graph window on the whole tData table, as SaveTheResultTableAndViewTheGraph sets it up.</summary>
+    Private Shared Function MakeGraphWindow(ByVal strPath As String) As EPIPHINY.frmGraphView_Normal
+        Dim frmGraph As New EPIPHINY.frmGraphView_Normal
+        frmGraph.GraphingFieldNameX = "SampleDate"
+        frmGraph.GraphingTimeSeries = True
+        frmGraph.GraphingFieldNameY = "NumericResult"
+        frmGraph.GraphingLocationName = "SampleLocation"
+        frmGraph.QueryCurrent.SQL_From = " FROM [tData]"
+        frmGraph.QueryCurrent.SQL_Where = ""
+        frmGraph.QR_DB_TypeIndex = 0
+        frmGraph.QR_DB_AccessPath = strPath
+        ' The steps of frmGraphView_Load before the load up (its window placement and trial notice
+        ' aside).
+        CallForm(frmGraph, "InitializeAxisCombox")
+        CallForm(frmGraph, "OverAllReset", True)
+        CallForm(frmGraph, "InitializeTextControls")
+        CallForm(frmGraph, "GeneralGraphSetup")
+        CallForm(frmGraph, "SetupMajorTextFeatuesWithCurrentConfigs")
+        Return frmGraph
+    End Function
+#End Region
+
+#Region "Build a query"
+    ''' <summary>
+    ''' The query window keeps the query being built and the one before it; both exist from the
+    ''' start, so passing the current query on (as CriteriaCheck, SeeQueryResult and the graph do)
+    ''' works on a new window.
+    ''' </summary>
+    <Fact>
+    Public Sub QueryWindow_PassesCurrentQueryToPrevious()
+        Using frmQuery As New EPIPHINY.frmQueryMainNew2
+            frmQuery.QueryCurrent.SQL_Select = "SELECT *"
+            frmQuery.QueryCurrent.SQL_From = " FROM [tData]"
+            Assert.True(frmQuery.PassCurrentQueryToPreviousQuery())
+            Assert.Equal(" FROM [tData]", frmQuery.QueryPrevious.SQL_From)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QueryWindow_ClearAllResetsOrderFiltersOthersAndDepth()
+        Using frmQuery As New EPIPHINY.frmQueryMainNew2
+            Ctl(frmQuery, "lblO1").Text = "1"
+            Ctl(frmQuery, "lblAD2").Text = "DESC"
+            Ctl(frmQuery, "chkFilterModifier").Checked = True
+            Ctl(frmQuery, "txtSetNumMax").Text = "5"
+            Ctl(frmQuery, "txtDepthTop").Text = "3"
+            Click(frmQuery, "cmnuClearAll_Click")
+            Assert.Equal("", Ctl(frmQuery, "lblO1").Text)
+            Assert.Equal("ASC", Ctl(frmQuery, "lblAD2").Text)
+            Assert.False(Ctl(frmQuery, "chkFilterModifier").Checked)
+            Assert.Equal("", Ctl(frmQuery, "txtSetNumMax").Text)
+            Assert.Equal("", Ctl(frmQuery, "txtDepthTop").Text)
+        End Using
+    End Sub
+
+    ''' <summary>A double click on one group clears that group only.</summary>
+    <Fact>
+    Public Sub QueryWindow_GroupDoubleClickClearsOnlyThatGroup()
+        Using frmQuery As New EPIPHINY.frmQueryMainNew2
+            Ctl(frmQuery, "txtSetNumMax").Text = "5"
+            Ctl(frmQuery, "txtDepthTop").Text = "3"
+            Click(frmQuery, "grpDepth_DoubleClick")
+            Assert.Equal("", Ctl(frmQuery, "txtDepthTop").Text)
+            Assert.Equal("5", Ctl(frmQuery, "txtSetNumMax").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QueryWindow_SampleDateRangeOfLocationSetsTheDates()
+        MakeDataset("DateRange")
+        Using frmQuery As New EPIPHINY.frmQueryMainNew2
+            Dim cboLocation As ComboBox = Ctl(frmQuery, "cboLocation")
+            cboLocation.Items.Add(New EltaTix.clsLocation("MW-2"))
+            cboLocation.SelectedIndex = 0
+            Click(frmQuery, "cmnuSampleDateRange_byL_Click")
+            Assert.Equal(New Date(2020, 2, 1), CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value.Date)
+            Assert.Equal(New Date(2020, 6, 30), CType(Ctl(frmQuery, "dtpEnd"), DateTimePicker).Value.Date)
+        End Using
+    End Sub
+
+    ''' <summary>A name is needed: OK without one keeps the window's answer "cancelled".</summary>
+    <Fact>
+    Public Sub SaveQueryTemplate_NeedsAName()
+        Using objWatcher As New DialogWatcher, frmSave As New EPIPHINY.frmSaveQueryTemplate
+            frmSave.TemplateName = ""
+            Click(frmSave, "btnOK_Click")
+            Assert.True(frmSave.UserCanceled)
+            frmSave.TemplateName = "Benzene wells"
+            frmSave.ScheduleIndex = 3
+            Click(frmSave, "btnOK_Click")
+            Assert.False(frmSave.UserCanceled)
+            Assert.Equal("Benzene wells", frmSave.TemplateName)
+            Assert.Equal(3, frmSave.ScheduleIndex)
+        End Using
+    End Sub
+#End Region
+
+#Region "Graph"
+    ''' <summary>
+    ''' One subset per parameter and location; the points per subset are the most distinct dates of
+    ''' a subset (Benzene at MW-1: three rows, two dates); all subsets go on one chart.
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_LoadupBuildsSubsetsAndDrawsThem()
+        Dim strPath As String = MakeDataset("Graph")
+        Using frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            Assert.Equal(2, CType(Ctl(frmGraph, "lstParameter"), ListBox).Items.Count)
+            Assert.Equal(2, CType(Ctl(frmGraph, "lstLocation"), ListBox).Items.Count)
+            Assert.Equal(4, CType(Ctl(frmGraph, "lstSubset1"), ListBox).Items.Count)
+            Assert.Equal(0, CType(Ctl(frmGraph, "lstSubsetAll"), ListBox).Items.Count)
+            Assert.Equal(2, CInt(Ctl(frmGraph, "intMaxPoints")))
+            Assert.Equal(4, frmGraph.Pesgo1.PeData.Subsets)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sorting by location lists "location | parameter" and keeps out the subsets already on a
+    ''' sub-chart.
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_SortByLocationKeepsSubsetsOnChartsOutOfTheList()
+        Dim strPath As String = MakeDataset("GraphSort")
+        Using frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            Dim lstSubset1 As ListBox = Ctl(frmGraph, "lstSubset1")
+            Dim lstAll As ListBox = Ctl(frmGraph, "lstSubsetAll")
+            ' Put three subsets back into the list of all subsets.
+            While lstSubset1.Items.Count > 1
+                lstAll.Items.Add(lstSubset1.Items(1))
+                lstSubset1.Items.RemoveAt(1)
+            End While
+            Assert.True(CallForm(frmGraph, "SortAndFillSubsetListAll", False, False, True))
+            Assert.False(frmGraph.SubsetSortedByParameter)
+            Assert.Equal(3, lstAll.Items.Count)
+            Assert.Equal("MW-1 | Lead", lstAll.Items(0).ToString)
+            For Each objItem As Object In lstAll.Items
+                Assert.NotEqual(lstSubset1.Items(0).ParameterName & "|" & lstSubset1.Items(0).LocationName, objItem.ParameterName & "|" & objItem.LocationName)
+            Next
+        End Using
+    End Sub
+#End Region
+
+#Region "Records of a data point"
+    <Fact>
+    Public Sub PopupRecord_ShowsAndSavesTheRecords()
+        Dim strPath As String = MakeDataset("Popup")
+        Using frmRecords As New EPIPHINY.frmPopupRecord
+            frmRecords.OpenAsReadOnly = False
+            frmRecords.QueryCurrent.SQL_Statement = "SELECT * FROM tData WHERE SampleLocation = 'MW-2'"
+            frmRecords.RefreshEverything()
+            Assert.Equal(2, frmRecords.RecordTable.Rows.Count)
+            frmRecords.RecordTable.Rows(0)("Qualifier") = "J"
+            Assert.True(frmRecords.SaveChanges())
+        End Using
+        Assert.Equal(1L, CLng(Scalar(strPath, "SELECT COUNT(*) FROM tData WHERE Qualifier = 'J'")))
+    End Sub
+
+    ''' <summary>With a preset field selection only the selected fields of tData show.</summary>
+    <Fact>
+    Public Sub PopupRecord_PresetFieldSelectionHidesOtherFields()
+        MakeDataset("PopupFields")
+        Using frmRecords As New EPIPHINY.frmPopupRecord
+            frmRecords.OpenAsReadOnly = True
+            frmRecords.QueryCurrent.SQL_Statement = "SELECT * FROM tData"
+            frmRecords.OpenWithPresetFieldSelection = True
+            Dim objShown As New EltaTix.clsTableField
+            objShown.TableName = "tData" : objShown.FieldName = "Parameter" : objShown.FieldSelected = True
+            Dim objHidden As New EltaTix.clsTableField
+            objHidden.TableName = "tData" : objHidden.FieldName = "Units" : objHidden.FieldSelected = False
+            frmRecords.UserPresetFieldSelectionAsTFDs = New ArrayList From {objShown, objHidden}
+            frmRecords.RefreshEverything()
+            Dim dgv As DataGridView = Ctl(frmRecords, "DataGridView1")
+            Assert.True(dgv.ReadOnly)
+            Assert.True(dgv.Columns("Parameter").Visible)
+            Assert.False(dgv.Columns("Units").Visible)
+            Assert.False(dgv.Columns("Medium").Visible)
+        End Using
+    End Sub
+#End Region
+
+End Class

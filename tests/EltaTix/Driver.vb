@@ -1,0 +1,25 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Test helper: when a test copies this assembly beside EltaTix.dll into a folder of its own and
+''' starts it, it opens an EltaTix form the way the other parts do, with that folder as the
+''' program folder, and presses its button. ELTATIX_DRIVER names the job.
+''' </summary>
+Public Module Driver
+    Public Function Main() As Integer
+        Select Case Environment.GetEnvironmentVariable("ELTATIX_DRIVER")
+            Case "Download"
+                ' As modGroup of EPIPHINY does when a template is missing.
+                Dim frmDl As New EltaTix.frmDownload
+                Dim objItem As New EltaTix.clsDownloadItem
+                objItem.SetValuesByLocalPath(IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\Connection.xml", "")
+                frmDl.UserSelectedDownloadItem = objItem
+                frmDl.StatusMessage = "SQL Connection template (xml file) is missing, please download it from our web site."
+                frmDl.Show()
+                Application.DoEvents()
+                CType(frmDl.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                Return If(frmDl.SuccessfullyDone, 0, 1)
+        End Select
+        Return 2
+    End Function
+End Module

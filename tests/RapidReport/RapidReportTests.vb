@@ -1,0 +1,385 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The jobs of RapidReport, run behind the licence check: each test sets the globals the way
+''' frmMain_RR's start does after the check and then drives the forms the wizard would show next.
+''' The dataset is an "Access file" (a SQLite file) made here.
+''' </summary>
+Public Class RapidReportTests
+    Private Shared ReadOnly s_strRoot As String = Path.Combine(Path.GetTempPath(), "RapidReportTests")
+    Private Shared ReadOnly s_typModule As Type = GetType(RapidReport.frmMain_RR).Assembly.GetType("RapidReport.modSystem_RapidReport")
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+#Region "Helpers"
+    Private Shared Sub SetGlobal(ByVal strName As String, ByVal objValue As Object)
+        s_typModule.GetField(strName, Flags).SetValue(Nothing, objValue)
+    End Sub
+
+    Private Shared Function GetGlobal(ByVal strName As String) As Object
+        Return s_typModule.GetField(strName, Flags).GetValue(Nothing)
+    End Function
+
+    Private Shared Function CallModule(ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        Return s_typModule.GetMethod(strName, Flags).Invoke(Nothing, aArgs)
+    End Function
+
+    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
+        Return objForm.GetType().GetProperty(strName, Flags).GetValue(objForm, Nothing)
+    End Function
+
+    Private Shared Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        Return objForm.GetType().GetMethod(strName, Flags).Invoke(objForm, aArgs)
+    End Function
+
+    Private Shared Sub Click(ByVal objForm As Object, ByVal strHandler As String)
+        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Closes any modal dialog (message boxes) that the code opens and keeps its text, so no test
+    ''' blocks on one.
+    ''' </summary>
+    Private Class DialogWatcher
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Private WithEvents m_objTimer As New Timer
+
+        Public Sub New()
+            m_objTimer.Interval = 200
+            m_objTimer.Start()
+        End Sub
+
+        Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
+            For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                If objForm.Modal Then
+                    Dim strText As String = objForm.Text
+                    For Each objControl As Control In objForm.Controls
+                        strText &= " | " & objControl.Text
+                    Next
+                    Messages.Add(strText)
+                    objForm.Close()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_objTimer.Stop()
+            m_objTimer.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                For i As Integer = 0 To aValues.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Query(ByVal strPath As String, ByVal strSQL As String) As DataTable
+        Dim dtb As New DataTable
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using adp As New Mono.Data.Sqlite.SqliteDataAdapter(strSQL, cnn)
+                adp.Fill(dtb)
+            End Using
+        End Using
+        Return dtb
+    End Function
+
+    ''' <summary>
+    ''' An Access-file dataset: table tSales with Region, Product and Amount.
+    ''' </summary>
+    Private Shared Function MakeDataset(ByVal strName As String) As String
+        Directory.CreateDirectory(s_strRoot)
+        Dim strPath As String = Path.Combine(s_strRoot, strName & ".mdb")
+        If File.Exists(strPath) Then File.Delete(strPath)
+        Exec(strPath, "CREATE TABLE tSales (Region TEXT, Product TEXT, Amount DOUBLE)")
+        Dim aRows(,) As Object = {{"North", "Apple", 10.0}, {"North", "Pear", 20.0}, {"South", "Apple", 30.0}, {"South", "Pear", 40.0}, {"East", "Apple", 50.0}}
+        For i As Integer = 0 To aRows.GetUpperBound(0)
+            Exec(strPath, "INSERT INTO tSales VALUES (@p0, @p1, @p2)", aRows(i, 0), aRows(i, 1), aRows(i, 2))
+        Next
+        Return strPath
+    End Function
+
+    ''' <summary>
+    ''' What frmMain_RR's start does once the licence check has passed, then the file choice of
+    ''' GoNextStep. Templates are taken from the output folder beside RapidReport.dll.
+    ''' </summary>
+    Private Shared Function StartBehindLicence(ByVal strName As String) As String
+        Dim strDb As String = MakeDataset(strName)
+        Dim frmMain As New RapidReport.frmMain_RR
+        frmMain.SystemInitialize()
+        SetGlobal("g_strApplPath", Path.GetDirectoryName(GetType(RapidReport.frmMain_RR).Assembly.Location))
+        frmMain.InitilizeAllPublicGlobalVariables()
+        frmMain.Dispose()
+        Dim objAutoPilot As Object = GetGlobal("g_RunAutoPilot")
+        objAutoPilot.GetType().GetField("Enabled").SetValue(objAutoPilot, False)
+        SetGlobal("g_RunAutoPilot", objAutoPilot)
+        For i As Integer = 0 To 4
+            SetGlobal("g_Step" & i & "AutoPilot", Activator.CreateInstance(objAutoPilot.GetType()))
+        Next
+        SetGlobal("g_strOriginalDbPath", strDb)
+        SetGlobal("g_strDbTableNameOriginal", "")
+        SetGlobal("g_blnOrioginalFileChange", False)
+        Return strDb
+    End Function
+
+    Private Shared Sub SelectField(ByVal objList As ListBox, ByVal strField As String)
+        For i As Integer = 0 To objList.Items.Count - 1
+            If CStr(CallByName(objList.Items(i), "FieldName", CallType.Get)) = strField Then
+                objList.SelectedIndex = i
+                Return
+            End If
+        Next
+        Throw New Exception("Field not listed: " & strField)
+    End Sub
+
+    Private Shared Function FieldsOf(ByVal objList As ListBox) As String
+        Dim aNames As New List(Of String)
+        For Each objItem As Object In objList.Items
+            aNames.Add(CStr(CallByName(objItem, "FieldName", CallType.Get)))
+        Next
+        Return String.Join(",", aNames.ToArray())
+    End Function
+
+    Private Shared Function Step0() As RapidReport.frmOpenTableSelectFields
+        Dim frm As New RapidReport.frmOpenTableSelectFields
+        frm.InitialIndex = 0
+        frm.Show()
+        Click(frm, "btnNext_Click")
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Steps 1 to 3: Region as row headings, Product as column headings, Amount as pivot data.
+    ''' </summary>
+    Private Shared Function Steps1To3() As RapidReport.frmSetupData_Step3
+        Dim frm1 As New RapidReport.frmSetupRow_Step1
+        frm1.StartAsNew = True
+        frm1.Show()
+        SelectField(CType(Ctl(frm1, "lstAllFields"), ListBox), "Region")
+        Click(frm1, "btnAdd_Click")
+        Click(frm1, "btnNext_Click")
+        Assert.Equal("Next", frm1.UserNextAction)
+
+        Dim frm2 As New RapidReport.frmSetupColumn_Step2
+        frm2.StartAsNew = True
+        frm2.Show()
+        SelectField(CType(Ctl(frm2, "lstAllFields"), ListBox), "Product")
+        Click(frm2, "btnAdd_Click")
+        Click(frm2, "btnNext_Click")
+        Assert.Equal("Next", frm2.UserNextAction)
+
+        Dim frm3 As New RapidReport.frmSetupData_Step3
+        frm3.StartAsNew = True
+        frm3.Show()
+        SelectField(CType(Ctl(frm3, "lstAllFields"), ListBox), "Amount")
+        Click(frm3, "btnAdd_Click")
+        Click(frm3, "btnNext_Click")
+        Assert.Equal("Next", frm3.UserNextAction)
+        Return frm3
+    End Function
+
+    ''' <summary>
+    ''' Step 4 with no conditions, then the preview, as GoNextStep hands the values on.
+    ''' </summary>
+    Private Shared Function FormattingAndPreview(ByVal frm3 As RapidReport.frmSetupData_Step3) As RapidReport.frmPreView
+        Dim frm4 As New RapidReport.frmFormatting
+        frm4.StartAsNew = True
+        frm4.TotalOtherPivot = frm3.TotalOtherPivot
+        frm4.UsingFirstReturn = frm3.UsingFirstReturn
+        frm4.Show()
+        Click(frm4, "btnNext_Click")
+        Assert.Equal("Next", frm4.UserNextAction)
+
+        Dim frmPreview As New RapidReport.frmPreView
+        frmPreview.TotalOtherPivot = frm4.TotalOtherPivot
+        frmPreview.ApplyConditionalFormatting = frm4.ApplyConditionalFormatting
+        frmPreview.ConditionField = frm4.ConditionField
+        frmPreview.UsingFirstReturn = frm4.UsingFirstReturn
+        frmPreview.Show()
+        Return frmPreview
+    End Function
+#End Region
+
+    <Fact>
+    Public Sub Step0CopiesTheChosenTableIntoTheWorkingDatabase()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("Step0")
+            Dim frm As RapidReport.frmOpenTableSelectFields = Step0()
+            Assert.Empty(objWatch.Messages)
+            Assert.Equal("Next", frm.UserNextAction)
+            Assert.Equal("tSales", CStr(GetGlobal("g_strDbTableNameOriginal")))
+            Dim strWorking As String = CStr(GetGlobal("g_strCurrentWorkingDBPath"))
+            Assert.Equal(5L, CLng(Query(strWorking.Replace("\", "/"), "SELECT COUNT(*) FROM tSales").Rows(0)(0)))
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WizardStepsWriteTheirLayouts()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("Steps")
+            Step0()
+            Dim frm3 As RapidReport.frmSetupData_Step3 = Steps1To3()
+            Assert.Empty(objWatch.Messages)
+            Dim ds As New DataSet
+            ds.ReadXml(CStr(GetGlobal("g_strStep3Path")).Replace("\", "/"))
+            Dim aRoles As New List(Of String)
+            For Each dr As DataRow In ds.Tables("FieldsValidValueList").Rows
+                aRoles.Add(dr("FieldName").ToString & "=" & dr("FieldDescription").ToString)
+            Next
+            Assert.Contains("Region=ColumnData", aRoles)
+            Assert.Contains("Product=RowData", aRoles)
+            Assert.Contains("Amount=PivotData", aRoles)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreviewPivotsTheDataAndExportWritesTheWorkbook()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("Preview")
+            Step0()
+            Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
+            Assert.Empty(objWatch.Messages)
+            Assert.True(CType(Ctl(frmPreview, "btnFinish"), Button).Enabled)
+            Dim dtbShown As DataTable = CType(CType(Ctl(frmPreview, "DataGridShowAll"), DataGrid).DataSource, DataView).Table
+            Dim strShown As String = ""
+            For Each dr As DataRow In dtbShown.Rows
+                strShown &= String.Join(";", Array.ConvertAll(dr.ItemArray, Function(o) o.ToString)) & "/"
+            Next
+            Assert.Contains("10", strShown)
+            Assert.Contains("40", strShown)
+
+            Dim strXls As String = Path.Combine(s_strRoot, "Report.xls")
+            If File.Exists(strXls) Then File.Delete(strXls)
+            CallModule("InitilizeExcelPosition")
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            Dim dtbSheet As DataTable = Query(strXls, "SELECT * FROM Sheet1")
+            Dim strSheet As String = ""
+            For Each dr As DataRow In dtbSheet.Rows
+                strSheet &= String.Join(";", Array.ConvertAll(dr.ItemArray, Function(o) o.ToString)) & "/"
+            Next
+            Assert.Contains("South", strSheet)
+            Assert.Contains("50", strSheet)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavedLayoutOpensAgainAndAMismatchIsRefused()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("Layout")
+            Step0()
+            Dim frm1 As New RapidReport.frmSetupRow_Step1
+            frm1.StartAsNew = True
+            frm1.Show()
+            SelectField(CType(Ctl(frm1, "lstAllFields"), ListBox), "Product")
+            Click(frm1, "btnAdd_Click")
+            Dim strLayout As String = Path.Combine(s_strRoot, "RowLayout.xml")
+            Assert.True(CBool(CallForm(frm1, "WriteBackXML_Step1", strLayout)))
+
+            Dim frmAgain As New RapidReport.frmSetupRow_Step1
+            frmAgain.StartAsNew = True
+            frmAgain.Show()
+            Assert.True(CBool(CallForm(frmAgain, "OpenSavedSetup", strLayout)))
+            Assert.Equal("Product", FieldsOf(CType(Ctl(frmAgain, "lstRowHeadings"), ListBox)))
+            Assert.Empty(objWatch.Messages)
+
+            ' A layout that gives Region the row role, checked against one that gives it Product.
+            Dim strOther As String = Path.Combine(s_strRoot, "OtherLayout.xml")
+            File.WriteAllText(strOther, File.ReadAllText(strLayout).Replace(">Product<", ">Tmp<").Replace(">Region<", ">Product<").Replace(">Tmp<", ">Region<"))
+            Assert.False(CBool(CallModule("CompareTwoSavedTemplates", strLayout, strOther, 2)))
+            Assert.Single(objWatch.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddNewFieldCalculatesAColumnAfterBackingUpTheFile()
+        Using objWatch As New DialogWatcher
+            Dim strDb As String = StartBehindLicence("AddField")
+            SetGlobal("g_strDbTableNameOriginal", "tSales")
+            Dim frm As New RapidReport.frmAddNewField
+            frm.Show()
+            CType(Ctl(frm, "txtNewFieldName"), TextBox).Text = "Double Amount"
+            CType(Ctl(frm, "txtNewFieldCalculation"), TextBox).Text = "[Amount] * 2"
+            Click(frm, "btnOK_Click")
+            Assert.Empty(objWatch.Messages)
+            Assert.True(frm.AddFieldSuccess)
+            Assert.True(CBool(GetGlobal("g_blnOrioginalFileChange")))
+            Assert.True(File.Exists(CStr(GetGlobal("g_strDbPathBackup")).Replace("\", "/")))
+            Dim dtb As DataTable = Query(strDb, "SELECT Double_Amount FROM tSales WHERE Region = 'East'")
+            Assert.Equal(100.0, CDbl(dtb.Rows(0)(0)))
+            SetGlobal("g_blnOrioginalFileChange", False)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AutoPilotFileSavesAndRestoresTheRun()
+        Using objWatch As New DialogWatcher
+            Dim strDb As String = StartBehindLicence("AutoPilot")
+            Step0()
+            Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
+            Dim strRat As String = Path.Combine(s_strRoot, "Monthly.rat")
+            Dim strFolder As String = Path.Combine(s_strRoot, "Monthly")
+            Directory.CreateDirectory(strFolder)
+            Assert.True(CBool(CallModule("MakeCopyFromLatestTemplate_ValiValueList", strRat)))
+            Assert.True(CBool(CallForm(frmPreview, "WriteBackAutopilotAsXML", strRat, strFolder, "Monthly")))
+            Assert.True(File.Exists(Path.Combine(strFolder, "Step1.xml")))
+
+            SetGlobal("g_strDbTableNameOriginal", "")
+            For i As Integer = 0 To 4
+                SetGlobal("g_Step" & i & "AutoPilot", Activator.CreateInstance(GetGlobal("g_RunAutoPilot").GetType()))
+            Next
+            Assert.True(CBool(CallModule("ApplyAutopilot", strRat)))
+            Assert.Empty(objWatch.Messages)
+            Assert.Equal("tSales", CStr(GetGlobal("g_strDbTableNameOriginal")))
+            Assert.Equal(strDb, CStr(GetGlobal("g_strOriginalDbPath")))
+            Dim objStep3 As Object = GetGlobal("g_Step3AutoPilot")
+            Assert.True(CBool(objStep3.GetType().GetField("Enabled").GetValue(objStep3)))
+            Dim objRun As Object = GetGlobal("g_RunAutoPilot")
+            Assert.True(CBool(objRun.GetType().GetField("Enabled").GetValue(objRun)))
+            objRun.GetType().GetField("Enabled").SetValue(objRun, False)
+            SetGlobal("g_RunAutoPilot", objRun)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsVersionAndThatTheProductIsNotActivated()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("About")
+            Dim frm As New RapidReport.frmAboutRapidReport
+            frm.Show()
+            Assert.StartsWith("Version ", CType(Ctl(frm, "lblVersion"), Label).Text)
+            Assert.StartsWith("Current status: Not activated", CType(Ctl(frm, "lblMain"), Label).Text)
+            Assert.False(CType(Ctl(frm, "btnUpdate"), Button).Enabled)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SEEditionRefusesAnExpiredGems()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("SE")
+            Dim strGems As String = Path.Combine(s_strRoot, "GEMSxp_V6.mde")
+            If File.Exists(strGems) Then File.Delete(strGems)
+            Exec(strGems, "CREATE TABLE [Access Error Codes] (ErrorCode INTEGER, ErrorString TEXT)")
+            ' 1 January 2000 as an OLE date, times 4233.
+            Exec(strGems, "INSERT INTO [Access Error Codes] VALUES (3194, @p0)", CStr(36526 * 4233))
+            Dim frm As New RapidReport.frmSE
+            frm.GetType().GetField("strPathInput", Flags).SetValue(frm, strGems)
+            Assert.False(CBool(CallForm(frm, "CheckGEMS")))
+            Assert.Single(objWatch.Messages)
+            Assert.Contains("expired", objWatch.Messages(0))
+        End Using
+    End Sub
+End Class

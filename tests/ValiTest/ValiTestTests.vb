@@ -1,0 +1,208 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+''' <summary>
+''' ValiTest's jobs as EPIPHINY starts them: behind frmMain_ValiTest's licence check, the caller
+''' sets clsPublicVariables and opens the forms on an Access-file dataset (a SQLite file at the
+''' .mdb path, which the OleDb stand-in reads).
+''' </summary>
+Public Class ValiTestTests
+
+    Private Shared Function NewDataset(ByVal strName As String) As String
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "vt_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strFolder)
+        Dim strPath As String = Path.Combine(strFolder, strName & ".mdb")
+        Using cn As New SqliteConnection("Data Source=" & strPath)
+            cn.Open()
+            Using cmd As SqliteCommand = cn.CreateCommand()
+                cmd.CommandText = "CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, RDL DOUBLE, PQL DOUBLE, QAFlag TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, Depth TEXT);" & _
+                    "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult, Medium, Units, CAS, Qualifier, DetectionLimit, Depth) VALUES " & _
+                    "('2020-01-02 00:00:00', 'MW-1', 'Benzene', '12.5', 'Water', 'ug/L', '71-43-2', NULL, 1, '0-5')," & _
+                    "('2020-01-02 00:00:00', 'MW-2', 'Benzene', '<1', 'Water', 'ug/L', '71-43-2', 'U', 1, '5 to 10 ft')," & _
+                    "('2020-02-03 00:00:00', 'MW-2', 'Toluene', 'ND', 'Water', 'ug/L', '108-88-3', NULL, 2, '3')"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return strPath
+    End Function
+
+    Private Shared Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
+        Using cn As New SqliteConnection("Data Source=" & strPath)
+            cn.Open()
+            Using cmd As SqliteCommand = cn.CreateCommand()
+                cmd.CommandText = strSQL
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ' What 005 frmDataMain does before it opens the report.
+    Private Shared Sub SetUpAsEpiphiny(ByVal strDBPath As String)
+        Dim objPV As New ValiTest.clsPublicVariables
+        With objPV
+            .SystemUserName = "tester"
+            .UserSetProjectName = "Test"
+            .ApplicationPath = Path.GetDirectoryName(strDBPath)
+            .MyDocumentFolder = Path.GetDirectoryName(strDBPath)
+            .SystemTempFolder = Path.GetDirectoryName(strDBPath)
+            .ProjectFixedWorkingPath = Path.GetDirectoryName(strDBPath)
+            .OpenAsDll = True
+            .OpenAsQA = True
+            .SkipScanDB = False
+            .OutsideCallerConfigurationTemplate = ""
+            .LibraryParameterTemplatePath = ""
+            .LibraryLocationTemplatePath = ""
+            .WorkLogFolder = Path.GetDirectoryName(strDBPath)
+            .OutsidePredefinedLogFilePath = Path.Combine(Path.GetDirectoryName(strDBPath), "QAQC.log")
+        End With
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal strName As String) As T
+        Return CType(frm.Controls.Find(strName, True)(0), T)
+    End Function
+
+    ' The module globals of ValiTest are Friend.
+    Private Shared Function GetGlobal(ByVal strName As String) As Object
+        Return GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modSystem_ValiTest").GetField(strName).GetValue(Nothing)
+    End Function
+    Private Shared Sub SetGlobal(ByVal strName As String, ByVal objValue As Object)
+        GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modSystem_ValiTest").GetField(strName).SetValue(Nothing, objValue)
+    End Sub
+
+    Private Shared Function CallPrivate(ByVal obj As Object, ByVal strMethod As String, ByVal ParamArray args() As Object) As Object
+        Return obj.GetType().GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(obj, args)
+    End Function
+
+    <Fact>
+    Public Sub ReportLoadsTheDatasetAndCommitsTheQaOnClose()
+        Dim strDB As String = NewDataset("Project")
+        SetUpAsEpiphiny(strDB)
+        Dim frmHost As New Form
+        Dim txtTodo As New TextBox With {.Name = "txtDataMainTodo"}
+        frmHost.Controls.Add(txtTodo)
+
+        Dim frm As New ValiTest.frmReport(frmHost)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.KeeptDataExtraFields = False
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+
+        ' The Parameter tab lists the parameters of the table.
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstParameterFromDB")
+        Assert.Equal(2, lst.Items.Count)
+
+        ' Another tab loads when selected.
+        Dim tab As TabControl = Find(Of TabControl)(frm, "TabControl1")
+        tab.SelectedTab = Find(Of TabPage)(frm, "tabLocation")
+        Assert.Equal(2, Find(Of ListBox)(frm, "lstLocationFromDB").Items.Count)
+
+        ' A change to the data makes the report commit and tells the host.
+        SetGlobal("g_blnUserQAQC_RequiresRefresh", True)
+        frm.Close()
+        Assert.True(frm.UserFinalQaCommit)
+        Assert.Contains("ValiTest QA/QC updated", txtTodo.Text)
+        Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(strDB), "QAQC.log")))
+    End Sub
+
+    <Fact>
+    Public Sub QuickFixSetsResultsFromTextResult()
+        Dim strDB As String = NewDataset("QuickFix")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim frm As New ValiTest.frmShowTableQC_3
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.SQL_StatementSelectPhase = "SELECT * FROM [tData] "
+        frm.SQL_StatementWherePhase = "WHERE Not([tData].[TextResult] is Null) "
+        frm.QuickFixLevelIndex = 2
+        frm.DefaultGraphicResultValue = "0.001"
+        frm.DefaultNonDectedSymbolUsedInTextResult = "ND"
+        frm.DefaultNonDectedSymbolUsedInQualifier = "U"
+        frm.DefaultDetectionLimit = "DetectionLimit"
+        frm.Show()
+        Application.DoEvents()
+
+        Assert.Equal(3, frm.RunQuickFix())
+        Dim dt As DataTable = CType(Find(Of DataGridView)(frm, "DataGridView1").DataSource, DataView).Table
+        Assert.Equal(12.5, CDbl(dt.Rows(0)("NumericResult")))
+        Assert.Equal(12.5, CDbl(dt.Rows(0)("GraphicResult")))
+        Assert.Equal(1.0, CDbl(dt.Rows(1)("NumericResult")))       ' "<1"
+        Assert.Equal(0.001, CDbl(dt.Rows(1)("GraphicResult")))
+        Assert.Equal(2.0, CDbl(dt.Rows(2)("NumericResult")))       ' "ND": the detection limit
+        Assert.Equal("U", dt.Rows(2)("Qualifier").ToString)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DepthIsReadFromTheSelectedField()
+        Dim strDB As String = NewDataset("Depth")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim objDataset As New EltaTix.clsEpiphinyDataset
+        objDataset.ConnectionTypeIndex = 0
+        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
+        Dim frm As New ValiTest.frmShowTableDepth
+        frm.SelectedDataset = objDataset
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.SelectedField = "Depth"
+        frm.Show()
+        Application.DoEvents()
+        CallPrivate(frm, "btnOK_Click", Nothing, EventArgs.Empty)
+
+        Assert.True(frm.UpdatedChanges)
+        Assert.Equal(5.0, CDbl(Scalar(strDB, "SELECT SampBegDepth FROM tData WHERE ID = 2")))
+        Assert.Equal(10.0, CDbl(Scalar(strDB, "SELECT SampEndDepth FROM tData WHERE ID = 2")))
+        Assert.Equal(3.0, CDbl(Scalar(strDB, "SELECT SampEndDepth FROM tData WHERE ID = 3")))
+    End Sub
+
+    <Fact>
+    Public Sub GeneralReportSelectsRecordsAlreadyInTheTargetDatabase()
+        Dim strNew As String = NewDataset("NewLoc")
+        Dim strOld As String = NewDataset("OldLoc")
+        Scalar(strOld, "DELETE FROM tData WHERE ID = 3")
+        SetUpAsEpiphiny(strNew)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        CType(GetGlobal("g_strINIOriginals"), String())(5) = strOld
+
+        Dim frm As New ValiTest.frmReport_General
+        frm.ReportTypeIndex = 3
+        frm.CurrentWorkingOnDatabasePath = strNew
+        frm.InputDataTableName = "tData"
+        frm.FieldAsPrimaryKey = "ID"
+        frm.Show()
+        Application.DoEvents()
+
+        Dim grdNew As DataGridView = Find(Of DataGridView)(frm, "DataGridView1")
+        Assert.Equal(3, grdNew.Rows.Count)
+        Assert.Equal(2, grdNew.SelectedRows.Count)      ' IDs 1 and 2 are in both
+        Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView2").SelectedRows.Count)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CrossTabRangeSetupReadsBackWhatWasSaved()
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim frm As New ValiTest.frmActionCrossTabRange
+        Find(Of ListBox)(frm, "lstRow").Items.AddRange(New Object() {"Location", "SampleDate"})
+        Find(Of ListBox)(frm, "lstColumn").Items.Add("Parameter")
+        Find(Of TextBox)(frm, "txt10Units").Text = "mg/L"
+        CallPrivate(frm, "ScanSetup")
+
+        Find(Of ListBox)(frm, "lstRow").Items.Clear()
+        Find(Of ListBox)(frm, "lstColumn").Items.Clear()
+        Find(Of TextBox)(frm, "txt10Units").Text = ""
+        CallPrivate(frm, "ApplySetup")
+
+        Assert.Equal(New Object() {"Location", "SampleDate"}, Find(Of ListBox)(frm, "lstRow").Items.Cast(Of Object).ToArray())
+        Assert.Equal("Parameter", Find(Of ListBox)(frm, "lstColumn").Items(0).ToString)
+        Assert.Equal("mg/L", Find(Of TextBox)(frm, "txt10Units").Text)
+        frm.Dispose()
+    End Sub
+
+End Class
