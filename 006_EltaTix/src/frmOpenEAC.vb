@@ -53,8 +53,8 @@ Public Class frmOpenEAC
             strTempActivationCodeBlanked = ""
             ' Shows only the first and last three characters. For example, a 10-character code
             ' gives loop i = 4 to 7, which is four stars, so "ABC****HIJ" keeps its length. This
-            ' holds for codes of six or more characters.
-            If Len(objMySimpleReg.ActivationCode.ToString) > 0 Then
+            ' holds for codes of six or more characters. A code of 0 means none is stored yet.
+            If objMySimpleReg.ActivationCode <> 0 Then
                 For i = 4 To Len(objMySimpleReg.ActivationCode.ToString()) - 3
                     strTempActivationCodeBlanked = strTempActivationCodeBlanked & "*"
                 Next

@@ -1,9 +1,9 @@
 ' Stand-in for the Excel, Text and dBase ISAM drivers of Jet/ACE, part of stubs/OleDb. The formats:
-' - Excel workbook (.xls/.xlsx): a SQLite file with one table per sheet, named as the sheet (no $).
-'   Its columns are F1, F2, ... (sheet columns A, B, ...) and each row is a sheet row, in rowid order
-'   (rowid = the sheet row number, from 1). Cells keep their own type: number, text, or a date as
-'   text 'yyyy-MM-dd HH:mm:ss'. With HDR=Yes (the default) the first row gives the field names.
-'   stubs/Excel writes workbooks in this format.
+' - Excel workbook (.xls/.xlsx): a SQLite file with one table per sheet, named as the sheet (no $),
+'   as stubs/Excel writes it: the table's columns are the sheet's first row (the field names) and its
+'   rows, in rowid order, are sheet rows 2, 3, ... Cells keep their own type: number, text, or a date
+'   as text 'yyyy-MM-dd HH:mm:ss'. A table whose columns are all F1, F2, ... may also hold the whole
+'   sheet, row 1 included. With HDR=Yes (the default) row 1 gives the field names.
 ' - Text: a CSV file (comma, or tab with FMT=TabDelimited), first line the field names with HDR=Yes.
 ' - dBase: a .dbf file (dBase III/IV layout: C, N, F, D, L fields).
 ' Each is read into a temporary SQLite table of the connection, typed as Jet would guess it.
@@ -145,10 +145,26 @@ Namespace Global.System.Data.OleDb
                 If m.Groups(3).Success AndAlso m.Groups(3).Value.Length > 0 Then intCol2 = Math.Min(intCol2, ColumnNumber(m.Groups(3).Value))
                 If m.Groups(4).Success AndAlso m.Groups(4).Value.Length > 0 Then intRow2 = CLng(m.Groups(4).Value)
             End If
-            ' the columns of the grid that hold anything
-            Dim aRows As New List(Of Object())
+            ' the sheet's rows: row 1 is the table's column names, unless they are F1, F2, ...
+            Dim blnGrid As Boolean = True
+            For c As Integer = 1 To dt.Columns.Count - 1
+                If Not String.Equals(dt.Columns(c).ColumnName, "F" & c, StringComparison.OrdinalIgnoreCase) Then blnGrid = False
+            Next
+            Dim aSheetRows As New List(Of KeyValuePair(Of Long, Object()))
+            If Not blnGrid Then
+                Dim aHeader(dt.Columns.Count - 1) As Object
+                For c As Integer = 1 To dt.Columns.Count - 1
+                    aHeader(c) = dt.Columns(c).ColumnName
+                Next
+                aSheetRows.Add(New KeyValuePair(Of Long, Object())(1, aHeader))
+            End If
             For Each r As DataRow In dt.Rows
-                Dim lngRow As Long = Convert.ToInt64(r(0))
+                aSheetRows.Add(New KeyValuePair(Of Long, Object())(If(blnGrid, Convert.ToInt64(r(0)), aSheetRows.Count + 1), r.ItemArray))
+            Next
+            Dim aRows As New List(Of Object())
+            For Each kv As KeyValuePair(Of Long, Object()) In aSheetRows
+                Dim lngRow As Long = kv.Key
+                Dim r As Object() = kv.Value
                 If lngRow < intRow1 OrElse lngRow > intRow2 Then Continue For
                 Dim aValues As New List(Of Object)
                 For c As Integer = intCol1 To intCol2
@@ -175,40 +191,38 @@ Namespace Global.System.Data.OleDb
             LoadTable(conn, strTable, aNames, aRows)
         End Sub
 
-        ''' <summary>Writes a table as a sheet of the workbook file (made when missing): header row, then rows.</summary>
+        ''' <summary>Writes a table as a sheet of the workbook file (made when missing), in the format of
+        ''' stubs/Excel: the field names as the table's columns, the rows as sheet rows 2, 3, ...</summary>
         Friend Shared Sub WriteSheet(ByVal strWorkbook As String, ByVal strSheet As String, ByVal dt As DataTable)
             Using cn As New SqliteConnection("Data Source=" & strWorkbook & ";Version=3;Pooling=False;")
                 cn.Open()
-                Dim n As Integer = Math.Max(1, dt.Columns.Count)
+                Dim n As Integer = dt.Columns.Count
+                Dim aNames As New List(Of String)
+                For i As Integer = 0 To n - 1
+                    Dim strName As String = dt.Columns(i).ColumnName
+                    If strName.Length = 0 OrElse aNames.Exists(Function(x) String.Equals(x, strName, StringComparison.OrdinalIgnoreCase)) Then strName = "F" & (i + 1)
+                    aNames.Add(strName)
+                Next
                 Using cmd As SqliteCommand = cn.CreateCommand()
                     cmd.CommandText = "SELECT count(*) FROM sqlite_master WHERE type='table' AND name=" & JetSql.QuoteText(strSheet) & " COLLATE NOCASE"
                     If CLng(cmd.ExecuteScalar()) > 0 Then Throw New OleDbException("Table '" & strSheet & "' already exists.")
-                    cmd.CommandText = "CREATE TABLE " & JetSql.QuoteName(strSheet) & " (" & String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "F" & i)) & ")"
+                    cmd.CommandText = "CREATE TABLE " & JetSql.QuoteName(strSheet) & " (" & String.Join(", ", aNames.Select(Function(x) JetSql.QuoteName(x))) & ")"
                     cmd.ExecuteNonQuery()
                 End Using
                 Using tx As SqliteTransaction = cn.BeginTransaction()
                     Using cmd As SqliteCommand = cn.CreateCommand()
                         cmd.Transaction = tx
-                        cmd.CommandText = "INSERT INTO " & JetSql.QuoteName(strSheet) & " (rowid, " & String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "F" & i)) & ") VALUES (@r, " & String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "@v" & i)) & ")"
-                        cmd.Parameters.Add(New SqliteParameter("@r"))
+                        cmd.CommandText = "INSERT INTO " & JetSql.QuoteName(strSheet) & " VALUES (" & String.Join(", ", Enumerable.Range(1, n).Select(Function(i) "@v" & i)) & ")"
                         For i As Integer = 1 To n
                             cmd.Parameters.Add(New SqliteParameter("@v" & i))
                         Next
-                        cmd.Parameters(0).Value = 1L
-                        For i As Integer = 0 To dt.Columns.Count - 1
-                            cmd.Parameters(i + 1).Value = dt.Columns(i).ColumnName
-                        Next
-                        cmd.ExecuteNonQuery()
-                        Dim lngRow As Long = 1
                         For Each r As DataRow In dt.Rows
-                            lngRow += 1
-                            cmd.Parameters(0).Value = lngRow
-                            For i As Integer = 0 To dt.Columns.Count - 1
+                            For i As Integer = 0 To n - 1
                                 Dim o As Object = r(i)
                                 If TypeOf o Is Date Then o = JetValues.DateText(CDate(o))
                                 If TypeOf o Is Boolean Then o = If(CBool(o), 1L, 0L)
                                 If TypeOf o Is Decimal OrElse TypeOf o Is Single Then o = Convert.ToDouble(o)
-                                cmd.Parameters(i + 1).Value = o
+                                cmd.Parameters(i).Value = o
                             Next
                             cmd.ExecuteNonQuery()
                         Next

@@ -1,72 +1,183 @@
-Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports EPIPHINY
 Imports Xunit
 
 ''' <summary>
-''' Area (b) of EPIPHINY: datasets, groups, valid values, the GEMS templates and the job list,
-''' through the program's own code on datasets made for each test from the shipped templates.
+''' Area (b) of EPIPHINY: datasets, groups, valid values, limits, sample dates, the data checker,
+''' connections, the GEMS templates and the job list, through the program's own code on datasets
+''' and projects made for each test from the shipped templates (behind the licence check: each test
+''' sets the globals the start would have set). The modules are Friend, so they are reached by name.
 ''' </summary>
+<Collection("EPIPHINY")>
 Public Class DataTests
+    Private Shared ReadOnly s_asmApp As Assembly = GetType(EPIPHINY.frmJobList).Assembly
+    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
-    ''' <summary>A program folder of its own holding the shipped Templates, set as g_strApplPath.</summary>
-    Private Shared Function NewApplFolder() As String
-        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "epi-b-" & Guid.NewGuid().ToString("N").Substring(0, 10))
-        My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"), IO.Path.Combine(strFolder, "Templates"))
-        modSystem.g_strApplPath = strFolder
-        InitializeReservedFields_tData()
-        Return strFolder
+#Region "Helpers"
+    ''' <summary>Calls a module member by name (the overload with as many parameters as given);
+    ''' ByRef arguments are written back into aArgs.</summary>
+    Private Shared Function M(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        Dim typ As Type = s_asmApp.GetType("EPIPHINY." & strModule)
+        For Each mi As MethodInfo In typ.GetMethods(Flags)
+            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(Nothing, aArgs)
+        Next
+        Throw New MissingMethodException(strModule, strName)
     End Function
 
-    ''' <summary>An empty Access dataset (the OleDb stand-in opens it as a SQLite file).</summary>
-    Private Shared Function NewEmptyDataset(ByVal strFolder As String) As String
-        Dim strPath As String = IO.Path.Combine(strFolder, "Site.mdb")
-        IO.File.WriteAllBytes(strPath, New Byte() {})
-        Return strPath
+    Private Shared Function G(ByVal strModule As String, ByVal strName As String) As Object
+        Return s_asmApp.GetType("EPIPHINY." & strModule).GetField(strName, Flags).GetValue(Nothing)
     End Function
 
-    Private Shared Function Scalar(ByVal strDBPath As String, ByVal strSQL As String) As Object
-        modSystem.g_objConnString.ConnectionFilePath = strDBPath
-        Using cnn As New OleDbConnection(modSystem.g_objConnString.ConnectionString)
+    Private Shared Sub SetG(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
+        s_asmApp.GetType("EPIPHINY." & strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
+    End Sub
+
+    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
+        Dim p As PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
+        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
+        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
+    End Function
+
+    Private Shared Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        For Each mi As MethodInfo In objForm.GetType().GetMethods(Flags)
+            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(objForm, aArgs)
+        Next
+        Throw New MissingMethodException(objForm.GetType().Name, strName)
+    End Function
+
+    Private Shared Sub Click(ByVal objForm As Object, ByVal strHandler As String)
+        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>A program folder of its own holding the shipped Templates, set as g_strApplPath,
+    ''' and a project in it whose Access dataset is an empty file.</summary>
+    Private Shared Function NewProject() As clsEpiphinyProject
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), "epi-b-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"), Path.Combine(strFolder, "Templates"))
+        SetG("modSystem", "g_strApplPath", strFolder)
+        M("modTableStructure", "InitializeReservedFields_tData")
+        Dim objProject As New clsEpiphinyProject
+        objProject.ProjectName = "Site"
+        objProject.DirectoryOfProjectRoot = strFolder
+        objProject.InitilizeDefaultDirectoryAndTemplateNames()
+        objProject.CreatDirectoryStructure()
+        File.WriteAllBytes(objProject.ProjectCurrentSelectedDB, New Byte() {})
+        SetG("modSystem", "MyProject", objProject)
+        Return objProject
+    End Function
+
+    ''' <summary>The project's dataset normalised from Demo.mdb, with the given (location, parameter,
+    ''' result) rows.</summary>
+    Private Shared Function NewDataset(ByVal ParamArray aRows()() As String) As String
+        Dim strDB As String = NewProject().ProjectCurrentSelectedDB
+        Assert.True(CBool(M("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
+        For Each aRow() As String In aRows
+            Exec(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES ('2020-01-01 00:00:00', @p0, @p1, @p2)", aRow)
+        Next
+        Return strDB
+    End Function
+
+    Private Shared Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
             cnn.Open()
-            Using cmd As New OleDbCommand(strSQL, cnn)
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                For i As Integer = 0 To aValues.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
                 Return cmd.ExecuteScalar()
             End Using
         End Using
     End Function
 
+    ''' <summary>Closes any modal window (message boxes, dialogs) the code opens and keeps its text.</summary>
+    Private Class DialogWatcher
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Private WithEvents m_objTimer As New Timer
+        ''' <summary>The button text to press (e.g. "Yes"); when none is shown the window is closed.</summary>
+        Private ReadOnly m_strAnswer As String
+
+        Public Sub New(Optional ByVal strAnswer As String = "")
+            m_strAnswer = strAnswer
+            m_objTimer.Interval = 200
+            m_objTimer.Start()
+        End Sub
+
+        Private Shared Function FindButton(ByVal objParent As Control, ByVal strText As String) As Button
+            For Each objControl As Control In objParent.Controls
+                If TypeOf objControl Is Button AndAlso objControl.Text.Replace("&", "") = strText Then Return CType(objControl, Button)
+                Dim btn As Button = FindButton(objControl, strText)
+                If btn IsNot Nothing Then Return btn
+            Next
+            Return Nothing
+        End Function
+
+        Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
+            For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                If objForm.Modal Then
+                    Dim strText As String = objForm.Text
+                    For Each objControl As Control In objForm.Controls
+                        strText &= " | " & objControl.Text
+                    Next
+                    Messages.Add(strText)
+                    Dim btn As Button = If(m_strAnswer.Length = 0, Nothing, FindButton(objForm, m_strAnswer))
+                    If btn Is Nothing Then objForm.Close() Else btn.PerformClick()
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_objTimer.Stop()
+            m_objTimer.Dispose()
+        End Sub
+    End Class
+#End Region
+
+#Region "Datasets"
     <Fact>
     Public Sub SharedEnumsIndexTheReservedFieldsTheCodeMeans()
-        InitializeReservedFields_tData()
-        InitializeReservedFields_tLocation()
-        Assert.Equal("SampleDate", astrReservedField_tData(tData.TIME))
-        Assert.Equal("SampleLocation", astrReservedField_tData(tData.eiSITE_ID))
-        Assert.Equal("Parameter", astrReservedField_tData(TDATA_fields.SubstanceName))
-        Assert.Equal("CAS", astrReservedField_tData(TDATA_fields.CAS))
-        Assert.Equal("Qualifier", astrReservedField_tData(tData.eiQUALIFIER))
-        Assert.Equal("Modifier", astrReservedField_tData(tData.eiMODIFIER))
-        Assert.Equal("Units", astrReservedField_tData(DATA_ENUM.DATA_UNIT))
-        Assert.Equal("SiteID", astrReservedField_tblLocation(EnumLocationField.SiteName))
-        Assert.Equal("NorthCoordinate", astrReservedField_tblLocation(eumTableLocationSchemaDef.North))
+        M("modTableStructure", "InitializeReservedFields_tData")
+        M("modTableStructure", "InitializeReservedFields_tLocation")
+        Dim aData() As String = CType(G("modTableStructure", "astrReservedField_tData"), String())
+        Dim aLocation() As String = CType(G("modTableStructure", "astrReservedField_tblLocation"), String())
+        Assert.Equal("SampleDate", aData(tData.TIME))
+        Assert.Equal("SampleLocation", aData(tData.eiSITE_ID))
+        Assert.Equal("Parameter", aData(TDATA_fields.SubstanceName))
+        Assert.Equal("CAS", aData(TDATA_fields.CAS))
+        Assert.Equal("Qualifier", aData(tData.eiQUALIFIER))
+        Assert.Equal("Modifier", aData(tData.eiMODIFIER))
+        Assert.Equal("Units", aData(DATA_ENUM.DATA_UNIT))
+        Assert.Equal("SiteID", aLocation(EnumLocationField.SiteName))
+        Assert.Equal("NorthCoordinate", aLocation(eumTableLocationSchemaDef.North))
     End Sub
 
     <Fact>
     Public Sub NormalisingAnAccessDatasetCopiesTheTablesFromDemoMdb()
-        Dim strFolder As String = NewApplFolder()
-        Dim strDB As String = NewEmptyDataset(strFolder)
-        Assert.True(CheckEpiphinyTableFormat_Access(strDB))
-        Assert.True(TableExistsInAccess(strDB, "tData"))
-        Assert.True(TableExistsInAccess(strDB, gTLOCATION_Dynamic))
-        Assert.True(TableExistsInAccess(strDB, gTPARAMETER_Dynamic))
-        Assert.Equal(0, CInt(Scalar(strDB, "SELECT Count(*) FROM [tData] WHERE [QAFlag] IS NULL")))
+        Dim strDB As String = NewProject().ProjectCurrentSelectedDB
+        Assert.True(CBool(M("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
+        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, "tData")))
+        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, G("modGroup", "gTLOCATION_Dynamic"))))
+        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, G("modGroup", "gTPARAMETER_Dynamic"))))
+        Exec(strDB, "INSERT INTO tData (SampleLocation) VALUES ('MW-1')")
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE systemFlag IS NULL")))
     End Sub
 
     <Fact>
     Public Sub JobListRenamesAParameterInTheDatasetAndDeletesALocation()
-        Dim strFolder As String = NewApplFolder()
-        Dim strDB As String = NewEmptyDataset(strFolder)
-        Assert.True(CheckEpiphinyTableFormat_Access(strDB))
-        Assert.True(RunQueryInAccess("INSERT INTO [tData] ([SampleLocation], [Parameter]) VALUES ('MW-1', 'Benzene')", strDB))
-        Assert.True(RunQueryInAccess("INSERT INTO [tData] ([SampleLocation], [Parameter]) VALUES ('MW-2', 'Benzene')", strDB))
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"})
 
         Dim objRename As New clsTaskList
         objRename.TaskIndex = 2
@@ -82,42 +193,206 @@ Public Class DataTests
         Dim strMsg As String = ""
         Assert.True(frm.RunJob(objRename, strMsg))
         Assert.True(frm.RunJob(objDelete, strMsg))
-        Assert.Equal(1, CInt(Scalar(strDB, "SELECT Count(*) FROM [tData] WHERE [Parameter] = 'Benzol'")))
-        Assert.Equal(0, CInt(Scalar(strDB, "SELECT Count(*) FROM [tData] WHERE [SampleLocation] = 'MW-2'")))
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE Parameter = 'Benzol'")))
+        Assert.Equal(0L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE SampleLocation = 'MW-2'")))
         ' A job on a dataset that is not there fails and says so.
-        objDelete.NeededFilePath = IO.Path.Combine(strFolder, "missing.mdb")
+        objDelete.NeededFilePath = strDB & ".missing.mdb"
         Assert.False(frm.RunJob(objDelete, strMsg))
         Assert.Contains("not found", strMsg)
     End Sub
 
     <Fact>
     Public Sub AllGroupPathOfAnAccessDatasetSitsBesideIt()
-        Dim strFolder As String = NewApplFolder()
-        Dim strDB As String = NewEmptyDataset(strFolder)
-        Dim strPath As String = "", strName As String = ""
-        Assert.True(GetDefaultAllGroupPath(strDB, DatabaseType.Access, True, strPath, strName))
-        Assert.Equal("_AllParameter_Site", strName)
-        Assert.EndsWith("Site_AllParameter.xml", strPath)
-        Assert.True(GetDefaultAllGroupPath(strDB, DatabaseType.Access, False, strPath, strName))
-        Assert.Equal("_AllLocation_Site", strName)
-    End Sub
-
-    <Fact>
-    Public Sub GemsGeologyTemplatesAreValidValueLists()
-        Dim strFolder As String = NewApplFolder()
-        Dim aList As New ArrayList
-        Assert.True(OpenValidValueListTemplate(strFolder & "\Templates\Geology\Geology_Major.xml", aList))
-        Assert.True(aList.Count > 0)
-        Assert.Equal("Major", CType(aList(0), EltaTix.clsValidValueList).FieldName)
+        Dim strDB As String = NewProject().ProjectCurrentSelectedDB
+        Dim aArgs() As Object = {strDB, DatabaseType.Access, True, "", ""}
+        Assert.True(CBool(M("modGroup", "GetDefaultAllGroupPath", aArgs)))
+        Assert.Equal("_AllParameter_Site", aArgs(4))
+        Assert.EndsWith("Site_AllParameter.xml", CStr(aArgs(3)))
+        aArgs = New Object() {strDB, DatabaseType.Access, False, "", ""}
+        Assert.True(CBool(M("modGroup", "GetDefaultAllGroupPath", aArgs)))
+        Assert.Equal("_AllLocation_Site", aArgs(4))
     End Sub
 
     <Fact>
     Public Sub MannWhitneyLookupTableLoads()
-        NewApplFolder()
-        Dim dtb As New DataTable
-        Assert.True(Read_StatisticsMWU(dtb))
-        Dim rows() As DataRow = dtb.Select("N1 = '8' AND N2 = '8' AND Alpha = '0.05'")
+        NewProject()
+        Dim aArgs() As Object = {New DataTable}
+        Assert.True(CBool(M("modGroup", "Read_StatisticsMWU", aArgs)))
+        Dim rows() As DataRow = CType(aArgs(0), DataTable).Select("N1 = '8' AND N2 = '8' AND Alpha = '0.05'")
         Assert.Equal("13", rows(0)("UCritical").ToString)
     End Sub
+#End Region
+
+#Region "Groups, sample dates, limits"
+    ''' <summary>Text handed to the clipboard window becomes a parameter group file listed in the
+    ''' project's parameter meta (the steps its closing runs once a file name is chosen).</summary>
+    <Fact>
+    Public Sub ClipboardTextBecomesAParameterGroup()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Solvents.xml")
+        Using frm As New frmClipBoard
+            frm.UserPreDefinedText = "Benzene" & vbTab & " Toluene" & vbCrLf & vbCrLf & "Xylene"
+            Click(frm, "frmClipBoard_Load")
+            Dim lst As ListBox = CType(Ctl(frm, "lstPossibleItem"), ListBox)
+            Assert.Equal(New Object() {"Benzene", "Toluene", "Xylene"}, lst.Items.Cast(Of Object).ToArray())
+
+            Dim aList As New ArrayList
+            For Each strItem As String In lst.Items
+                Dim objParameter As New EltaTix.clsParameter
+                objParameter.ParameterName = strItem
+                aList.Add(objParameter)
+            Next
+            Dim objGroup As New EltaTix.clsGeneralGroup
+            objGroup.GroupListName = "Solvents"
+            objGroup.GroupListPath = strGroup
+            Assert.True(CBool(M("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
+            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
+        End Using
+
+        Dim aArgs() As Object = {strGroup, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
+        Assert.Equal(3, CType(aArgs(1), ArrayList).Count)
+        Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
+    End Sub
+
+    ''' <summary>The sample-date panel lists events and groups from the project's meta file and a
+    ''' delete writes the file again.</summary>
+    <Fact>
+    Public Sub SampleDatePanelListsEventsAndGroupsAndDeletes()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim aEvents As New ArrayList
+        aEvents.Add(New clsEvent("Spring", "2", #3/1/2020#, #5/31/2020#, True, "", False))
+        aEvents.Add(New clsEvent("Year 2020", "3", #1/1/2020#, #12/31/2020#, False, "", True))
+        Assert.True(CBool(M("modGroup", "SaveSampleDateMeta", aEvents, True, objProject.MetaSampleDateTemplate)))
+
+        Using frm As New frmPanelDate
+            Click(frm, "frmPanelDate_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            Assert.Equal("Spring", tre.Nodes(0).Nodes(0).Text)
+            Assert.Equal("Year 2020", tre.Nodes(1).Nodes(0).Text)
+            Assert.Equal(2, frm.aSampleDateGroupList.Count)
+
+            tre.SelectedNode = tre.Nodes(0).Nodes(0)
+            CallForm(frm, "DeleteDate")
+            Assert.Equal(0, tre.Nodes(0).Nodes.Count)
+        End Using
+        Assert.DoesNotContain("Spring", File.ReadAllText(objProject.MetaSampleDateTemplate))
+    End Sub
+
+    ''' <summary>The limits panel shows each regulation file of the project's limits meta with its
+    ''' items.</summary>
+    <Fact>
+    Public Sub LimitsPanelShowsRegulationsWithTheirItems()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strLimits As String = Path.Combine(objProject.DirectoryOfMetaLimits, "Drinking.xml")
+        Dim objItem As New EltaTix.clsLimitsItem
+        objItem.RegulationName = "Drinking"
+        objItem.ParameterName = "Benzene"
+        objItem.LimitsValue = "5"
+        Assert.True(CBool(M("modGroup", "SaveLimitsGroupSingle", New ArrayList({objItem}), True, strLimits)))
+        Dim objFile As New EltaTix.clsLimitsFile("Drinking", strLimits)
+        Assert.True(CBool(M("modGroup", "SaveLimitsGroupMeta", New ArrayList({objFile}), True, objProject.MetaLimitsTemplate)))
+
+        Using frm As New frmPanelLimits
+            Click(frm, "frmPanelLimits_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            Assert.Equal("Drinking", tre.Nodes(0).Nodes(0).Text)
+            Assert.Equal(1, tre.Nodes(0).Nodes(0).Nodes.Count)
+            Assert.Equal("5", tre.Nodes(0).Nodes(0).Nodes(0).Tag)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GemsGeologyTemplatesAreValidValueLists()
+        NewProject()
+        Dim aArgs() As Object = {CStr(G("modSystem", "g_strApplPath")) & "\Templates\Geology\Geology_Major.xml", New ArrayList}
+        Assert.True(CBool(M("modGroup", "OpenValidValueListTemplate", aArgs)))
+        Dim aList As ArrayList = CType(aArgs(1), ArrayList)
+        Assert.True(aList.Count > 0)
+        Assert.Equal("Major", CType(aList(0), EltaTix.clsValidValueList).FieldName)
+    End Sub
+#End Region
+
+#Region "Data checker, connections, GEMS"
+    ''' <summary>The data checker opens the table in its grid and deletes the records a filter picks
+    ''' (the filter built from a field and one of its values, as the user picks them).</summary>
+    <Fact>
+    Public Sub DataCheckerDeletesTheRecordsOfAFilter()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-2", "Lead", "3"})
+        Using frm As New frmGenericDataChecker
+            frm.CurrentWorkingOnDatabasePath = strDB
+            frm.InputDataTableName = "tData"
+            frm.FieldAsPrimaryKey = "ID"
+            Using New DialogWatcher
+                Click(frm, "frmGenericDataChecker_Load")
+            End Using
+            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            Assert.Equal(3, CType(grd.DataSource, DataView).Count)
+
+            Dim cboField As ComboBox = CType(Ctl(frm, "cboSelectedFieldFromDB"), ComboBox)
+            cboField.SelectedIndex = cboField.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "SampleLocation")
+            Dim lstValues As ListBox = CType(Ctl(frm, "lstAllValuesFromDB"), ListBox)
+            lstValues.SelectedIndex = lstValues.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "MW-2")
+            Click(frm, "cmnuAddAsNewFilter_Click")
+            Dim cboFilters As ComboBox = CType(Ctl(frm, "cboFilters"), ComboBox)
+            cboFilters.SelectedIndex = cboFilters.Items.Count - 1
+            Using New DialogWatcher("Yes")
+                Click(frm, "cmnuDeleteRecords_Filter_Click")
+            End Using
+        End Using
+        Assert.Equal(0L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE SampleLocation = 'MW-2'")))
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData")))
+    End Sub
+
+    ''' <summary>The SQL Server list tests a connection (the stand-in server's database must hold a
+    ''' table) and keeps a named connection in the project's Connection.xml.</summary>
+    <Fact>
+    Public Sub SqlServerConnectionIsTestedAndKeptInTheList()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strServers As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "servers")
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strServers)
+        Directory.CreateDirectory(Path.Combine(strServers, "sqlserver", "labhost"))
+        Exec(Path.Combine(strServers, "sqlserver", "labhost", "results.sqlite"), "CREATE TABLE tData (ID INTEGER PRIMARY KEY, Parameter TEXT)")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "Connection.xml"), objProject.DirectoryOfMetaDataset & "\Connection.xml")
+
+        Using frm As New frmSQLServer, objWatcher As New DialogWatcher
+            Click(frm, "frmSQLServer_Load")
+            CType(Ctl(frm, "txtInput2"), TextBox).Text = "LabHost"
+            CType(Ctl(frm, "txtInput3"), TextBox).Text = "Results"
+            Assert.True(CBool(CallForm(frm, "TestConnectionAndPreViewTable", False, False)))
+            CType(Ctl(frm, "txtInput3"), TextBox).Text = "Empty"
+            Assert.False(CBool(CallForm(frm, "TestConnectionAndPreViewTable", False, False)))
+
+            CType(Ctl(frm, "txtInput3"), TextBox).Text = "Results"
+            CType(Ctl(frm, "cboQuickLink_SQL"), ComboBox).Text = "Lab results"
+            Click(frm, "btnSaveQuickLinkAs_SQL_Click")
+        End Using
+        Dim strList As String = File.ReadAllText(objProject.DirectoryOfMetaDataset & "\Connection.xml")
+        Assert.Contains("Lab results", strList)
+        Assert.Contains("LabHost", strList)
+    End Sub
+
+    ''' <summary>The lithology query shows the boring logs of the GEMS dataset and narrows them by
+    ''' the major soil type picked.</summary>
+    <Fact>
+    Public Sub LithologyQueryFiltersBoringLogsByMajor()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strDB As String = objProject.ProjectCurrentSelectedDB
+        File.Copy(CStr(G("modSystem", "g_strApplPath")) & "\Templates\Demo.mdb", strDB, True)
+        For Each aRow() As Object In {New Object() {"B-1", 0.0, 2.0, "SAND"}, New Object() {"B-1", 2.0, 5.0, "CLAY"}, New Object() {"B-2", 0.0, 3.0, "SAND"}}
+            Exec(strDB, "INSERT INTO tBoringLog (SiteID, Type, LayerTop, LayerBottom, Major) VALUES (@p0, 'Boring', @p1, @p2, @p3)", aRow)
+        Next
+
+        Using frm As New frmGemsLithologyQuery, objWatcher As New DialogWatcher
+            Click(frm, "frmGemsLithologyQuery_Load")
+            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            Assert.Equal(3, CType(grd.DataSource, DataView).Count)
+            Dim cboMajor As ComboBox = CType(Ctl(frm, "cboMajor"), ComboBox)
+            cboMajor.SelectedIndex = cboMajor.Items.IndexOf("SAND")
+            CallForm(frm, "RefreshRequest")
+            Assert.Equal(2, CType(grd.DataSource, DataView).Count)
+        End Using
+    End Sub
+#End Region
 
 End Class

@@ -240,7 +240,7 @@ Public Class QueryTests
             Assert.Equal(4, CType(Ctl(frmGraph, "lstSubset1"), ListBox).Items.Count)
             Assert.Equal(0, CType(Ctl(frmGraph, "lstSubsetAll"), ListBox).Items.Count)
             Assert.Equal(2, CInt(Ctl(frmGraph, "intMaxPoints")))
-            Assert.Equal(4, frmGraph.Pesgo1.PeData.Subsets)
+            Assert.Equal(4, CType(Ctl(frmGraph, "Pesgo1"), Gigasoft.ProEssentials.Pesgo).PeData.Subsets)
         End Using
     End Sub
 

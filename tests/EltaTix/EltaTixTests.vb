@@ -162,22 +162,25 @@ Public Class EltaTixTests
     Public Sub LicenceDialogsKeepTheChecksInForce()
         ' Without a licence file beside EltaTix the licence class asks for one (frmOpenELF); the
         ' user takes the default trial, which EltaTix writes itself. The activation dialog then
-        ' refuses a typed code: no activation code is stored on this machine.
+        ' warns that this machine holds no registration and refuses a typed code.
+        Dim intWarnings As Integer = 0
         Dim tmrAnswer As New Timer With {.Interval = 200}
         AddHandler tmrAnswer.Tick,
             Sub()
                 For Each frmOpen As Form In Application.OpenForms
                     If TypeOf frmOpen Is EltaTix.frmOpenELF Then
-                        tmrAnswer.Stop()
                         CType(frmOpen.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
                         ClickButton(frmOpen, "btnOK")
+                        Exit For
+                    ElseIf frmOpen.GetType().Name.Contains("MessageBox") Then
+                        intWarnings += 1
+                        frmOpen.Close()
                         Exit For
                     End If
                 Next
             End Sub
         tmrAnswer.Start()
         Dim frmEAC As New EltaTix.frmOpenEAC
-        tmrAnswer.Stop()
         Assert.Equal("stdTrial", frmEAC.MySimpleReg.EPI_ReleasedLicenseName)
         Assert.False(frmEAC.MySimpleReg.Actived)
         Assert.True(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EltaTix.frmOpenEAC).Assembly.Location), "Obviro.elf")))
@@ -185,6 +188,8 @@ Public Class EltaTixTests
         frmEAC.Show()
         frmEAC.Controls.Find("txtActivationCode", True)(0).Text = "867867464517501891"
         ClickButton(frmEAC, "btnOK")
+        tmrAnswer.Stop()
+        Assert.True(intWarnings > 0)
         Assert.False(frmEAC.PassExam)
         frmEAC.Dispose()
     End Sub

@@ -109,27 +109,32 @@ Public Module TestSupport
         Next
         Dim timer As New Timer()
         timer.Interval = 200
-        Dim busy As Boolean = False
+        ' Re-entrant on purpose: a handler may open another modal window, which the next tick answers.
         AddHandler timer.Tick, Sub()
-                                   If busy Then Exit Sub
-                                   busy = True
-                                   Try
-                                       For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
-                                           If Not seen.Contains(f) AndAlso f.Visible Then
-                                               seen.Add(f)
-                                               handler(f)
-                                           End If
-                                       Next
-                                   Finally
-                                       busy = False
-                                   End Try
+                                   For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+                                       If Not seen.Contains(f) AndAlso f.Visible Then
+                                           seen.Add(f)
+                                           handler(f)
+                                       End If
+                                   Next
                                End Sub
         timer.Start()
+        Dim deadline As New Timer()
+        deadline.Interval = 60000
+        ' A window nobody answers would hang the run: after a minute every open modal window is cancelled.
+        AddHandler deadline.Tick, Sub()
+                                      For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+                                          If f.Modal Then f.DialogResult = DialogResult.Cancel
+                                      Next
+                                  End Sub
+        deadline.Start()
         Try
             body()
         Finally
             timer.Stop()
             timer.Dispose()
+            deadline.Stop()
+            deadline.Dispose()
         End Try
     End Sub
 

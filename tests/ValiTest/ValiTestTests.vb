@@ -11,6 +11,39 @@ Imports Xunit
 ''' </summary>
 Public Class ValiTestTests
 
+    Private Shared blnLicenceAnswered As Boolean
+    Private Shared lstMessages As New List(Of String)
+    Private Shared WithEvents tmrWatch As Timer
+
+    ''' <summary>
+    ''' ValiTest's licence class asks for a licence file (frmOpenELF) when none is beside EltaTix;
+    ''' the user takes the default trial, which EltaTix writes itself. Message boxes are closed and
+    ''' kept, so a test that meets one fails instead of waiting.
+    ''' </summary>
+    Private Shared Sub StartWatch()
+        lstMessages.Clear()
+        If tmrWatch Is Nothing Then tmrWatch = New Timer With {.Interval = 200}
+        tmrWatch.Start()
+        If Not blnLicenceAnswered Then
+            Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+            blnLicenceAnswered = True
+        End If
+    End Sub
+
+    Private Shared Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
+        For Each frmOpen As Form In Application.OpenForms
+            If TypeOf frmOpen Is EltaTix.frmOpenELF Then
+                CType(frmOpen.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                CType(frmOpen.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                Exit For
+            ElseIf frmOpen.GetType().Name.Contains("MessageBox") Then
+                lstMessages.Add(String.Join(" ", frmOpen.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                frmOpen.Close()
+                Exit For
+            End If
+        Next
+    End Sub
+
     Private Shared Function NewDataset(ByVal strName As String) As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "vt_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strFolder)
@@ -41,6 +74,7 @@ Public Class ValiTestTests
 
     ' What 005 frmDataMain does before it opens the report.
     Private Shared Sub SetUpAsEpiphiny(ByVal strDBPath As String)
+        StartWatch()
         Dim objPV As New ValiTest.clsPublicVariables
         With objPV
             .SystemUserName = "tester"
@@ -107,6 +141,7 @@ Public Class ValiTestTests
         Assert.True(frm.UserFinalQaCommit)
         Assert.Contains("ValiTest QA/QC updated", txtTodo.Text)
         Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(strDB), "QAQC.log")))
+        Assert.Empty(lstMessages)
     End Sub
 
     <Fact>
@@ -136,6 +171,7 @@ Public Class ValiTestTests
         Assert.Equal(2.0, CDbl(dt.Rows(2)("NumericResult")))       ' "ND": the detection limit
         Assert.Equal("U", dt.Rows(2)("Qualifier").ToString)
         frm.Dispose()
+        Assert.Empty(lstMessages)
     End Sub
 
     <Fact>
@@ -159,6 +195,7 @@ Public Class ValiTestTests
         Assert.Equal(5.0, CDbl(Scalar(strDB, "SELECT SampBegDepth FROM tData WHERE ID = 2")))
         Assert.Equal(10.0, CDbl(Scalar(strDB, "SELECT SampEndDepth FROM tData WHERE ID = 2")))
         Assert.Equal(3.0, CDbl(Scalar(strDB, "SELECT SampEndDepth FROM tData WHERE ID = 3")))
+        Assert.Empty(lstMessages)
     End Sub
 
     <Fact>
@@ -183,10 +220,12 @@ Public Class ValiTestTests
         Assert.Equal(2, grdNew.SelectedRows.Count)      ' IDs 1 and 2 are in both
         Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView2").SelectedRows.Count)
         frm.Dispose()
+        Assert.Empty(lstMessages)
     End Sub
 
     <Fact>
     Public Sub CrossTabRangeSetupReadsBackWhatWasSaved()
+        StartWatch()
         Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
         Dim frm As New ValiTest.frmActionCrossTabRange
         Find(Of ListBox)(frm, "lstRow").Items.AddRange(New Object() {"Location", "SampleDate"})
@@ -202,6 +241,39 @@ Public Class ValiTestTests
         Assert.Equal(New Object() {"Location", "SampleDate"}, Find(Of ListBox)(frm, "lstRow").Items.Cast(Of Object).ToArray())
         Assert.Equal("Parameter", Find(Of ListBox)(frm, "lstColumn").Items(0).ToString)
         Assert.Equal("mg/L", Find(Of TextBox)(frm, "txt10Units").Text)
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
+    <Fact>
+    Public Sub UnitConversionAppliesTheUserFormula()
+        Dim strDB As String = NewDataset("Units")
+        Scalar(strDB, "UPDATE tData SET NumericResult = 12.5 WHERE ID = 1")
+        SetUpAsEpiphiny(strDB)
+        Dim objDataset As New EltaTix.clsEpiphinyDataset
+        objDataset.ConnectionTypeIndex = 0
+        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
+        Dim frm As New ValiTest.frmShowTableUnit
+        frm.SelectedDataset = objDataset
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = New ArrayList
+        frm.aSelectedNumericFileds = New ArrayList From {New EltaTix.clsValidValueList With {.FieldName = "NumericResult", .FieldValidValue = "NumericResult"}}
+        frm.SelectUnitFieldName = "Units"
+        frm.UnitFrom = "ug/L"
+        frm.UnitTo = "mg/L"
+        frm.DefaultGraphicResultValue = "0.001"
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] / 1000"
+        CallPrivate(frm, "btnConvert_Click", Nothing, EventArgs.Empty)
+
+        Dim ds As DataSet = CType(frm.GetType().GetField("dstShowResult", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), DataSet)
+        Dim dr As DataRow = ds.Tables("CurrentTable").Select("ID = 1")(0)
+        Assert.Equal(0.0125, CDbl(dr("NumericResult")), 6)
+        Assert.Equal("mg/L", dr("Units").ToString)
+        Assert.True(frm.UpdatedChanges)
+        Assert.Empty(lstMessages)
         frm.Dispose()
     End Sub
 

@@ -31,8 +31,7 @@ Public Class frmPanelViewQueries
     End Sub
 
     ''' <summary>
-    ''' Opens the connection string passed in; strConnection is only refreshed here, from the
-    ''' project's current database.
+    ''' Opens the project's current database (strConnection is refreshed here from it).
     ''' </summary>
     Public Sub LoadAllQueryName(ByVal strGivenConnection As String)
 
@@ -44,7 +43,7 @@ Public Class frmPanelViewQueries
             g_objConnString.ConnectionFilePath = strCurrentDBName
             strConnection = g_objConnString.ConnectionString
             '
-            Dim CN As New OleDbConnection(strGivenConnection)
+            Dim CN As New OleDbConnection(strConnection)
             Dim dtabProcedures, dtabViews As DataTable
             Dim inttcnt As Integer
             CN.Open()

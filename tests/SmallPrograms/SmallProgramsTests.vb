@@ -1,0 +1,120 @@
+Imports System.Collections.Generic
+Imports Xunit
+
+''' <summary>
+''' The four small programs, each started as a user (or the program that calls it) starts it.
+''' One class, so that no two of them run at once (TalneLio refuses a second copy of itself).
+''' </summary>
+Public Class SmallProgramsTests
+
+    Private Shared Function NewsFile(ByVal ParamArray strIDs() As String) As String
+        Dim sbXml As New Text.StringBuilder("<?xml version=""1.0"" standalone=""yes""?>" & vbLf & "<NewDataSet>" & vbLf)
+        For Each strID As String In strIDs
+            sbXml.Append("  <EpiphinyWebNews><EpiphinyWebNewsID>" & strID & "</EpiphinyWebNewsID><NewsCategory>General</NewsCategory>" &
+                         "<NewsSubjectName>1</NewsSubjectName><NewsTime>2026-01-01T12:00:00</NewsTime><NewsTitle>News " & strID & "</NewsTitle>" &
+                         "<NewsHeadLine>Head line</NewsHeadLine><NewsLink>http://127.0.0.1/</NewsLink><NewsAsRedAlert>false</NewsAsRedAlert></EpiphinyWebNews>" & vbLf)
+        Next
+        Return sbXml.Append("</NewDataSet>" & vbLf).ToString()
+    End Function
+
+    ''' <summary>A home folder holding EPIPHINY\System\Epiphiny.xml with the given TalneLio options.</summary>
+    Private Shared Function HomeWithOptions(ByVal strRunWhenEpiphinyStarts As String) As String
+        Dim strHome As String = IO.Path.Combine(IO.Path.GetTempPath(), "home-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        IO.Directory.CreateDirectory(IO.Path.Combine(strHome, "EPIPHINY", "System"))
+        IO.File.WriteAllText(IO.Path.Combine(strHome, "EPIPHINY", "System", "Epiphiny.xml"),
+            "<NewDataSet><EpiphinyConfiguration><RunTalneLioWhenEpiphinyStarts>" & strRunWhenEpiphinyStarts &
+            "</RunTalneLioWhenEpiphinyStarts><RunTalneLioWhenWindowsStarts>OFF</RunTalneLioWhenWindowsStarts>" &
+            "<SystemNewsOnly>ON</SystemNewsOnly><InstantVariable1>OFF</InstantVariable1><InstantVariable2>OFF</InstantVariable2>" &
+            "</EpiphinyConfiguration></NewDataSet>")
+        Return strHome
+    End Function
+
+    <Fact>
+    Public Sub TalneLioNewsCheckReplacesOlderNewsWithTheSitesNewerNews()
+        Dim strSite As String = IO.Path.Combine(IO.Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        IO.Directory.CreateDirectory(strSite)
+        Dim strSiteNews As String = NewsFile("20260101120000", "20260201120000")
+        IO.File.WriteAllText(IO.Path.Combine(strSite, "WebNews.xml"), strSiteNews)
+        Dim strFolder As String = NewProgramFolder("TalneLio.exe", "EltaTix.dll")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNews.xml"), NewsFile("20251201120000"))
+        Using objSite As New LocalWebServer(strSite)
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), "True", New Dictionary(Of String, String) From {
+                {"HOME", HomeWithOptions("OFF")},
+                {"EltaTix_WebDownloadUrl", objSite.BaseUrl},
+                {"EltaTix_InternetCheckUrl", objSite.BaseUrl}})
+            Try
+                Assert.True(WaitFor(Function() IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")) = strSiteNews, 40),
+                            "WebNews.xml was not replaced by the newer news of the site")
+                Assert.False(objRun.HasExited, "a user's start keeps TalneLio running")
+            Finally
+                StopProgram(objRun)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TalneLioStartedByEpiphinyQuitsWhenItsOptionIsOff()
+        Dim strFolder As String = NewProgramFolder("TalneLio.exe", "EltaTix.dll")
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), "False", New Dictionary(Of String, String) From {
+            {"HOME", HomeWithOptions("OFF")},
+            {"EltaTix_WebDownloadUrl", "http://127.0.0.1:9/"},
+            {"EltaTix_InternetCheckUrl", "http://127.0.0.1:9/"}})
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded, "TalneLio kept running although 'Run TalneLio when EPIPHINY starts' is off")
+    End Sub
+
+    <Fact>
+    Public Sub EpiphinySearchShowsTheEdcFileOfItsCommandLine()
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "EpiphinySearch.exe")
+        Dim strEdc As String = IO.Path.Combine(strFolder, "TEST1234.EDC")
+        IO.File.WriteAllText(strEdc, "")
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), strEdc,
+                                          New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Search"}})
+        Dim strOut As String = objRun.StandardOutput.ReadToEnd()
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded)
+        Assert.Contains("Selected File: " & strEdc, strOut)
+    End Sub
+
+    <Fact>
+    Public Sub UpdatesCancelDeletesTheDownloadedFiles()
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "Obviro.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.web"), "new")
+        ' The About forms start it as Updates.exe <program folder>\System\<name>.version.
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), strFolder & "\System\Obviro.version",
+                                          New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-Cancel"}})
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded)
+        Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "EltaTix.web")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "ValiTest.web")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "System", "WebObviro.version")))
+        Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(strFolder, "EltaTix.dll")))
+        Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "Obviro.version")))
+    End Sub
+
+    <Fact>
+    Public Sub WowRegCopiesTheProductIdToTheWow6432NodeKey()
+        ' A registry of its own (Mono keeps it as files under MONO_REGISTRY_PATH).
+        Dim strRegistry As String = IO.Path.Combine(IO.Path.GetTempPath(), "registry-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        Dim strSource As String = IO.Path.Combine(strRegistry, "LocalMachine", "software", "microsoft", "windows nt", "currentversion")
+        Dim strTarget As String = IO.Path.Combine(strRegistry, "LocalMachine", "software", "wow6432node", "microsoft", "windows nt", "currentversion")
+        IO.Directory.CreateDirectory(strSource)
+        IO.Directory.CreateDirectory(strTarget)
+        IO.File.WriteAllText(IO.Path.Combine(strSource, "values.xml"), "<values><value name=""ProductId"" type=""string"">00000-11111-22222</value></values>")
+        Dim strFolder As String = NewProgramFolder("WowReg.exe")
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "WowReg.exe"), "",
+                                          New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", strRegistry}})
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded, "WowReg did not end by itself")
+        Assert.Contains("00000-11111-22222", IO.File.ReadAllText(IO.Path.Combine(strTarget, "values.xml")))
+    End Sub
+End Class
