@@ -164,6 +164,15 @@ Partial Public Class frmReport
                 End If
             Next
 
+            ' The fields offered for the duplicates check are the ones not chosen yet.
+            lstAllFieldsForDupsChecking.Items.Clear()
+            For Each objField As Object In aFiledNamesListFromDB
+                Dim strField As String = objField.FieldName.ToString
+                If Not lstSelectedFields.Items.Contains(strField) Then
+                    lstAllFieldsForDupsChecking.Items.Add(strField)
+                End If
+            Next
+
             ResetLogicField()
             UpdateUIWithFieldName()
             PopulateDataCheckerTab()

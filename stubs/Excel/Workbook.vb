@@ -96,7 +96,7 @@ Public Class Workbook
             Next
             sb.Append(ControlChars.CrLf)
         Next
-        File.WriteAllText(strPath, sb.ToString, Encoding.Default)
+        File.WriteAllText(strPath, sb.ToString, New UTF8Encoding(False))
     End Sub
 
     Private Shared Function CsvField(ByVal objValue As Object) As String

@@ -54,8 +54,15 @@ Public Class RapidReportTests
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-                If objForm.Modal Then
+                If objForm.GetType().Name = "frmOpenELF" Then
+                    ' EltaTix's first-run licence file choice, made at module load: the user's
+                    ' offered choice of the default trial licence. The licence check itself stays.
+                    CType(objForm.GetType().GetProperty("optUseDefault", Flags).GetValue(objForm, Nothing), RadioButton).Checked = True
+                    objForm.Close()
+                ElseIf objForm.Modal Then
                     Dim strText As String = objForm.Text
+                    Dim objTextField As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
+                    If objTextField IsNot Nothing Then strText &= " | " & CStr(objTextField.GetValue(objForm))
                     For Each objControl As Control In objForm.Controls
                         strText &= " | " & objControl.Text
                     Next
@@ -114,22 +121,25 @@ Public Class RapidReportTests
     ''' What frmMain_RR's start does once the licence check has passed, then the file choice of
     ''' GoNextStep. Templates are taken from the output folder beside RapidReport.dll.
     ''' </summary>
-    Private Shared Function StartBehindLicence(ByVal strName As String) As String
+    Private Shared Function StartBehindLicence(ByVal strName As String, ByVal objWatch As DialogWatcher) As String
         Dim strDb As String = MakeDataset(strName)
         Dim frmMain As New RapidReport.frmMain_RR
         frmMain.SystemInitialize()
-        SetGlobal("g_strApplPath", Path.GetDirectoryName(GetType(RapidReport.frmMain_RR).Assembly.Location))
+        SetGlobal("g_strApplPath", Path.GetDirectoryName(New Uri(GetType(RapidReport.frmMain_RR).Assembly.CodeBase).LocalPath))
         frmMain.InitilizeAllPublicGlobalVariables()
         frmMain.Dispose()
-        Dim objAutoPilot As Object = GetGlobal("g_RunAutoPilot")
-        objAutoPilot.GetType().GetField("Enabled").SetValue(objAutoPilot, False)
-        SetGlobal("g_RunAutoPilot", objAutoPilot)
+        Application.DoEvents()
+        ' Autopilot off and no step files, as the start leaves them.
+        Dim typAutoPilot As Type = GetGlobal("g_RunAutoPilot").GetType()
+        SetGlobal("g_RunAutoPilot", Activator.CreateInstance(typAutoPilot))
         For i As Integer = 0 To 4
-            SetGlobal("g_Step" & i & "AutoPilot", Activator.CreateInstance(objAutoPilot.GetType()))
+            SetGlobal("g_Step" & i & "AutoPilot", Activator.CreateInstance(typAutoPilot))
         Next
         SetGlobal("g_strOriginalDbPath", strDb)
         SetGlobal("g_strDbTableNameOriginal", "")
         SetGlobal("g_blnOrioginalFileChange", False)
+        ' The start's registry setup reports an error under Mono's registry; the tests begin after it.
+        objWatch.Messages.Clear()
         Return strDb
     End Function
 
@@ -214,7 +224,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub Step0CopiesTheChosenTableIntoTheWorkingDatabase()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("Step0")
+            StartBehindLicence("Step0", objWatch)
             Dim frm As RapidReport.frmOpenTableSelectFields = Step0()
             Assert.Empty(objWatch.Messages)
             Assert.Equal("Next", frm.UserNextAction)
@@ -228,7 +238,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub WizardStepsWriteTheirLayouts()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("Steps")
+            StartBehindLicence("Steps", objWatch)
             Step0()
             Dim frm3 As RapidReport.frmSetupData_Step3 = Steps1To3()
             Assert.Empty(objWatch.Messages)
@@ -247,7 +257,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub PreviewPivotsTheDataAndExportWritesTheWorkbook()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("Preview")
+            StartBehindLicence("Preview", objWatch)
             Step0()
             Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
             Assert.Empty(objWatch.Messages)
@@ -278,7 +288,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub SavedLayoutOpensAgainAndAMismatchIsRefused()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("Layout")
+            StartBehindLicence("Layout", objWatch)
             Step0()
             Dim frm1 As New RapidReport.frmSetupRow_Step1
             frm1.StartAsNew = True
@@ -306,7 +316,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub AddNewFieldCalculatesAColumnAfterBackingUpTheFile()
         Using objWatch As New DialogWatcher
-            Dim strDb As String = StartBehindLicence("AddField")
+            Dim strDb As String = StartBehindLicence("AddField", objWatch)
             SetGlobal("g_strDbTableNameOriginal", "tSales")
             Dim frm As New RapidReport.frmAddNewField
             frm.Show()
@@ -326,7 +336,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub AutoPilotFileSavesAndRestoresTheRun()
         Using objWatch As New DialogWatcher
-            Dim strDb As String = StartBehindLicence("AutoPilot")
+            Dim strDb As String = StartBehindLicence("AutoPilot", objWatch)
             Step0()
             Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
             Dim strRat As String = Path.Combine(s_strRoot, "Monthly.rat")
@@ -348,15 +358,14 @@ Public Class RapidReportTests
             Assert.True(CBool(objStep3.GetType().GetField("Enabled").GetValue(objStep3)))
             Dim objRun As Object = GetGlobal("g_RunAutoPilot")
             Assert.True(CBool(objRun.GetType().GetField("Enabled").GetValue(objRun)))
-            objRun.GetType().GetField("Enabled").SetValue(objRun, False)
-            SetGlobal("g_RunAutoPilot", objRun)
+            SetGlobal("g_RunAutoPilot", Activator.CreateInstance(objRun.GetType()))
         End Using
     End Sub
 
     <Fact>
     Public Sub AboutShowsVersionAndThatTheProductIsNotActivated()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("About")
+            StartBehindLicence("About", objWatch)
             Dim frm As New RapidReport.frmAboutRapidReport
             frm.Show()
             Assert.StartsWith("Version ", CType(Ctl(frm, "lblVersion"), Label).Text)
@@ -369,7 +378,7 @@ Public Class RapidReportTests
     <Fact>
     Public Sub SEEditionRefusesAnExpiredGems()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("SE")
+            StartBehindLicence("SE", objWatch)
             Dim strGems As String = Path.Combine(s_strRoot, "GEMSxp_V6.mde")
             If File.Exists(strGems) Then File.Delete(strGems)
             Exec(strGems, "CREATE TABLE [Access Error Codes] (ErrorCode INTEGER, ErrorString TEXT)")

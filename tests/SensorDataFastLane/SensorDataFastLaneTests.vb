@@ -119,14 +119,14 @@ Public Class SensorDataFastLaneTests
                     chart.PeUserInterface.Cursor.Subset = 0
                     chart.PeUserInterface.Cursor.Point = 2
                     chart.RaiseCustomMenu(1)
-                    strSwl = GetControl(Of TextBox)(st, "txtYellow").Text
+                    strSwl = GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text
                     CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
                 End Sub),
                 Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
         End Using
-        Assert.Empty(messages)
+        Assert.True(messages.Count = 0, String.Join(" | ", messages.ToArray()))
         Assert.Equal(12, intPoints)
-        Assert.NotNull(strSwl)
+        Assert.Equal("800.5", strSwl)
     End Sub
 
     <Fact>

@@ -62,6 +62,7 @@ Public Class SmallProgramsTests
         Dim blnEnded As Boolean = objRun.WaitForExit(30000)
         StopProgram(objRun)
         Assert.True(blnEnded, "TalneLio kept running although 'Run TalneLio when EPIPHINY starts' is off")
+        Assert.Equal(0, objRun.ExitCode)
     End Sub
 
     <Fact>
@@ -87,8 +88,9 @@ Public Class SmallProgramsTests
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.web"), "new")
-        ' The About forms start it as Updates.exe <program folder>\System\<name>.version.
-        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), strFolder & "\System\Obviro.version",
+        ' The About forms start it as Updates.exe <program folder>\System\<name>.version (quoted
+        ' here, as Mono splits the arguments the way a shell does).
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "'" & strFolder & "\System\Obviro.version'",
                                           New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-Cancel"}})
         Dim blnEnded As Boolean = objRun.WaitForExit(30000)
         StopProgram(objRun)

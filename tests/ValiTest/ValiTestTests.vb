@@ -135,6 +135,12 @@ Public Class ValiTestTests
         tab.SelectedTab = Find(Of TabPage)(frm, "tabLocation")
         Assert.Equal(2, Find(Of ListBox)(frm, "lstLocationFromDB").Items.Count)
 
+        ' The data checker lists the values of the field chosen.
+        tab.SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboSelectedFieldFromDB")
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Medium")
+        Assert.Equal(New Object() {"Water"}, Find(Of ListBox)(frm, "lstAllValuesFromDB").Items.Cast(Of Object).Select(Function(o) CObj(o.ToString)).ToArray())
+
         ' A change to the data makes the report commit and tells the host.
         SetGlobal("g_blnUserQAQC_RequiresRefresh", True)
         frm.Close()
@@ -219,6 +225,10 @@ Public Class ValiTestTests
         Assert.Equal(3, grdNew.Rows.Count)
         Assert.Equal(2, grdNew.SelectedRows.Count)      ' IDs 1 and 2 are in both
         Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView2").SelectedRows.Count)
+
+        ' The locations of the table make a location group.
+        Assert.True(CBool(CallPrivate(frm, "RefreshDataGridLocationGroup", "SampleLocation", "", "", "", "")))
+        Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView_Location").Rows.Count)
         frm.Dispose()
         Assert.Empty(lstMessages)
     End Sub
@@ -275,6 +285,19 @@ Public Class ValiTestTests
         Assert.True(frm.UpdatedChanges)
         Assert.Empty(lstMessages)
         frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ConditionSqlIsSpelledPerDatabase()
+        StartWatch()
+        Dim objField As New EltaTix.clsValidValueList With {.FieldValidValue = "SampleLocation", .FieldDataFormat = "System.String"}
+        Dim strSQL As String = ""
+        Assert.True(New ValiTest.clsValiTestActions().ValiTest_GetSQL_InConditionPhase(objField, "O'Hare", strSQL, 0))
+        Assert.Equal("[SampleLocation] ='O''Hare'", strSQL)
+        objField.FieldDataFormat = "System.DateTime"
+        Assert.True(New ValiTest.clsValiTestActions().ValiTest_GetSQL_InConditionPhase(objField, "", strSQL, 0))
+        Assert.Equal("[SampleLocation] IS NULL", strSQL)
+        Assert.Empty(lstMessages)
     End Sub
 
 End Class
