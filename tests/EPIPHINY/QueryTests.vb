@@ -232,7 +232,7 @@ Public Class QueryTests
     <Fact>
     Public Sub Graph_LoadupBuildsSubsetsAndDrawsThem()
         Dim strPath As String = MakeDataset("Graph")
-        Using frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
             frmGraph.DisplayAsAiStackCharts = False
             CallForm(frmGraph, "GraphWindowLoadup")
             Assert.Equal(2, CType(Ctl(frmGraph, "lstParameter"), ListBox).Items.Count)
@@ -251,7 +251,7 @@ Public Class QueryTests
     <Fact>
     Public Sub Graph_SortByLocationKeepsSubsetsOnChartsOutOfTheList()
         Dim strPath As String = MakeDataset("GraphSort")
-        Using frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
             frmGraph.DisplayAsAiStackCharts = False
             CallForm(frmGraph, "GraphWindowLoadup")
             Dim lstSubset1 As ListBox = Ctl(frmGraph, "lstSubset1")
@@ -276,13 +276,13 @@ Public Class QueryTests
     <Fact>
     Public Sub PopupRecord_ShowsAndSavesTheRecords()
         Dim strPath As String = MakeDataset("Popup")
-        Using frmRecords As New EPIPHINY.frmPopupRecord
+        Using objWatcher As New DialogWatcher, frmRecords As New EPIPHINY.frmPopupRecord
             frmRecords.OpenAsReadOnly = False
             frmRecords.QueryCurrent.SQL_Statement = "SELECT * FROM tData WHERE SampleLocation = 'MW-2'"
             frmRecords.RefreshEverything()
             Assert.Equal(2, frmRecords.RecordTable.Rows.Count)
             frmRecords.RecordTable.Rows(0)("Qualifier") = "J"
-            Assert.True(frmRecords.SaveChanges())
+            Assert.True(frmRecords.SaveChanges(), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(1L, CLng(Scalar(strPath, "SELECT COUNT(*) FROM tData WHERE Qualifier = 'J'")))
     End Sub
