@@ -191,6 +191,11 @@ Partial Public Class frmFieldMatching
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' Mono's ErrorProvider adds an icon window to the parent of each text box it aligns, and
+        ' the code pairs pnlText and pnlLabel controls by index: pnlText keeps only its text boxes.
+        For intIndex As Integer = pnlText.Controls.Count - 1 To 0 Step -1
+            If Not TypeOf pnlText.Controls(intIndex) Is TextBox Then pnlText.Controls.RemoveAt(intIndex)
+        Next
     End Sub
 
     'Form overrides dispose to clean up the component list.

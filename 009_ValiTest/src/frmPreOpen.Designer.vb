@@ -406,7 +406,8 @@ Partial Class frmPreOpen
         Me.tabExcel.Controls.Add(Me.txtRange2)
         Me.tabExcel.Controls.Add(Me.txtRange1)
         Me.tabExcel.Controls.Add(Me.chkCrossTab)
-        Me.ErrorProvider1.SetIconAlignment(Me.tabExcel, System.Windows.Forms.ErrorIconAlignment.TopRight)
+        ' No ErrorProvider alignment for tabExcel: it never shows an error, and Mono cannot place an
+        ' error icon on a TabPage (TabControl takes only TabPages).
         Me.tabExcel.Location = New System.Drawing.Point(4, 22)
         Me.tabExcel.Name = "tabExcel"
         Me.tabExcel.Size = New System.Drawing.Size(416, 210)

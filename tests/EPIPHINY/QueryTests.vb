@@ -1,3 +1,4 @@
+Imports System.Data
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -42,10 +43,16 @@ Public Class QueryTests
         CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>Closes any modal window (message boxes) the code opens and keeps its text.</summary>
+    ''' <summary>
+    ''' Answers the modal windows the code opens: a file dialog gets the next path of Files and its
+    ''' Save/Open button, a form named in Presses gets that button pressed, any other window (message
+    ''' boxes) is closed. Messages keeps each window's type, title and text.
+    ''' </summary>
     Private Class DialogWatcher
         Implements IDisposable
         Public ReadOnly Messages As New List(Of String)
+        Public ReadOnly Files As New Queue(Of String)
+        Public ReadOnly Presses As New Dictionary(Of String, String)
         Private WithEvents m_objTimer As New Timer
 
         Public Sub New()
@@ -53,14 +60,27 @@ Public Class QueryTests
             m_objTimer.Start()
         End Sub
 
+        Private Shared Function Find(Of T As Control)(ByVal objParent As Control, ByVal fnMatch As Func(Of T, Boolean)) As T
+            For Each objControl As Control In objParent.Controls
+                If TypeOf objControl Is T AndAlso fnMatch(CType(objControl, T)) Then Return CType(objControl, T)
+                Dim objFound As T = Find(objControl, fnMatch)
+                If objFound IsNot Nothing Then Return objFound
+            Next
+            Return Nothing
+        End Function
+
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-                If objForm.Modal Then
-                    Dim strText As String = objForm.Text
-                    For Each objControl As Control In objForm.Controls
-                        strText &= " | " & objControl.Text
-                    Next
-                    Messages.Add(strText)
+                If Not objForm.Modal Then Continue For
+                Dim fi As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
+                Messages.Add(objForm.GetType().Name & ": " & objForm.Text & If(fi Is Nothing, "", " | " & CStr(fi.GetValue(objForm))))
+                Dim btnSave As Button = Find(Of Button)(objForm, Function(b) b.Text = "Save" OrElse b.Text = "Open")
+                If Presses.ContainsKey(objForm.Name) Then
+                    CType(objForm.Controls.Find(Presses(objForm.Name), True)(0), Button).PerformClick()
+                ElseIf objForm.GetType().Name = "DialogForm" AndAlso btnSave IsNot Nothing AndAlso Files.Count > 0 Then
+                    Find(Of ComboBox)(objForm, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Files.Dequeue()
+                    btnSave.PerformClick()
+                Else
                     objForm.Close()
                 End If
             Next
@@ -146,6 +166,33 @@ Public Class QueryTests
         CallForm(frmGraph, "GeneralGraphSetup")
         CallForm(frmGraph, "SetupMajorTextFeatuesWithCurrentConfigs")
         Return frmGraph
+    End Function
+
+    ''' <summary>
+    ''' A numeric result window on the given SQL, as SeeQueryResult opens it (a copy of the query
+    ''' window's query, the tag and title it gives); Show runs frmQueryResult_Load.
+    ''' </summary>
+    Private Shared Function OpenResultWindow(ByVal strSQL As String) As EPIPHINY.frmQueryResult
+        Dim frmResult As New EPIPHINY.frmQueryResult
+        frmResult.QueryCurrent.SQL_Select = "SELECT *"
+        frmResult.QueryCurrent.SQL_From = " FROM [tData]"
+        frmResult.QueryCurrent.SQL_Statement = strSQL
+        frmResult.QueryCurrent.SQL_SingleFromSource = "tData"
+        frmResult.Tag = "tmpQuery_T" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        frmResult.Text = "Query_T (Query result view as a table)"
+        frmResult.Show()
+        Return frmResult
+    End Function
+
+    ''' <summary>The program folder is the test's own (it holds the shipped Templates).</summary>
+    Private Shared Sub SetProgramFolder()
+        SetGlobal("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+    End Sub
+
+    Private Shared Function NewFile(ByVal strName As String) As String
+        Dim strFolder As String = Path.Combine(s_strRoot, Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(strFolder)
+        Return Path.Combine(strFolder, strName)
     End Function
 #End Region
 
@@ -306,6 +353,112 @@ Public Class QueryTests
             Assert.True(dgv.Columns("Parameter").Visible)
             Assert.False(dgv.Columns("Units").Visible)
             Assert.False(dgv.Columns("Medium").Visible)
+        End Using
+    End Sub
+#End Region
+
+#Region "Numeric result and exports"
+    ''' <summary>The result window fills its grid from the query.</summary>
+    <Fact>
+    Public Sub Result_ShowsTheRowsOfTheQuery()
+        MakeDataset("Result")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Benzene'")
+            Assert.Equal(4, CType(Ctl(frmResult, "DataGridView1"), DataGridView).Rows.Count)
+            Assert.Empty(objWatcher.Messages)
+        End Using
+    End Sub
+
+    ''' <summary>XML with schema: the schema beside the chosen name and the data in "_QueryResult.xml".</summary>
+    <Fact>
+    Public Sub Export_XmlWithSchemaWritesSchemaAndData()
+        MakeDataset("ExportXsd")
+        Dim strFile As String = NewFile("result.xml")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Files.Enqueue(strFile)
+            frmResult.ExportToXmlWithSchema()
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("exported as a XML file successfully"))
+        End Using
+        Dim dst As New DataSet
+        dst.ReadXmlSchema(strFile.Replace(".xml", ".xsd"))
+        dst.ReadXml(strFile.Replace(".xml", "_QueryResult.xml"))
+        Assert.Equal(6, dst.Tables("CurrentQueryResult").Rows.Count)
+    End Sub
+
+    ''' <summary>CSV through the text export options (header, delimiter chosen there).</summary>
+    <Fact>
+    Public Sub Export_CsvWritesHeaderAndRows()
+        MakeDataset("ExportCsv")
+        Dim strFile As String = NewFile("result.csv")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT SampleLocation, Parameter, NumericResult FROM tData WHERE Parameter = 'Lead'")
+            objWatcher.Presses.Add("frmQueryTextExportor", "btnNext")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmResult, "cmnuExportToCSV_Click")
+        End Using
+        Dim aLines() As String = File.ReadAllLines(strFile)
+        Assert.Equal(3, aLines.Length)
+        Assert.Contains("SampleLocation", aLines(0))
+        Assert.Contains("MW-2", aLines(2))
+    End Sub
+
+    ''' <summary>Access: a new database from the DummyTable template holding the result as a table.</summary>
+    <Fact>
+    Public Sub Export_AccessMakesNewDatabaseWithTheResult()
+        MakeDataset("ExportMdb")
+        SetProgramFolder()
+        Dim strFile As String = NewFile("result.mdb")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Files.Enqueue(strFile)
+            CallForm(frmResult, "ExportTableToNewEmptyAcessDB")
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("exported as an Access table successfully"))
+        End Using
+        Dim strTable As String = CStr(Scalar(strFile, "SELECT name FROM sqlite_master WHERE name LIKE 'CurrentQueryResult_%'"))
+        Assert.Equal(6L, CLng(Scalar(strFile, "SELECT COUNT(*) FROM [" & strTable & "]")))
+    End Sub
+
+    ''' <summary>Excel: the workbook gets the query's rows through a query table.</summary>
+    <Fact>
+    Public Sub Export_ExcelWritesTheWorkbook()
+        MakeDataset("ExportXls")
+        Dim strFile As String = NewFile("result.xls")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Files.Enqueue(strFile)
+            CallForm(frmResult, "ExportToExcel")
+            Assert.True(File.Exists(strFile) OrElse File.Exists(strFile & "x"), String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+#End Region
+
+#Region "Report and trends"
+    ''' <summary>The report copies the result into the temporary Result.mdb and opens RapidReport on it.</summary>
+    <Fact>
+    Public Sub Report_CopiesResultAndOpensRapidReport()
+        MakeDataset("Report")
+        SetProgramFolder()
+        Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
+            Click(frmResult, "cmnuReport_Click")
+            Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith("frmMain_RR"))
+        End Using
+        Assert.Equal(2L, CLng(Scalar(Path.Combine(strTemp, "Result.mdb"), "SELECT COUNT(*) FROM CurrentQueryResult")))
+    End Sub
+
+    ''' <summary>Trends analysis copies the result into a table named by the window and opens one tab per location.</summary>
+    <Fact>
+    Public Sub Trends_OpensOneTabPerLocation()
+        Dim strPath As String = MakeDataset("Trends")
+        For i As Integer = 1 To 6
+            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, NumericResult) VALUES (@p0, 'MW-1', 'Benzene', @p1)", New Date(2021, i, 1).ToString("yyyy-MM-dd HH:mm:ss"), i * 1.0)
+        Next
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            Click(frmResult, "cmnuTrendsAnalysis_Click")
+            Dim frmTrends As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f Is EPIPHINY.frmTrendsAnalysis)
+            Assert.True(frmTrends IsNot Nothing, String.Join(" / ", objWatcher.Messages))
+            Try
+                Assert.Equal(2, CType(Ctl(frmTrends, "TabControl1"), TabControl).TabPages.Count)
+            Finally
+                frmTrends.Close()
+            End Try
         End Using
     End Sub
 #End Region

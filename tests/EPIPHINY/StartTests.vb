@@ -28,6 +28,8 @@ Public Class StartTests
 
     ''' <summary>A control of a form (the designer fields are Friend).</summary>
     Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
+        Dim p As Reflection.PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
+        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
         Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
     End Function
 

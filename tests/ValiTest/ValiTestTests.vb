@@ -9,11 +9,13 @@ Imports Xunit
 ''' sets clsPublicVariables and opens the forms on an Access-file dataset (a SQLite file at the
 ''' .mdb path, which the OleDb stand-in reads).
 ''' </summary>
-Public Class ValiTestTests
+Partial Public Class ValiTestTests
 
     Private Shared blnLicenceAnswered As Boolean
     Private Shared lstMessages As New List(Of String)
     Private Shared WithEvents tmrWatch As Timer
+    ' A test may answer a window it expects (True when it did); the watch then leaves it alone.
+    Private Shared actOnForm As Func(Of Form, Boolean)
 
     ''' <summary>
     ''' ValiTest's licence class asks for a licence file (frmOpenELF) when none is beside EltaTix;
@@ -22,6 +24,7 @@ Public Class ValiTestTests
     ''' </summary>
     Private Shared Sub StartWatch()
         lstMessages.Clear()
+        actOnForm = Nothing
         If tmrWatch Is Nothing Then tmrWatch = New Timer With {.Interval = 200}
         tmrWatch.Start()
         If Not blnLicenceAnswered Then
@@ -32,12 +35,15 @@ Public Class ValiTestTests
 
     Private Shared Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
         For Each frmOpen As Form In Application.OpenForms
-            If TypeOf frmOpen Is EltaTix.frmOpenELF Then
+            If actOnForm IsNot Nothing AndAlso actOnForm(frmOpen) Then
+                Exit For
+            ElseIf TypeOf frmOpen Is EltaTix.frmOpenELF Then
                 CType(frmOpen.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
                 CType(frmOpen.Controls.Find("btnOK", True)(0), Button).PerformClick()
                 Exit For
             ElseIf frmOpen.GetType().Name.Contains("MessageBox") Then
-                lstMessages.Add(String.Join(" ", frmOpen.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                ' Mono's message box draws its text; it keeps it in a private string field.
+                lstMessages.Add(frmOpen.Text & ": " & String.Join(" ", frmOpen.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(frmOpen)))))
                 frmOpen.Close()
                 Exit For
             End If

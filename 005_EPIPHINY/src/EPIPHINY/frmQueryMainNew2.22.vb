@@ -420,7 +420,7 @@ Partial Public Class frmQueryMainNew2
                 Dim datFirst As Date = CDate(objReader(0))
                 Dim datLast As Date = CDate(objReader(1))
                 objReader.Close()
-                cboDateSelect.SelectedIndex = 0
+                If cboDateSelect.Items.Count > 0 Then cboDateSelect.SelectedIndex = 0 ' "User Defined Duration"
                 dtpStart.Value = datFirst
                 dtpEnd.Value = datLast
                 txtStartDate.Text = datFirst.ToString
