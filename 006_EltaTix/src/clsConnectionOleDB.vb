@@ -62,11 +62,12 @@ Public Class clsConnectionOleDB
     End Sub
 
     ''' <summary>
-    ''' The connection string for another file, leaving ConnectionFilePath as it is.
+    ''' The connection string for ConnectionFilePath, with the provider that the other file, the
+    ''' one to be read through it, needs (ACE for the Office 2007 formats).
     ''' </summary>
-    Public Function ConnectionStringBasedOnOtherInfo(ByVal strGivenFilePath As String) As String
-        If IsOffice2007File(strGivenFilePath) Then Return "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strGivenFilePath & ";"
-        Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strGivenFilePath & ";"
+    Public Function ConnectionStringBasedOnOtherInfo(ByVal strGivenOtherFilePath As String) As String
+        If IsOffice2007 OrElse IsOffice2007File(strGivenOtherFilePath) Then Return "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & m_strConnectionFilePath & ";"
+        Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & m_strConnectionFilePath & ";"
     End Function
 
     ''' <summary>

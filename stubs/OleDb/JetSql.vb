@@ -212,7 +212,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Friend Shared Function QuoteName(ByVal strName As String) As String
-            Return """" & strName.Replace("""", """""") & """"
+            ' Backticks, not double quotes: SQLite takes an unknown "name" for a string, `name` never.
+            Return "`" & strName.Replace("`", "``") & "`"
         End Function
 
         Friend Shared Function QuoteText(ByVal strText As String) As String
@@ -286,6 +287,9 @@ Namespace Global.System.Data.OleDb
                 End If
             ElseIf t(0).IsWord("ALTER") AndAlso t.Count >= 5 AndAlso t(1).IsWord("TABLE") Then
                 If AlterTable(conn, t, p) Then Return p
+            ElseIf t(0).IsWord("UPDATE") Then
+                DottedNames(conn, t)
+                UpdateTargets(t)
             End If
 
             ' Parts of any statement.
@@ -296,6 +300,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>Rewrites everything that lives inside expressions, and numbers the parameters.</summary>
         Friend Shared Function RewriteExpressions(ByVal conn As OleDbConnection, ByVal t As List(Of JetToken), ByVal blnJet As Boolean) As Integer
+            DottedNames(conn, t)
             ExternalSources(conn, t)
             Dim i As Integer = 0
             While i < t.Count
@@ -307,7 +312,7 @@ Namespace Global.System.Data.OleDb
                         ParseJetDate(tk.Text.Substring(1, tk.Text.Length - 2), dtmValue)
                         t(i) = New JetToken(JetTokenKind.Str, QuoteText(JetValues.DateText(dtmValue)))
                     Case JetTokenKind.DStr
-                        If blnJet Then t(i) = New JetToken(JetTokenKind.Str, QuoteText(tk.Name))
+                        t(i) = If(blnJet, New JetToken(JetTokenKind.Str, QuoteText(tk.Name)), New JetToken(JetTokenKind.Bracket, QuoteName(tk.Name)))
                     Case JetTokenKind.Bracket
                         t(i) = New JetToken(JetTokenKind.Bracket, QuoteName(tk.Name))
                     Case JetTokenKind.BackTick
@@ -332,6 +337,40 @@ Namespace Global.System.Data.OleDb
             Concatenation(t)
             Return NumberParameters(t)
         End Function
+
+        ''' <summary>[table.field] names the field of that table, as in Jet, when the table has no
+        ''' column of that whole name (the table is named elsewhere in the statement).</summary>
+        Private Shared Sub DottedNames(ByVal conn As OleDbConnection, ByVal t As List(Of JetToken))
+            For i As Integer = t.Count - 1 To 0 Step -1
+                Dim strName As String = t(i).Name
+                Dim iDot As Integer = strName.IndexOf("."c)
+                If t(i).Kind <> JetTokenKind.Bracket OrElse iDot <= 0 OrElse iDot = strName.Length - 1 OrElse IsExternalSpec(strName) Then Continue For
+                If (i > 0 AndAlso t(i - 1).Kind = JetTokenKind.Dot) OrElse (i + 1 < t.Count AndAlso t(i + 1).Kind = JetTokenKind.Dot) Then Continue For
+                Dim strTable As String = strName.Substring(0, iDot)
+                If Not t.Any(Function(x) x.IsName AndAlso String.Equals(x.Name, strTable, StringComparison.OrdinalIgnoreCase)) Then Continue For
+                If conn.ColumnsOf(strTable).Any(Function(c) String.Equals(CStr(c(0)), strName, StringComparison.OrdinalIgnoreCase)) Then Continue For
+                t(i) = NameToken(strName.Substring(iDot + 1))
+                t.InsertRange(i, {NameToken(strTable), New JetToken(JetTokenKind.Dot, ".")})
+            Next
+        End Sub
+
+        ''' <summary>UPDATE t SET t.c = ...: SQLite takes no table name before a column it sets.</summary>
+        Private Shared Sub UpdateTargets(ByVal t As List(Of JetToken))
+            Dim iSet As Integer = FindWord(t, 1, t.Count, "SET")
+            If iSet < 2 Then Exit Sub
+            Dim aTables As New HashSet(Of String)(t.Take(iSet).Where(Function(x) x.IsName).Select(Function(x) x.Name), StringComparer.OrdinalIgnoreCase)
+            Dim k As Integer = iSet + 1
+            Dim intDepth As Integer = 0
+            Dim blnStart As Boolean = True
+            While k + 3 < t.Count
+                If blnStart AndAlso t(k).IsName AndAlso t(k + 1).Kind = JetTokenKind.Dot AndAlso t(k + 2).IsName AndAlso t(k + 3).IsOp("=") AndAlso aTables.Contains(t(k).Name) Then t.RemoveRange(k, 2)
+                If t(k).Kind = JetTokenKind.LParen Then intDepth += 1
+                If t(k).Kind = JetTokenKind.RParen Then intDepth -= 1
+                If intDepth = 0 AndAlso t(k).IsWord("WHERE") Then Exit While
+                blnStart = intDepth = 0 AndAlso t(k).Kind = JetTokenKind.Comma
+                k += 1
+            End While
+        End Sub
 
         Private Shared Function NumberParameters(ByVal t As List(Of JetToken)) As Integer
             Dim n As Integer = 0

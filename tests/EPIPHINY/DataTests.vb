@@ -127,10 +127,16 @@ Public Class DataTests
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-                If objForm.Modal Then
+                If TypeOf objForm Is EltaTix.frmOpenELF Then
+                    ' No licence file beside EltaTix: the user takes the default trial, which
+                    ' EltaTix writes itself.
+                    CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                    CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                ElseIf objForm.Modal Then
                     Dim strText As String = objForm.Text
-                    For Each objControl As Control In objForm.Controls
-                        strText &= " | " & objControl.Text
+                    ' Mono's message box draws its text; it keeps it in a private string field.
+                    For Each fi As FieldInfo In objForm.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+                        If fi.FieldType Is GetType(String) Then strText &= " | " & CStr(fi.GetValue(objForm))
                     Next
                     Messages.Add(strText)
                     Dim btn As Button = If(m_strAnswer.Length = 0, Nothing, FindButton(objForm, m_strAnswer))
@@ -211,6 +217,31 @@ Public Class DataTests
         aArgs = New Object() {strDB, DatabaseType.Access, False, "", ""}
         Assert.True(CBool(M("modGroup", "GetDefaultAllGroupPath", aArgs)))
         Assert.Equal("_AllLocation_Site", aArgs(4))
+    End Sub
+
+    ''' <summary>Opening an Access dataset (as the main window does) gathers its statistics and
+    ''' writes the "_All" parameter and location groups beside it.</summary>
+    <Fact>
+    Public Sub OpeningADatasetGathersStatisticsAndAllGroups()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-2", "Lead", "3"})
+        Dim aArgs() As Object = {True, False, True, True, New clsResultStatistics, New Form}
+        Using objWatcher As New DialogWatcher
+            M("modGroup", "ExamDatasetAndLoadupData", aArgs)
+            Assert.Equal("", String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim objStat As clsResultStatistics = CType(aArgs(4), clsResultStatistics)
+        Assert.Equal(3, objStat.TotalRecordsNumber)
+        Assert.Equal(2, objStat.ParameterNumbers)
+        Assert.Equal(2, objStat.SiteNumbers)
+
+        Dim aPath() As Object = {strDB, DatabaseType.Access, True, "", ""}
+        M("modGroup", "GetDefaultAllGroupPath", aPath)
+        Dim aRead() As Object = {aPath(3), New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.Equal(2, CType(aRead(1), ArrayList).Count)
+        aPath = New Object() {strDB, DatabaseType.Access, False, "", ""}
+        M("modGroup", "GetDefaultAllGroupPath", aPath)
+        Assert.True(File.Exists(CStr(aPath(3))))
     End Sub
 
     <Fact>
@@ -327,7 +358,7 @@ Public Class DataTests
                 Click(frm, "frmGenericDataChecker_Load")
             End Using
             Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
-            Assert.Equal(3, CType(grd.DataSource, DataView).Count)
+            Assert.Equal(3, CType(grd.DataSource, DataSet).Tables(grd.DataMember).Rows.Count)
 
             Dim cboField As ComboBox = CType(Ctl(frm, "cboSelectedFieldFromDB"), ComboBox)
             cboField.SelectedIndex = cboField.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "SampleLocation")
@@ -384,8 +415,11 @@ Public Class DataTests
         Next
 
         Using frm As New frmGemsLithologyQuery, objWatcher As New DialogWatcher
+            ' The main window opens the dataset first (its field configuration and "_All" groups).
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmGemsLithologyQuery_Load")
             Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            Assert.True(grd.DataSource IsNot Nothing, String.Join(" / ", objWatcher.Messages))
             Assert.Equal(3, CType(grd.DataSource, DataView).Count)
             Dim cboMajor As ComboBox = CType(Ctl(frm, "cboMajor"), ComboBox)
             cboMajor.SelectedIndex = cboMajor.Items.IndexOf("SAND")

@@ -45,6 +45,8 @@ Public Class RapidReportTests
     Private Class DialogWatcher
         Implements IDisposable
         Public ReadOnly Messages As New List(Of String)
+        ''' <summary>Answers the topmost modal form as a user would; False ends the answers.</summary>
+        Public Act As Func(Of Form, Boolean)
         Private WithEvents m_objTimer As New Timer
 
         Public Sub New()
@@ -59,6 +61,8 @@ Public Class RapidReportTests
                     ' offered choice of the default trial licence. The licence check itself stays.
                     CType(objForm.GetType().GetProperty("optUseDefault", Flags).GetValue(objForm, Nothing), RadioButton).Checked = True
                     objForm.Close()
+                ElseIf objForm.Modal AndAlso Act IsNot Nothing Then
+                    If objForm Is Application.OpenForms.Cast(Of Form).Last(Function(f) f.Modal) AndAlso Not Act(objForm) Then Act = Nothing
                 ElseIf objForm.Modal Then
                     Dim strText As String = objForm.Text
                     Dim objTextField As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
@@ -232,6 +236,51 @@ Public Class RapidReportTests
             Dim strWorking As String = CStr(GetGlobal("g_strCurrentWorkingDBPath"))
             Assert.Equal(5L, CLng(Query(strWorking.Replace("\", "/"), "SELECT COUNT(*) FROM tSales").Rows(0)(0)))
             frm.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The whole wizard as EPIPHINY opens it (GivenDBPath, GivenTableName, OpenedAsDLL), each
+    ''' step answered as a user would, down to Finish and its save dialog: the report file is written.
+    ''' </summary>
+    <Fact>
+    Public Sub WizardRunFromTheHostWritesTheReportFile()
+        Dim strXls As String = Path.Combine(s_strRoot, "WizardReport.xls")
+        If File.Exists(strXls) Then File.Delete(strXls)
+        Using objWatch As New DialogWatcher
+            Dim strDb As String = StartBehindLicence("Wizard", objWatch)
+            Dim aFields As New Dictionary(Of String, String) From {{"frmSetupRow_Step1", "Region"}, {"frmSetupColumn_Step2", "Product"}, {"frmSetupData_Step3", "Amount"}}
+            objWatch.Act = Function(frm As Form)
+                               Dim strType As String = frm.GetType().Name
+                               If aFields.ContainsKey(strType) Then
+                                   SelectField(CType(Ctl(frm, "lstAllFields"), ListBox), aFields(strType))
+                                   Click(frm, "btnAdd_Click")
+                               End If
+                               If strType = "DialogForm" Then
+                                   Dim objDialog As Object = frm.GetType().GetField("owner", Flags).GetValue(frm)
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strXls
+                                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+                               ElseIf strType = "frmPreView" AndAlso CType(Ctl(frm, "btnFinish"), Button).Enabled Then
+                                   Click(frm, "btnFinish_Click")
+                               ElseIf strType.StartsWith("frmSetup") OrElse strType = "frmOpenTableSelectFields" OrElse strType = "frmFormatting" Then
+                                   Click(frm, "btnNext_Click")
+                               Else
+                                   Return False
+                               End If
+                               Return True
+                           End Function
+            Dim frmMain As New RapidReport.frmMain_RR
+            frmMain.GivenDBPath = strDb
+            frmMain.GivenTableName = "tSales"
+            frmMain.OpenedAsDLL = True
+            CallForm(frmMain, "GoNextStepAsDll")
+            Assert.Empty(objWatch.Messages)
+            Dim strSheet As String = ""
+            For Each dr As DataRow In Query(strXls, "SELECT * FROM Sheet1").Rows
+                strSheet &= String.Join(";", Array.ConvertAll(dr.ItemArray, Function(o) o.ToString)) & "/"
+            Next
+            Assert.Contains("East", strSheet)
+            Assert.Contains("50", strSheet)
         End Using
     End Sub
 

@@ -28,12 +28,18 @@ Public Class SensorDataFastLaneTests
     Private Function Driver(ByVal messages As List(Of String), ByVal check As Action(Of SensorDataFastLane.frmShowTable)) As Action(Of Form)
         Return Sub(f As Form)
                    If IsMessageBox(f) Then
-                       messages.Add(MessageText(f))
+                       messages.Add(MessageText(f) & " / " & f.Text & " / " & Environment.StackTrace)
                        f.DialogResult = DialogResult.Yes
                    ElseIf TypeOf f Is SensorDataFastLane.frmSetup Then
                        CallPrivate(f, "btnNext_Click", f, EventArgs.Empty)
                    ElseIf TypeOf f Is SensorDataFastLane.frmShowTable Then
+                       Try
                        check(CType(f, SensorDataFastLane.frmShowTable))
+                       Catch ex As Exception
+                       messages.Add(ex.ToString())
+                       End Try
+                   Else
+                       messages.Add("FORM " & f.GetType().FullName)
                    End If
                End Sub
     End Function
@@ -110,20 +116,28 @@ Public Class SensorDataFastLaneTests
         Dim messages As New List(Of String)
         Dim intPoints As Integer = -1
         Dim strSwl As String = Nothing
+        Console.Error.WriteLine("T1")
         Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+        Console.Error.WriteLine("T2")
             WithModalDriver(Driver(messages,
                 Sub(st As SensorDataFastLane.frmShowTable)
+                    messages.Add("T3")
+                    GetControl(Of TabControl)(st, "TabControl1").SelectedIndex = 1
                     Dim chart As Gigasoft.ProEssentials.Pesgo = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll")
                     intPoints = chart.PeData.Points
                     ' custom menu item 1: assign the GWE under the cursor as static water level
                     chart.PeUserInterface.Cursor.Subset = 0
                     chart.PeUserInterface.Cursor.Point = 2
+                    messages.Add("T3b " & intPoints)
                     chart.RaiseCustomMenu(1)
+                    messages.Add("T3c")
                     strSwl = GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text
                     CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
                 End Sub),
                 Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
+        Console.Error.WriteLine("T4")
         End Using
+        Console.Error.WriteLine("T5 " & String.Join(" | ", messages.ToArray()))
         Assert.True(messages.Count = 0, String.Join(" | ", messages.ToArray()))
         Assert.Equal(12, intPoints)
         Assert.Equal("800.5", strSwl)

@@ -38,7 +38,6 @@ Partial Public Class ValiTestTests
                 "MW-2,2020-02-03,Toluene,ND,Water,ug/L" & vbCrLf)
         End If
         SetUpImport(strInput)
-        AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, ev) File.AppendAllText("/tmp/vt_fce.txt", "FCE: " & ev.Exception.GetType().Name & " " & ev.Exception.Message & vbLf & New Diagnostics.StackTrace(1, False).ToString())
 
         Dim frmPre As New ValiTest.frmPreOpen
         frmPre.SelectedFilePath = strInput
@@ -66,7 +65,6 @@ Partial Public Class ValiTestTests
         frmMatch.OutputTableType = frmPre.OutputTableType
         frmMatch.Show()
         Application.DoEvents()
-        File.WriteAllText("/tmp/vt_dbg.txt", frmMatch.AttributeTemplatePath & " " & File.Exists(frmMatch.AttributeTemplatePath) & " " & CStr(GetGlobal("g_strApplPath")) & vbLf & String.Join(vbLf, Find(Of Control)(frmMatch, "pnlText").Controls.Cast(Of Control).Select(Function(c) c.Name & "=" & If(c.Tag Is Nothing, "NOTHING", c.Tag.ToString))) & vbLf & String.Join(vbLf, Find(Of ListBox)(frmMatch, "lstFieldsFromInput").Items.Cast(Of Object).Select(Function(o) If(o Is Nothing, "NULLITEM", o.GetType().Name & ":" & o.ToString))) & vbLf & String.Join(" | ", lstMessages))
         Find(Of Button)(frmMatch, "btnAutoFill").PerformClick()
         Find(Of Button)(frmMatch, "btnRun").PerformClick()
 
