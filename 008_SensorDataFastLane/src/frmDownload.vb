@@ -72,14 +72,14 @@ Public Class frmDownload
         ' Do the downloading
         Select Case cboSource.SelectedIndex
             Case 0
-                strDownloadFrom = "http://downloads.example/z01/_downloads/Templates/template.zip"
+                strDownloadFrom = c_strWebUrl & "Templates/template.zip"
                 strDownloadTo = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\template.mdb"
                 If DownloadFromUrl(strDownloadFrom, strDownloadTo) Then
                     SuccessfullyDone = True
                 End If
 
             Case 1
-                strDownloadFrom = "http://downloads.example/z01/_downloads/Templates/ValidValueListTemplate.xml"
+                strDownloadFrom = c_strWebUrl & "Templates/ValidValueListTemplate.xml"
                 strDownloadTo = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\ValidValueListTemplate.xml"
                 If DownloadFromUrl(strDownloadFrom, strDownloadTo) Then
                     SuccessfullyDone = True

@@ -613,7 +613,7 @@ Public Class frmShowTable
             End If
 
             strDestinationTableName = strNoSpaceLocation & "_DD_t01"
-            If CreateUniqueTableName(strSourceTableName, strOrigAllTableNames) = False Then
+            If CreateUniqueTableName(strDestinationTableName, strOrigAllTableNames) = False Then
                 Exit Sub
             End If
             ' Drawdown per row = SWL − Groundwater_Elevation. Example: SWL 100 and elevation 92.5
@@ -2164,7 +2164,7 @@ Step3:
         PegoAll.PeColor.SubsetColors(0) = Color.DarkBlue
         PegoAll.PeColor.SubsetColors(1) = Color.DarkRed
         PegoAll.PeColor.SubsetColors(2) = Color.DarkGreen
-        PegoAll.PeColor.SubsetColors(2) = Color.Black
+        PegoAll.PeColor.SubsetColors(3) = Color.Black
 
         PegoAll.PeGrid.MultiAxesSubsets(0) = 2
         PegoAll.PeGrid.MultiAxesSubsets(1) = 2

@@ -245,7 +245,7 @@ Public Class frmSystemSetup_TDFL
         Dim blnUpdate_Updater As Boolean
         Dim strMsgTotal As String
         strLocalVersionPath = Path.GetDirectoryName(Application.ExecutablePath) & "\System\RealFlow.version"
-        strWebFileAddress = "http://updates.example/z01/_downloads/RealFlow.version.xml"
+        strWebFileAddress = c_strWebUpdateUrl & "RealFlow.version.xml"
         strWebVersionPath = Path.GetDirectoryName(Application.ExecutablePath) & "\System\WebRealFlow.version"
         strMsgTotal = ""
         Dim bNeedRestart As Boolean
@@ -278,7 +278,7 @@ Public Class frmSystemSetup_TDFL
                 ProgressBar1.Value = 2
                 ProgressBar1.PerformStep()
                 If blnUpdate_Template Then
-                    strWebFileAddress = "http://updates.example/z01/_downloads/Templates/template.zip"
+                    strWebFileAddress = c_strWebUpdateUrl & "Templates/template.zip"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\template.mdb"
                     If File.Exists(strLocalFilePath) Then
                         File.Delete(strLocalFilePath)
@@ -301,7 +301,7 @@ Public Class frmSystemSetup_TDFL
                 ProgressBar1.Value = 3
                 ProgressBar1.PerformStep()
                 If blnUpdate_HelpFile Then
-                    strWebFileAddress = "http://updates.example/z01/_downloads/SensorFastLane/help.chm"
+                    strWebFileAddress = c_strWebUpdateUrl & "SensorFastLane/help.chm"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Help\help.chm"
                     If File.Exists(strLocalFilePath) Then
                         File.Delete(strLocalFilePath)
@@ -324,7 +324,7 @@ Public Class frmSystemSetup_TDFL
                 ProgressBar1.Value = 4
                 ProgressBar1.PerformStep()
                 If blnUpdate_Updater Then
-                    strWebFileAddress = "http://updates.example/z01/_downloads/SensorFastLane/Updates.exe"
+                    strWebFileAddress = c_strWebUpdateUrl & "SensorFastLane/Updates.exe"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Updates.exe"
                     If File.Exists(strLocalFilePath) Then
                         File.Delete(strLocalFilePath)
@@ -347,7 +347,7 @@ Public Class frmSystemSetup_TDFL
                 ProgressBar1.Value = 5
                 ProgressBar1.PerformStep()
                 If blnUpdate_Program Then
-                    strWebFileAddress = "http://updates.example/z01/_downloads/SensorFastLane/SensorDataFastLane.exe"
+                    strWebFileAddress = c_strWebUpdateUrl & "SensorFastLane/SensorDataFastLane.exe"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\SensorDataFastLane.web"
                     If File.Exists(strLocalFilePath) Then
                         File.Delete(strLocalFilePath)

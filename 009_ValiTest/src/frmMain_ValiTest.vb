@@ -109,13 +109,12 @@ Public Class frmMain_ValiTest
             ' Autopilot starts off; only a successful ApplyAutopilot turns it on.
             g_RunAutoPilot.Enabled = False
             ' Element 0 is the executable path, so any length other than 1 means arguments
-            ' were given.
-            If strCMDArray.Length <> 1 Then
+            ' were given; in DLL mode the host's template is read with or without them.
+            If strCMDArray.Length <> 1 OrElse g_blnOpenAsDll Then
                 'user give a command line to state what autopilot template to be used
                 If g_blnOpenAsDll Then
                     ' In DLL mode the template comes from PreSelectedVATPath set by the host,
-                    ' not from the arguments. It is still read only when the host process has
-                    ' arguments.
+                    ' not from the arguments.
                     If Len(PreSelectedVATPath) Then
                         If Not IO.File.Exists(PreSelectedVATPath) Then
                             MessageBox.Show("The " & modSystem_ValiTest.EPI_ProductName_VT & " Autopilot Template (.vat) file path is invalid. " & vbCrLf & PreSelectedVATPath, "User Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

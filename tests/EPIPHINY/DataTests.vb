@@ -68,10 +68,12 @@ Public Class DataTests
         Return objProject
     End Function
 
-    ''' <summary>The project's dataset normalised from Demo.mdb, with the given (location, parameter,
-    ''' result) rows.</summary>
+    ''' <summary>The project's new Access dataset made from Demo.mdb and normalised, with the given
+    ''' (location, parameter, result) rows.</summary>
     Private Shared Function NewDataset(ByVal ParamArray aRows()() As String) As String
         Dim strDB As String = NewProject().ProjectCurrentSelectedDB
+        File.Delete(strDB)
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", strDB)))
         Assert.True(CBool(M("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
         For Each aRow() As String In aRows
             Exec(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES ('2020-01-01 00:00:00', @p0, @p1, @p2)", aRow)
@@ -227,7 +229,7 @@ Public Class DataTests
         Dim aArgs() As Object = {True, False, True, True, New clsResultStatistics, New Form}
         Using objWatcher As New DialogWatcher
             M("modGroup", "ExamDatasetAndLoadupData", aArgs)
-            Assert.Equal("", String.Join(" / ", objWatcher.Messages))
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
         End Using
         Dim objStat As clsResultStatistics = CType(aArgs(4), clsResultStatistics)
         Assert.Equal(3, objStat.TotalRecordsNumber)
@@ -407,9 +409,7 @@ Public Class DataTests
     ''' the major soil type picked.</summary>
     <Fact>
     Public Sub LithologyQueryFiltersBoringLogsByMajor()
-        Dim objProject As clsEpiphinyProject = NewProject()
-        Dim strDB As String = objProject.ProjectCurrentSelectedDB
-        File.Copy(CStr(G("modSystem", "g_strApplPath")) & "\Templates\Demo.mdb", strDB, True)
+        Dim strDB As String = NewDataset()
         For Each aRow() As Object In {New Object() {"B-1", 0.0, 2.0, "SAND"}, New Object() {"B-1", 2.0, 5.0, "CLAY"}, New Object() {"B-2", 0.0, 3.0, "SAND"}}
             Exec(strDB, "INSERT INTO tBoringLog (SiteID, Type, LayerTop, LayerBottom, Major) VALUES (@p0, 'Boring', @p1, @p2, @p3)", aRow)
         Next

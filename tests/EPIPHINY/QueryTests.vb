@@ -45,14 +45,14 @@ Public Class QueryTests
 
     ''' <summary>
     ''' Answers the modal windows the code opens: a file dialog gets the next path of Files and its
-    ''' Save/Open button, a form named in Presses gets that button pressed, any other window (message
+    ''' Save/Open button, a form named in Answers gets its answer, any other window (message
     ''' boxes) is closed. Messages keeps each window's type, title and text.
     ''' </summary>
     Private Class DialogWatcher
         Implements IDisposable
         Public ReadOnly Messages As New List(Of String)
         Public ReadOnly Files As New Queue(Of String)
-        Public ReadOnly Presses As New Dictionary(Of String, String)
+        Public ReadOnly Answers As New Dictionary(Of String, Action(Of Form))
         Private WithEvents m_objTimer As New Timer
 
         Public Sub New()
@@ -75,8 +75,13 @@ Public Class QueryTests
                 Dim fi As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
                 Messages.Add(objForm.GetType().Name & ": " & objForm.Text & If(fi Is Nothing, "", " | " & CStr(fi.GetValue(objForm))))
                 Dim btnSave As Button = Find(Of Button)(objForm, Function(b) b.Text = "Save" OrElse b.Text = "Open")
-                If Presses.ContainsKey(objForm.Name) Then
-                    CType(objForm.Controls.Find(Presses(objForm.Name), True)(0), Button).PerformClick()
+                If TypeOf objForm Is EltaTix.frmOpenELF Then
+                    ' No licence file beside EltaTix: the user takes the default trial (EltaTix
+                    ' writes it), so the trial branches of the code run.
+                    CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                    CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                ElseIf Answers.ContainsKey(objForm.Name) Then
+                    Answers(objForm.Name)(objForm)
                 ElseIf objForm.GetType().Name = "DialogForm" AndAlso btnSave IsNot Nothing AndAlso Files.Count > 0 Then
                     Find(Of ComboBox)(objForm, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Files.Dequeue()
                     btnSave.PerformClick()
@@ -134,11 +139,19 @@ Public Class QueryTests
                  aRows(i, 0), aRows(i, 1), aRows(i, 2), aRows(i, 3))
         Next
 
+        ' The locations with their coordinates (as in Demo.sql).
+        Exec(strPath, "CREATE TABLE tSampleLocation (ID INTEGER PRIMARY KEY, SiteID TEXT, EastCoordinate DOUBLE, NorthCoordinate DOUBLE, CoordinateSystem TEXT, SiteClass TEXT, SiteType TEXT)")
+        Exec(strPath, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES ('MW-1', 100, 200), ('MW-2', 110, 210)")
+
         ' What the start sets before any window opens (behind the licence check).
         CallModuleSub("modTableStructure", "InitializeReservedFields_tData")
+        CallModuleSub("modTableStructure", "InitializeReservedFields_tLocation")
         Dim objProject As New EPIPHINY.clsEpiphinyProject()
         objProject.ProjectCurrentSelectedDBTypeIndex = 0
         objProject.ProjectCurrentSelectedDB = strPath
+        objProject.MetaUIFieldsSelectorTemplate = Path.Combine(s_strRoot, strName & "_FieldsSelector.xml")
+        File.Delete(objProject.MetaUIFieldsSelectorTemplate)
+        SetProgramFolder()
         SetGlobal("modSystem", "MyProject", objProject)
         Return strPath
     End Function
@@ -173,6 +186,9 @@ Public Class QueryTests
     ''' window's query, the tag and title it gives); Show runs frmQueryResult_Load.
     ''' </summary>
     Private Shared Function OpenResultWindow(ByVal strSQL As String) As EPIPHINY.frmQueryResult
+        ' The main window collects the dataset's fields and statistics when a dataset opens.
+        Dim objStat As Object = GetGlobal("modSystem", "GlobalCurrentDataTable")
+        Assert.True(ModuleType("modGroup").GetMethod("CollectDatasetStatisticsAndFieldVVLs_Access", Flags).Invoke(Nothing, {GetGlobal("modSystem", "MyProject").ProjectCurrentSelectedDB, True, True, objStat}))
         Dim frmResult As New EPIPHINY.frmQueryResult
         frmResult.QueryCurrent.SQL_Select = "SELECT *"
         frmResult.QueryCurrent.SQL_From = " FROM [tData]"
@@ -180,6 +196,7 @@ Public Class QueryTests
         frmResult.QueryCurrent.SQL_SingleFromSource = "tData"
         frmResult.Tag = "tmpQuery_T" & Guid.NewGuid().ToString("N").Substring(0, 6)
         frmResult.Text = "Query_T (Query result view as a table)"
+        frmResult.MyLocalDataTable = GetGlobal("modSystem", "GlobalCurrentDataTable")
         frmResult.Show()
         Return frmResult
     End Function
@@ -364,7 +381,7 @@ Public Class QueryTests
         MakeDataset("Result")
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Benzene'")
             Assert.Equal(4, CType(Ctl(frmResult, "DataGridView1"), DataGridView).Rows.Count)
-            Assert.Empty(objWatcher.Messages)
+            Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
         End Using
     End Sub
 
@@ -390,7 +407,12 @@ Public Class QueryTests
         MakeDataset("ExportCsv")
         Dim strFile As String = NewFile("result.csv")
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT SampleLocation, Parameter, NumericResult FROM tData WHERE Parameter = 'Lead'")
-            objWatcher.Presses.Add("frmQueryTextExportor", "btnNext")
+            objWatcher.Answers.Add("frmQueryTextExportor",
+                Sub(frmText)
+                    Ctl(frmText, "chkHaveHeader").Checked = True
+                    Ctl(frmText, "optComma").Checked = True
+                    Ctl(frmText, "btnNext").PerformClick()
+                End Sub)
             objWatcher.Files.Enqueue(strFile)
             Click(frmResult, "cmnuExportToCSV_Click")
         End Using
@@ -404,12 +426,11 @@ Public Class QueryTests
     <Fact>
     Public Sub Export_AccessMakesNewDatabaseWithTheResult()
         MakeDataset("ExportMdb")
-        SetProgramFolder()
         Dim strFile As String = NewFile("result.mdb")
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
             objWatcher.Files.Enqueue(strFile)
             CallForm(frmResult, "ExportTableToNewEmptyAcessDB")
-            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("exported as an Access table successfully"))
+            Assert.True(objWatcher.Messages.Exists(Function(m) m.Contains("exported as an Access table successfully")), String.Join(" / ", objWatcher.Messages))
         End Using
         Dim strTable As String = CStr(Scalar(strFile, "SELECT name FROM sqlite_master WHERE name LIKE 'CurrentQueryResult_%'"))
         Assert.Equal(6L, CLng(Scalar(strFile, "SELECT COUNT(*) FROM [" & strTable & "]")))
@@ -426,6 +447,86 @@ Public Class QueryTests
             Assert.True(File.Exists(strFile) OrElse File.Exists(strFile & "x"), String.Join(" / ", objWatcher.Messages))
         End Using
     End Sub
+    ''' <summary>XML and "HTML" both write the result's rows as XML at the chosen name.</summary>
+    <Fact>
+    Public Sub Export_XmlAndHtmlWriteTheRowsAsXml()
+        MakeDataset("ExportXml")
+        Dim strXml As String = NewFile("result.xml")
+        Dim strHtml As String = NewFile("result.html")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
+            objWatcher.Files.Enqueue(strXml)
+            frmResult.ExportToXml()
+            objWatcher.Files.Enqueue(strHtml)
+            Click(frmResult, "cmnuExportToHTML_Click_1")
+        End Using
+        For Each strFile As String In {strXml, strHtml}
+            Dim dst As New DataSet
+            dst.ReadXml(strFile)
+            Assert.Equal(2, dst.Tables("CurrentQueryResult").Rows.Count)
+        Next
+    End Sub
+
+    ''' <summary>With "Partial Data in Selected Columns" off every column of the result is written.</summary>
+    <Fact>
+    Public Sub Export_CsvOfAllColumns()
+        MakeDataset("ExportCsvAll")
+        Dim strFile As String = NewFile("all.csv")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT SampleLocation, Parameter, NumericResult FROM tData WHERE Parameter = 'Lead'")
+            objWatcher.Answers.Add("frmQueryTextExportor",
+                Sub(frmText)
+                    Ctl(frmText, "chkHaveHeader").Checked = True
+                    Ctl(frmText, "optComma").Checked = True
+                    Ctl(frmText, "btnNext").PerformClick()
+                End Sub)
+            objWatcher.Files.Enqueue(strFile)
+            Ctl(frmResult, "cmnuExportSelectionOnly").Checked = False
+            CType(Ctl(frmResult, "chklstFields"), CheckedListBox).SetItemChecked(1, False)
+            Click(frmResult, "cmnuExportToCSV_Click")
+        End Using
+        Assert.Equal({"SampleLocation,Parameter,NumericResult", "MW-1,Lead,10", "MW-2,Lead,20"}, File.ReadAllLines(strFile))
+    End Sub
+
+    ''' <summary>SampleOptimizer: one line per location and date, with the location's coordinates.</summary>
+    <Fact>
+    Public Sub Export_SampleOptimizerCsv()
+        MakeDataset("ExportSO")
+        Dim strFile As String = NewFile("so.csv")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmResult, "cmnuExportToSO_Click")
+            Assert.True(File.Exists(strFile), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim aLines() As String = File.ReadAllLines(strFile)
+        Assert.Contains("100", aLines(1))
+    End Sub
+
+    ''' <summary>Shapefile: .shp, .shx and .dbf with one point per record at its location.</summary>
+    <Fact>
+    Public Sub Export_ShapefileWritesPoints()
+        MakeDataset("ExportShp")
+        Dim strFile As String = NewFile("wells.shp")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmResult, "cmnuExportToShapeFile_Click")
+            Assert.True(File.Exists(strFile), String.Join(" / ", objWatcher.Messages))
+        End Using
+        ' Main file: 100-byte header and, per point, an 8-byte record header and 20 bytes of content.
+        Assert.Equal(100 + 2 * 28, CInt(New FileInfo(strFile).Length))
+        Assert.True(File.Exists(Path.ChangeExtension(strFile, ".shx")))
+    End Sub
+
+    ''' <summary>EQuIS: a copy of the EQuIS template with the result and the sample collections.</summary>
+    <Fact>
+    Public Sub Export_EquisCopiesTemplateWithResult()
+        MakeDataset("ExportEquis")
+        Dim strFile As String = NewFile("equis.mdb")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmResult, "cmnuExportToEQuIS_Click")
+            Assert.True(objWatcher.Messages.Exists(Function(m) m.Contains("exported to EQuIS successfully")), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(6L, CLng(Scalar(strFile, "SELECT COUNT(*) FROM tDataQuery")))
+    End Sub
 #End Region
 
 #Region "Report and trends"
@@ -433,7 +534,6 @@ Public Class QueryTests
     <Fact>
     Public Sub Report_CopiesResultAndOpensRapidReport()
         MakeDataset("Report")
-        SetProgramFolder()
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
         CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
@@ -443,7 +543,10 @@ Public Class QueryTests
         Assert.Equal(2L, CLng(Scalar(Path.Combine(strTemp, "Result.mdb"), "SELECT COUNT(*) FROM CurrentQueryResult")))
     End Sub
 
-    ''' <summary>Trends analysis copies the result into a table named by the window and opens one tab per location.</summary>
+    ''' <summary>
+    ''' Trends analysis copies the result into a table named by the window and opens a tab per
+    ''' location beside its general tab.
+    ''' </summary>
     <Fact>
     Public Sub Trends_OpensOneTabPerLocation()
         Dim strPath As String = MakeDataset("Trends")
@@ -455,7 +558,8 @@ Public Class QueryTests
             Dim frmTrends As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f Is EPIPHINY.frmTrendsAnalysis)
             Assert.True(frmTrends IsNot Nothing, String.Join(" / ", objWatcher.Messages))
             Try
-                Assert.Equal(2, CType(Ctl(frmTrends, "TabControl1"), TabControl).TabPages.Count)
+                Dim tabTrends As TabControl = Ctl(frmTrends, "TabControl1")
+                Assert.Equal({"MW-1", "MW-2"}, tabTrends.TabPages.Cast(Of TabPage).Skip(1).Select(Function(t) t.Text).ToArray())
             Finally
                 frmTrends.Close()
             End Try

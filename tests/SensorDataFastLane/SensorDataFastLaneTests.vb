@@ -25,21 +25,17 @@ Public Class SensorDataFastLaneTests
     End Function
 
     ''' <summary>Answers message boxes with Yes/OK, lets frmSetup go on, and runs check on frmShowTable.</summary>
-    Private Function Driver(ByVal messages As List(Of String), ByVal check As Action(Of SensorDataFastLane.frmShowTable)) As Action(Of Form)
+    Private Function Driver(ByVal messages As List(Of String), ByVal check As Action(Of SensorDataFastLane.frmShowTable), Optional ByVal other As Action(Of Form) = Nothing) As Action(Of Form)
         Return Sub(f As Form)
                    If IsMessageBox(f) Then
-                       messages.Add(MessageText(f) & " / " & f.Text & " / " & Environment.StackTrace)
+                       messages.Add(MessageText(f))
                        f.DialogResult = DialogResult.Yes
                    ElseIf TypeOf f Is SensorDataFastLane.frmSetup Then
                        CallPrivate(f, "btnNext_Click", f, EventArgs.Empty)
                    ElseIf TypeOf f Is SensorDataFastLane.frmShowTable Then
-                       Try
                        check(CType(f, SensorDataFastLane.frmShowTable))
-                       Catch ex As Exception
-                       messages.Add(ex.ToString())
-                       End Try
-                   Else
-                       messages.Add("FORM " & f.GetType().FullName)
+                   ElseIf other IsNot Nothing Then
+                       other(f)
                    End If
                End Sub
     End Function
@@ -108,39 +104,193 @@ Public Class SensorDataFastLaneTests
         End Using
     End Sub
 
+    ''' <summary>Runs route 1 (no files listed) and hands the frmShowTable it opens to body, with the graph tab shown.</summary>
+    Private Sub RunOnTarget(ByVal strDb As String, ByVal strWork As String, ByVal messages As List(Of String), ByVal body As Action(Of SensorDataFastLane.frmShowTable), Optional ByVal other As Action(Of Form) = Nothing)
+        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+            WithModalDriver(Driver(messages,
+                Sub(st As SensorDataFastLane.frmShowTable)
+                    GetControl(Of TabControl)(st, "TabControl1").SelectedIndex = 1
+                    body(st)
+                    CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
+                End Sub, other),
+                Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub RunWithNoFilesShowsTheTargetGweOnTheChartWithItsMenu()
         Dim strWork As String = NewWorkFolder("route1")
         Dim strDb As String = Path.Combine(strWork, "target.mdb")
         MakeGemsDatabase(strDb, GWE, "MW-1", 12, 800)
+        AddReadings(strDb, "Flow Rate", "MW-1", 12, 50, 0.25, 0)
         Dim messages As New List(Of String)
         Dim intPoints As Integer = -1
-        Dim strSwl As String = Nothing
-        Console.Error.WriteLine("T1")
-        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
-        Console.Error.WriteLine("T2")
-            WithModalDriver(Driver(messages,
-                Sub(st As SensorDataFastLane.frmShowTable)
-                    messages.Add("T3")
-                    GetControl(Of TabControl)(st, "TabControl1").SelectedIndex = 1
-                    Dim chart As Gigasoft.ProEssentials.Pesgo = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll")
-                    intPoints = chart.PeData.Points
-                    ' custom menu item 1: assign the GWE under the cursor as static water level
-                    chart.PeUserInterface.Cursor.Subset = 0
-                    chart.PeUserInterface.Cursor.Point = 2
-                    messages.Add("T3b " & intPoints)
-                    chart.RaiseCustomMenu(1)
-                    messages.Add("T3c")
-                    strSwl = GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text
-                    CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
-                End Sub),
-                Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
-        Console.Error.WriteLine("T4")
-        End Using
-        Console.Error.WriteLine("T5 " & String.Join(" | ", messages.ToArray()))
-        Assert.True(messages.Count = 0, String.Join(" | ", messages.ToArray()))
+        Dim strSwl As String = Nothing, strSc As String = Nothing
+        RunOnTarget(strDb, strWork, messages,
+            Sub(st As SensorDataFastLane.frmShowTable)
+                Dim chart As Gigasoft.ProEssentials.Pesgo = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll")
+                intPoints = chart.PeData.Points
+                ' custom menu: 1 the GWE under the cursor is the static water level, 2 drawdown, 3 specific capacity
+                chart.PeUserInterface.Cursor.Subset = 0
+                chart.PeUserInterface.Cursor.Point = 2
+                chart.RaiseCustomMenu(1)
+                chart.RaiseCustomMenu(2)
+                chart.PeUserInterface.Cursor.Point = 5
+                chart.RaiseCustomMenu(3)
+                strSwl = GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text
+                strSc = GetControl(Of TextBox)(st, "txtSpecificCapacity").Text
+            End Sub)
+        Assert.Equal(New String() {"Not ready yet"}, messages.ToArray())
         Assert.Equal(12, intPoints)
         Assert.Equal("800.5", strSwl)
+        ' flow rate in effect at 13:00 is 51.25, pumping level 801.25
+        Assert.Equal(CStr(51.25 / (800.5 - 801.25)), strSc)
+    End Sub
+
+    <Fact>
+    Public Sub BarometricCorrectionShiftsTheGweAndMoreOptionsSavesItAsATable()
+        Dim strWork As String = NewWorkFolder("bp")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 12, 800)
+        AddReadings(strDb, "Barometric Pressure", "BARO", 12, 30, 0.25, -30)
+        Dim messages As New List(Of String)
+        Dim adblY() As Double = Nothing
+        RunOnTarget(strDb, strWork, messages,
+            Sub(st As SensorDataFastLane.frmShowTable)
+                CallPrivate(st, "cmnuBP_Click", st, EventArgs.Empty)
+                Dim chart As Gigasoft.ProEssentials.Pesgo = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll")
+                ' correction starts at BP point 4 (11:30)
+                chart.PeUserInterface.Cursor.Subset = 3
+                chart.PeUserInterface.Cursor.Point = 4
+                chart.RaiseCustomMenu(5)
+                adblY = CType(GetPrivate(st, "adblY"), Double()).Clone()
+                CallPrivate(st, "cmnuExportGWEBPC_Click", st, EventArgs.Empty)
+            End Sub,
+            Sub(f As Form)
+                If TypeOf f Is SensorDataFastLane.frmUserInputBP OrElse TypeOf f Is SensorDataFastLane.frmUserInputBPCorrection Then
+                    GetControl(Of TextBox)(f, "txtFactorInput").Text = "0.5"
+                    CallPrivate(f, "btnOK_Click", f, EventArgs.Empty)
+                End If
+            End Sub)
+        Assert.Equal(800.75, adblY(3))
+        ' 802.75 + 0.5 × (BP 32.75 − BP 31.0)
+        Assert.Equal(803.625, adblY(11))
+        Assert.Equal(New String() {"GWE-BPC is saved as MW1_GWEbpc_t01"}, messages.ToArray())
+        Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM MW1_GWEbpc_t01"))
+        Assert.Equal(803.625, CDbl(ScalarOf(strDb, "SELECT MAX(CAST(TextResult AS REAL)) FROM MW1_GWEbpc_t01")))
+    End Sub
+
+    <Fact>
+    Public Sub MoreOptionsSaveGweDrawdownAndSpecificCapacity()
+        Dim strWork As String = NewWorkFolder("options")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb")
+        Dim strTxt As String = Path.Combine(strWork, "sc.txt")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 12, 800)
+        Dim messages As New List(Of String)
+        Dim dlg As FileDialog = Nothing
+        RunOnTarget(strDb, strWork, messages,
+            Sub(st As SensorDataFastLane.frmShowTable)
+                GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text = "805"
+                CallPrivate(st, "cmnuExportDD_Click", st, EventArgs.Empty)
+                CallPrivate(st, "cmnuExportGWE_Click", st, EventArgs.Empty)
+                GetControl(Of TextBox)(st, "txtFlowRate").Text = "50"
+                GetControl(Of TextBox)(st, "txtStaticWaterLevel").Text = "120"
+                GetControl(Of TextBox)(st, "txtPumpingLevel").Text = "100"
+                dlg = GetControl(Of SaveFileDialog)(st, "SaveFileDialog1")
+                CallPrivate(st, "cmnuSaveSC_Click", st, EventArgs.Empty)
+            End Sub,
+            Sub(f As Form) AnswerFileDialog(dlg, strTxt))
+        Assert.Equal(3, messages.Count)
+        Assert.Equal("DrawDown is saved as MW1_DD_t01", messages(0))
+        Assert.Equal(12L, CountRows(strDb, "SELECT COUNT(*) FROM MW1_DD_t01"))
+        Assert.Equal(5.0, CDbl(ScalarOf(strDb, "SELECT MAX(CAST(TextResult AS REAL)) FROM MW1_DD_t01")))
+        Assert.Equal(12L, CountRows(strDb, "SELECT COUNT(*) FROM MW1_GWEexp_01"))
+        Assert.Contains("= 2.5", File.ReadAllText(strTxt, System.Text.Encoding.Unicode))
+    End Sub
+
+    <Fact>
+    Public Sub FindDbWritesTheChosenDatabaseToTheIni()
+        Dim strWork As String = NewWorkFolder("finddb")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb"), strOther As String = Path.Combine(strWork, "other.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 2, 800)
+        MakeGemsDatabase(strOther, GWE, "MW-2", 2, 700)
+        Dim messages As New List(Of String)
+        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+            WithModalDriver(Driver(messages, Nothing, Sub(f As Form) AnswerFileDialog(GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1"), strOther)),
+                Sub() CallPrivate(frm, "btnFindGEMSDB_Click", frm, EventArgs.Empty))
+            Assert.Equal(strOther, GetControl(Of TextBox)(frm, "txtDB").Text)
+        End Using
+        SetGlobal("g_strDefaultDatabasePath", "")
+        CallModule("ReadAndFillSystemINI", Path.Combine(ProgramFolder(), "SensorDataFastLane.ini"), False, "")
+        Assert.Equal(strOther, GetGlobal("g_strDefaultDatabasePath"))
+    End Sub
+
+    ''' <summary>005 opens the window with its remembered folders: Add Files starts in the folder 005 handed on.</summary>
+    <Fact>
+    Public Sub AddFilesStartsInTheFolderEpiphinyHandsOn()
+        Dim strWork As String = NewWorkFolder("aifolder")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb"), strCsv As String = Path.Combine(strWork, "MW-1.csv")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 2, 800)
+        File.WriteAllText(strCsv, "Date,Time,Value")
+        WriteProgramIni(strDb, strWork)
+        Dim objGiven As New EltaTix.clsAiFolder
+        objGiven.SelectIndex = 2
+        objGiven.FixedFolder = strWork
+        Dim strStart As String = Nothing
+        Using frm As New SensorDataFastLane.frmMain_TDFL
+            frm.AiFolder.CopyAllFrom(objGiven)
+            frm.Show()
+            Application.DoEvents()
+            Dim dlg As OpenFileDialog = GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1")
+            WithModalDriver(Driver(New List(Of String), Nothing, Sub(f As Form)
+                                                                    strStart = dlg.InitialDirectory
+                                                                    AnswerFileDialog(dlg, strCsv)
+                                                                End Sub),
+                Sub() CallPrivate(frm, "btnAddFiles_Click", frm, EventArgs.Empty))
+            Assert.Equal(strCsv, GetControl(Of ListBox)(frm, "lstFiles").Items(1).ToString())
+        End Using
+        Assert.Equal(strWork, strStart)
+    End Sub
+
+    <Fact>
+    Public Sub SystemSetupDeletesDuplicateReadings()
+        Dim strWork As String = NewWorkFolder("dups")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 4, 800)
+        AddReadings(strDb, GWE, "MW-1", 2, 800, 0.25, 0)
+        WriteProgramIni(strDb, strWork)
+        Dim messages As New List(Of String)
+        Using frm As New SensorDataFastLane.frmSystemSetup_TDFL
+            frm.Show()
+            WithModalDriver(Driver(messages, Nothing, Sub(f As Form)
+                                                          CallPrivate(f, "btnDeleteDups_Click", f, EventArgs.Empty)
+                                                          CallPrivate(f, "btnClose_Click", f, EventArgs.Empty)
+                                                      End Sub),
+                Sub() CallPrivate(frm, "btnDeleteDups_Click", frm, EventArgs.Empty))
+        End Using
+        Assert.Equal(1, messages.Count)
+        Assert.Equal(4L, CountRows(strDb, "SELECT COUNT(*) FROM tData"))
+    End Sub
+
+    <Fact>
+    Public Sub SystemSetupResamplesTheGweOfALocation()
+        Dim strWork As String = NewWorkFolder("resample")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 12, 800)
+        WriteProgramIni(strDb, strWork)
+        Dim messages As New List(Of String)
+        Using frm As New SensorDataFastLane.frmSystemSetup_TDFL
+            frm.Show()
+            CallPrivate(frm, "lnkLoadLocs_LinkClicked", frm, New LinkLabelLinkClickedEventArgs(Nothing))
+            WithModalDriver(Driver(messages, Nothing, Sub(f As Form)
+                                                          GetControl(Of TextBox)(f, "txtCount").Text = "3"
+                                                          CallPrivate(f, "btnRUN_Click", f, EventArgs.Empty)
+                                                          CallPrivate(f, "btnClose_Click", f, EventArgs.Empty)
+                                                      End Sub),
+                Sub() CallPrivate(frm, "btnResample_Click", frm, EventArgs.Empty))
+        End Using
+        Assert.Equal(1, messages.Count)
+        Assert.Equal(4L, CountRows(strDb, "SELECT COUNT(*) FROM tData"))
     End Sub
 
     <Fact>
@@ -157,6 +307,7 @@ Public Class SensorDataFastLaneTests
             lst.Items.Add(strSource)
             WithModalDriver(Driver(messages,
                 Sub(st As SensorDataFastLane.frmShowTable)
+                    GetControl(Of TabControl)(st, "TabControl1").SelectedIndex = 1
                     blnChart = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll").PeData.Points > 0
                     CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
                 End Sub),
@@ -189,6 +340,60 @@ Public Class SensorDataFastLaneTests
         End Using
         Assert.Contains(messages, Function(m) m.Contains("csv"))
         Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'"))
+    End Sub
+
+    ''' <summary>
+    ''' System Updates against a server on this machine: the missing template comes through 008's frmDownload,
+    ''' then the version file, then the component the web version file says is newer (the help file).
+    ''' </summary>
+    <Fact>
+    Public Sub SystemUpdateDownloadsTheNewerHelpFromTheUpdateSite()
+        Dim strSite As String = NewWorkFolder("site")
+        Directory.CreateDirectory(Path.Combine(strSite, "Templates"))
+        Directory.CreateDirectory(Path.Combine(strSite, "SensorFastLane"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), Path.Combine(strSite, "Templates", "ValidValueListTemplate.xml"))
+        File.WriteAllText(Path.Combine(strSite, "SensorFastLane", "help.chm"), "help 1.1")
+        Dim ver As Version = LibraryAssembly.GetName().Version
+        Dim tbl As New DataTable("FieldsValidValueList")
+        For Each c As String In New String() {"FieldTableName", "FieldName", "FieldDataFormat", "FieldValidValue", "FieldDescription", "FieldFlag"}
+            tbl.Columns.Add(c)
+        Next
+        tbl.Rows.Add("RealFlowVersion", "RealFlow", ver.Major, ver.Minor, ver.Build, False)
+        tbl.Rows.Add("RealFlowVersion", "Template", 1, 0, 0, False)
+        tbl.Rows.Add("RealFlowVersion", "Help", 1, 1, 0, False)
+        tbl.Rows.Add("RealFlowVersion", "UpdateVersion", 1, 0, 0, False)
+        Dim dts As New DataSet
+        dts.Tables.Add(tbl)
+        dts.WriteXml(Path.Combine(strSite, "RealFlow.version.xml"))
+        ' the program's own folder (the test host's): Templates and Help ship with it, the template and version file do not
+        Dim strTemplate As String = Path.Combine(ProgramFolder(), "Templates", "ValidValueListTemplate.xml")
+        Dim strHelp As String = Path.Combine(ProgramFolder(), "Help", "help.chm")
+        Dim strVersion As String = Path.Combine(ProgramFolder(), "System", "RealFlow.version")
+        Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
+        Directory.CreateDirectory(Path.GetDirectoryName(strHelp))
+        For Each f As String In New String() {strTemplate, strHelp, strVersion}
+            File.Delete(f)
+        Next
+        Dim messages As New List(Of String)
+        Using objServer As New LocalWebServer(strSite)
+            Environment.SetEnvironmentVariable("SensorDataFastLane_WebDownloadUrl", objServer.BaseUrl)
+            Environment.SetEnvironmentVariable("SensorDataFastLane_WebUpdateUrl", objServer.BaseUrl)
+            Using frm As New SensorDataFastLane.frmSystemSetup_TDFL
+                frm.Show()
+                WithModalDriver(Driver(messages, Nothing, Sub(f As Form) CallPrivate(f, "btnOK_Click", f, EventArgs.Empty)),
+                    Sub() CallPrivate(frm, "btnUpdate_Click", frm, EventArgs.Empty))
+            End Using
+        End Using
+        Try
+            Assert.Equal(New String() {"The help file has been updated to the latest edition."}, messages.ToArray())
+            Assert.Equal("help 1.1", File.ReadAllText(strHelp))
+            Assert.True(File.Exists(strTemplate))
+            Assert.Equal(File.ReadAllText(Path.Combine(strSite, "RealFlow.version.xml")), File.ReadAllText(strVersion))
+        Finally
+            For Each f As String In New String() {strTemplate, strHelp, strVersion}
+                File.Delete(f)
+            Next
+        End Try
     End Sub
 
 End Class

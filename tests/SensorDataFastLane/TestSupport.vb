@@ -56,7 +56,7 @@ Public Module TestSupport
         Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
             cnn.Open()
             Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
-                cmd.CommandText = "CREATE TABLE tData (ID INTEGER PRIMARY KEY AUTOINCREMENT, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, Units TEXT, TextResult TEXT, NumericResult DOUBLE, GraphicResult DOUBLE, Medium TEXT, Source TEXT)"
+                cmd.CommandText = "CREATE TABLE tData (ID INTEGER PRIMARY KEY AUTOINCREMENT, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, Units TEXT, TextResult TEXT, NumericResult DOUBLE, GraphicResult DOUBLE, Medium TEXT, Source TEXT, Qualifier TEXT, DetectionLimit DOUBLE, RDL DOUBLE, PQL DOUBLE, Modifier TEXT)"
                 cmd.ExecuteNonQuery()
                 cmd.CommandText = "CREATE TABLE tWell (SiteID TEXT PRIMARY KEY, ReferenceElevation DOUBLE, SensorDepth DOUBLE)"
                 cmd.ExecuteNonQuery()
@@ -76,6 +76,44 @@ Public Module TestSupport
                 Next
             End Using
         End Using
+    End Sub
+
+    ''' <summary>More hourly readings (value start + i × step), the first at 2020-05-01 08:00 plus intMinutes.</summary>
+    Public Sub AddReadings(ByVal strPath As String, ByVal strParameter As String, ByVal strLocation As String, ByVal intRows As Integer, ByVal dblStart As Double, ByVal dblStep As Double, ByVal intMinutes As Integer)
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            For i As Integer = 0 To intRows - 1
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                    cmd.CommandText = "INSERT INTO tData (SampleDate, SampleLocation, Parameter, Units, TextResult, NumericResult, GraphicResult, Medium) VALUES (@d, @l, @p, 'x', @t, @n, @n, 'Water')"
+                    cmd.Parameters.AddWithValue("@d", New DateTime(2020, 5, 1, 8, 0, 0).AddMinutes(intMinutes).AddHours(i).ToString("yyyy-MM-dd HH:mm:ss"))
+                    cmd.Parameters.AddWithValue("@l", strLocation)
+                    cmd.Parameters.AddWithValue("@p", strParameter)
+                    cmd.Parameters.AddWithValue("@t", CStr(dblStart + i * dblStep))
+                    cmd.Parameters.AddWithValue("@n", dblStart + i * dblStep)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    Public Function ScalarOf(ByVal strDbPath As String, ByVal strSql As String) As Object
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strDbPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Public Function GetPrivate(ByVal obj As Object, ByVal strName As String) As Object
+        Return obj.GetType().GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
+    End Function
+
+    ''' <summary>Answers Mono's open/save dialog window of dlg: types strPath as the file name and presses Open/Save.</summary>
+    Public Sub AnswerFileDialog(ByVal dlg As FileDialog, ByVal strPath As String)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), ComboBox).Text = strPath
+        CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button).PerformClick()
     End Sub
 
     Public Function CountRows(ByVal strDbPath As String, ByVal strSql As String) As Long

@@ -16,42 +16,34 @@ Partial Public Class ValiTestTests
         Dim tModule As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modSystem_ValiTest")
         tModule.GetMethod("ReadAndFillSystemINI").Invoke(Nothing, New Object() {Path.Combine(strFolder, "OBVIRO", "System", "ValiTest.ini"), False, "", True})
         Dim objInput As New ValiTest.clsValiTestInput With {.InputFilePath = strInputPath}
-        Assert.True(objInput.PopulateAllItemInfo())
+        Assert.True(objInput.PopulateAllItemInfo(), String.Join(" | ", lstMessages))
         CType(GetGlobal("g_aAllFiles"), ArrayList).Clear()
         CType(GetGlobal("g_aAllFiles"), ArrayList).Add(objInput)
     End Sub
 
-    ''' <summary>
-    ''' Import: frmPreOpen picks the first table, frmFieldMatching fills the output fields from the
-    ''' input's headers and runs the import into a copy of Templates\template.mdb, then opens the
-    ''' report on the table it built.
-    ''' </summary>
-    <Theory>
-    <InlineData(".csv")>
-    <InlineData(".mdb")>
-    Public Sub ImportBuildsTheOutputTableAndOpensTheReport(ByVal strType As String)
-        Dim strInput As String = NewDataset("Lab")
-        If strType = ".csv" Then
-            strInput = Path.ChangeExtension(strInput, ".csv")
-            File.WriteAllText(strInput, "Location,SampleDate,Chemical,TextResult,Medium,Unit" & vbCrLf & _
-                "MW-1,2020-01-02,Benzene,12.5,Water,ug/L" & vbCrLf & "MW-2,2020-01-02,Benzene,<1,Water,ug/L" & vbCrLf & _
-                "MW-2,2020-02-03,Toluene,ND,Water,ug/L" & vbCrLf)
-        End If
-        SetUpImport(strInput)
+    ' A CSV lab file made for the test.
+    Private Shared Function NewCsv() As String
+        Dim strInput As String = Path.ChangeExtension(NewDataset("Lab"), ".csv")
+        File.WriteAllText(strInput, "Location,SampleDate,Chemical,TextResult,Medium,Unit" & vbCrLf & _
+            "MW-1,2020-01-02,Benzene,12.5,Water,ug/L" & vbCrLf & "MW-2,2020-01-02,Benzene,<1,Water,ug/L" & vbCrLf & _
+            "MW-2,2020-02-03,Toluene,ND,Water,ug/L" & vbCrLf)
+        Return strInput
+    End Function
 
+    ' RunValiTest's chain: frmPreOpen picks the first table, frmFieldMatching (filled by AutoFill
+    ' unless an autopilot fills it) runs the import; actOnReport sees the report it opens.
+    Private Shared Function RunImport(ByVal strInput As String, ByVal blnAutoFill As Boolean, ByVal actOnReport As Action(Of ValiTest.frmReport)) As ValiTest.frmFieldMatching
         Dim frmPre As New ValiTest.frmPreOpen
         frmPre.SelectedFilePath = strInput
-        frmPre.SelectedFileType = strType
+        frmPre.SelectedFileType = Path.GetExtension(strInput)
         frmPre.Show()
         Application.DoEvents()
         Find(Of Button)(frmPre, "btnOK").PerformClick()
         Assert.True(frmPre.OpenSuccessful, String.Join(" | ", lstMessages))
 
-        Dim strReportDB As String = Nothing, strReportTable As String = Nothing
         actOnForm = Function(f As Form)
                         If Not TypeOf f Is ValiTest.frmReport OrElse Not f.Visible Then Return False
-                        strReportDB = CType(f, ValiTest.frmReport).CurrentWorkingOnDatabasePath
-                        strReportTable = CType(f, ValiTest.frmReport).InputDataTableName
+                        actOnReport(CType(f, ValiTest.frmReport))
                         f.Close()
                         Return True
                     End Function
@@ -65,9 +57,38 @@ Partial Public Class ValiTestTests
         frmMatch.OutputTableType = frmPre.OutputTableType
         frmMatch.Show()
         Application.DoEvents()
-        Find(Of Button)(frmMatch, "btnAutoFill").PerformClick()
+        If blnAutoFill Then Find(Of Button)(frmMatch, "btnAutoFill").PerformClick()
         Find(Of Button)(frmMatch, "btnRun").PerformClick()
+        Return frmMatch
+    End Function
 
+    ''' <summary>
+    ''' Import of a CSV file (also after frmMain_ValiTest converts it to a workbook), and of an
+    ''' Access file: the output table is built in a copy of Templates\template.mdb and the report
+    ''' opens on it.
+    ''' </summary>
+    <Theory>
+    <InlineData(".csv")>
+    <InlineData(".xls", Skip:="stubs/OleDb: a sheet column holding numbers and text (12.5, <1) fails to load (DataTable.Load: Expected type is Double)")>
+    <InlineData(".mdb")>
+    Public Sub ImportBuildsTheOutputTableAndOpensTheReport(ByVal strType As String)
+        Dim strInput As String = If(strType = ".mdb", NewDataset("Lab"), NewCsv())
+        If strType = ".xls" Then
+            StartWatch()
+            Dim frmMain As New ValiTest.frmMain_ValiTest
+            Find(Of ListBox)(frmMain, "lstFiles").Items.Add(strInput)
+            Assert.True(CBool(CallPrivate(frmMain, "ConvertToExcel")), String.Join(" | ", lstMessages))
+            Assert.Equal(Path.ChangeExtension(strInput, ".xls"), Find(Of ListBox)(frmMain, "lstFiles").Items(1))
+            strInput = Path.ChangeExtension(strInput, ".xls")
+            frmMain.Dispose()
+        End If
+        SetUpImport(strInput)
+
+        Dim strReportDB As String = Nothing, strReportTable As String = Nothing
+        Dim frmMatch As ValiTest.frmFieldMatching = RunImport(strInput, True, Sub(f)
+                                                                                  strReportDB = f.CurrentWorkingOnDatabasePath
+                                                                                  strReportTable = f.InputDataTableName
+                                                                              End Sub)
         Assert.True(frmMatch.OpenSuccessful, String.Join(" | ", lstMessages))
         Assert.Equal("tblData_User", strReportTable)
         Assert.Equal(3L, Scalar(strReportDB, "SELECT COUNT(*) FROM tblData_User"))
@@ -76,6 +97,35 @@ Partial Public Class ValiTestTests
         ' Only the warning that optional fields were left empty.
         Assert.Equal(1, lstMessages.Count)
         Assert.Contains("Field entry is empty", lstMessages(0))
+    End Sub
+
+    ''' <summary>
+    ''' Autopilot: the report saves the setup as a .vat (with the field matching beside it); 005
+    ''' hands that path to a new frmMain_ValiTest as PreSelectedVATPath, which applies it, and the
+    ''' next import fills its fields from it without AutoFill.
+    ''' </summary>
+    <Fact>
+    Public Sub AutopilotTemplateRepeatsTheImport()
+        Dim strInput As String = NewCsv()
+        Dim strVat As String = Path.Combine(Path.GetDirectoryName(strInput), "Lab.vat")
+        SetUpImport(strInput)
+        Dim tAutoPilot As Type = GetGlobal("g_FieldAutoPilot").GetType()
+        SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
+        SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
+        RunImport(strInput, True, Sub(f) Assert.True(CBool(CallPrivate(f, "WriteBackAutopilotAsXML", strVat, "Lab"))))
+        Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(strInput), "Lab_Fields.xml")))
+
+        SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
+        Dim frmMain As New ValiTest.frmMain_ValiTest(New Form)
+        frmMain.PreSelectedVATPath = strVat
+        CallPrivate(frmMain, "ApplyAutopilot", frmMain.PreSelectedVATPath)
+        Assert.True(CBool(tAutoPilot.GetField("Enabled").GetValue(GetGlobal("g_RunAutoPilot"))))
+        frmMain.Dispose()
+
+        Dim strReportDB As String = Nothing
+        Assert.True(RunImport(strInput, False, Sub(f) strReportDB = f.CurrentWorkingOnDatabasePath).OpenSuccessful, String.Join(" | ", lstMessages))
+        Assert.Equal(3L, Scalar(strReportDB, "SELECT COUNT(*) FROM tblData_User WHERE Parameter IN ('Benzene', 'Toluene')"))
+        SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
     End Sub
 
 End Class

@@ -306,4 +306,80 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>
+    ''' Make new parameter: the results are joined by location to a table of another Access file
+    ''' and the formula is evaluated on each row.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculateMakesANewParameterFromAJoinedTable()
+        Dim strDB As String = NewDataset("Calc")
+        Scalar(strDB, "ALTER TABLE tData ADD COLUMN Modifier TEXT; UPDATE tData SET NumericResult = 12.5")
+        Dim strOther As String = NewDataset("Factors")
+        Scalar(strOther, "CREATE TABLE tFactor (ID INTEGER PRIMARY KEY, Location TEXT, Factor DOUBLE); INSERT INTO tFactor (Location, Factor) VALUES ('MW-1', 2), ('MW-2', 4)")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim objDataset As New EltaTix.clsEpiphinyDataset
+        objDataset.ConnectionTypeIndex = 0
+        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
+        Dim aFields As New ArrayList
+        GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modAction").GetMethod("GetFieldsNameFromDatabaseAndMakeVVLArray").Invoke(Nothing, New Object() {objDataset, "tData", aFields, True})
+
+        Dim frm As New ValiTest.frmShowTableCalculate
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = aFields
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
+        Find(Of Label)(frm, "lblJoinTableName").Text = "tFactor"
+        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
+        Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
+        lstOther.SelectedIndex = 1                                  ' Location
+        Find(Of Button)(frm, "btnJoin").PerformClick()
+        lstOther.SelectedIndex = 2                                  ' Factor
+        Find(Of Button)(frm, "btnAddCal").PerformClick()
+        Dim lstSource As ListBox = Find(Of ListBox)(frm, "lstSourceFields")
+        lstSource.SelectedIndex = lstSource.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "SampleLocation")
+        Find(Of Button)(frm, "btnJoinSource").PerformClick()
+        Find(Of TextBox)(frm, "txtNewFieldName").Text = "Benzene adjusted"
+        Find(Of TextBox)(frm, "txtFormular").Text = "[X] * [Factor]"
+        Find(Of Button)(frm, "btnCreate").PerformClick()
+
+        Dim ds As DataSet = CType(frm.GetType().GetField("dstShowResult", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), DataSet)
+        Assert.Equal(25.0, CDbl(ds.Tables("CurrentTable").Select("ID = 1")(0)("NumericResult")))
+        Assert.Equal(50.0, CDbl(ds.Tables("CurrentTable").Select("ID = 3")(0)("NumericResult")))
+        Assert.Equal("Benzene adjusted", ds.Tables("CurrentTable").Select("ID = 3")(0)("Parameter").ToString)
+        Assert.True(frm.UpdatedChanges)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+    ' About shows the licence and installation ID. This machine holds no registration, so the
+    ' activation check fails: About says so, and Activate neither opens EltaTix's activation
+    ' dialog nor activates.
+    <Fact>
+    Public Sub AboutKeepsActivationRefusedWithoutRegistration()
+        StartWatch()
+        Dim blnAsked As Boolean
+        actOnForm = Function(f As Form)
+                        If Not TypeOf f Is EltaTix.frmOpenEAC Then Return False
+                        blnAsked = True
+                        f.Close()
+                        Return True
+                    End Function
+        Dim frm As New ValiTest.frmAboutValiTest
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal("Current status: Not activated yet with ERROR ", Find(Of Label)(frm, "lblMain").Text)
+        Assert.StartsWith("Installation ID: ", Find(Of Label)(frm, "lblInstallationCode").Text)
+        Find(Of Button)(frm, "btnActivate").PerformClick()
+
+        Assert.False(blnAsked)
+        Assert.False(CType(GetGlobal("g_MySimpleReg"), EltaTix.clsObviroSimpleReg).Actived)
+        ' Only the licence class's own warning that the registration is missing.
+        Assert.NotEmpty(lstMessages)
+        Assert.All(lstMessages, Sub(m) Assert.Contains("ReadCriticalRegs", m))
+        frm.Dispose()
+    End Sub
+
 End Class

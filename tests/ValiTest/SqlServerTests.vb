@@ -1,0 +1,65 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Mono.Data.Sqlite
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ' A SQL Server database of the OleDb stand-in (one SQLite file per server and database under
+    ' OLEDB_STANDIN_DIR), holding tData and tLab; gives the server name.
+    Private Shared Function NewSqlServerDatabase() As String
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), "vt_" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strRoot)
+        Directory.CreateDirectory(Path.Combine(strRoot, "sqlserver", "labserver"))
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(strRoot, "sqlserver", "labserver", "results.sqlite"))
+            cn.Open()
+            Using cmd As SqliteCommand = cn.CreateCommand()
+                cmd.CommandText = "CREATE TABLE tLab (ID INTEGER PRIMARY KEY, LabName TEXT); CREATE TABLE tData (ID INTEGER PRIMARY KEY, Parameter TEXT);" & _
+                    "INSERT INTO tData (Parameter) VALUES ('Benzene'), ('Toluene')"
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return "LabServer"
+    End Function
+
+    ' System setup's "Set up SQL": Test connects to the server's database and lists its tables.
+    <Fact>
+    Public Sub SqlSetupTestListsTheServerTables()
+        StartWatch()
+        Dim strServer As String = NewSqlServerDatabase()
+        Dim frm As New ValiTest.frmSQL
+        frm.Show()
+        Find(Of TextBox)(frm, "txtServerName").Text = strServer
+        Find(Of TextBox)(frm, "txtDatabaseName").Text = "Results"
+        Find(Of CheckBox)(frm, "chkWindowsAuthentication").Checked = True
+        Find(Of Button)(frm, "btnTest").PerformClick()
+
+        Assert.Equal(New Object() {"tData", "tLab"}, Find(Of ListBox)(frm, "lstTables").Items.Cast(Of Object).OrderBy(Function(o) o.ToString).ToArray())
+        Assert.Equal("Connected: 2 tables.", Find(Of Label)(frm, "lblMessage").Text)
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
+    ' 005's SQL Server list previews a connection: the form reads the table names itself (tData
+    ' first) and shows the rows of the table picked.
+    <Fact>
+    Public Sub OpenSqlAndSelectTablePreviewsAServerTable()
+        StartWatch()
+        Dim objConnection As New EltaTix.clsConnectionSQL With {.ConnectionTypeIndex = 1, .ServerName = NewSqlServerDatabase(), .DatabaseName = "Results", .WindowsAuthentication = True}
+        Dim frm As New ValiTest.frmOpenSQLAndSelectTable
+        frm.SQLConnection = objConnection.ConnectionString
+        frm.NeedPickTableWhenLeave = False
+        frm.ConnectionTypeIndex = 1
+        frm.Show()
+        Application.DoEvents()
+
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstLinkTables")
+        Assert.Equal("tData", lst.Items(0).ToString)
+        lst.SelectedIndex = 0
+        Assert.Equal("tData", frm.SelectedTableName)
+        Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView1").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        frm.Close()
+        Assert.Empty(lstMessages)
+    End Sub
+
+End Class
