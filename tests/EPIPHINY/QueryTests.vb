@@ -70,8 +70,9 @@ Public Class QueryTests
         End Function
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
-            For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-                If Not objForm.Modal Then Continue For
+            ' Only the topmost modal window is answered: the ones below wait for it.
+            Dim objForm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
+            If objForm IsNot Nothing Then
                 Dim fi As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
                 Messages.Add(objForm.GetType().Name & ": " & objForm.Text & If(fi Is Nothing, "", " | " & CStr(fi.GetValue(objForm))))
                 Dim btnSave As Button = Find(Of Button)(objForm, Function(b) b.Text = "Save" OrElse b.Text = "Open")
@@ -88,7 +89,7 @@ Public Class QueryTests
                 Else
                     objForm.Close()
                 End If
-            Next
+            End If
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -130,7 +131,7 @@ Public Class QueryTests
         If File.Exists(strPath) Then File.Delete(strPath)
         Exec(strPath, "CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, " &
                       "Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, RDL DOUBLE, PQL DOUBLE, " &
-                      "Modifier TEXT, Source TEXT, CustomFlag TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, ReportDate DATETIME)")
+                      "Modifier TEXT, Source TEXT, CustomFlag TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, ReportDate DATETIME, systemFlag TEXT, QAFlag TEXT)")
         Dim aRows(,) As Object = {{"2020-01-01 00:00:00", "MW-1", "Benzene", 1.5}, {"2020-01-01 00:00:00", "MW-1", "Benzene", 2.5},
                                   {"2020-03-01 00:00:00", "MW-1", "Benzene", 3.0}, {"2020-02-01 00:00:00", "MW-2", "Benzene", 4.0},
                                   {"2020-01-15 00:00:00", "MW-1", "Lead", 10.0}, {"2020-06-30 00:00:00", "MW-2", "Lead", 20.0}}
@@ -146,12 +147,25 @@ Public Class QueryTests
         ' What the start sets before any window opens (behind the licence check).
         CallModuleSub("modTableStructure", "InitializeReservedFields_tData")
         CallModuleSub("modTableStructure", "InitializeReservedFields_tLocation")
+        SetProgramFolder()
         Dim objProject As New EPIPHINY.clsEpiphinyProject()
+        objProject.ProjectName = strName
+        objProject.DirectoryOfProjectRoot = Path.Combine(s_strRoot, strName & "_Project")
+        If Directory.Exists(objProject.DirectoryOfProjectRoot) Then Directory.Delete(objProject.DirectoryOfProjectRoot, True)
+        objProject.InitilizeDefaultDirectoryAndTemplateNames()
+        objProject.CreatDirectoryStructure()
+        ' The meta templates the project wizard copies into a new project.
+        For Each aCopy() As String In {New String() {"MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate},
+                                       New String() {"MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate},
+                                       New String() {"MakeCopyFromTemplate_SampleDate", objProject.MetaSampleDateTemplate},
+                                       New String() {"MakeCopyFromTemplate_LimitsMeta", objProject.MetaLimitsTemplate},
+                                       New String() {"MakeCopyFromLatestTemplate_ValiValueList", objProject.MetaValidValueListTemplate}}
+            Assert.True(ModuleType("modGroup").GetMethod(aCopy(0), Flags).Invoke(Nothing, {aCopy(1)}))
+        Next
         objProject.ProjectCurrentSelectedDBTypeIndex = 0
         objProject.ProjectCurrentSelectedDB = strPath
         objProject.MetaUIFieldsSelectorTemplate = Path.Combine(s_strRoot, strName & "_FieldsSelector.xml")
         File.Delete(objProject.MetaUIFieldsSelectorTemplate)
-        SetProgramFolder()
         SetGlobal("modSystem", "MyProject", objProject)
         Return strPath
     End Function
@@ -186,9 +200,11 @@ Public Class QueryTests
     ''' window's query, the tag and title it gives); Show runs frmQueryResult_Load.
     ''' </summary>
     Private Shared Function OpenResultWindow(ByVal strSQL As String) As EPIPHINY.frmQueryResult
-        ' The main window collects the dataset's fields and statistics when a dataset opens.
-        Dim objStat As Object = GetGlobal("modSystem", "GlobalCurrentDataTable")
-        Assert.True(ModuleType("modGroup").GetMethod("CollectDatasetStatisticsAndFieldVVLs_Access", Flags).Invoke(Nothing, {GetGlobal("modSystem", "MyProject").ProjectCurrentSelectedDB, True, True, objStat}))
+        ' The main window examines the dataset when it opens: fields, statistics, all-parameter and
+        ' all-location groups.
+        Using frmMain As New Form
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+        End Using
         Dim frmResult As New EPIPHINY.frmQueryResult
         frmResult.QueryCurrent.SQL_Select = "SELECT *"
         frmResult.QueryCurrent.SQL_From = " FROM [tData]"
@@ -385,6 +401,94 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>The statistics of a numeric column (right click on its header, Calculate).</summary>
+    <Fact>
+    Public Sub Result_CalculatesStatisticsOfAColumn()
+        MakeDataset("Calculate")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Benzene'")
+            Dim ctx As ContextMenuStrip = Ctl(frmResult, "ctxCalculation")
+            ctx.Tag = CType(Ctl(frmResult, "DataGridView1"), DataGridView).Columns("NumericResult").Index
+            CallForm(frmResult, "ctxCalculation_Opening", Nothing, New System.ComponentModel.CancelEventArgs)
+            Click(frmResult, "cmnuCalculate_Click")
+            Dim frmMsg As EPIPHINY.frmMessage = Application.OpenForms.OfType(Of EPIPHINY.frmMessage).First()
+            Try
+                Assert.Contains("Valid Count: 4", frmMsg.UserMessage)
+                Assert.Contains("SUM: 11", frmMsg.UserMessage)
+                Assert.Contains("MAX: 4" & vbTab, frmMsg.UserMessage)
+            Finally
+                frmMsg.Close()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' QA/QC copies the result into ResultQA.mdb, marks its rows in the dataset as pending and
+    ''' opens ValiTest's report on the copy; closing ValiTest without committing keeps the data.
+    ''' </summary>
+    <Fact>
+    Public Sub Result_QaQcHandsTheResultToValiTest()
+        Dim strPath As String = MakeDataset("QaQc")
+        Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
+            frmResult.QueryCurrent.SQL_Where = " WHERE Parameter = 'Lead'"
+            Click(frmResult, "cmnuRunQAQC_Click")
+            Assert.True(objWatcher.Messages.Exists(Function(m) m.StartsWith("frmReport")), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(2L, CLng(Scalar(Path.Combine(strTemp, "ResultQA.mdb"), "SELECT COUNT(*) FROM CurrentQueryResult")))
+        Assert.Equal(2L, CLng(Scalar(strPath, "SELECT COUNT(*) FROM tData WHERE QAFlag = 'EPI_QaPending'")))
+        Assert.Equal(6L, CLng(Scalar(strPath, "SELECT COUNT(*) FROM tData")))
+    End Sub
+
+    ''' <summary>The summary by parameter counts the results of each location and date.</summary>
+    <Fact>
+    Public Sub Result_SummaryByParameterCountsPerLocationAndDate()
+        MakeDataset("SummaryP")
+        Dim aCounts As New List(Of String)
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Benzene'")
+            frmResult.QueryCurrent.SQL_Where = " WHERE Parameter = 'Benzene'"
+            objWatcher.Answers.Add("frmSummaryParameter",
+                Sub(frmSummary)
+                    For Each objRow As DataRow In CType(CType(Ctl(frmSummary, "DataGridView2"), DataGridView).DataSource, DataTable).Rows
+                        aCounts.Add(objRow(0).ToString & "|" & objRow("Count_Of_Parameter").ToString)
+                    Next
+                    Ctl(frmSummary, "btnCancel").PerformClick()
+                End Sub)
+            Click(frmResult, "cmnuSummarize_P_Click")
+            Assert.True(aCounts.Count > 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal({"MW-1|2", "MW-1|1", "MW-2|1"}, aCounts.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The summaries by sample date (dates per location and parameter) and by location (locations
+    ''' per parameter and date).
+    ''' </summary>
+    <Fact>
+    Public Sub Result_SummariesByDateAndByLocation()
+        ' The date summary keeps its dates in the field AnalysisDate.
+        Exec(MakeDataset("SummaryDL"), "ALTER TABLE tData ADD COLUMN AnalysisDate DATETIME")
+        Dim aRows As New List(Of String)
+        Dim fnRead As Action(Of Form) =
+            Sub(frmSummary)
+                For Each objRow As DataRow In CType(CType(Ctl(frmSummary, "DataGridView2"), DataGridView).DataSource, DataTable).Rows
+                    aRows.Add(objRow(0).ToString & "|" & objRow(1).ToString & "|" & objRow(3).ToString)
+                Next
+                Ctl(frmSummary, "btnCancel").PerformClick()
+            End Sub
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Answers.Add("frmSummarySampleDate", fnRead)
+            objWatcher.Answers.Add("frmSummarySampleLocation", fnRead)
+            Click(frmResult, "cmnuSummarize_D_Click")
+            Assert.True(aRows.Count > 0, String.Join(" / ", objWatcher.Messages))
+            Assert.Equal({"MW-1|Benzene|3", "MW-1|Lead|1", "MW-2|Benzene|1", "MW-2|Lead|1"}, aRows.ToArray())
+            aRows.Clear()
+            Click(frmResult, "cmnuSummarize_L_Click")
+            Assert.True(aRows.Count > 0, String.Join(" / ", objWatcher.Messages))
+            Assert.Equal("Benzene|" & New Date(2020, 1, 1).ToString() & "|1", aRows(0))
+        End Using
+    End Sub
+
     ''' <summary>XML with schema: the schema beside the chosen name and the data in "_QueryResult.xml".</summary>
     <Fact>
     Public Sub Export_XmlWithSchemaWritesSchemaAndData()
@@ -489,7 +593,8 @@ Public Class QueryTests
     ''' <summary>SampleOptimizer: one line per location and date, with the location's coordinates.</summary>
     <Fact>
     Public Sub Export_SampleOptimizerCsv()
-        MakeDataset("ExportSO")
+        ' All results carry one report date, so the export does not ask for one.
+        Exec(MakeDataset("ExportSO"), "UPDATE tData SET ReportDate = '2020-07-01 00:00:00'")
         Dim strFile As String = NewFile("so.csv")
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
             objWatcher.Files.Enqueue(strFile)
@@ -497,7 +602,9 @@ Public Class QueryTests
             Assert.True(File.Exists(strFile), String.Join(" / ", objWatcher.Messages))
         End Using
         Dim aLines() As String = File.ReadAllLines(strFile)
-        Assert.Contains("100", aLines(1))
+        Assert.Equal(3, aLines.Length)
+        Assert.Equal("""Date"",""SiteID"",""EastCoordinate"",""NorthCoordinate"",""Benzene"",""Lead""", aLines(0))
+        Assert.EndsWith(",MW-2,110,210,4,20", aLines(2))
     End Sub
 
     ''' <summary>Shapefile: .shp, .shx and .dbf with one point per record at its location.</summary>
@@ -518,7 +625,7 @@ Public Class QueryTests
     ''' <summary>EQuIS: a copy of the EQuIS template with the result and the sample collections.</summary>
     <Fact>
     Public Sub Export_EquisCopiesTemplateWithResult()
-        MakeDataset("ExportEquis")
+        Exec(MakeDataset("ExportEquis"), "CREATE TABLE tSampleCollection (ID INTEGER PRIMARY KEY, SiteID TEXT, SampleDate DATETIME)")
         Dim strFile As String = NewFile("equis.mdb")
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
             objWatcher.Files.Enqueue(strFile)

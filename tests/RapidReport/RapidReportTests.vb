@@ -45,8 +45,9 @@ Public Class RapidReportTests
     Private Class DialogWatcher
         Implements IDisposable
         Public ReadOnly Messages As New List(Of String)
-        ''' <summary>Answers the topmost modal form as a user would; False ends the answers.</summary>
+        ''' <summary>Answers the topmost modal form once, as a user would; False ends the answers.</summary>
         Public Act As Func(Of Form, Boolean)
+        Private ReadOnly m_aAnswered As New List(Of Form)
         Private WithEvents m_objTimer As New Timer
 
         Public Sub New()
@@ -62,7 +63,11 @@ Public Class RapidReportTests
                     CType(objForm.GetType().GetProperty("optUseDefault", Flags).GetValue(objForm, Nothing), RadioButton).Checked = True
                     objForm.Close()
                 ElseIf objForm.Modal AndAlso Act IsNot Nothing Then
-                    If objForm Is Application.OpenForms.Cast(Of Form).Last(Function(f) f.Modal) AndAlso Not Act(objForm) Then Act = Nothing
+                    If objForm Is Application.OpenForms.Cast(Of Form).Last(Function(f) f.Modal) AndAlso Not m_aAnswered.Contains(objForm) Then
+                        m_aAnswered.Add(objForm)
+                        ' Answered after this tick ends, so a dialog opened by the answer is seen too.
+                        objForm.BeginInvoke(New MethodInvoker(Sub() If Act IsNot Nothing AndAlso Not Act(objForm) Then Act = Nothing : objForm.Close()))
+                    End If
                 ElseIf objForm.Modal Then
                     Dim strText As String = objForm.Text
                     Dim objTextField As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
