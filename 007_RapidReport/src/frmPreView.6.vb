@@ -123,6 +123,9 @@ Partial Public Class frmPreView
 
             If ExportToExcel(strTargetExcelPath) Then
                 System.Threading.Thread.Sleep(1000)    'back to main thread and let threat end while
+                ' The progress dialog is closed on its own thread first: under Mono an aborted
+                ' ShowDialog leaves its modal state behind and this form could never close.
+                If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
                 p_objProgressBar.Abort()
                 Me.Cursor = Cursors.Default
                 ' The wizard closes only on success; on failure the form stays open with Finish
@@ -132,6 +135,7 @@ Partial Public Class frmPreView
 
             Else
                 System.Threading.Thread.Sleep(1000)   'back to main thread and let threat end while
+                If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
                 p_objProgressBar.Abort()
                 btnFinish.Enabled = True
                 Me.Cursor = Cursors.Default
@@ -141,6 +145,7 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
             p_objProgressBar.Abort()
             MessageBox.Show(Err.Description, "Error number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
             UserNextAction = "CloseAll"

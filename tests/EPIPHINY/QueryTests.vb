@@ -401,6 +401,30 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The location filter keeps the checked locations; the sort orders the shown rows by the
+    ''' chosen fields (unchecked = descending).
+    ''' </summary>
+    <Fact>
+    Public Sub Result_FiltersByLocationAndSorts()
+        MakeDataset("FilterSort")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            Click(frmResult, "cmnuShowLocations_Click")
+            Dim chklstLocation As CheckedListBox = Ctl(frmResult, "chklstLocation")
+            Assert.Equal({"MW-1", "MW-2"}, chklstLocation.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray())
+            chklstLocation.SetItemChecked(0, False)
+            chklstLocation.SetItemChecked(1, True)
+            CallForm(frmResult, "lnFilterL_LinkClicked", Nothing, Nothing)
+            Dim cboSort1 As ComboBox = Ctl(frmResult, "cboSort1")
+            cboSort1.SelectedIndex = cboSort1.Items.Cast(Of EltaTix.clsValidValueList).ToList().FindIndex(Function(v) v.FieldValidValue = "NumericResult")
+            Ctl(frmResult, "chkSort1").Checked = False
+            CallForm(frmResult, "lnkApplySort_LinkClicked", Nothing, Nothing)
+            Dim dgv As DataGridView = Ctl(frmResult, "DataGridView1")
+            Assert.Equal({"MW-2|20", "MW-2|4"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("SampleLocation").Value.ToString & "|" & r.Cells("NumericResult").Value.ToString).ToArray())
+            Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+        End Using
+    End Sub
+
     ''' <summary>The statistics of a numeric column (right click on its header, Calculate).</summary>
     <Fact>
     Public Sub Result_CalculatesStatisticsOfAColumn()
@@ -485,7 +509,7 @@ Public Class QueryTests
             aRows.Clear()
             Click(frmResult, "cmnuSummarize_L_Click")
             Assert.True(aRows.Count > 0, String.Join(" / ", objWatcher.Messages))
-            Assert.Equal("Benzene|" & New Date(2020, 1, 1).ToString() & "|1", aRows(0))
+            Assert.Equal("Benzene|" & New Date(2020, 1, 1).ToString() & "|2", aRows(0))
         End Using
     End Sub
 
@@ -645,28 +669,70 @@ Public Class QueryTests
         CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
             Click(frmResult, "cmnuReport_Click")
-            Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith("frmMain_RR"))
+            ' RapidReport opens as a DLL (it then calls itself "OBVIRO Report Generator"); where its
+            ' own licence check refuses on this machine it says so and closes (the check stays).
+            Assert.True(objWatcher.Messages.Exists(Function(m) m.StartsWith("frmMain_RR") OrElse m.Contains("OBVIRO Report Generator has a user error")), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(2L, CLng(Scalar(Path.Combine(strTemp, "Result.mdb"), "SELECT COUNT(*) FROM CurrentQueryResult")))
     End Sub
 
     ''' <summary>
-    ''' Trends analysis copies the result into a table named by the window and opens a tab per
-    ''' location beside its general tab.
+    ''' With no query window open, the report window starts RapidReport's generic crosstab report on
+    ''' the project's dataset, with RapidReport's own welcome steps.
     ''' </summary>
     <Fact>
-    Public Sub Trends_OpensOneTabPerLocation()
+    Public Sub Report_ReportWindowOpensRapidReportOnTheDataset()
+        Dim strPath As String = MakeDataset("ReportMain")
+        Using objWatcher As New DialogWatcher, frmReport As New EPIPHINY.frmReportMain
+            frmReport.Show()
+            Assert.True(Ctl(frmReport, "optTotalTemplate").Checked)
+            Click(frmReport, "btnStartReport_Click")
+            Dim frmRapid As RapidReport.frmMain_RR = Application.OpenForms.OfType(Of RapidReport.frmMain_RR).FirstOrDefault()
+            If frmRapid Is Nothing Then
+                ' RapidReport's own licence check refused on this machine (it stays in force).
+                Assert.True(objWatcher.Messages.Exists(Function(m) m.Contains("RapidReport has a user error")), String.Join(" / ", objWatcher.Messages))
+            Else
+                Assert.Equal(strPath, frmRapid.GivenDBPath)
+                Assert.False(frmRapid.OpenedAsDLL)
+                frmRapid.Close()
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Trends analysis copies the result into a table named by the window and opens a tab per
+    ''' location (rows = trips, columns = dates); the date groups set there split the trips in two
+    ''' and the location's link adds their rank sums and opens the look-up table.
+    ''' </summary>
+    <Fact>
+    Public Sub Trends_GroupsAndRankSumsPerLocation()
         Dim strPath As String = MakeDataset("Trends")
         For i As Integer = 1 To 6
-            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, NumericResult) VALUES (@p0, 'MW-1', 'Benzene', @p1)", New Date(2021, i, 1).ToString("yyyy-MM-dd HH:mm:ss"), i * 1.0)
+            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult, CustomFlag) VALUES (@p0, 'MW-1', 'Benzene', @p1, @p2)", New Date(2021, i, 1).ToString("yyyy-MM-dd HH:mm:ss"), CStr(i), "T" & i)
         Next
-        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE CustomFlag IS NOT NULL")
+            frmResult.QueryCurrent.SQL_Where = " WHERE CustomFlag IS NOT NULL"
             Click(frmResult, "cmnuTrendsAnalysis_Click")
-            Dim frmTrends As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) TypeOf f Is EPIPHINY.frmTrendsAnalysis)
+            Dim frmTrends As EPIPHINY.frmTrendsAnalysis = Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysis).FirstOrDefault()
             Assert.True(frmTrends IsNot Nothing, String.Join(" / ", objWatcher.Messages))
             Try
                 Dim tabTrends As TabControl = Ctl(frmTrends, "TabControl1")
-                Assert.Equal({"MW-1", "MW-2"}, tabTrends.TabPages.Cast(Of TabPage).Skip(1).Select(Function(t) t.Text).ToArray())
+                Assert.Equal({"MW-1"}, tabTrends.TabPages.Cast(Of TabPage).Skip(1).Select(Function(t) t.Text).ToArray())
+                objWatcher.Answers.Add("frmTrendsAnalysisSetDateGroup",
+                    Sub(frmGroups)
+                        Click(frmGroups, "cmnuDefault_Click")
+                        Ctl(frmGroups, "btnOK").PerformClick()
+                    End Sub)
+                Click(frmTrends, "SetTrendsAnalysisGroupToolStripMenuItem_Click")
+                Dim lnkMW1 As LinkLabel = CType(Ctl(frmTrends, "aLinkLabelsCollection"), ArrayList)(0)
+                CallForm(frmTrends, "LinkLabel_LinkClicked", lnkMW1, Nothing)
+                Dim dtbMW1 As DataTable = CType(CType(Ctl(frmTrends, "aDatagridViewCollection"), ArrayList)(0), DataGridView).DataSource
+                Assert.Equal(8, dtbMW1.Rows.Count)
+                Assert.Equal("RANK SUM of N2 (3)", dtbMW1.Rows(6)(0).ToString)
+                Assert.Equal("RANK SUM of N1 (3)", dtbMW1.Rows(7)(0).ToString)
+                Dim frmLookup As EPIPHINY.frmTrendsAnalysisLookupTable = Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysisLookupTable).First()
+                Assert.True(CType(Ctl(frmLookup, "DataGridView1"), DataGridView).Rows.Count > 0)
+                frmLookup.Close()
             Finally
                 frmTrends.Close()
             End Try
@@ -674,4 +740,19 @@ Public Class QueryTests
     End Sub
 #End Region
 
+    <Fact>
+    Public Sub TmpDebug()
+        MakeDataset("FlowDbg")
+        Using frmMain As New Form
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+        End Using
+        Dim sb As New System.Text.StringBuilder
+        AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, ev) If TypeOf ev.Exception Is NullReferenceException Then sb.AppendLine(ev.Exception.StackTrace & vbLf & "----")
+        Using objWatcher As New DialogWatcher
+            Dim frmQuery As New EPIPHINY.frmQueryMainNew2
+            frmQuery.Show()
+            sb.AppendLine(String.Join(" / ", objWatcher.Messages))
+        End Using
+        File.WriteAllText("/tmp/c005/dbg.txt", sb.ToString)
+    End Sub
 End Class

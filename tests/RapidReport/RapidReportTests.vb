@@ -339,6 +339,31 @@ Public Class RapidReportTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' More than 255 column headings (products) no longer fit one .xls sheet: the export splits
+    ''' them over several worksheets.
+    ''' </summary>
+    <Fact>
+    Public Sub WideReportIsSplitOverSeveralWorksheets()
+        Using objWatch As New DialogWatcher
+            Dim strDb As String = StartBehindLicence("Wide", objWatch)
+            Exec(strDb, "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 300) INSERT INTO tSales SELECT 'West', 'P' || i, i FROM n")
+            Step0()
+            Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
+            ' The preview warns that the result goes to several worksheets (the answer is not No).
+            Assert.Contains("multiple", Assert.Single(objWatch.Messages))
+            objWatch.Messages.Clear()
+            Dim strXls As String = Path.Combine(s_strRoot, "Wide.xls")
+            If File.Exists(strXls) Then File.Delete(strXls)
+            CallModule("InitilizeExcelPosition")
+            frmPreview.MultipleExcelWorksheets = True
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            Dim dtbSheets As DataTable = Query(strXls, "SELECT name FROM sqlite_master WHERE name LIKE 'Sheet%'")
+            Assert.True(dtbSheets.Rows.Count >= 2)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SavedLayoutOpensAgainAndAMismatchIsRefused()
         Using objWatch As New DialogWatcher
