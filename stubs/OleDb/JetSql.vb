@@ -511,6 +511,11 @@ Namespace Global.System.Data.OleDb
                     Continue While
                 End If
                 Dim iAfter As Integer = iType + 1
+                If iAfter < t.Count AndAlso t(iAfter).Kind = JetTokenKind.Number Then
+                    ' TEXT 5 as Jet takes it: TEXT(5)
+                    t.Insert(iAfter + 1, New JetToken(JetTokenKind.RParen, ")"))
+                    t.Insert(iAfter, New JetToken(JetTokenKind.LParen, "("))
+                End If
                 If iAfter < t.Count AndAlso t(iAfter).Kind = JetTokenKind.LParen Then
                     Dim iClose As Integer = t.FindIndex(iAfter, Function(x) x.Kind = JetTokenKind.RParen)
                     If iClose > 0 Then iAfter = iClose + 1
@@ -604,6 +609,17 @@ Namespace Global.System.Data.OleDb
                 End If
                 If Not t(4).IsWord("COLUMN") Then t.Insert(4, New JetToken(JetTokenKind.Word, "COLUMN"))
                 MapColumnDefinitions(t, 5, False)
+                Dim iKey As Integer = FindWord(t, 6, t.Count, "PRIMARY")
+                If iKey > 0 Then
+                    ' SQLite adds no key column: add it plain, number the rows in order, make it the key.
+                    Dim strColumn As String = t(5).Name
+                    t.RemoveRange(iKey, Math.Min(2, t.Count - iKey))
+                    conn.ExecuteInner(Join(t))
+                    conn.ExecuteInner("UPDATE " & QuoteName(strTable) & " SET " & QuoteName(strColumn) & " = rowid")
+                    conn.RebuildTable(strTable, Nothing, Nothing, New List(Of String) From {strColumn})
+                    p.Done = True
+                    Return True
+                End If
             ElseIf t(3).IsWord("DROP") Then
                 If t(4).IsWord("CONSTRAINT") Then
                     p.Done = True

@@ -138,6 +138,8 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Sub ApplyParameterInfo(ByVal parameter As DbParameter, ByVal datarow As DataRow, ByVal statementType As StatementType, ByVal whereClause As Boolean)
             Dim p As OleDbParameter = CType(parameter, OleDbParameter)
             Dim t As Type = TryCast(datarow("DataType"), Type)
+            ' a rebuilt command reuses its parameters for other columns: each gets its type anew
+            p.OleDbType = OleDbType.VarWChar
             If t Is GetType(Date) Then p.OleDbType = OleDbType.Date
             If t Is GetType(Double) OrElse t Is GetType(Single) OrElse t Is GetType(Decimal) Then p.OleDbType = OleDbType.Double
             If t Is GetType(Integer) OrElse t Is GetType(Long) OrElse t Is GetType(Short) OrElse t Is GetType(Byte) Then p.OleDbType = OleDbType.Integer

@@ -154,7 +154,8 @@ Namespace Global.System.Data.OleDb
             If Not blnGrid Then
                 Dim aHeader(dt.Columns.Count - 1) As Object
                 For c As Integer = 1 To dt.Columns.Count - 1
-                    aHeader(c) = dt.Columns(c).ColumnName
+                    ' a blank heading cell was written as F<column>
+                    aHeader(c) = If(String.Equals(dt.Columns(c).ColumnName, "F" & c, StringComparison.OrdinalIgnoreCase), DBNull.Value, CObj(dt.Columns(c).ColumnName))
                 Next
                 aSheetRows.Add(New KeyValuePair(Of Long, Object())(1, aHeader))
             End If

@@ -287,6 +287,34 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The query window of a project opened on the dataset: a date range gives the SQL, and "See
+    ''' results" opens the numeric result window with the rows in that range.
+    ''' </summary>
+    <Fact>
+    Public Sub QueryWindow_SeeResultsOpensTheResultWindow()
+        MakeDataset("Flow")
+        Using frmMain As New Form
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+        End Using
+        Using objWatcher As New DialogWatcher, frmQuery As New EPIPHINY.frmQueryMainNew2
+            frmQuery.Show()
+            Assert.Equal(2, CType(Ctl(frmQuery, "cboLocation"), ComboBox).Items.Count)
+            Assert.Equal(2, CType(Ctl(frmQuery, "cboParameter"), ComboBox).Items.Count)
+            CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 1, 1)
+            CType(Ctl(frmQuery, "dtpEnd"), DateTimePicker).Value = New Date(2020, 2, 15)
+            Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
+            Assert.Contains("[tData].[SampleDate] <= #2020-02-15", frmQuery.QueryCurrent.SQL_Statement)
+            Dim frmResult As EPIPHINY.frmQueryResult = Application.OpenForms.OfType(Of EPIPHINY.frmQueryResult).Single()
+            Try
+                Assert.Equal("Query_0 (Query result view as a table)", frmResult.Text)
+                Assert.Equal(4, CType(Ctl(frmResult, "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                frmResult.Close()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>A name is needed: OK without one keeps the window's answer "cancelled".</summary>
     <Fact>
     Public Sub SaveQueryTemplate_NeedsAName()
@@ -700,6 +728,38 @@ Public Class QueryTests
     End Sub
 
     ''' <summary>
+    ''' With the query window open, the report window reports its query: the rows go into the
+    ''' temporary Result.mdb and RapidReport opens on them as a DLL.
+    ''' </summary>
+    <Fact>
+    Public Sub Report_ReportWindowReportsTheQueryWindowsQuery()
+        MakeDataset("ReportQuery")
+        Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        Using frmMain As New Form
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+        End Using
+        Dim frmQuery As EPIPHINY.frmQueryMainNew2 = GetGlobal("modSystem", "frmMyQueryCriteria")
+        Using objWatcher As New DialogWatcher, frmReport As New EPIPHINY.frmReportMain
+            Try
+                ' What the main window's Query button does (frmMain.ShowModuleWindow).
+                frmQuery.Show()
+                frmQuery.MyStatus = EPIPHINY.clsWindowsStatus.WindowsStatus.LoadedandActive
+                CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 1, 1)
+                CType(Ctl(frmQuery, "dtpEnd"), DateTimePicker).Value = New Date(2020, 2, 15)
+                frmReport.Show()
+                Ctl(frmReport, "optBlankTemplate").Checked = True
+                Click(frmReport, "btnStartReport_Click")
+                Assert.True(objWatcher.Messages.Exists(Function(m) m.StartsWith("frmMain_RR") OrElse m.Contains("OBVIRO Report Generator has a user error")), String.Join(" / ", objWatcher.Messages))
+            Finally
+                frmQuery.MyStatus = EPIPHINY.clsWindowsStatus.WindowsStatus.NotLoaded
+                frmQuery.Hide()
+            End Try
+        End Using
+        Assert.Equal(4L, CLng(Scalar(Path.Combine(strTemp, "Result.mdb"), "SELECT COUNT(*) FROM CurrentQueryResult")))
+    End Sub
+
+    ''' <summary>
     ''' Trends analysis copies the result into a table named by the window and opens a tab per
     ''' location (rows = trips, columns = dates); the date groups set there split the trips in two
     ''' and the location's link adds their rank sums and opens the look-up table.
@@ -740,19 +800,4 @@ Public Class QueryTests
     End Sub
 #End Region
 
-    <Fact>
-    Public Sub TmpDebug()
-        MakeDataset("FlowDbg")
-        Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
-        End Using
-        Dim sb As New System.Text.StringBuilder
-        AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(o, ev) If TypeOf ev.Exception Is NullReferenceException Then sb.AppendLine(ev.Exception.StackTrace & vbLf & "----")
-        Using objWatcher As New DialogWatcher
-            Dim frmQuery As New EPIPHINY.frmQueryMainNew2
-            frmQuery.Show()
-            sb.AppendLine(String.Join(" / ", objWatcher.Messages))
-        End Using
-        File.WriteAllText("/tmp/c005/dbg.txt", sb.ToString)
-    End Sub
 End Class

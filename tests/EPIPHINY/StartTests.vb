@@ -62,7 +62,7 @@ Public Class StartTests
         Return objProject
     End Function
 
-    <Fact(Skip:="The test host ends inside this job (open .epi / MDI export window); not yet found why")>
+    <Fact>
     Public Sub NewProjectFromTemplatesOpensAsEpiFile()
         Dim objNew As clsEpiphinyProject = NewProject("Lake")
         Dim objOpened As New clsEpiphinyProject

@@ -156,6 +156,23 @@ Public Class OleDbTests
             Assert.Equal({"mw-2 / Benzene", "enz", "7", "2", "MW-2", "big", "none", "6"}, dt.Rows(0).ItemArray.Select(Function(x) x.ToString()).ToArray())
             Assert.Equal("xy", Query(cn, "SELECT 'x' & 'y' AS XY").Rows(0)(0))
             Assert.Equal(3, Query(cn, "SELECT [SiteID], Count([ID]) AS N FROM [tData] GROUP BY [SiteID], [CAS] HAVING (((Count([ID]))>0) And (Not ([CAS]) Is Null))").Rows.Count)
+            ' [table.field] is the field (008's SELECT INTO); an unknown name is never taken as text
+            Assert.Equal(#1/5/2020#, Query(cn, "SELECT [tData.SampleDate] AS D FROM [tData] ORDER BY [tData.SampleDate]").Rows(0)(0))
+            Assert.Throws(Of OleDbException)(Function() Query(cn, "SELECT [NoSuchField] FROM [tData]"))
+        End Using
+    End Sub
+
+    ''' <summary>005 frmPopupRecord: the builder's update command taken before the grid's edit is saved.</summary>
+    <Fact>
+    Public Sub BuilderUpdateCommandTakenFirstSavesAnEdit()
+        Using cn As OleDbConnection = NewDataset(NewFolder())
+            Dim da As New OleDbDataAdapter("SELECT * FROM tData WHERE SiteID = 'MW-1'", cn)
+            Dim dt As New DataTable
+            da.Fill(dt)
+            da.UpdateCommand = New OleDbCommandBuilder(da).GetUpdateCommand()
+            dt.Rows(0)("QAFlag") = "J"
+            Assert.Equal(1, da.Update(dt))
+            Assert.Equal("J", Query(cn, "SELECT QAFlag FROM tData WHERE ID = 1").Rows(0)(0))
         End Using
     End Sub
 

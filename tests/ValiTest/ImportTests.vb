@@ -30,6 +30,41 @@ Partial Public Class ValiTestTests
         Return strInput
     End Function
 
+    ' The lab rows of NewCsv as an XML data file (as DataTable.WriteXml writes it) or a dBase III
+    ' file of character fields.
+    Private Shared Function NewXmlOrDbf(ByVal strType As String) As String
+        Dim strInput As String = NewCsv()
+        Dim astrLines() As String = File.ReadAllLines(strInput)
+        Dim astrNames() As String = astrLines(0).Split(","c)
+        strInput = Path.ChangeExtension(strInput, strType)
+        Dim i As Integer
+        If strType = ".xml" Then
+            Dim dtbLab As New DataTable("Lab")
+            For Each strName As String In astrNames : dtbLab.Columns.Add(strName) : Next
+            For i = 1 To astrLines.Length - 1 : dtbLab.Rows.Add(astrLines(i).Split(","c)) : Next
+            dtbLab.WriteXml(strInput)
+            Return strInput
+        End If
+        Using bw As New BinaryWriter(File.Create(strInput))
+            ' Version, date, record count, header and record length, then one descriptor per field.
+            bw.Write(New Byte() {3, 120, 1, 1}) : bw.Write(astrLines.Length - 1)
+            bw.Write(CShort(33 + 32 * astrNames.Length)) : bw.Write(CShort(1 + 12 * astrNames.Length)) : bw.Write(New Byte(19) {})
+            For Each strName As String In astrNames
+                Dim abField(31) As Byte
+                Text.Encoding.ASCII.GetBytes(strName, 0, strName.Length, abField, 0)
+                abField(11) = AscW("C"c) : abField(16) = 12
+                bw.Write(abField)
+            Next
+            bw.Write(CByte(&HD))
+            For i = 1 To astrLines.Length - 1
+                bw.Write(CByte(32))
+                For Each strValue As String In astrLines(i).Split(","c) : bw.Write(Text.Encoding.ASCII.GetBytes(strValue.PadRight(12))) : Next
+            Next
+            bw.Write(CByte(&H1A))
+        End Using
+        Return strInput
+    End Function
+
     ' RunValiTest's chain: frmPreOpen picks the first table, frmFieldMatching (filled by AutoFill
     ' unless an autopilot fills it) runs the import; actOnReport sees the report it opens.
     Private Shared Function RunImport(ByVal strInput As String, ByVal blnAutoFill As Boolean, ByVal actOnReport As Action(Of ValiTest.frmReport)) As ValiTest.frmFieldMatching
@@ -62,18 +97,22 @@ Partial Public Class ValiTestTests
         Return frmMatch
     End Function
 
+    Private Const MixedSheetColumn As String = "stubs/OleDb: a sheet column holding numbers and text (12.5, <1) fails to load (DataTable.Load: Expected type is Double)"
+
     ''' <summary>
-    ''' Import of a CSV file (also after frmMain_ValiTest converts it to a workbook), and of an
-    ''' Access file: the output table is built in a copy of Templates\template.mdb and the report
-    ''' opens on it.
+    ''' Import of a CSV file (also after frmMain_ValiTest converts it to a workbook, as it must
+    ''' a dBase or XML file), and of an Access file: the output table is built in a copy of
+    ''' Templates\template.mdb and the report opens on it.
     ''' </summary>
     <Theory>
     <InlineData(".csv")>
-    <InlineData(".xls", Skip:="stubs/OleDb: a sheet column holding numbers and text (12.5, <1) fails to load (DataTable.Load: Expected type is Double)")>
+    <InlineData(".xls", Skip:=MixedSheetColumn)>
+    <InlineData(".dbf", Skip:=MixedSheetColumn)>
+    <InlineData(".xml", Skip:=MixedSheetColumn)>
     <InlineData(".mdb")>
     Public Sub ImportBuildsTheOutputTableAndOpensTheReport(ByVal strType As String)
-        Dim strInput As String = If(strType = ".mdb", NewDataset("Lab"), NewCsv())
-        If strType = ".xls" Then
+        Dim strInput As String = If(strType = ".mdb", NewDataset("Lab"), If(strType = ".dbf" OrElse strType = ".xml", NewXmlOrDbf(strType), NewCsv()))
+        If strType <> ".csv" AndAlso strType <> ".mdb" Then
             StartWatch()
             Dim frmMain As New ValiTest.frmMain_ValiTest
             Find(Of ListBox)(frmMain, "lstFiles").Items.Add(strInput)

@@ -105,6 +105,7 @@ Partial Public Class frmQueryMainNew2
 
             intIndex = 0
             cboDateSelect.Items.Clear()
+            aSampleDateList.Clear()
             ErrorProvider1.SetError(cboDateSelect, "")
 
             'add user defined date option 

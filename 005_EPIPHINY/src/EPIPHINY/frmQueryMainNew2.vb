@@ -141,18 +141,18 @@ Partial Public Class frmQueryMainNew2
 
     ''' <summary>
     ''' An ArrayList holds items as Object, so every read needs a cast, and a wrong item type fails
-    ''' only at that cast. There is no initializer, so each list is Nothing until assigned. Because
+    ''' only at that cast. Each list is created empty with the form and filled by the readers. Because
     ''' these are Public, code outside the form can replace them, and anything that kept the old
     ''' reference goes on seeing the old list.
     ''' </summary>
-    Public aParameterGroupList As ArrayList
-    Public aLocationGroupList As ArrayList
+    Public aParameterGroupList As New ArrayList
+    Public aLocationGroupList As New ArrayList
 
     ''' <summary>
-    ''' The same untyped ArrayList rules apply here. Both lists start as Nothing.
+    ''' The same untyped ArrayList rules apply here. Both lists start empty.
     ''' </summary>
-    Private aSampleDateList As ArrayList
-    Private aLimitsFileList As ArrayList
+    Private aSampleDateList As New ArrayList
+    Private aLimitsFileList As New ArrayList
 
     ''' <summary>
     ''' Declared without bounds, so the array is Nothing until it is dimensioned. The three Integer
@@ -173,11 +173,11 @@ Partial Public Class frmQueryMainNew2
     Private blnDateTimePickerReactNow As Boolean
 
     ''' <summary>
-    ''' Public and untyped like the group lists above. Each starts as Nothing, and a replacement
+    ''' Public and untyped like the group lists above. Each starts empty, and a replacement
     ''' made from outside the form is not seen by code holding the earlier list.
     ''' </summary>
-    Public aUIMetaCollection As ArrayList
-    Public aUICollection As ArrayList
+    Public aUIMetaCollection As New ArrayList
+    Public aUICollection As New ArrayList
     ''' <summary>
     ''' All four flags start False until code sets them.
     ''' </summary>
@@ -201,11 +201,11 @@ Partial Public Class frmQueryMainNew2
     Private m_CurrentQuery As New clsQuerySqlStatement
     Private m_PreviousQuery As New clsQuerySqlStatement
     ''' <summary>
-    ''' Public and Nothing until assigned. Other code may replace either list, so a reference read
+    ''' Public and empty until filled. Other code may replace either list, so a reference read
     ''' earlier can go stale.
     ''' </summary>
-    Public aParameterList_CurrentSelected As ArrayList
-    Public aLocationList_CurrentSelected As ArrayList
+    Public aParameterList_CurrentSelected As New ArrayList
+    Public aLocationList_CurrentSelected As New ArrayList
 
 
     ''' <summary>
@@ -236,15 +236,15 @@ Partial Public Class frmQueryMainNew2
     Private m_blnTblDataChanged As Boolean
 
     ''' <summary>
-    ''' Six independent lists with no initializer. Each is Nothing until created, and filling one
+    ''' Six independent lists; the two flexible ones start empty, the fixed ones are Nothing until created. Filling one
     ''' does not affect the others.
     ''' </summary>
     Private aPreviousSelectionFixed1 As ArrayList
     Private aPreviousSelectionFixed2 As ArrayList
     Private aPreviousSelectionFixed3 As ArrayList
     Private aPreviousSelectionFixed4 As ArrayList
-    Private aPreviousSelectionFlexible1 As ArrayList
-    Private aPreviousSelectionFlexible2 As ArrayList
+    Private aPreviousSelectionFlexible1 As New ArrayList
+    Private aPreviousSelectionFlexible2 As New ArrayList
 
 End Class
 End Namespace
