@@ -528,7 +528,7 @@ Public Class frmMain_TDFL
                 Dim dtrFileWellInfo As DataRow
                 Dim dtrTempTableInfo As DataRow
 
-                For i = 1 To dtDistinctSampleLocations.Rows.Count - 1
+                For i = 0 To dtDistinctSampleLocations.Rows.Count - 1
 
                     ProgressBar1.Value = i
                     ProgressBar1.PerformStep()

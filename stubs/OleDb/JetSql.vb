@@ -1,5 +1,5 @@
 ' Stand-in for the SQL dialect of the Jet/ACE engine (Access): turns the Jet SQL that the code sends
-' (TOP n, #dates#, & joins, "text", * in LIKE, First/Last/Left/Right/IsNull, DELETE *, SELECT ... INTO,
+' (TOP n, #dates#, & joins, UPDATE ... JOIN, "text", * in LIKE, First/Last/Left/Right/IsNull, DELETE *, SELECT ... INTO,
 ' TRANSFORM ... PIVOT, ALTER/DROP forms, [C:\other.mdb].[table], [dBase IV;...], [Excel 8.0;...],
 ' [Text;...] sources, ? and @name parameters) into SQLite SQL. Part of the OleDb stand-in (stubs/OleDb).
 Imports System
@@ -289,6 +289,7 @@ Namespace Global.System.Data.OleDb
                 If AlterTable(conn, t, p) Then Return p
             ElseIf t(0).IsWord("UPDATE") Then
                 DottedNames(conn, t)
+                UpdateJoin(t)
                 UpdateTargets(t)
             End If
 
@@ -353,6 +354,75 @@ Namespace Global.System.Data.OleDb
                 t.InsertRange(i, {NameToken(strTable), New JetToken(JetTokenKind.Dot, ".")})
             Next
         End Sub
+
+        ''' <summary>UPDATE a INNER|LEFT|RIGHT JOIN b ON cond SET ... [WHERE w]: SQLite updates one table,
+        ''' with the other in a FROM. The table set (named before the first column set, else the outer
+        ''' one) is the target; the join, as written, becomes a subquery named as the other table that
+        ''' carries the target's rowid: UPDATE a SET ... FROM (SELECT a.rowid AS __rowid, b.* FROM a
+        ''' INNER JOIN b ON cond) AS b WHERE a.rowid = b.__rowid [AND (w)].</summary>
+        Private Shared Sub UpdateJoin(ByVal t As List(Of JetToken))
+            Dim iSet As Integer = FindWord(t, 1, t.Count, "SET")
+            If iSet < 2 Then Exit Sub
+            Dim aSource As List(Of JetToken) = t.GetRange(1, iSet - 1)
+            ' (a INNER JOIN b ON cond)
+            While aSource.Count > 2 AndAlso aSource(0).Kind = JetTokenKind.LParen AndAlso ClosingParen(aSource, 0) = aSource.Count - 1 AndAlso FindWord(aSource, 1, aSource.Count - 1, "JOIN") > 0
+                aSource = aSource.GetRange(1, aSource.Count - 2)
+            End While
+            Dim iJoin As Integer = FindWord(aSource, 0, aSource.Count, "JOIN")
+            If iJoin < 1 OrElse aSource.Where(Function(x) x.IsWord("JOIN")).Count() <> 1 Then Exit Sub
+            Dim iOn As Integer = FindWord(aSource, iJoin, aSource.Count, "ON")
+            Dim iKind As Integer = iJoin
+            While iKind > 0 AndAlso aSource(iKind - 1).IsWord("INNER", "LEFT", "RIGHT", "OUTER")
+                iKind -= 1
+            End While
+            If iOn < 0 OrElse iKind < 1 Then Exit Sub
+            Dim strKind As String = If(iKind < iJoin, aSource(iKind).Text.ToUpperInvariant(), "INNER")
+            Dim aRefs As List(Of JetToken)() = {aSource.GetRange(0, iKind), aSource.GetRange(iJoin + 1, iOn - iJoin - 1)}
+            Dim astrNames(1) As String
+            For k As Integer = 0 To 1
+                If aRefs(k).Count = 0 OrElse Not aRefs(k)(aRefs(k).Count - 1).IsName Then Exit Sub
+                astrNames(k) = aRefs(k)(aRefs(k).Count - 1).Name
+            Next
+            ' the target: the table named before the first column set
+            Dim iTarget As Integer = If(strKind = "RIGHT", 1, 0)
+            If iSet + 3 < t.Count AndAlso t(iSet + 1).IsName AndAlso t(iSet + 2).Kind = JetTokenKind.Dot Then
+                For k As Integer = 0 To 1
+                    If String.Equals(t(iSet + 1).Name, astrNames(k), StringComparison.OrdinalIgnoreCase) Then iTarget = k
+                Next
+            End If
+            If (strKind = "LEFT" AndAlso iTarget = 1) OrElse (strKind = "RIGHT" AndAlso iTarget = 0) Then Exit Sub
+            Dim iWhere As Integer = FindWord(t, iSet, t.Count, "WHERE")
+            If iWhere < 0 Then iWhere = t.Count
+            Dim aResult As New List(Of JetToken)
+            aResult.Add(t(0))
+            aResult.AddRange(aRefs(iTarget))
+            aResult.AddRange(t.GetRange(iSet, iWhere - iSet))
+            aResult.AddRange(Tokenize("FROM (SELECT", False))
+            aResult.AddRange({NameToken(astrNames(iTarget)), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Word, "rowid")})
+            aResult.AddRange(Tokenize("AS __rowid,", False))
+            aResult.AddRange({NameToken(astrNames(1 - iTarget)), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Op, "*"), New JetToken(JetTokenKind.Word, "FROM")})
+            aResult.AddRange(aSource)
+            aResult.AddRange({New JetToken(JetTokenKind.RParen, ")"), New JetToken(JetTokenKind.Word, "AS"), NameToken(astrNames(1 - iTarget)), New JetToken(JetTokenKind.Word, "WHERE")})
+            aResult.AddRange({NameToken(astrNames(iTarget)), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Word, "rowid"), New JetToken(JetTokenKind.Op, "=")})
+            aResult.AddRange({NameToken(astrNames(1 - iTarget)), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Word, "__rowid")})
+            If iWhere + 1 < t.Count Then
+                aResult.AddRange(Tokenize("AND (", False))
+                aResult.AddRange(t.GetRange(iWhere + 1, t.Count - iWhere - 1))
+                aResult.Add(New JetToken(JetTokenKind.RParen, ")"))
+            End If
+            t.Clear()
+            t.AddRange(aResult)
+        End Sub
+
+        Private Shared Function ClosingParen(ByVal t As List(Of JetToken), ByVal iOpen As Integer) As Integer
+            Dim intDepth As Integer = 0
+            For i As Integer = iOpen To t.Count - 1
+                If t(i).Kind = JetTokenKind.LParen Then intDepth += 1
+                If t(i).Kind = JetTokenKind.RParen Then intDepth -= 1
+                If intDepth = 0 Then Return i
+            Next
+            Return -1
+        End Function
 
         ''' <summary>UPDATE t SET t.c = ...: SQLite takes no table name before a column it sets.</summary>
         Private Shared Sub UpdateTargets(ByVal t As List(Of JetToken))

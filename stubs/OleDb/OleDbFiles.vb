@@ -130,9 +130,22 @@ Namespace Global.System.Data.OleDb
                 strSheet = strSheetSpec.Substring(0, i)
                 strRange = strSheetSpec.Substring(i + 1)
             End If
-            Dim dt As DataTable
+            ' the cells as they are: a column may hold numbers and text (IMEX=1 reads it as text)
+            Dim dt As New DataTable
             Try
-                dt = conn.QueryInner("SELECT rowid AS ""__row"", * FROM " & strSchema & "." & JetSql.QuoteName(strSheet) & " ORDER BY rowid", Nothing, 0)
+                Using cmd As DbCommand = conn.Inner.CreateCommand()
+                    cmd.CommandText = "SELECT rowid AS ""__row"", * FROM " & strSchema & "." & JetSql.QuoteName(strSheet) & " ORDER BY rowid"
+                    Using r As DbDataReader = cmd.ExecuteReader()
+                        For c As Integer = 0 To r.FieldCount - 1
+                            dt.Columns.Add(r.GetName(c), GetType(Object))
+                        Next
+                        While r.Read()
+                            Dim aCells(r.FieldCount - 1) As Object
+                            r.GetValues(aCells)
+                            dt.Rows.Add(aCells)
+                        End While
+                    End Using
+                End Using
             Catch ex As Exception
                 Throw New OleDbException("The Microsoft Jet database engine could not find the object '" & strSheetSpec & "'.  Make sure the object exists and that you spell its name and the path name correctly.")
             End Try

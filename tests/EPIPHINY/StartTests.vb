@@ -33,6 +33,47 @@ Public Class StartTests
         Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
     End Function
 
+    Private Shared Sub SetG(ByVal strName As String, ByVal objValue As Object)
+        s_asmApp.GetType("EPIPHINY.modSystem").GetField(strName, Flags).SetValue(Nothing, objValue)
+    End Sub
+
+    Private Shared Function GetG(ByVal strName As String) As Object
+        Return s_asmApp.GetType("EPIPHINY.modSystem").GetField(strName, Flags).GetValue(Nothing)
+    End Function
+
+    ''' <summary>Answers every modal window (message boxes, dialogs) the code opens and keeps its text,
+    ''' so no job blocks or ends the host.</summary>
+    Private Class DialogWatcher
+        Implements IDisposable
+        Public ReadOnly Messages As New List(Of String)
+        Private WithEvents m_objTimer As New Timer With {.Interval = 200}
+        ''' <summary>The button to press (e.g. "Yes"); with none the window is closed.</summary>
+        Private ReadOnly m_strAnswer As String
+
+        Public Sub New(Optional ByVal strAnswer As String = "")
+            m_strAnswer = strAnswer
+            m_objTimer.Start()
+        End Sub
+
+        Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
+            For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                If Not objForm.Modal Then Continue For
+                Dim strText As String = objForm.Text
+                ' Mono's message box keeps its text in a private string field.
+                For Each fi As Reflection.FieldInfo In objForm.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    If fi.FieldType Is GetType(String) Then strText &= " | " & CStr(fi.GetValue(objForm))
+                Next
+                Messages.Add(strText)
+                Dim btn As Button = objForm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = m_strAnswer)
+                If btn Is Nothing Then objForm.Close() Else btn.PerformClick()
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            m_objTimer.Dispose()
+        End Sub
+    End Class
+
     Public Sub New()
         ' The configuration object of the start looks for &lt;Documents&gt;\EPIPHINY and its folders.
         Dim strRoot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "EPIPHINY")
@@ -41,6 +82,7 @@ Public Class StartTests
         Next
         s_asmApp.GetType("EPIPHINY.modSystem").GetField("g_strApplPath", Flags).SetValue(Nothing, AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
         Config().DefaultUserInterfaceTemplate = Path.Combine(NewFolder(), "MainUITemplate.xml")
+        Config().DefaultConfigTemplatePath = Path.Combine(NewFolder(), "Epiphiny.xml")
     End Sub
 
     Private Shared Function NewFolder() As String
@@ -62,25 +104,40 @@ Public Class StartTests
         Return objProject
     End Function
 
+    ''' <summary>A new project with the demo database the program ships, opened as the current
+    ''' project the way Sub main opens a .epi given on its command line.</summary>
+    Private Shared Function OpenProjectWithDatabase(ByVal strName As String) As clsEpiphinyProject
+        Dim objNew As clsEpiphinyProject = NewProject(strName)
+        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objNew.ProjectCurrentSelectedDB))
+        Dim objProject As New clsEpiphinyProject
+        Assert.True(objProject.ReadFromEpiFile(objNew.ProjectTemplatePath, 0))
+        SetG("MyProject", objProject)
+        Return objProject
+    End Function
+
     <Fact>
     Public Sub NewProjectFromTemplatesOpensAsEpiFile()
         Dim objNew As clsEpiphinyProject = NewProject("Lake")
         Dim objOpened As New clsEpiphinyProject
         Dim intLevel As Integer
-        Assert.True(objOpened.ReadFromEpiFile(objNew.ProjectTemplatePath, intLevel))
+        Using objWatcher As New DialogWatcher
+            Assert.True(objOpened.ReadFromEpiFile(objNew.ProjectTemplatePath, intLevel), String.Join(" / ", objWatcher.Messages))
+        End Using
         Assert.Equal(99, intLevel)
         Assert.Equal("Lake", objOpened.ProjectName)
         Assert.Equal(objNew.MetaUIQueryTemplate, objOpened.MetaUIQueryTemplate)
         objOpened.RemoveEpiFromLockList(objNew.ProjectTemplatePath)
     End Sub
 
-    <Fact(Skip:="The test host ends inside this job (open .epi / MDI export window); not yet found why")>
+    <Fact>
     Public Sub SavedProjectKeepsChangedDatabase()
         Dim objProject As clsEpiphinyProject = NewProject("River")
         objProject.ProjectCurrentSelectedDB = Path.Combine(objProject.DirectoryOfProjectCurrent, "Other.mdb")
         Assert.True(objProject.SaveEpiphinyProjectTemplate())
         Dim objOpened As New clsEpiphinyProject
-        Assert.True(objOpened.ReadFromEpiFile(objProject.ProjectTemplatePath, 0))
+        Using objWatcher As New DialogWatcher
+            Assert.True(objOpened.ReadFromEpiFile(objProject.ProjectTemplatePath, 0), String.Join(" / ", objWatcher.Messages))
+        End Using
         Assert.Equal(objProject.ProjectCurrentSelectedDB, objOpened.ProjectCurrentSelectedDB)
         objOpened.RemoveEpiFromLockList(objProject.ProjectTemplatePath)
     End Sub
@@ -124,13 +181,109 @@ Public Class StartTests
         frm.Dispose()
     End Sub
 
-    <Fact(Skip:="The test host ends inside this job (open .epi / MDI export window); not yet found why")>
+    <Fact>
     Public Sub ExportButtonOpensExportWindowInsideMainWindow()
-        Dim frm As New frmMain
-        frm.Show()
-        frm.SendCommendToMainButtonsPool("Export")
-        Assert.Contains(frm.MdiChildren, Function(f) TypeOf f Is frmExportMain)
-        frm.Dispose()
+        ' The main window opens on a chosen project (as after a .epi on the command line); with none
+        ' its Load first shows frmInitial.
+        OpenProjectWithDatabase("Sea")
+        Config().HideInstantHelp = True
+        SetG("g_blnHideProjectInitilizeWindow", True)
+        Try
+            Using objWatcher As New DialogWatcher, frm As New frmMain
+                frm.Show()
+                frm.SendCommendToMainButtonsPool("Export")
+                Assert.Contains(frm.MdiChildren, Function(f) TypeOf f Is frmExportMain)
+            End Using
+        Finally
+            SetG("g_blnHideProjectInitilizeWindow", False)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InitialWindowOpensARecentProject()
+        Dim objProject As clsEpiphinyProject = NewProject("Pond")
+        SetG("MyProject", New clsEpiphinyProject)
+        Config().ResetRecentProjectList()
+        Config().AddNewRecentProject(objProject.ProjectTemplatePath)
+        Using objWatcher As New DialogWatcher, frm As New frmInitial
+            frm.Show()
+            CType(Ctl(frm, "optOpenExisting"), RadioButton).Checked = True
+            CType(Ctl(frm, "lstProject"), ListBox).SelectedIndex = 1
+            CType(Ctl(frm, "ButtonOK"), Button).PerformClick()
+            ' The window closes itself once the project is open.
+            Assert.True(frm.IsDisposed, String.Join(" / ", objWatcher.Messages))
+            Assert.False(frm.CreateNewProject Or frm.StartAsEmptyTempProject)
+        End Using
+        Assert.Equal("Pond", CType(GetG("MyProject"), clsEpiphinyProject).ProjectName)
+        CType(GetG("MyProject"), clsEpiphinyProject).RemoveEpiFromLockList(objProject.ProjectTemplatePath)
+    End Sub
+
+    <Fact>
+    Public Sub InitialWindowCancelStartsTheTemporaryProject()
+        SetG("MyProject", New clsEpiphinyProject)
+        Config().ResetRecentProjectList()
+        Using objWatcher As New DialogWatcher, frm As New frmInitial
+            frm.Show()
+            CType(Ctl(frm, "btnCancel"), Button).PerformClick()
+            Assert.True(frm.StartAsEmptyTempProject, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Assert.Equal("SysTempProject", objProject.ProjectName)
+        Assert.True(File.Exists(objProject.ProjectTemplatePath))
+        Assert.True(File.Exists(objProject.ProjectCurrentSelectedDB))
+        ' The demo database is entered in the project's dataset list.
+        Dim ds As New DataSet
+        ds.ReadXml(objProject.MetaDatasetTemplate)
+        Assert.Equal(objProject.ProjectCurrentSelectedDB, ds.Tables("DatasetMeta").Rows(0)("DatasetPath").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub RecentProjectsMenuOpensAnotherProject()
+        Dim objFirst As clsEpiphinyProject = OpenProjectWithDatabase("Creek")
+        Dim objOther As clsEpiphinyProject = NewProject("Delta")
+        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objOther.ProjectCurrentSelectedDB))
+        Config().ResetRecentProjectList()
+        Config().AddNewRecentProject(objOther.ProjectTemplatePath)
+        Config().AddNewRecentProject(objFirst.ProjectTemplatePath)
+        Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
+            frm.RefreshRecentProjectMenu()
+            CType(Ctl(frm, "mnuPList"), MenuItem).MenuItems.Cast(Of MenuItem).First(Function(mi) mi.Text = objOther.ProjectTemplatePath).PerformClick()
+            ' The user is asked before the open project is closed.
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Creek is still open"))
+        End Using
+        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Assert.Equal("Delta", objProject.ProjectName)
+        Assert.Equal(objOther.ProjectTemplatePath, Config().RecentProjectList(1))
+        objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesAppliedAreSavedInTheConfiguration()
+        Config().AskBeforeExit = True
+        Using objWatcher As New DialogWatcher, frm As New frmPreference
+            frm.Show()
+            CType(Ctl(frm, "TabControl1"), TabControl).SelectedTab = CType(Ctl(frm, "tabStartExit"), TabPage)
+            CType(Ctl(frm, "chkShowAsk"), CheckBox).Checked = False
+            CType(Ctl(frm, "btnApplyNow"), Button).PerformClick()
+        End Using
+        Config().AskBeforeExit = True
+        Assert.True(M("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
+        Assert.False(Config().AskBeforeExit)
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListGroupIsRecordedInTheShippedMeta()
+        ' A project's valid value list meta starts as a copy of the shipped template (frmInitial's
+        ' temporary project), and the valid value list panel records its groups in it.
+        Dim strMeta As String = Path.Combine(NewFolder(), "MetaValidValueList.xml")
+        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_ValiValueListMeta", strMeta))
+        Dim objGroup As New EltaTix.clsGeneralGroup
+        objGroup.GroupListName = "Colors"
+        objGroup.GroupListPath = Path.Combine(NewFolder(), "Colors.xml")
+        Using objWatcher As New DialogWatcher
+            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, strMeta)), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Contains(objGroup.GroupListPath, File.ReadAllText(strMeta))
     End Sub
 
     <Fact>

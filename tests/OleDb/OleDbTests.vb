@@ -203,6 +203,25 @@ Public Class OleDbTests
     End Sub
 
     <Fact>
+    Public Sub UpdateThroughAJoinSetsTheNamedTable()
+        Using cn As OleDbConnection = NewDataset(NewFolder())
+            Run(cn, "CREATE TABLE tSum (SiteID TEXT(50), Parameter TEXT(75), CalculatedResultValue DOUBLE)")
+            Run(cn, "INSERT INTO tSum VALUES ('MW-1', 'Benzene', 3)")
+            Run(cn, "INSERT INTO tSum VALUES ('MW-2', 'Benzene', 0)")
+            ' frmSummaryParameter: the first table set, the joined one in ON, SET and WHERE
+            Assert.Equal(1, Run(cn, "UPDATE [tData] INNER JOIN [tSum]  ON [tData].[SiteID] = [tSum].[SiteID] AND  [tData].[Parameter] = [tSum].[Parameter]  SET [tData].[NumericResult] = ROUND([tData].[NumericResult]/[tSum].[CalculatedResultValue], 2), [tData].[Parameter] = [tData].[Parameter] WHERE [tSum].[CalculatedResultValue] > 0 "))
+            Assert.Equal({"0.5", "2", "3"}, Query(cn, "SELECT NumericResult FROM tData ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(x) x(0).ToString()).ToArray())
+            ' frmQueryResult: the second table set from a saved query
+            Run(cn, "CREATE VIEW qryResult AS SELECT ID, 'R' & ID AS QAFlag FROM tData WHERE SiteID = 'MW-1'")
+            Assert.Equal(2, Run(cn, "UPDATE qryResult INNER JOIN tData ON qryResult.ID = tData.ID SET tData.QAFlag = [qryResult].[QAFlag]"))
+            ' frmReport_General: LEFT JOIN sets the rows with no match to Null
+            Run(cn, "UPDATE tData SET systemFlag = 'x'")
+            Assert.Equal(3, Run(cn, "UPDATE tData LEFT JOIN tSum ON tData.SiteID = tSum.SiteID AND tData.Parameter = tSum.Parameter SET tData.systemFlag = tSum.Parameter"))
+            Assert.Equal({"R1|Benzene", "R2|", "|Benzene"}, Query(cn, "SELECT QAFlag, systemFlag FROM tData ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(x) x(0).ToString() & "|" & x(1).ToString()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OtherFilesAndWorkbooksAreSources()
         Dim strFolder As String = NewFolder()
         Dim strOther As String

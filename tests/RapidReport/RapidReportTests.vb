@@ -9,7 +9,7 @@ Imports Xunit
 ''' The dataset is an "Access file" (a SQLite file) made here.
 ''' </summary>
 Public Class RapidReportTests
-    Private Shared ReadOnly s_strRoot As String = Path.Combine(Path.GetTempPath(), "RapidReportTests")
+    Private Shared ReadOnly s_strRoot As String = Path.Combine(Path.GetTempPath(), "RapidReportTests_" & Guid.NewGuid().ToString("N"))
     Private Shared ReadOnly s_typModule As Type = GetType(RapidReport.frmMain_RR).Assembly.GetType("RapidReport.modSystem_RapidReport")
     Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 

@@ -332,14 +332,34 @@ Public Class SensorDataFastLaneTests
         Next
         File.WriteAllLines(strCsv, lines.ToArray())
         Dim messages As New List(Of String)
-        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
-            GetControl(Of ListBox)(frm, "lstFiles").Items.Add(strCsv)
-            WithModalDriver(Driver(messages,
-                Sub(st As SensorDataFastLane.frmShowTable) CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)),
-                Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
-        End Using
+        ' the sheet layout of this logger: data start below the row holding "Date"; date, time and value in columns 1-3
+        SetGlobal("g_intFirstDataRowPosition", 1)
+        SetGlobal("g_strFirstDataRowPattern", "Date")
+        SetGlobal("g_intSiteNamePosition", 0)
+        SetGlobal("g_intColumnIndexTime", 2)
+        SetGlobal("g_intColumnIndexValue", 3)
+        Try
+            Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+                GetControl(Of ListBox)(frm, "lstFiles").Items.Add(strCsv)
+                Dim drive As Action(Of Form) = Driver(messages,
+                    Sub(st As SensorDataFastLane.frmShowTable) CallPrivate(st, "btnClose_Click", st, EventArgs.Empty))
+                ' in frmSetup the locations are filled from the file names, then Next
+                WithModalDriver(Sub(f As Form)
+                                    If TypeOf f Is SensorDataFastLane.frmSetup Then CallPrivate(f, "btnAutoFill_Click", f, EventArgs.Empty)
+                                    drive(f)
+                                End Sub,
+                    Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
+            End Using
+        Finally
+            SetGlobal("g_intFirstDataRowPosition", 2)
+            SetGlobal("g_strFirstDataRowPattern", "Date and Time")
+            SetGlobal("g_intSiteNamePosition", 1)
+            SetGlobal("g_intColumnIndexTime", 1)
+            SetGlobal("g_intColumnIndexValue", 2)
+        End Try
+        Dim lngRows As Long = CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'")
+        Assert.True(lngRows = 8L, "tData has " & lngRows & " GWE rows, not 8; messages closed: " & String.Join(" | ", messages))
         Assert.Contains(messages, Function(m) m.Contains("csv"))
-        Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'"))
     End Sub
 
     ''' <summary>

@@ -97,8 +97,6 @@ Partial Public Class ValiTestTests
         Return frmMatch
     End Function
 
-    Private Const MixedSheetColumn As String = "stubs/OleDb: a sheet column holding numbers and text (12.5, <1) fails to load (DataTable.Load: Expected type is Double)"
-
     ''' <summary>
     ''' Import of a CSV file (also after frmMain_ValiTest converts it to a workbook, as it must
     ''' a dBase or XML file), and of an Access file: the output table is built in a copy of
@@ -106,9 +104,9 @@ Partial Public Class ValiTestTests
     ''' </summary>
     <Theory>
     <InlineData(".csv")>
-    <InlineData(".xls", Skip:=MixedSheetColumn)>
-    <InlineData(".dbf", Skip:=MixedSheetColumn)>
-    <InlineData(".xml", Skip:=MixedSheetColumn)>
+    <InlineData(".xls")>
+    <InlineData(".dbf")>
+    <InlineData(".xml")>
     <InlineData(".mdb")>
     Public Sub ImportBuildsTheOutputTableAndOpensTheReport(ByVal strType As String)
         Dim strInput As String = If(strType = ".mdb", NewDataset("Lab"), If(strType = ".dbf" OrElse strType = ".xml", NewXmlOrDbf(strType), NewCsv()))

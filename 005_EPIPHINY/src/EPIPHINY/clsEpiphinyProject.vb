@@ -797,7 +797,8 @@ Public Class clsEpiphinyProject
 			strNewPath = Path.GetDirectoryName(strGivenEpiPath)
 			'Check if this project/project file was simply copied into another direcotry. (Simple transfer of project between machines).
 			'If it's the case, we need to let the user know so he can choose the update for this change.
-			If strCurrentPath.ToUpper = strNewPath.ToUpper Then
+			' "/" and "\" count as the same separator: under Mono GetDirectoryName gives "/" where the saved path has "\".
+			If strCurrentPath.Replace("/", "\").ToUpper = strNewPath.Replace("/", "\").ToUpper Then
 				'Same project, no change on project location.
 				Me.DirectoryOfMetaDataset = objXMLRow("DirectoryOfMetaDataset").ToString
 				Me.DirectoryOfMetaParameter = objXMLRow("DirectoryOfMetaParameter").ToString

@@ -209,7 +209,11 @@ Public Class frmInitial
                     g_objEpiphinyConfig.AddNewRecentProject(strProjectPath)
                     Call WriteEpiphinyConfigurationTemplateFile()
 
-                    SHAddToRecentDocs(2, strProjectPath)
+                    ' The shell's recent-documents list is Windows' own: where shell32 is missing (Mono) the open goes on without it.
+                    Try
+                        SHAddToRecentDocs(2, strProjectPath)
+                    Catch ex As TypeLoadException
+                    End Try
 
                     Return True
                 Else
