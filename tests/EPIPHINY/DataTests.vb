@@ -429,4 +429,158 @@ Public Class DataTests
     End Sub
 #End Region
 
+#Region "Import, data checker clean-up, connections, GEMS locations"
+    Private Shared Function OpenForm(ByVal strTypeName As String) As Form
+        Return Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.GetType().Name = strTypeName)
+    End Function
+
+    ''' <summary>On a new project the Import screen lists the shipped choices without a message and
+    ''' hands each on: GEMS to its wizard, sensor data to Sensor Data Fast Lane, a .vat entry to
+    ''' ValiTest in DLL mode (whose own licence check then refuses here).</summary>
+    <Fact>
+    Public Sub ImportScreenListsItsChoicesAndHandsThemOn()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strVat As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "lab.vat")
+        File.WriteAllText(strVat, "")
+        Using frm As New frmImportMain, objWatcher As New DialogWatcher
+            Click(frm, "frmImportMain_Load")
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+            Dim cbo As ComboBox = CType(Ctl(frm, "cboImportTemplate"), ComboBox)
+            Assert.Equal(New String() {"GEMS", "Import Sensor Data"}, cbo.Items.Cast(Of Object).Select(Function(o) CStr(o.UIName)).ToArray())
+
+            cbo.SelectedIndex = 0
+            CallForm(frm, "StartImportFromUserSelection")
+            OpenForm("frmModule_OldGEMS_Start").Close()
+            cbo.SelectedIndex = 1
+            CallForm(frm, "StartImportFromUserSelection")
+            OpenForm("frmMain_TDFL").Close()
+
+            Dim objVat As New clsMetaImportUITemplate
+            objVat.UIType = "SYSTEM.ValiTest"
+            objVat.UIName = "Lab"
+            objVat.UITemplatePath = strVat
+            cbo.Items.Add(objVat)
+            cbo.SelectedIndex = 2
+            CallForm(frm, "StartImportFromUserSelection")
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Contains(objWatcher.Messages, Function(s) s.Contains("OBVIRO Import Tool"))
+        End Using
+    End Sub
+
+    ''' <summary>The GEMS wizard (start, step 1, end) copies a GEMS database into the project as its
+    ''' dataset and imports the parameter groups of its tSystem table.</summary>
+    <Fact>
+    Public Sub GemsWizardCopiesTheDatabaseAndImportsItsGroups()
+        Dim strGems As String = NewDataset({"MW-1", "Benzene", "1"})
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strSource As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Gems.mdb")
+        File.Copy(strGems, strSource)
+        Exec(strSource, "INSERT INTO tSystem (Category, Data, Qualifier) VALUES ('ParameterGroups', 'VOC', 'Benzene')")
+
+        Using frmStart As New frmModule_OldGEMS_Start, objWatcher As New DialogWatcher("Yes")
+            CType(Ctl(frmStart, "txtDatabasePath"), TextBox).Text = strSource
+            Dim frmStep As frmModule_OldGEMS_Step1 = frmStart.PrepareNextStep()
+            Click(frmStep, "frmModuleWizardStep02_Load")
+            Assert.Equal(1, CType(Ctl(frmStep, "chklstParameterGroup"), CheckedListBox).CheckedItems.Count)
+            Click(frmStep, "btnNext_Click")
+            Assert.True(frmStep.CloseParent, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(objProject.DirectoryOfMetaDataset & "\Gems.mdb", objProject.ProjectCurrentSelectedDB)
+        Assert.True(File.Exists(objProject.ProjectCurrentSelectedDB))
+        Assert.Contains("VOC", File.ReadAllText(objProject.MetaParameterTemplate))
+    End Sub
+
+    ''' <summary>The Excel screen checks a workbook has the GEMS sheets.</summary>
+    <Fact>
+    Public Sub ExcelWorkbookIsCheckedForTheGemsSheets()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strBook As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "gems.xls")
+        For Each strSheet As String In {"tData", "tBoringLog", "tSampleLocation"}
+            Exec(strBook, "CREATE TABLE [" & strSheet & "] (SiteID TEXT)")
+        Next
+        Using frm As New frmImportFromExcel_GEMS, objWatcher As New DialogWatcher
+            Assert.False(CBool(CallForm(frm, "CheckExcelTemplatesFormats_GEMS", strBook)))
+            Assert.Contains(objWatcher.Messages, Function(s) s.Contains("tWell is not found"))
+            Exec(strBook, "CREATE TABLE [tWell] (SiteID TEXT)")
+            Assert.True(CBool(CallForm(frm, "CheckExcelTemplatesFormats_GEMS", strBook)), String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+
+    ''' <summary>The data checker removes the line feeds of a text field's values.</summary>
+    <Fact>
+    Public Sub DataCheckerRemovesLineFeeds()
+        Dim strDB As String = NewDataset({"MW-1" & vbLf & "A" & vbLf, "Benzene", "1"}, {"MW-2", "Lead", "3"})
+        Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher
+            frm.CurrentWorkingOnDatabasePath = strDB
+            frm.InputDataTableName = "tData"
+            frm.FieldAsPrimaryKey = "ID"
+            Click(frm, "frmGenericDataChecker_Load")
+            Dim cboField As ComboBox = CType(Ctl(frm, "cboSelectedFieldFromDB"), ComboBox)
+            cboField.SelectedIndex = cboField.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "SampleLocation")
+            Click(frm, "cmnuRemoveHiddenChars_Click")
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal("MW-1A", CStr(Scalar(strDB, "SELECT SampleLocation FROM tData WHERE Parameter = 'Benzene'")))
+    End Sub
+
+    ''' <summary>The MySQL list tests a connection against the local server (its database must hold
+    ''' a table); the Oracle list against its stand-in.</summary>
+    <Fact>
+    Public Sub MySqlAndOracleConnectionsAreTested()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim objMySql As New EltaTix.clsConnectionSQL
+        objMySql.ConnectionTypeIndex = 2
+        objMySql.ServerName = "127.0.0.1"
+        objMySql.PortNumber = 3306
+        objMySql.DatabaseName = "epitest"
+        objMySql.UserName = "epitest"
+        objMySql.Password = "epitest"
+        M("modGeneralDatabase", "RunQueryGeneral", "CREATE TABLE IF NOT EXISTS tData (ID INT PRIMARY KEY, Parameter VARCHAR(255))", objMySql.ConnectionString)
+        Using frm As New frmMySQL, objWatcher As New DialogWatcher
+            Click(frm, "frmSQLServer_Load")
+            Dim aBoxes() As String = {"127.0.0.1", "3306", "epitest", "epitest", "epitest"}
+            For i As Integer = 0 To 4
+                CType(Ctl(frm, "txtInputMySQL" & (i + 1)), TextBox).Text = aBoxes(i)
+            Next
+            Assert.True(CBool(CallForm(frm, "TestConnectionAndPreViewTable", False, False)), String.Join(" / ", objWatcher.Messages))
+            CType(Ctl(frm, "txtInputMySQL5"), TextBox).Text = "wrong"
+            Assert.False(CBool(CallForm(frm, "TestConnectionAndPreViewTable", False, False)))
+        End Using
+
+        Dim strServers As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "servers")
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strServers)
+        Directory.CreateDirectory(Path.Combine(strServers, "oracle", "orahost"))
+        Exec(Path.Combine(strServers, "oracle", "orahost", "xe.sqlite"), "CREATE TABLE tData (ID INTEGER PRIMARY KEY)")
+        Using frm As New frmOracle, objWatcher As New DialogWatcher
+            Click(frm, "frmSQLServer_Load")
+            Dim aBoxes() As String = {"OraHost", "1521", "XE", "scott", "tiger"}
+            For i As Integer = 0 To 4
+                CType(Ctl(frm, "txtInputOracle" & (i + 1)), TextBox).Text = aBoxes(i)
+            Next
+            Assert.True(CBool(CallForm(frm, "TestConnectionAndPreViewTable", False, False)), String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+
+    ''' <summary>A new GEMS location goes into tSampleLocation and tWell with its class.</summary>
+    <Fact>
+    Public Sub GemsNewLocationIsAddedToBothTables()
+        Dim strDB As String = NewDataset()
+        Using frm As New frmGemsAddNewLocation, objWatcher As New DialogWatcher
+            Click(frm, "frmGemsAddNewLocation_Load")
+            Dim cboClass As ComboBox = CType(Ctl(frm, "cboSiteClass"), ComboBox)
+            Assert.True(cboClass.Items.Count > 0, String.Join(" / ", objWatcher.Messages))
+            cboClass.SelectedIndex = 0
+            CType(Ctl(frm, "txtSampleLocationName"), TextBox).Text = "MW-9"
+            Click(frm, "btnAdd_Click")
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+            frm.UserCanceled = True
+        End Using
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tSampleLocation WHERE SiteID = 'MW-9' AND SiteClass <> ''")))
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tWell WHERE SiteID = 'MW-9'")))
+    End Sub
+#End Region
+
 End Class
