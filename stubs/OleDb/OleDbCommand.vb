@@ -614,7 +614,9 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
             Dim p As JetPrepared = Nothing
             Dim cmd As DbCommand = InnerCommand(p)
-            If cmd Is Nothing Then cmd = m_objConnection.InnerCommand("SELECT 1 WHERE 0", Nothing, 0)
+            ' A statement already run while it was prepared (SELECT ... INTO and the like) gives, as in
+            ' Jet, a reader with no fields: an unknown PRAGMA in SQLite, DO in MySQL.
+            If cmd Is Nothing Then cmd = m_objConnection.InnerCommand(If(m_objConnection.Kind = OleDbConnection.SourceKind.MySql, "DO 0", "PRAGMA no_result_set"), Nothing, 0)
             Try
                 Dim r As DbDataReader = cmd.ExecuteReader(behavior And Not CommandBehavior.CloseConnection)
                 Return New OleDbDataReader(r, m_objConnection, cmd, (behavior And CommandBehavior.CloseConnection) <> 0)
