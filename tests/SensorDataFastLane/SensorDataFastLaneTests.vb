@@ -371,7 +371,7 @@ Public Class SensorDataFastLaneTests
         Dim strSite As String = NewWorkFolder("site")
         Directory.CreateDirectory(Path.Combine(strSite, "Templates"))
         Directory.CreateDirectory(Path.Combine(strSite, "SensorFastLane"))
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), Path.Combine(strSite, "Templates", "ValidValueListTemplate.xml"))
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(SensorDataFastLaneTests).Assembly.Location), "Templates", "ValidValueListTemplate.xml"), Path.Combine(strSite, "Templates", "ValidValueListTemplate.xml"))
         File.WriteAllText(Path.Combine(strSite, "SensorFastLane", "help.chm"), "help 1.1")
         Dim ver As Version = LibraryAssembly.GetName().Version
         Dim tbl As New DataTable("FieldsValidValueList")
