@@ -11,7 +11,7 @@ Public Module ChildProgram
         Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "suite-" & Guid.NewGuid().ToString("N").Substring(0, 10))
         IO.Directory.CreateDirectory(strFolder)
         For Each strName As String In strFileNames
-            IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strName), IO.Path.Combine(strFolder, strName))
+            IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ChildProgram).Assembly.Location), strName), IO.Path.Combine(strFolder, strName))
         Next
         Return strFolder
     End Function

@@ -4,7 +4,7 @@ Imports Xunit
 
 Public Class EltaTixTests
     ''' <summary>The shipped blank templates (EltaTix Templates\, beside the build output).</summary>
-    Private Shared ReadOnly strShippedTemplates As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates")
+    Private Shared ReadOnly strShippedTemplates As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EltaTixTests).Assembly.Location), "Templates")
 
     Private Shared Function CopyOfTemplate(ByVal strName As String) As String
         Dim strPath As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & "_" & strName)
@@ -30,7 +30,7 @@ Public Class EltaTixTests
     Public Sub MissingTemplateIsDownloadedFromTheDownloadSiteSetting()
         ' frmDownload offers the missing template and saves it in <program>\Templates. The
         ' download site and the internet check are settings, here a server on this machine.
-        Using objServer As New LocalWebServer(AppDomain.CurrentDomain.BaseDirectory)
+        Using objServer As New LocalWebServer(IO.Path.GetDirectoryName(GetType(EltaTixTests).Assembly.Location))
             Dim strFolder As String = NewProgramFolder("EltaTix.Tests.exe", "EltaTix.dll")
             Dim dicEnv As New Dictionary(Of String, String) From {
                 {"ELTATIX_DRIVER", "Download"},
