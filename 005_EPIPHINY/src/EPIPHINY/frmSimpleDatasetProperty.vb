@@ -1,12 +1,13 @@
 Namespace EPIPHINY
 ''' <summary>
 ''' Shows the properties of an Access dataset of the project panel. The caller hands a copy in
-''' UserSelectdDataset and shows the form modeless.
+''' UserSelectdDataset and shows the form modeless. frmSimpleSqlProperty shows a connection in the
+''' same grid.
 ''' </summary>
 Public Class frmSimpleDatasetProperty
     Inherits System.Windows.Forms.Form
 
-    Private m_objSelected As clsDataset
+    Protected m_objSelected As Object
     Friend WithEvents pgdProperty As System.Windows.Forms.PropertyGrid
     Friend WithEvents btnClose As System.Windows.Forms.Button
 

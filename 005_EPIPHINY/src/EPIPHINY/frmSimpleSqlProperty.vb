@@ -1,44 +1,15 @@
 Namespace EPIPHINY
 ''' <summary>
-''' Shows the properties of a database connection (SQL Server, MySQL or Oracle) of the project panel. The caller hands a copy in
-''' UserSelectdSQL and shows the form modeless.
+''' Shows the properties of a database connection (SQL Server, MySQL or Oracle) of the project panel, in
+''' the grid of frmSimpleDatasetProperty. The caller hands a copy in UserSelectdSQL and shows the form modeless.
 ''' </summary>
 Public Class frmSimpleSqlProperty
-    Inherits System.Windows.Forms.Form
-
-    Private m_objSelected As EltaTix.clsConnectionSQL
-    Friend WithEvents pgdProperty As System.Windows.Forms.PropertyGrid
-    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Inherits frmSimpleDatasetProperty
 
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
-    End Sub
-
-    Private Sub InitializeComponent()
-        Me.pgdProperty = New System.Windows.Forms.PropertyGrid()
-        Me.btnClose = New System.Windows.Forms.Button()
-        Me.SuspendLayout()
-        Me.pgdProperty.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        Me.pgdProperty.Location = New System.Drawing.Point(8, 8)
-        Me.pgdProperty.Size = New System.Drawing.Size(376, 318)
-        Me.pgdProperty.ToolbarVisible = False
-        Me.pgdProperty.HelpVisible = False
-        Me.pgdProperty.Name = "pgdProperty"
-        Me.btnClose.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
-        Me.btnClose.Location = New System.Drawing.Point(309, 334)
-        Me.btnClose.Size = New System.Drawing.Size(75, 23)
-        Me.btnClose.Text = "Close"
-        Me.btnClose.Name = "btnClose"
-        Me.AcceptButton = Me.btnClose
-        Me.CancelButton = Me.btnClose
-        Me.ClientSize = New System.Drawing.Size(392, 365)
-        Me.Controls.Add(Me.pgdProperty)
-        Me.Controls.Add(Me.btnClose)
         Me.Name = "frmSimpleSqlProperty"
-        Me.StartPosition = FormStartPosition.CenterParent
         Me.Text = "Connection Properties"
-        Me.ResumeLayout(False)
     End Sub
 
     Public Property UserSelectdSQL() As EltaTix.clsConnectionSQL
@@ -49,13 +20,5 @@ Public Class frmSimpleSqlProperty
             m_objSelected = Value
         End Set
     End Property
-
-    Private Sub frmSimpleSqlProperty_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        pgdProperty.SelectedObject = m_objSelected
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
-    End Sub
 End Class
 End Namespace
