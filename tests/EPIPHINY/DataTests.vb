@@ -111,6 +111,8 @@ Public Class DataTests
         Private WithEvents m_objTimer As New Timer
         ''' <summary>The button text to press (e.g. "Yes"); when none is shown the window is closed.</summary>
         Private ReadOnly m_strAnswer As String
+        ''' <summary>File names typed, in turn, into the open/save dialogs the code shows.</summary>
+        Public ReadOnly Files As New Queue(Of String)
 
         Public Sub New(Optional ByVal strAnswer As String = "")
             m_strAnswer = strAnswer
@@ -134,6 +136,10 @@ Public Class DataTests
                     ' EltaTix writes itself.
                     CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
                     CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                ElseIf objForm.GetType().Name = "DialogForm" AndAlso Files.Count > 0 Then
+                    Dim objDialog As Object = objForm.GetType().GetField("owner", Flags).GetValue(objForm)
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = Files.Dequeue()
+                    CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
                 ElseIf objForm.Modal Then
                     Dim strText As String = objForm.Text
                     ' Mono's message box draws its text; it keeps it in a private string field.
@@ -580,6 +586,252 @@ Public Class DataTests
         End Using
         Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tSampleLocation WHERE SiteID = 'MW-9' AND SiteClass <> ''")))
         Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tWell WHERE SiteID = 'MW-9'")))
+    End Sub
+#End Region
+
+#Region "Data checker: trim, update by filter, grid"
+    ''' <summary>A data checker on tData of the dataset, loaded as the Data screen opens it.</summary>
+    Private Shared Function NewChecker(ByVal strDB As String) As frmGenericDataChecker
+        Dim frm As New frmGenericDataChecker
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.FieldAsPrimaryKey = "ID"
+        Using New DialogWatcher
+            Click(frm, "frmGenericDataChecker_Load")
+        End Using
+        Return frm
+    End Function
+
+    Private Shared Sub PickField(ByVal frm As Form, ByVal strCombo As String, ByVal strField As String)
+        Dim cbo As ComboBox = CType(Ctl(frm, strCombo), ComboBox)
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = strField)
+    End Sub
+
+    <Fact>
+    Public Sub DataCheckerTrimsLeadingAndTrailingSpaces()
+        Dim strDB As String = NewDataset({"  MW-1 ", "Benzene", "1"}, {"MW-2", "Lead", "3"})
+        Using frm As frmGenericDataChecker = NewChecker(strDB), objWatcher As New DialogWatcher
+            PickField(frm, "cboSelectedFieldFromDB", "SampleLocation")
+            Click(frm, "cmnuTruncate_Field_Click")
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal("MW-1", CStr(Scalar(strDB, "SELECT SampleLocation FROM tData WHERE Parameter = 'Benzene'")))
+    End Sub
+
+    ''' <summary>The value typed in goes into the picked field of the records the chosen filter picks.</summary>
+    <Fact>
+    Public Sub DataCheckerAssignsAValueByFilter()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-2", "Lead", "3"})
+        Using frm As frmGenericDataChecker = NewChecker(strDB), objWatcher As New DialogWatcher("Yes")
+            PickField(frm, "cboSelectedFieldFromDB", "SampleLocation")
+            Dim lstValues As ListBox = CType(Ctl(frm, "lstAllValuesFromDB"), ListBox)
+            lstValues.SelectedIndex = lstValues.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "MW-2")
+            Click(frm, "cmnuAddAsNewFilter_Click")
+            Dim cboFilters As ComboBox = CType(Ctl(frm, "cboFilters"), ComboBox)
+            cboFilters.SelectedIndex = cboFilters.Items.Count - 1
+            PickField(frm, "cboSelectedFieldFromDB2", "Units")
+            CType(Ctl(frm, "txtAssignValue"), TextBox).Text = "mg/L"
+            Click(frm, "btnAssignFieldValue_Click")
+        End Using
+        Assert.Equal(2L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE Units = 'mg/L' AND SampleLocation = 'MW-2'")))
+        Assert.Equal(2L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE Units = 'mg/L'")))
+    End Sub
+
+    ''' <summary>A value edited in the checker's grid is written to the table when the user agrees to save.</summary>
+    <Fact>
+    Public Sub DataCheckerSavesAnEditInItsGrid()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Lead", "3"})
+        Using frm As frmGenericDataChecker = NewChecker(strDB), objWatcher As New DialogWatcher("Yes")
+            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables(grd.DataMember)
+            tbl.Select("Parameter = 'Lead'")(0)("TextResult") = "4"
+            CallForm(frm, "CommitUserChangesToDBBasedOnUserSetSelectons", True)
+            Assert.True(objWatcher.Messages.Count = 1, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal("4", CStr(Scalar(strDB, "SELECT TextResult FROM tData WHERE Parameter = 'Lead'")))
+    End Sub
+#End Region
+
+#Region "Groups: Access and GEMS, shapefile, partial selection, properties, file lists"
+    ''' <summary>A parameter group "Solvents" (Benzene, Toluene) listed in the project's parameter
+    ''' meta, and the parameter panel loaded with it selected.</summary>
+    Private Shared Function PanelWithSolvents(ByVal objProject As clsEpiphinyProject) As frmPanelParameter
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Solvents.xml")
+        Dim aList As New ArrayList
+        For Each strName As String In {"Benzene", "Toluene"}
+            Dim objParameter As New EltaTix.clsParameter
+            objParameter.ParameterName = strName
+            aList.Add(objParameter)
+        Next
+        Dim objGroup As New EltaTix.clsGeneralGroup
+        objGroup.GroupListName = "Solvents"
+        objGroup.GroupListPath = strGroup
+        Assert.True(CBool(M("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
+        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
+        Dim frm As New frmPanelParameter
+        Using New DialogWatcher
+            Click(frm, "frmPanelParameter_Load")
+        End Using
+        Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+        tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Solvents")
+        Return frm
+    End Function
+
+    ''' <summary>The parameter panel saves a group as an Access library and makes a new group from it.</summary>
+    <Fact>
+    Public Sub ParameterGroupGoesToAccessAndComesBack()
+        NewDataset()
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Lib.mdb")
+        Dim strBack As String = Path.Combine(objProject.DirectoryOfMetaParameter, "FromLib.xml")
+        Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
+            objWatcher.Files.Enqueue(strLibrary)
+            Click(frm, "cmnuExportToAccess_Click")
+            Assert.Equal(2L, CLng(Scalar(strLibrary, "SELECT Count(*) FROM tblParameter WHERE ParameterName IN ('Benzene', 'Toluene')")))
+
+            objWatcher.Files.Enqueue(strLibrary)
+            objWatcher.Files.Enqueue(strBack)
+            Click(frm, "cmnuLoadAccessTable_Click")
+            Assert.True(objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim aRead() As Object = {strBack, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.Equal(2, CType(aRead(1), ArrayList).Count)
+        Assert.Contains("FromLib", File.ReadAllText(objProject.MetaParameterTemplate))
+    End Sub
+
+    ''' <summary>The parameter panel writes a group into a GEMS database's tSystem, which the GEMS
+    ''' wizard reads groups from.</summary>
+    <Fact>
+    Public Sub ParameterGroupIsExportedToGems()
+        Dim strGems As String = NewDataset()
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
+            objWatcher.Files.Enqueue(strGems)
+            Click(frm, "cmnuExportToGEMS_Click")
+            Assert.Contains(objWatcher.Messages, Function(s) s.Contains("was exported to GEMS"))
+        End Using
+        Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'ParameterGroups' AND Data = '_Solvents'")))
+    End Sub
+    ''' <summary>The location panel exports a group with coordinates to an Access library, a
+    ''' shapefile (whose extent spans the points) and a GEMS database's tSystem.</summary>
+    <Fact>
+    Public Sub LocationGroupGoesToAccessShapefileAndGems()
+        Dim strGems As String = NewDataset()
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
+        Dim aList As New ArrayList
+        For Each aPoint() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}}
+            Dim objLocation As New EltaTix.clsLocation(CStr(aPoint(0)))
+            objLocation.LocationEast = CDbl(aPoint(1))
+            objLocation.LocationNorth = CDbl(aPoint(2))
+            aList.Add(objLocation)
+        Next
+        Dim objGroup As New EltaTix.clsGeneralGroup
+        objGroup.GroupListName = "Wells"
+        objGroup.GroupListPath = strGroup
+        Assert.True(CBool(M("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
+        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
+        Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Loc.mdb")
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
+
+        Using frm As New frmPanelLocation, objWatcher As New DialogWatcher
+            ' The main window opens the dataset first (its field configuration and "_All" groups).
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            Click(frm, "frmPanelLocation_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Wells")
+            objWatcher.Files.Enqueue(strLibrary)
+            Click(frm, "cmnuExportToAccess_Click")
+            objWatcher.Files.Enqueue(strShape)
+            Click(frm, "cmnuExportToArcShape_Click")
+            objWatcher.Files.Enqueue(strGems)
+            Click(frm, "cmnuExportToGEMS_Click")
+            Assert.True(objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(2L, CLng(Scalar(strLibrary, "SELECT Count(*) FROM tblLocation")))
+        Dim aShp() As Byte = File.ReadAllBytes(strShape)
+        Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+        Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'LocationGroups' AND Data = '_Wells'")))
+    End Sub
+#End Region
+
+#Region "Views, template lists"
+    ''' <summary>The Data View panels list the dataset's tables and its saved queries; the GEMS
+    ''' wizard's table view reads a whole table.</summary>
+    <Fact>
+    Public Sub ViewPanelsListTablesAndSavedQueries()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"})
+        Dim aSave() As Object = {"SELECT * FROM tData", "qAllData", strDB, ""}
+        Assert.True(CBool(M("modGeneralDatabase", "SaveSQLAsQuerySilentlyInAccess", aSave)), CStr(aSave(3)))
+        Using frmQueries As New frmPanelViewQueries, frmTables As New frmPanelViewTable, objWatcher As New DialogWatcher
+            Click(frmQueries, "frmPanelViewQueries_Load")
+            Assert.Contains("qAllData", CType(Ctl(frmQueries, "lstQueryName"), ListBox).Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            Click(frmTables, "frmPanelViewTable_Load")
+            Assert.Contains("tData", CType(Ctl(frmTables, "lstTableName"), ListBox).Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Using frm As New frmModuleTableView
+            frm.strCNN = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDB
+            frm.strTableSelectedName = "tData"
+            Assert.Equal(1, frm.LoadTable().Rows.Count)
+        End Using
+    End Sub
+
+    ''' <summary>Saving the import and query template lists into a missing (or emptied) file starts
+    ''' from each list's own template.</summary>
+    <Fact>
+    Public Sub TemplateListsAreSavedIntoNewFiles()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim objImport As New clsMetaImportUITemplate
+        objImport.UIType = "System"
+        objImport.UIName = "Lab import"
+        objImport.UITemplatePath = "lab.vat"
+        Dim strImport As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Import.xml")
+        Assert.True(CBool(M("modGroup", "SaveMetaImportUICollection", New ArrayList({objImport}), True, strImport)))
+        Assert.Contains("Lab import", File.ReadAllText(strImport))
+        Dim objQuery As New clsMetaQueryUITemplate
+        objQuery.UIType = "User"
+        objQuery.UIName = "Benzene trend"
+        objQuery.UITemplatePath = "q.xml"
+        Dim strQuery As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Query.xml")
+        Using New DialogWatcher
+            Assert.True(CBool(M("modGroup", "SaveMetaQueryUICollection", New ArrayList({objQuery}), False, strQuery)))
+        End Using
+        Assert.Contains("Benzene trend", File.ReadAllText(strQuery))
+    End Sub
+    ''' <summary>Unchecking a parameter in the partial selection and saving writes the group
+    ''' without it; the file reader then lists the group file's names.</summary>
+    <Fact>
+    Public Sub PartialSelectionRewritesTheGroupAndTheFileReaderListsIt()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Solvents.xml")
+        Dim aList As New ArrayList
+        For Each strName As String In {"Benzene", "Toluene", "Xylene"}
+            Dim objParameter As New EltaTix.clsParameter
+            objParameter.ParameterName = strName
+            aList.Add(objParameter)
+        Next
+        Dim objGroup As New EltaTix.clsGeneralGroup
+        objGroup.GroupListName = "Solvents"
+        objGroup.GroupListPath = strGroup
+        Using frm As New frmSelectPartiallyFromParameterGroup, objWatcher As New DialogWatcher
+            frm.aParameterList_CurrentSelected = aList
+            frm.SelectedSingleGroup = objGroup
+            Click(frm, "frmQueryGroupSelectorParameter_Load")
+            Click(frm, "btnAll_Click")
+            CType(Ctl(frm, "chklstParameter"), CheckedListBox).SetItemChecked(1, False)
+            CType(Ctl(frm, "optSave"), RadioButton).Checked = True
+            CallForm(frm, "frmQueryGroupSelectorParameter_Closing", Nothing, New System.ComponentModel.CancelEventArgs)
+            Assert.True(frm.SaveUpdated, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
+
+        Using frm As New frmClipBoardAndFileReader, objWatcher As New DialogWatcher
+            objWatcher.Files.Enqueue(strGroup)
+            Click(frm, "cmnuOpenFile_Click")
+            Assert.Equal(New String() {"Benzene", "Xylene"}, CType(Ctl(frm, "lstPossibleItem"), ListBox).Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray())
+        End Using
     End Sub
 #End Region
 

@@ -162,7 +162,7 @@ Partial Class frmPanelLocation
           strDBFFileName & "] FROM " & strWorkTable
 
             If RunQueryInAccess(strSQL_ExportGroupDatfileToTempFGDB, strTempPath) = False Then Exit Sub
-            If CreateShapeFile(strExportPath, strShapeFileBaseName, dblMinX, dblMinX, dblMinX, dblMinX, aTempLocationList) = True Then
+            If CreateShapeFile(strExportPath, strShapeFileBaseName, dblMinX, dblMaxX, dblMinY, dblMaxY, aTempLocationList) = True Then
                 MessageBox.Show("The selected location group was exported successfully." & vbNewLine & strAbsFileName, "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' The rename back to the full name happens only when the shapefile was created.
                 ' After a failure the truncated DBF stays behind.

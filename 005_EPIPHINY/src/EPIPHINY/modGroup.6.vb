@@ -55,7 +55,7 @@ Partial Module modGroup
         ' The destination is recreated from a template when asked or when missing. A failed copy
         ' stops the save before anything is read.
         If blnUsingEmptyTemplate Or Not IO.File.Exists(strGivenDestinationPath) Then
-            If Not modGroup.MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) Then Return False
+            If Not modGroup.MakeCopyFromLatestTemplate_MetaImportUI(strGivenDestinationPath) Then Return False
         End If
 
 

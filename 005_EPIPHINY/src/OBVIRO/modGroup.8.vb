@@ -513,7 +513,7 @@ Partial Module modGroup
         If blnUsingEmptyTemplate = True Or IO.File.Exists(strGivenDestinationPath) = False Then
             'blnUsingEmptyTemplate: get an empty template then save
             'No given UI-meta xml file, get an empty template then save
-            If MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) = False Then
+            If MakeCopyFromLatestTemplate_MetaGeneralUI(strGivenDestinationPath) = False Then
                 Return False
             End If
         End If

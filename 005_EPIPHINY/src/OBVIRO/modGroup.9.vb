@@ -67,7 +67,7 @@ Partial Module modGroup
         ' A fresh copy is made when an empty template is asked for or when the file is missing. If
         ' that copy fails, nothing is read or written.
         If (blnUsingEmptyTemplate Or (System.IO.File.Exists(strGivenDestinationPath) = False)) AndAlso _
-                                        (MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) = False) Then
+                                        (MakeCopyFromLatestTemplate_MetaQueryUI(strGivenDestinationPath) = False) Then
             Return False
         End If
 
@@ -325,7 +325,7 @@ Partial Module modGroup
     Public Function SaveMetaChartUICollection(ByVal aGivenMetaUICollection As ArrayList, ByVal blnUsingEmptyTemplate As Boolean, ByVal strGivenDestinationPath As String) As Boolean
 
         If (blnUsingEmptyTemplate Or (System.IO.File.Exists(strGivenDestinationPath) = False)) AndAlso _
-                                        (MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) = False) Then
+                                        (MakeCopyFromLatestTemplate_MetaChartUI(strGivenDestinationPath) = False) Then
             Return False
         End If
 
@@ -558,7 +558,7 @@ Partial Module modGroup
     Public Function SaveMetaReportUICollection(ByVal aGivenMetaUICollection As ArrayList, ByVal blnUsingEmptyTemplate As Boolean, ByVal strGivenDestinationPath As String) As Boolean
 
         If (blnUsingEmptyTemplate Or (System.IO.File.Exists(strGivenDestinationPath) = False)) AndAlso _
-                                        (MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) = False) Then
+                                        (MakeCopyFromLatestTemplate_MetaReportUI(strGivenDestinationPath) = False) Then
             Return False
         End If
 
