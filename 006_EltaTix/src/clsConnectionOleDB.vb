@@ -128,11 +128,11 @@ Public Class clsConnectionOleDB
     End Sub
 
     ''' <summary>
-    ''' Doubles the single quotes of a text value, as every database type takes them.
+    ''' Makes a text value a ready SQL literal: in single quotes, its own quotes doubled, as every database type takes them.
     ''' </summary>
     Public Sub SingleQuoteHandlder(ByVal intGivenDBTypeIndex As Integer, ByRef strGivenValue As String)
         If strGivenValue Is Nothing Then Exit Sub
-        strGivenValue = strGivenValue.Replace("'", "''")
+        strGivenValue = "'" & strGivenValue.Replace("'", "''") & "'"
     End Sub
 
     ''' <summary>
@@ -141,7 +141,7 @@ Public Class clsConnectionOleDB
     Public Sub SingleQuoteHandlderWithEqualSymbol(ByVal intGivenDBTypeIndex As Integer, ByRef strGivenValue As String)
         If strGivenValue Is Nothing Then strGivenValue = ""
         SingleQuoteHandlder(intGivenDBTypeIndex, strGivenValue)
-        strGivenValue = " ='" & strGivenValue & "'"
+        strGivenValue = " =" & strGivenValue
     End Sub
 
     Private Function OracleDateTimeValue(ByVal dtmGivenDate As Date) As String

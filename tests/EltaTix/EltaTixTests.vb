@@ -216,6 +216,43 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub ValidValueListEditorRemovesAValueAndSavesTheList()
+        Dim strFile As String = CopyOfTemplate("ValidValueListTemplate.xml")
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "ug/L", "", False)}, False, strFile))
+        ' The editor asks before it removes and before it saves: the user answers Yes.
+        Dim tmrYes As New Timer With {.Interval = 200}
+        AddHandler tmrYes.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms
+                    If frmOpen.GetType().Name.Contains("MessageBox") Then
+                        frmOpen.DialogResult = DialogResult.Yes
+                        Exit For
+                    End If
+                Next
+            End Sub
+        tmrYes.Start()
+        Dim frmVVL As New EltaTix.frmValidValueListManagement
+        frmVVL.UserOpenAsSingle = True
+        frmVVL.UserCurrentWorkingOnTemplateFilePath = strFile
+        frmVVL.SelectedDialogueTitle = "Valid Value List"
+        frmVVL.Show()
+        Application.DoEvents()
+        Dim lstValues As ListBox = CType(frmVVL.Controls.Find("lstAllValuesWorkingOn", True)(0), ListBox)
+        lstValues.SelectedIndex = lstValues.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString().Contains("mg/L"))
+        ClickButton(frmVVL, "btnRemove")
+        ClickButton(frmVVL, "btnSaveGroupWorkingOn")
+        tmrYes.Stop()
+        frmVVL.Dispose()
+
+        Dim aRead As New ArrayList
+        Assert.True(objOps.OpenGeneralValidValueListCollection(strFile, aRead))
+        Assert.Equal(New String() {"ug/L"}, aRead.Cast(Of EltaTix.clsValidValueList).Select(Function(o) o.FieldValidValue).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub SmallDialogsOpen()
         ' Each dialog loads its resources (a .resx with blank art) and opens.
         Dim frmAll As Form() = {New EltaTix.frmAskForClick, New EltaTix.frmAskForUserTextInput,

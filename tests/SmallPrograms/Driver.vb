@@ -14,6 +14,8 @@ Public Module Driver
                 Return UpdatesCancel()
             Case "Search"
                 Return Search()
+            Case "TalneLio-Setup"
+                Return TalneLioSetup()
         End Select
         Return 2
     End Function
@@ -24,6 +26,17 @@ Public Module Driver
         frmUpd.Show()
         Application.DoEvents()
         CType(frmUpd.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+        Return 0
+    End Function
+
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function TalneLioSetup() As Integer
+        ' The tray menu's Setup: tick "run when EPIPHINY starts" and press OK.
+        Dim frmSet As New TalneLio.frmSetup
+        frmSet.Show()
+        Application.DoEvents()
+        CType(frmSet.Controls.Find("chkRunItWhenObviroStarts", True)(0), CheckBox).Checked = True
+        CType(frmSet.Controls.Find("btnOK", True)(0), Button).PerformClick()
         Return 0
     End Function
 

@@ -66,6 +66,22 @@ Public Class SmallProgramsTests
     End Sub
 
     <Fact>
+    Public Sub TalneLioSetupWritesItsOptionsIntoEpiphinyXml()
+        Dim strHome As String = HomeWithOptions("OFF")
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "",
+                                          New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "TalneLio-Setup"}, {"HOME", strHome}})
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded)
+        Dim dsConfig As New DataSet
+        dsConfig.ReadXml(IO.Path.Combine(strHome, "EPIPHINY", "System", "Epiphiny.xml"))
+        Dim drConfig As DataRow = dsConfig.Tables("EpiphinyConfiguration").Rows(0)
+        Assert.Equal("ON", drConfig("RunTalneLioWhenEpiphinyStarts").ToString())
+        Assert.Equal("OFF", drConfig("RunTalneLioWhenWindowsStarts").ToString())
+    End Sub
+
+    <Fact>
     Public Sub EpiphinySearchShowsTheEdcFileOfItsCommandLine()
         Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "EpiphinySearch.exe")
         Dim strEdc As String = IO.Path.Combine(strFolder, "TEST1234.EDC")

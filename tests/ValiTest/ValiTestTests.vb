@@ -156,6 +156,56 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Parameter tab: a parameter of the dataset is renamed in the table after the user confirms.</summary>
+    <Fact>
+    Public Sub ReportRenamesAParameterOfTheDataset()
+        Dim strDB As String = NewDataset("Rename")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstParameterFromDB")
+        lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ParameterName = "Toluene")
+        Assert.Equal("Toluene", Find(Of Label)(frm, "lblSelectedParameterFrom").Text)
+        Find(Of TextBox)(frm, "txtSelectedParameterTo").Text = "Methylbenzene"
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") OrElse Not f.Text.StartsWith("Confirm") Then Return False
+                        f.DialogResult = DialogResult.Yes
+                        Return True
+                    End Function
+        Find(Of Button)(frm, "btnRenameP").PerformClick()
+        actOnForm = Nothing
+
+        Assert.Equal(1L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Parameter = 'Methylbenzene'"))
+        Assert.Equal(0L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Parameter = 'Toluene'"))
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
+    ''' <summary>The check that every library file under the folder can be read.</summary>
+    <Fact>
+    Public Sub TempLibraryFilesCheckPassesWhenEveryFileReads()
+        StartWatch()
+        Dim strRoot As String = Path.Combine(Path.GetTempPath(), "vt_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(strRoot, "lib"))
+        File.WriteAllText(Path.Combine(strRoot, "a.jar"), "a")
+        File.WriteAllText(Path.Combine(strRoot, "lib", "b.jar"), "b")
+        Dim frm As New ValiTest.frmTempLibraryFilesChecking
+        frm.UserDefinedRootFolder = strRoot
+        frm.UserDefinedFileType = "*.jar"
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal(2, Find(Of ListBox)(frm, "lstAllFiles").Items.Count)
+        CallPrivate(frm, "lnkTest_LinkClicked", Nothing, Nothing)
+        Assert.True(frm.UserPassChecking)
+        Assert.Equal("PASS", Find(Of Label)(frm, "lblResult").Text)
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
     <Fact>
     Public Sub QuickFixSetsResultsFromTextResult()
         Dim strDB As String = NewDataset("QuickFix")
