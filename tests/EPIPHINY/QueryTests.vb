@@ -330,6 +330,223 @@ Public Class QueryTests
             Assert.Equal(3, frmSave.ScheduleIndex)
         End Using
     End Sub
+
+    ''' <summary>A query window of the project's dataset, shown as the main window's Query button shows it.</summary>
+    Private Shared Function OpenQueryWindow() As EPIPHINY.frmQueryMainNew2
+        Using frmMain As New Form
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+        End Using
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        Dim frmQuery As New EPIPHINY.frmQueryMainNew2
+        frmQuery.Show()
+        CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 1, 1)
+        CType(Ctl(frmQuery, "dtpEnd"), DateTimePicker).Value = New Date(2020, 2, 15)
+        Return frmQuery
+    End Function
+
+    ''' <summary>The result windows opened since the test began, closed when the test ends.</summary>
+    Private Shared Function ResultWindows() As EPIPHINY.frmQueryResult()
+        Return CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).OfType(Of EPIPHINY.frmQueryResult).ToArray()
+    End Function
+
+    Private Shared Sub CloseResultWindows()
+        For Each frmResult As EPIPHINY.frmQueryResult In ResultWindows()
+            frmResult.Close()
+        Next
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+    End Sub
+
+    ''' <summary>
+    ''' The SQL view shows the query's parts; a WHERE edited there runs into a new result window.
+    ''' </summary>
+    <Fact>
+    Public Sub SqlView_EditedWhereRunsIntoResultWindow()
+        MakeDataset("SqlView")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
+            Try
+                Click(frmQuery, "cmnuReviewSQL_Click")
+                Dim rtfWhere As RichTextBox = Ctl(frmSql, "rtfSQLwhere")
+                Assert.Contains("[tData].[SampleDate] <= #2020-02-15", rtfWhere.Text)
+                rtfWhere.Text = rtfWhere.Text & " AND [tData].[Parameter] = 'Lead'"
+                Click(frmSql, "btnRunQuery_Click")
+                Assert.Equal(1, CType(Ctl(ResultWindows().Single(), "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                frmSql.Close()
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>A customised query (from the SQL view) runs into a result window with Run Query.</summary>
+    <Fact>
+    Public Sub CustomizedQuery_RunQueryShowsItsRows()
+        MakeDataset("Customized")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
+            Try
+                Click(frmQuery, "cmnuReviewSQL_Click")
+                objWatcher.Answers.Add("frmQueryCustomized",
+                    Sub(frmCustom)
+                        Ctl(frmCustom, "rtfSqlAll").Text = "SELECT * FROM tData WHERE SampleLocation = 'MW-2'"
+                        ' Run after this answer returns, so the windows the run opens get answered too.
+                        frmCustom.BeginInvoke(New Action(Sub()
+                                                             Ctl(frmCustom, "btnLoadOrRun").PerformClick()
+                                                             Ctl(frmCustom, "btnClose").PerformClick()
+                                                         End Sub))
+                    End Sub)
+                Click(frmSql, "btnCustomerizedSQL_Click")
+                Assert.True(ResultWindows().Length = 1, String.Join(" / ", objWatcher.Messages))
+                Assert.Equal(2, CType(Ctl(ResultWindows()(0), "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                frmSql.Close()
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>A query saved as a template and opened again gives back the criteria cleared in between.</summary>
+    <Fact>
+    Public Sub QueryTemplate_SavedAndOpenedGivesBackTheCriteria()
+        MakeDataset("Template")
+        Dim strFile As String = NewFile("wells.xml")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Ctl(frmQuery, "txtDepthTop").Text = "3"
+            Ctl(frmQuery, "txtSetNumMax").Text = "5"
+            objWatcher.Answers.Add("frmSaveQueryTemplate",
+                Sub(frmSave)
+                    Ctl(frmSave, "txtTemplateName").Text = "Wells"
+                    Ctl(frmSave, "btnOK").PerformClick()
+                End Sub)
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmQuery, "cmnuSaveCurrentAsTemplate_Click")
+            Assert.True(File.Exists(strFile), String.Join(" / ", objWatcher.Messages))
+            Click(frmQuery, "cmnuClearAll_Click")
+            Assert.Equal("", Ctl(frmQuery, "txtDepthTop").Text)
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmQuery, "cmnuAddTemplateAsXML_Click")
+            Assert.Equal("3", Ctl(frmQuery, "txtDepthTop").Text)
+            Assert.Equal("5", Ctl(frmQuery, "txtSetNumMax").Text)
+            Assert.Equal(New Date(2020, 2, 15), CType(Ctl(frmQuery, "dtpEnd"), DateTimePicker).Value.Date)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The window of all results combines two of them: "^" keeps the records found in both (by ID)
+    ''' in a new result window.
+    ''' </summary>
+    <Fact>
+    Public Sub ResultCombine_OverlapOfTwoResults()
+        MakeDataset("Combine")
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = Path.GetDirectoryName(NewFile("x"))
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        Using objWatcher As New DialogWatcher, frmCombine As New EPIPHINY.frmResultTableControl
+            Try
+                For Each strWhere As String In {"Parameter = 'Benzene'", "SampleLocation = 'MW-1'"}
+                    CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Add(OpenResultWindow("SELECT * FROM tData WHERE " & strWhere))
+                Next
+                frmCombine.Show()
+                frmCombine.RefreshResultList()
+                Ctl(frmCombine, "lblQ1").Text = ResultWindows()(0).Tag
+                Ctl(frmCombine, "lblQ2").Text = ResultWindows()(1).Tag
+                CType(Ctl(frmCombine, "cboOperator"), ComboBox).SelectedIndex = 2
+                Click(frmCombine, "btnRun_Click")
+                Assert.True(ResultWindows().Length = 3, String.Join(" / ", objWatcher.Messages))
+                Assert.Equal(3, CType(Ctl(ResultWindows()(2), "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>The formula of two results: X^Y raises the first to the power of the second.</summary>
+    <Fact>
+    Public Sub ResultCombine_FormulaXPowerY()
+        Using objWatcher As New DialogWatcher, frmCombine As New EPIPHINY.frmResultTableControl
+            Ctl(frmCombine, "lblQ1_Adv").Text = "Q1"
+            Ctl(frmCombine, "lblQ2_Adv").Text = "Q2"
+            objWatcher.Answers.Add("frmQueryCalculation",
+                Sub(frmCalc)
+                    Ctl(frmCalc, "btnXY").PerformClick()
+                    Ctl(frmCalc, "btnOK").PerformClick()
+                End Sub)
+            CallForm(frmCombine, "lnkOperation_LinkClicked", Nothing, Nothing)
+            Assert.Equal("[Q1]^[Q2]", Ctl(frmCombine, "txtFormulor").Text.Trim)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A filter on a flag field (here: exclude one Qualifier found in the dataset) keeps the other
+    ''' results of the query, those with no Qualifier too.
+    ''' </summary>
+    <Fact>
+    Public Sub QueryWindow_FilterExcludesAQualifier()
+        Exec(MakeDataset("FilterFlag"), "UPDATE tData SET Qualifier = 'J' WHERE ID = 2")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Try
+                ' The qualifiers found in the dataset follow All, None and a line.
+                Dim cboQualifier As ComboBox = Ctl(frmQuery, "cboFFValueQualifier")
+                cboQualifier.SelectedIndex = cboQualifier.Items.IndexOf("J")
+                Ctl(frmQuery, "chkFilterQualifier").Checked = True
+                Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
+                Assert.Equal(3, CType(Ctl(ResultWindows().Single(), "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>"Whole" depth keeps the samples whose whole interval lies between top and bottom.</summary>
+    <Fact>
+    Public Sub QueryWindow_DepthKeepsSamplesWithinTheInterval()
+        Dim strPath As String = MakeDataset("Depth")
+        Exec(strPath, "UPDATE tData SET SampBegDepth = 1, SampEndDepth = 2 WHERE Parameter = 'Lead'")
+        Exec(strPath, "UPDATE tData SET SampBegDepth = 1, SampEndDepth = 6 WHERE Parameter = 'Benzene'")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Try
+                Ctl(frmQuery, "txtDepthTop").Text = "0.5"
+                Ctl(frmQuery, "txtDepthBottom").Text = "3"
+                Ctl(frmQuery, "optDepthWhole").Checked = True
+                Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
+                Dim dgv As DataGridView = Ctl(ResultWindows().Single(), "DataGridView1")
+                Assert.Equal({"Lead"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Parameter").Value.ToString).ToArray())
+            Finally
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Several values picked in the field's value list (double click on its name) become a
+    ''' "Multiple Selection"; flagging it keeps only the results with one of those values.
+    ''' </summary>
+    <Fact>
+    Public Sub QueryWindow_FlagIncludesSeveralQualifiers()
+        Dim strPath As String = MakeDataset("FlagMulti")
+        For Each aRow() As Object In {New Object() {"J", 2}, New Object() {"U", 4}, New Object() {"R", 5}}
+            Exec(strPath, "UPDATE tData SET Qualifier = @p0 WHERE ID = @p1", aRow(0), aRow(1))
+        Next
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Try
+                objWatcher.Answers.Add("frmQueryAdvancedFilterFlag",
+                    Sub(frmValues)
+                        Dim chklst As CheckedListBox = Ctl(frmValues, "chklstFieldValue")
+                        For i As Integer = 0 To chklst.Items.Count - 1
+                            chklst.SetItemChecked(i, chklst.Items(i).ToString <> "R")
+                        Next
+                        Ctl(frmValues, "btnClose").PerformClick()
+                    End Sub)
+                Click(frmQuery, "lblFFNameQualifier_DoubleClick")
+                Assert.Equal("Multiple Selection", CType(Ctl(frmQuery, "cboFFValueQualifier"), ComboBox).SelectedItem)
+                Ctl(frmQuery, "chkFlagQualifier").Checked = True
+                Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
+                Dim dgv As DataGridView = Ctl(ResultWindows().Single(), "DataGridView1")
+                Assert.Equal({"J", "U"}, dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Qualifier").Value.ToString).OrderBy(Function(q) q).ToArray())
+            Finally
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
 #End Region
 
 #Region "Graph"
@@ -376,6 +593,87 @@ Public Class QueryTests
             For Each objItem As Object In lstAll.Items
                 Assert.NotEqual(lstSubset1.Items(0).ParameterName & "|" & lstSubset1.Items(0).LocationName, objItem.ParameterName & "|" & objItem.LocationName)
             Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A sub-chart's "Draw Lines" opens the sub-chart options on copies of its subsets; a line
+    ''' added there goes on the chart when the chart tab is shown again.
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_SubchartLineGoesOnTheChart()
+        Dim strPath As String = MakeDataset("GraphLines")
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            objWatcher.Answers.Add("frmSubchartOptions",
+                Sub(frmOptions)
+                    Ctl(frmOptions, "txtLineValue").Text = "2.5"
+                    Ctl(frmOptions, "txtLineText").Text = "Limit"
+                    Ctl(frmOptions, "btnAddLine").PerformClick()
+                    Ctl(frmOptions, "btnOK").PerformClick()
+                End Sub)
+            ' The menu of the first sub-chart's list (its Popup keeps the sub-chart number in Tag).
+            CType(Ctl(frmGraph, "ctxMoreSubsetOptions"), ContextMenu).Tag = 1
+            Click(frmGraph, "cmnuDrawLines_Click")
+            Assert.True(CallForm(frmGraph, "CheckIfLineCollectionChanged"), String.Join(" / ", objWatcher.Messages))
+            CallForm(frmGraph, "DrawLines")
+            Dim objLine As Gigasoft.ProEssentials.LineAnnotationItems = CType(Ctl(frmGraph, "Pesgo1"), Gigasoft.ProEssentials.Pesgo).PeAnnotation.Line
+            Assert.Equal(2.5, objLine.YAxis(0))
+            Assert.Equal("Limit", objLine.YAxisText(0))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A graph saved as a .pg file (with its subset list beside it) opens from the graph window of
+    ''' the main window in a new graph window, after its preview, with the same subsets.
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_SavedPgFileOpensInNewGraphWindow()
+        Dim strPath As String = MakeDataset("GraphPg")
+        Dim strFile As String = NewFile("chart.pg")
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmGraph, "btnSaveToFile_Click")
+            Assert.True(File.Exists(Path.ChangeExtension(strFile, ".xml")), String.Join(" / ", objWatcher.Messages))
+            objWatcher.Answers.Add("frmGraphPreview", Sub(frmPreview) Ctl(frmPreview, "btnOK").PerformClick())
+            objWatcher.Files.Enqueue(strFile)
+            Using frmGraphMain As New EPIPHINY.frmGraphMain
+                CallForm(frmGraphMain, "OpenSavedPGInNewGraphWindow")
+            End Using
+            Dim frmOpened As EPIPHINY.frmGraphView_Normal = Application.OpenForms.OfType(Of EPIPHINY.frmGraphView_Normal).FirstOrDefault(Function(f) f IsNot frmGraph)
+            Assert.True(frmOpened IsNot Nothing, String.Join(" / ", objWatcher.Messages))
+            Try
+                Assert.Equal(strFile, frmOpened.SelectedPgFilePath)
+                Assert.Equal("Parameter", Ctl(frmOpened, "lblDistinctParameter").Text)
+                Assert.Equal(4, CType(Ctl(frmOpened, "lstSubset1"), ListBox).Items.Count)
+                Assert.Equal(4, CType(Ctl(frmOpened, "Pesgo1"), Gigasoft.ProEssentials.Pesgo).PeData.Subsets)
+            Finally
+                frmOpened.Close()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Export writes the chart's points to the chosen file; Print only asks for a printer (the
+    ''' dialog is closed here, so nothing is printed).
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_ExportWritesThePointsAndPrintAsksForAPrinter()
+        Dim strPath As String = MakeDataset("GraphExport")
+        Dim strFile As String = NewFile("chart.txt")
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(strPath)
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmGraph, "btnExport_Click")
+            Assert.True(File.Exists(strFile), String.Join(" / ", objWatcher.Messages))
+            Assert.Contains(File.ReadAllLines(strFile), Function(l) l.StartsWith("Lead | MW-2" & vbTab))
+            objWatcher.Messages.Clear()
+            Click(frmGraph, "btnPrint_Click")
+            Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith("DialogForm: Print"))
         End Using
     End Sub
 #End Region
@@ -685,6 +983,27 @@ Public Class QueryTests
             Assert.True(objWatcher.Messages.Exists(Function(m) m.Contains("exported to EQuIS successfully")), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(6L, CLng(Scalar(strFile, "SELECT COUNT(*) FROM tDataQuery")))
+    End Sub
+
+    ''' <summary>
+    ''' EnviroInsite needs its own program: where insite.exe is not found the user is asked for it,
+    ''' and cancelling stops the export before any file is asked for.
+    ''' </summary>
+    <Fact>
+    Public Sub Export_EnviroInsiteAsksForTheMissingProgram()
+        MakeDataset("ExportEI")
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).ExeEnviroInsite = ""
+        Dim strAsked As String = ""
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            objWatcher.Answers.Add("frmAddon",
+                Sub(frmAsk)
+                    strAsked = Ctl(frmAsk, "lblMsg").Text
+                    Ctl(frmAsk, "btnCancel").PerformClick()
+                End Sub)
+            Click(frmResult, "cmnuExportToEI_Click")
+            Assert.True(strAsked.Contains("insite.exe"), String.Join(" / ", objWatcher.Messages))
+            Assert.Equal(1, objWatcher.Messages.Count)
+        End Using
     End Sub
 #End Region
 

@@ -38,10 +38,13 @@ Partial Public Class frmGraphView_Normal
 
 #Region "Load up"
     ''' <summary>
-    ''' The chart features that do not depend on the data: zooming, fonts, grid and legend.
+    ''' The chart features that do not depend on the data: zooming, fonts, grid and legend. The
+    ''' subsets' points go into the double-precision arrays (Xii/Yii), which the chart then draws.
     ''' </summary>
     Private Sub GeneralGraphSetup()
         Try
+            Pesgo1.PeData.UsingXDataii = True
+            Pesgo1.PeData.UsingYDataii = True
             Pesgo1.PeConfigure.PrepareImages = True
             Pesgo1.PeConfigure.CacheBmp = True
             Pesgo1.PeUserInterface.Allow.ZoomStyle = gse.ZoomStyle.FramedRect

@@ -142,7 +142,7 @@ Public Class frmQueryCalculation
 
     Private Sub btnXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXY.Click
         Try
-            rtfFormula.Text = rtfFormula.Text & " " & lblQ1_Adv.Text & "*" & lblQ1_Adv.Text
+            rtfFormula.Text = rtfFormula.Text & " " & lblQ1_Adv.Text & "^" & lblQ2_Adv.Text
         Catch ex As Exception
         End Try
     End Sub

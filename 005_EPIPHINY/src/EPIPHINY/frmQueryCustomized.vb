@@ -280,6 +280,28 @@ Public Class frmQueryCustomized
         Close()
     End Sub
 
+    ''' <summary>
+    ''' "Run Query": the SQL shown for the selected entry opens in a result window, as the SQL
+    ''' view's own Run Query does.
+    ''' </summary>
+    Private Sub btnLoadOrRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadOrRun.Click
+        Try
+            If Len(rtfSqlAll.Text) = 0 Then Exit Sub
+            Dim aFrmResult As New frmQueryResult
+            aFrmResult.QueryCurrent.SQL_Statement = rtfSqlAll.Text
+            aFrmResult.QueryCurrent.SQL_ForcedReversePhase()
+            aFrmResult.QueryCurrent.SQL_Description = "Result is based on the customized query: " & txtQueryName.Text
+            aFrmResult.MyLocalDataTable = modSystem.GlobalCurrentDataTable
+            aFrmResult.Tag = TEMPQUERYNAME & g_intSQLID
+            aFrmResult.Text = "Query_" & CStr(modSystem.g_intSQLID) & " (Query result view as a table)"
+            g_intSQLID = g_intSQLID + 1
+            aFrmResult.Show()
+            modSystem.g_aFrmResult.Add(aFrmResult)
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
    
     Private Sub btnResetName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnResetName.Click
         If blnSystemCausedTextChange Or lstSavedQuery.SelectedIndex = -1 Then Exit Sub

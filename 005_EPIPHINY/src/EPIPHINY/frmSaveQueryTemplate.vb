@@ -76,6 +76,7 @@ Public Class frmSaveQueryTemplate
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Name = "frmSaveQueryTemplate"
         Me.Text = "Save Query Template"
         Me.ResumeLayout(False)
         Me.PerformLayout()
