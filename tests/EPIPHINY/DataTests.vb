@@ -113,6 +113,11 @@ Public Class DataTests
         Private ReadOnly m_strAnswer As String
         ''' <summary>File names typed, in turn, into the open/save dialogs the code shows.</summary>
         Public ReadOnly Files As New Queue(Of String)
+        ''' <summary>Steps run once on the modal window of the named type instead of closing it
+        ''' (what the user does there); they close the window themselves.</summary>
+        Public ReadOnly Drive As New Dictionary(Of String, Action(Of Form))
+        Private ReadOnly m_aDriven As New List(Of Form)
+        Private m_exDriven As Exception
 
         Public Sub New(Optional ByVal strAnswer As String = "")
             m_strAnswer = strAnswer
@@ -140,7 +145,22 @@ Public Class DataTests
                     Dim objDialog As Object = objForm.GetType().GetField("owner", Flags).GetValue(objForm)
                     CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = Files.Dequeue()
                     CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
-                ElseIf objForm.Modal Then
+                ElseIf objForm.Modal AndAlso Drive.ContainsKey(objForm.GetType().Name) Then
+                    Dim actSteps As Action(Of Form) = Drive(objForm.GetType().Name)
+                    Drive.Remove(objForm.GetType().Name)
+                    m_aDriven.Add(objForm)
+                    ' Run after this tick, so the timer keeps answering the boxes the steps open.
+                    objForm.BeginInvoke(New Action(
+                        Sub()
+                            Try
+                                actSteps(objForm)
+                            Catch ex As Exception
+                                ' Kept to be thrown when the watcher ends, outside the dialog's loop.
+                                m_exDriven = If(m_exDriven, ex)
+                                objForm.Close()
+                            End Try
+                        End Sub))
+                ElseIf objForm.Modal AndAlso Not m_aDriven.Contains(objForm) Then
                     Dim strText As String = objForm.Text
                     ' Mono's message box draws its text; it keeps it in a private string field.
                     For Each fi As FieldInfo In objForm.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
@@ -156,6 +176,7 @@ Public Class DataTests
         Public Sub Dispose() Implements IDisposable.Dispose
             m_objTimer.Stop()
             m_objTimer.Dispose()
+            If m_exDriven IsNot Nothing Then Throw m_exDriven
         End Sub
     End Class
 #End Region
@@ -834,5 +855,186 @@ Public Class DataTests
         End Using
     End Sub
 #End Region
+
+#Region "Group properties, valid-value list editor, checker export as location group"
+    Private Shared Sub Press(ByVal frm As Form, ByVal strButton As String)
+        CType(Ctl(frm, strButton), Button).PerformClick()
+    End Sub
+
+    ''' <summary>The parameter panel opens a group's properties; a description typed there and saved
+    ''' goes into the project's parameter meta and the group file's header.</summary>
+    <Fact>
+    Public Sub GroupPropertiesEditedFromTheParameterPanelAreSaved()
+        NewDataset()
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Solvents.xml")
+        Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
+            objWatcher.Drive("frmEditGroupProperties") =
+                Sub(f)
+                    Assert.Equal("Solvents", CType(Ctl(f, "txtGroupName"), TextBox).Text)
+                    CType(Ctl(f, "txtGroupDescription"), TextBox).Text = "Aromatic solvents"
+                    Press(f, "btnSave")
+                    Press(f, "btnClose")
+                End Sub
+            Click(frm, "cmnuEditGroupProperties_Click")
+            Assert.True(objWatcher.Messages.Count = 0 AndAlso objWatcher.Drive.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Contains("Aromatic solvents", File.ReadAllText(objProject.MetaParameterTemplate))
+        Assert.Contains("Aromatic solvents", File.ReadAllText(strGroup))
+    End Sub
+
+    ''' <summary>The valid-value list panel opens a group in the editor; a value removed and saved
+    ''' there leaves the group file and the panel's tree without it. The group's properties are
+    ''' saved into the valid-value list meta (not the location one).</summary>
+    <Fact>
+    Public Sub ValidValueListPanelEditsAGroupInTheEditor()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strList As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Units.xml")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Units", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Units", "Text", "ug/L", "", False)}, False, strList))
+        Dim objGroup As New EltaTix.clsGeneralGroup
+        objGroup.GroupListName = "Units"
+        objGroup.GroupListPath = strList
+        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
+
+        Using frm As New frmPanelValidValueList, objWatcher As New DialogWatcher("Yes")
+            Click(frm, "frmPanelValidValueList_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Units")
+            objWatcher.Drive("frmValidValueListManagement") =
+                Sub(f)
+                    Dim lst As ListBox = CType(f.Controls.Find("lstAllValuesWorkingOn", True)(0), ListBox)
+                    lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString().Contains("mg/L"))
+                    Press(f, "btnRemove")
+                    Press(f, "btnSaveGroupWorkingOn")
+                    f.Close()
+                End Sub
+            Click(frm, "cmnuEdit_Click")
+            Assert.Equal(0, objWatcher.Drive.Count)
+            Dim nodUnits As TreeNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Units")
+            Assert.Equal(New String() {"ug/L"}, nodUnits.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+
+            tre.SelectedNode = nodUnits
+            objWatcher.Drive("frmEditGroupProperties") =
+                Sub(f)
+                    CType(Ctl(f, "txtGroupDescription"), TextBox).Text = "Unit spellings"
+                    Press(f, "btnSave")
+                    Press(f, "btnClose")
+                End Sub
+            Click(frm, "cmnuEditGroupProperties_Click")
+            Assert.DoesNotContain(objWatcher.Messages, Function(s) s.Contains("failed"))
+        End Using
+        Assert.Contains("Unit spellings", File.ReadAllText(objProject.MetaValidValueListTemplate))
+        Assert.False(File.Exists(objProject.MetaLocationTemplate) AndAlso File.ReadAllText(objProject.MetaLocationTemplate).Contains("Units.xml"))
+        Dim aRead As New ArrayList
+        Assert.True(objOps.OpenGeneralValidValueListCollection(strList, aRead))
+        Assert.Equal(1, aRead.Count)
+    End Sub
+
+    ''' <summary>The checker on tWell (as the Data screen opens it) hands the selected rows' sites to
+    ''' the clipboard window, which saves them as a location group listed in the project.</summary>
+    <Fact>
+    Public Sub DataCheckerExportsSelectedRowsAsALocationGroup()
+        Dim strDB As String = NewDataset()
+        For Each strSite As String In {"MW-1", "MW-2", "MW-3"}
+            Exec(strDB, "INSERT INTO tWell (SiteID) VALUES (@p0)", strSite)
+        Next
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Picked.xml")
+        Using New DialogWatcher
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+        End Using
+        Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher
+            frm.CurrentWorkingOnDatabasePath = strDB
+            frm.InputDataTableName = "tWell"
+            frm.FieldAsPrimaryKey = "SiteID"
+            Click(frm, "frmGenericDataChecker_Load")
+            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            grd.ClearSelection()
+            For Each row As DataGridViewRow In grd.Rows
+                If {"MW-1", "MW-3"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("SiteID").Selected = True
+            Next
+            objWatcher.Drive("frmClipBoard") =
+                Sub(f)
+                    Assert.Equal(New Object() {"MW-1", "MW-3"}, CType(Ctl(f, "lstPossibleItem"), ListBox).Items.Cast(Of Object).ToArray())
+                    objWatcher.Files.Enqueue(strGroup)
+                    Press(f, "btnOK")
+                End Sub
+            Click(frm, "cmnuExportSelectedRowsAsLocGroup_Click")
+            Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim aRead() As Object = {strGroup, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
+        Assert.Equal(2, CType(aRead(1), ArrayList).Count)
+        Assert.Contains(strGroup, File.ReadAllText(objProject.MetaLocationTemplate))
+    End Sub
+
+    ''' <summary>The Data screen's dataset list copies a new Access database into the project: it is
+    ''' normalised from Demo.mdb, listed in the dataset meta and opened as the current dataset.</summary>
+    <Fact>
+    Public Sub NewAccessDatabaseIsCopiedIntoTheProjectAsItsDataset()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strNew As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Field.mdb")
+        File.WriteAllBytes(strNew, New Byte() {})
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "Connection.xml"), objProject.DirectoryOfMetaDataset & "\Connection.xml")
+        Using frm As New frmProjectPanelGeneral, objWatcher As New DialogWatcher("No")
+            Click(frm, "frmProjectPanelGeneral_Load")
+            objWatcher.Files.Enqueue(strNew)
+            Click(frm, "cmnuCopyToLocal_Click")
+            Assert.True(objProject.ProjectCurrentSelectedDB.EndsWith("Field.mdb"), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim strCopy As String = objProject.DirectoryOfMetaDataset & "\Field.mdb"
+        Assert.Equal(strCopy, objProject.ProjectCurrentSelectedDB)
+        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strCopy, "tData")))
+        Assert.Contains(strCopy, File.ReadAllText(objProject.MetaDatasetTemplate))
+    End Sub
+
+    ''' <summary>The checker on tWell exports the selected rows, with the fields picked in the field
+    ''' selector, as a shapefile whose table holds those rows and whose extent spans their
+    ''' coordinates (taken from the dataset's "_All" location group).</summary>
+    <Fact>
+    Public Sub DataCheckerExportsSelectedRowsAsAShapefile()
+        Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-3", "Benzene", "3"})
+        For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}, New Object() {"MW-3", 900.0, 900.0}}
+            Exec(strDB, "INSERT INTO tWell (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
+            Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
+        Next
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
+        Using New DialogWatcher
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+        End Using
+        Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher("Yes")
+            frm.CurrentWorkingOnDatabasePath = strDB
+            frm.InputDataTableName = "tWell"
+            frm.FieldAsPrimaryKey = "SiteID"
+            Click(frm, "frmGenericDataChecker_Load")
+            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+            grd.ClearSelection()
+            For Each row As DataGridViewRow In grd.Rows
+                If {"MW-1", "MW-2"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("SiteID").Selected = True
+            Next
+            objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") =
+                Sub(f)
+                    Dim chk As CheckedListBox = CType(Ctl(f, "chklstFields"), CheckedListBox)
+                    For i As Integer = 0 To chk.Items.Count - 1
+                        chk.SetItemChecked(i, {"EastCoordinate", "NorthCoordinate"}.Contains(CStr(chk.Items(i).FieldName)))
+                    Next
+                    Press(f, "btnOK")
+                End Sub
+            objWatcher.Files.Enqueue(strShape)
+            Click(frm, "cmnuExportSelectedRowsToShapefile_Click")
+            Assert.True(objWatcher.Drive.Count = 0 AndAlso File.Exists(strShape), String.Join(" / ", objWatcher.Messages))
+        End Using
+        ' The dBase table beside it holds the two selected rows (record count at byte 4).
+        Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
+        Dim aShp() As Byte = File.ReadAllBytes(strShape)
+        Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+    End Sub
+#End Region
+
 
 End Class

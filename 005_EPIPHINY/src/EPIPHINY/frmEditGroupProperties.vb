@@ -14,6 +14,9 @@ Public Class frmEditGroupProperties
     Private m_blnNeedRefresh As Boolean
 
     Public objSelectedTargetGroup As clsGeneralGroup
+    ''' <summary>Set by the valid-value list panel: the group is listed in the valid-value list meta
+    ''' and its file has no header to rewrite.</summary>
+    Public GroupAsValidValueList As Boolean
 
     Private strMsg As String
     Private strTitle As String
@@ -155,9 +158,12 @@ Public Class frmEditGroupProperties
             strMsg = "Do you want to save the change?"
             strTitle = "EPIPHINY"
 
-            ' GroupAsParameter must be set before the form loads. It picks which meta list type
-            ' and template the save writes.
-            If GroupAsParameter Then
+            ' GroupAsValidValueList or GroupAsParameter must be set before the form loads. They pick
+            ' which meta list type and template the save writes.
+            If GroupAsValidValueList Then
+                strGroupMetaType = "ValidValueListMeta"
+                strGroupMetaTemplatePath = MyProject.MetaValidValueListTemplate
+            ElseIf GroupAsParameter Then
                 strGroupMetaType = "ParameterListMeta"
                 strGroupMetaTemplatePath = MyProject.MetaParameterTemplate
             Else
@@ -314,7 +320,7 @@ Public Class frmEditGroupProperties
                 Return False
             End If
 
-            If SetAssociatedInfoToAnySingleGroupFile(objSelectedTargetGroup.GroupListPath, "", objSelectedTargetGroup) = False Then
+            If Not GroupAsValidValueList AndAlso SetAssociatedInfoToAnySingleGroupFile(objSelectedTargetGroup.GroupListPath, "", objSelectedTargetGroup) = False Then
                 Return False
             End If
 

@@ -1012,6 +1012,7 @@ Public Class frmPanelValidValueList
             objEditGroupProperties.GroupMetaArrayList = aGroupListMeta
             objEditGroupProperties.GroupMetaSelectedIndex = treShowAll.SelectedNode.Index
             objEditGroupProperties.GroupAsParameter = False
+            objEditGroupProperties.GroupAsValidValueList = True
             objEditGroupProperties.ShowDialog()
             If objEditGroupProperties.NeedRefresh Then
                 RefreshValidValueListTreeNode(False)

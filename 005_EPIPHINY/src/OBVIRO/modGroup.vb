@@ -369,8 +369,9 @@ Partial Module modGroup
                 aReturnArrayList.Add(AllDatasetMeta(index))
             Next index
 
-            ' Write into file
-            MyReadDatasetSet.WriteXml(MyProject.MetaDatasetTemplate)
+            ' Write into file, with its schema, so a list left with no rows still reads back
+            ' as the DatasetMeta table.
+            MyReadDatasetSet.WriteXml(MyProject.MetaDatasetTemplate, System.Data.XmlWriteMode.WriteSchema)
             DatasetMetaTable.Dispose()
             MyReadDatasetSet.Dispose()
             Return True
