@@ -252,6 +252,153 @@ Public Class EltaTixTests
         Assert.Equal(New String() {"ug/L"}, aRead.Cast(Of EltaTix.clsValidValueList).Select(Function(o) o.FieldValidValue).ToArray())
     End Sub
 
+    ''' <summary>Answers the dialogs that open while a test runs: message boxes with Yes (their text
+    ''' is kept in lstMessages), text inputs with the next of the given answers.</summary>
+    Private Shared Function AnswerDialogs(ByVal lstMessages As List(Of String), ByVal ParamArray strAnswers() As String) As Timer
+        Dim qAnswers As New Queue(Of String)(strAnswers)
+        Dim tmrAnswer As New Timer With {.Interval = 200}
+        AddHandler tmrAnswer.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms
+                    If frmOpen.GetType().Name.Contains("MessageBox") Then
+                        lstMessages.Add(CStr(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOpen)))
+                        frmOpen.DialogResult = DialogResult.Yes
+                    ElseIf TypeOf frmOpen Is EltaTix.frmAskForUserTextInput Then
+                        frmOpen.Controls.Find("txtUserInput", True)(0).Text = qAnswers.Dequeue()
+                        ClickButton(frmOpen, "btnOK")
+                    ElseIf TypeOf frmOpen Is EltaTix.frmAskForUserTwoTextInputs Then
+                        frmOpen.Controls.Find("txtUserInput1", True)(0).Text = qAnswers.Dequeue()
+                        frmOpen.Controls.Find("txtUserInput2", True)(0).Text = qAnswers.Dequeue()
+                        ClickButton(frmOpen, "btnOK")
+                    Else
+                        Continue For
+                    End If
+                    Exit For
+                Next
+            End Sub
+        tmrAnswer.Start()
+        Return tmrAnswer
+    End Function
+
+    ''' <summary>The valid-value-list editor on a copy of the template holding the given lists, as one list.</summary>
+    Private Shared Function OpenListEditor(ByRef strFile As String, ByVal aLists As ArrayList) As EltaTix.frmValidValueListManagement
+        strFile = CopyOfTemplate("ValidValueListTemplate.xml")
+        Assert.True(New EltaTix.clsGeneralTemplateFileOperation().SaveValidValueListCollection(aLists, False, strFile))
+        Dim frmVVL As New EltaTix.frmValidValueListManagement
+        frmVVL.UserOpenAsSingle = True
+        frmVVL.UserCurrentWorkingOnTemplateFilePath = strFile
+        frmVVL.SelectedDialogueTitle = "Valid Value List"
+        frmVVL.Show()
+        Application.DoEvents()
+        Return frmVVL
+    End Function
+
+    ''' <summary>Clicks a menu item of the form (its menus are Friend fields).</summary>
+    Private Shared Sub ClickMenu(ByVal frmGiven As Form, ByVal strName As String)
+        Dim objMenu As Object = frmGiven.GetType().GetProperty(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmGiven)
+        objMenu.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function ValuesShown(ByVal frmVVL As Form) As String()
+        Dim lstValues As ListBox = CType(frmVVL.Controls.Find("lstAllValuesWorkingOn", True)(0), ListBox)
+        Return lstValues.Items.Cast(Of Object).Select(Function(o) o.ToString()).OrderBy(Function(s) s).ToArray()
+    End Function
+
+    Private Shared Sub SelectValue(ByVal frmVVL As Form, ByVal strValue As String)
+        Dim lstValues As ListBox = CType(frmVVL.Controls.Find("lstAllValuesWorkingOn", True)(0), ListBox)
+        lstValues.SelectedIndex = lstValues.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString() = strValue)
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListEditorItemMenusInsertEditAndCopyThroughTheClipboard()
+        Dim strFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim tmrAnswer As Timer = AnswerDialogs(lstMessages, "ng/L", "mg/kg")
+        Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "ug/L", "", False)})
+        ClickMenu(frmVVL, "cmnuInsert")
+        SelectValue(frmVVL, "mg/L")
+        ClickMenu(frmVVL, "cmnuEdit")
+        Assert.Equal(New String() {"mg/kg", "ng/L", "ug/L"}, ValuesShown(frmVVL))
+        ClickMenu(frmVVL, "cmnuCopyToClipboard")
+        Assert.Equal(New String() {"mg/kg", "ng/L", "ug/L"}, Clipboard.GetText().Split(New String() {vbCrLf}, StringSplitOptions.None).OrderBy(Function(s) s).ToArray())
+        ' Pasting adds only the values not in the list yet (case ignored), under the list's names.
+        Clipboard.SetText("UG/L" & vbCr & "pg/L" & vbTab & "fg/L")
+        ClickMenu(frmVVL, "cmnuCopyFromClipboard")
+        tmrAnswer.Stop()
+        Assert.Equal(New String() {"fg/L", "mg/kg", "ng/L", "pg/L", "ug/L"}, ValuesShown(frmVVL))
+        Assert.True(frmVVL.WorkingOnGroupHasBeenChanged)
+        frmVVL.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListEditorRenamesAndDeletesWholeListsInTheFile()
+        Dim strFile As String = Nothing
+        Dim lstMessages As New List(Of String)
+        Dim tmrAnswer As Timer = AnswerDialogs(lstMessages, "tData", "UnitCode")
+        Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Medium", "Text", "Water", "", False)})
+        Dim cboFields As ComboBox = CType(frmVVL.Controls.Find("cboSelectedFieldFromDB", True)(0), ComboBox)
+        cboFields.SelectedIndex = cboFields.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString() = "tData.Unit")
+        ClickMenu(frmVVL, "ChangeTableNameToToolStripMenuItem")
+        cboFields.SelectedIndex = cboFields.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString() = "tData.Medium")
+        ClickMenu(frmVVL, "cmnuDeleteSingleList")
+        tmrAnswer.Stop()
+        frmVVL.Dispose()
+        Dim aRead As New ArrayList
+        Assert.True(New EltaTix.clsGeneralTemplateFileOperation().OpenGeneralValidValueListCollection(strFile, aRead))
+        Assert.Equal(New String() {"tData.UnitCode=mg/L"}, aRead.Cast(Of EltaTix.clsValidValueList).Select(Function(o) o.FieldTableName & "." & o.FieldName & "=" & o.FieldValidValue).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListEditorSwitchesBetweenOneAndTwoLists()
+        Dim strFile As String = Nothing
+        Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False)})
+        Dim splAll As SplitContainer = CType(frmVVL.Controls.Find("SplitContainer_All", True)(0), SplitContainer)
+        Dim intWidth As Integer = frmVVL.Width
+        Assert.True(splAll.Panel2Collapsed)
+        ClickMenu(frmVVL, "cmnuOpenOtherVVL")
+        Assert.False(splAll.Panel2Collapsed)
+        Assert.False(frmVVL.UserOpenAsSingle)
+        Assert.True(frmVVL.Width > intWidth)
+        ClickMenu(frmVVL, "cmnuWorkWithOneVVL")
+        Assert.True(splAll.Panel2Collapsed)
+        Assert.True(frmVVL.UserOpenAsSingle)
+        Assert.Equal(intWidth, frmVVL.Width)
+        frmVVL.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionTestOpensOracleAndRefusesEmptyOrUnreachableDatabases()
+        ' SQL Server and Oracle profiles reach the OleDb stand-in's SQLite files, MySQL the local
+        ' MariaDB (the SQL Server and MySQL successes are in tests/OleDb).
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")))
+        Dim lstMessages As New List(Of String)
+        Dim tmrAnswer As Timer = AnswerDialogs(lstMessages)
+        Dim objActions As New EltaTix.clsTemplateActions
+        Dim objOracle As New EltaTix.clsConnectionSQL With {.ConnectionTypeIndex = 3, .ServerName = "orahost", .PortNumber = 1521, .UserName = "lab", .Password = "pw"}
+        Using cn As New OleDb.OleDbConnection(objOracle.ConnectionString)
+            cn.Open()
+            Using cmd As New OleDb.OleDbCommand("CREATE TABLE tResult (ID INTEGER PRIMARY KEY)", cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Assert.True(objActions.TestSqlConnection(objOracle, True))
+        Dim objEmpty As New EltaTix.clsConnectionSQL With {.ConnectionTypeIndex = 1, .ServerName = "LAB", .DatabaseName = "Nothing"}
+        Assert.False(objActions.TestSqlConnection(objEmpty, False))
+        Dim objWrongPassword As New EltaTix.clsConnectionSQL With {.ConnectionTypeIndex = 2, .ServerName = "127.0.0.1", .PortNumber = 3306,
+            .DatabaseName = "epitest", .UserName = "epitest", .Password = "wrong", .WindowsAuthentication = False}
+        Assert.False(objActions.TestSqlConnection(objWrongPassword, False))
+        tmrAnswer.Stop()
+        Assert.Equal("SQL Server Connection is valid.", lstMessages(0))
+        Assert.Equal("Empty SQL Server Database.", lstMessages(1))
+        Assert.Equal(3, lstMessages.Count)
+    End Sub
+
     <Fact>
     Public Sub SmallDialogsOpen()
         ' Each dialog loads its resources (a .resx with blank art) and opens.

@@ -16,6 +16,8 @@ Public Module Driver
                 Return Search()
             Case "TalneLio-Setup"
                 Return TalneLioSetup()
+            Case "TalneLio-Browse", "TalneLio-Link", "TalneLio-W"
+                Return TalneLioMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
         End Select
         Return 2
     End Function
@@ -37,6 +39,57 @@ Public Module Driver
         Application.DoEvents()
         CType(frmSet.Controls.Find("chkRunItWhenObviroStarts", True)(0), CheckBox).Checked = True
         CType(frmSet.Controls.Find("btnOK", True)(0), Button).PerformClick()
+        Return 0
+    End Function
+
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function TalneLioMain(ByVal strJob As String) As Integer
+        ' TalneLio's window as its start opens it (the command line "True" of a user's start), then
+        ' the user's clicks; each step writes what the window shows. Message boxes are answered
+        ' and their text written.
+        Dim tmrAnswer As New Timer With {.Interval = 200}
+        AddHandler tmrAnswer.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms
+                    If frmOpen.GetType().Name.Contains("MessageBox") Then
+                        Console.WriteLine("message: " & CStr(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOpen)))
+                        frmOpen.Close()
+                        Exit For
+                    End If
+                Next
+            End Sub
+        tmrAnswer.Start()
+        Dim frmNews As New TalneLio.frmEpiLiveMain
+        frmNews.Show()
+        Application.DoEvents()
+        Dim lblTitle As Control = frmNews.Controls.Find("lblTitle", True)(0)
+        Dim fnClick As Action(Of String) =
+            Sub(strName As String)
+                Dim objMember As Object = frmNews.GetType().GetProperty(strName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmNews)
+                If TypeOf objMember Is MenuItem Then
+                    CType(objMember, MenuItem).PerformClick()
+                Else
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objMember, New Object() {EventArgs.Empty})
+                End If
+                Application.DoEvents()
+                Console.WriteLine(strName & ": " & lblTitle.Text & If(frmNews.Visible, "", " (hidden)"))
+            End Sub
+        Console.WriteLine("start: " & lblTitle.Text)
+        Select Case strJob
+            Case "Browse"
+                For Each strName As String In {"btnOptionsBackward", "btnOptionsBackward", "btnOptionsForward", "cmunHide", "cmnuShow"}
+                    fnClick(strName)
+                Next
+            Case "Link"
+                For Each strName As String In {"PictureBox1", "btnOptionsBackward", "PictureBox1"}
+                    fnClick(strName)
+                Next
+            Case "W"
+                For Each strName As String In {"btnWebLive", "btnOptionsForward"}
+                    fnClick(strName)
+                Next
+        End Select
+        tmrAnswer.Stop()
         Return 0
     End Function
 

@@ -12,7 +12,7 @@ Public Class SmallProgramsTests
         For Each strID As String In strIDs
             sbXml.Append("  <EpiphinyWebNews><EpiphinyWebNewsID>" & strID & "</EpiphinyWebNewsID><NewsCategory>General</NewsCategory>" &
                          "<NewsSubjectName>1</NewsSubjectName><NewsTime>2026-01-01T12:00:00</NewsTime><NewsTitle>News " & strID & "</NewsTitle>" &
-                         "<NewsHeadLine>Head line</NewsHeadLine><NewsLink>http://127.0.0.1/</NewsLink><NewsAsRedAlert>false</NewsAsRedAlert></EpiphinyWebNews>" & vbLf)
+                         "<NewsHeadLine>Head line</NewsHeadLine><NewsLink>http://127.0.0.1/news/" & strID & ".html</NewsLink><NewsAsRedAlert>false</NewsAsRedAlert></EpiphinyWebNews>" & vbLf)
         Next
         Return sbXml.Append("</NewDataSet>" & vbLf).ToString()
     End Function
@@ -49,6 +49,62 @@ Public Class SmallProgramsTests
             Finally
                 StopProgram(objRun)
             End Try
+        End Using
+    End Sub
+
+    ''' <summary>Runs TalneLio's window in the driver (SMALLPROGRAMS_DRIVER TalneLio-<job>) from a
+    ''' folder holding the given WebNews.xml, with the news site at strSiteUrl; returns what it wrote.</summary>
+    Private Shared Function RunTalneLioWindow(ByVal strJob As String, ByVal strFolder As String, ByVal strLocalNews As String, ByVal strSiteUrl As String) As String
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNews.xml"), strLocalNews)
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "True", New Dictionary(Of String, String) From {
+            {"SMALLPROGRAMS_DRIVER", "TalneLio-" & strJob}, {"HOME", HomeWithOptions("OFF")},
+            {"EltaTix_WebDownloadUrl", strSiteUrl}, {"EltaTix_InternetCheckUrl", strSiteUrl}})
+        Dim strOut As String = objRun.StandardOutput.ReadToEnd()
+        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
+        StopProgram(objRun)
+        Assert.True(blnEnded, strOut)
+        Return strOut.Replace(vbCr, "")
+    End Function
+
+    <Fact>
+    Public Sub TalneLioBrowsesTheNewsAndHidesAndShowsFromTheTray()
+        ' Newest first; ◄ stops at the oldest, ► goes back; the tray menu hides and shows the window.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Dim strOut As String = RunTalneLioWindow("Browse", strFolder, NewsFile("20260101120000", "20260201120000"), "http://127.0.0.1:9/")
+        Assert.Contains("start: News 20260201120000" & vbLf & "btnOptionsBackward: News 20260101120000" & vbLf &
+                        "btnOptionsBackward: News 20260101120000" & vbLf & "btnOptionsForward: News 20260201120000" & vbLf &
+                        "cmunHide: News 20260201120000 (hidden)" & vbLf & "cmnuShow: News 20260201120000" & vbLf, strOut)
+    End Sub
+
+    <Fact>
+    Public Sub TalneLioNewsLinkOpensOnlyWebLinks()
+        ' Under Mono, Process.Start(url) runs a program at <working folder>/<url> when one is there:
+        ' a recorder stands there instead of a browser, so the test sees what the link hands on.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Dim strRecorder As String = IO.Path.Combine(strFolder, "http:", "127.0.0.1", "news", "20260201120000.html")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strRecorder))
+        IO.File.WriteAllText(strRecorder, "#!/bin/sh" & vbLf & "echo ""$0"" >> """ & strFolder & "/opened.txt""" & vbLf)
+        Process.Start("chmod", "+x """ & strRecorder & """").WaitForExit()
+        Dim strNews As String = NewsFile("20260101120000", "20260201120000").Replace("http://127.0.0.1/news/20260101120000.html", "file:///etc/hostname")
+        Dim strOut As String = RunTalneLioWindow("Link", strFolder, strNews, "http://127.0.0.1:9/")
+        Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strFolder, "opened.txt")), 10), strOut)
+        Assert.Equal(strFolder & "/http://127.0.0.1/news/20260201120000.html" & vbLf, IO.File.ReadAllText(IO.Path.Combine(strFolder, "opened.txt")))
+        ' The older item's file link is refused with a message.
+        Assert.Contains("message: Unable to open link that was clicked.", strOut)
+    End Sub
+
+    <Fact>
+    Public Sub TalneLioWButtonFetchesTheSitesNewsAndReloadsThem()
+        ' The site's news are older, so the start's check keeps the local file; W takes them anyway.
+        Dim strSite As String = IO.Path.Combine(IO.Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        IO.Directory.CreateDirectory(strSite)
+        Dim strSiteNews As String = NewsFile("20251101120000", "20251201120000")
+        IO.File.WriteAllText(IO.Path.Combine(strSite, "WebNews.xml"), strSiteNews)
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Using objSite As New LocalWebServer(strSite)
+            Dim strOut As String = RunTalneLioWindow("W", strFolder, NewsFile("20260101120000"), objSite.BaseUrl)
+            Assert.Equal(strSiteNews, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")))
+            Assert.Contains("btnOptionsForward: News 20251201120000", strOut)
         End Using
     End Sub
 
