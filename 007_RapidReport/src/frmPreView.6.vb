@@ -650,8 +650,6 @@ Partial Public Class frmPreView
                         strExportCellData = objDataRow(j).ToString
                     End If
 
-                    strExcelCell = aExcelAbsolutePosition(j + LeftSideOffsetValue) & CStr(i + 1)
-
                     If j >= intColumnData_ColumnsTotal Then
                         If i >= intRowData_ColumnsTotal Then
                             strExportCellData_SecondHalf = strExportCellData
@@ -696,6 +694,7 @@ Partial Public Class frmPreView
                     Else
 
                         ' Header columns are copied to every sheet at their normal position.
+                        strExcelCell = aExcelAbsolutePosition(j + LeftSideOffsetValue) & CStr(i + 1)
                         For intEndColumn = 1 To intGivenTotalSheets
                             xlSheets(intEndColumn, 0).Range(strExcelCell).Value = strExportCellData
 

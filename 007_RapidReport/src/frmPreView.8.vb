@@ -261,8 +261,8 @@ Partial Public Class frmPreView
             For intRowIndex = 0 To dtbAllMutipleFieldsData.Rows.Count - 1
                 rowData = dtbAllMutipleFieldsData.Rows(intRowIndex)
                 ' Condition rows are matched to this table by index, as in the single-field
-                ' export.
-                rowCondition = dtbAllConditionData.Rows(intRowIndex)
+                ' export; without conditions that table is empty.
+                If ApplyConditionalFormatting Then rowCondition = dtbAllConditionData.Rows(intRowIndex)
                 If chkRepeat.Checked Then '2010-5-20 I figured out a way to make everything into multiple work sheets with repeating contents and context style: we have the whole pivot table range like A:ZZ and sheet1:sheet(?) where ? stands for whether user choose to export a copy of data which accumulates toward a row-based-H-axis row data and displayed as a huge pivot table or repeate row data and column data until it's facing the whole pivot table content
                     For intColumnIndex = 0 To dtbAllMutipleFieldsData.Columns.Count - 1
                         If intColumnIndex < intColumnDataPlusRowData Then '2010-5-21 if the return data belongs to repeating context, will covered the first +1 statement for the first page using strCurrentExcelCellPosition as the theMth = 1.

@@ -137,6 +137,15 @@ Public Class RapidReportTests
         SetGlobal("g_strApplPath", Path.GetDirectoryName(New Uri(GetType(RapidReport.frmMain_RR).Assembly.CodeBase).LocalPath))
         frmMain.InitilizeAllPublicGlobalVariables()
         frmMain.Dispose()
+        ' The working files go under this run's folder instead of the home folder, where another
+        ' run of 007 on the machine may change them meanwhile.
+        SetGlobal("g_strMyDocumentFolder", s_strRoot)
+        Dim strWork As String = Path.Combine(s_strRoot, "OBVIRO", "Temp")
+        Directory.CreateDirectory(strWork)
+        SetGlobal("g_strCurrentWorkingDBPath", Path.Combine(strWork, "DummyTable.mdb"))
+        For i As Integer = 0 To 4
+            SetGlobal("g_strStep" & i & "Path", Path.Combine(strWork, "Step" & i & ".xml"))
+        Next
         Application.DoEvents()
         ' Autopilot off and no step files, as the start leaves them.
         Dim typAutoPilot As Type = GetGlobal("g_RunAutoPilot").GetType()
@@ -150,6 +159,29 @@ Public Class RapidReportTests
         ' The start's registry setup reports an error under Mono's registry; the tests begin after it.
         objWatch.Messages.Clear()
         Return strDb
+    End Function
+
+    ''' <summary>
+    ''' The rows of one sheet of a written workbook below its heading row: cells joined by ";",
+    ''' rows ended by "/". Read cell by cell, as a column may mix numbers and text.
+    ''' </summary>
+    Private Shared Function SheetText(ByVal strXls As String, ByVal strSheet As String) As String
+        Dim strText As String = ""
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strXls)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = "SELECT * FROM " & strSheet
+                Using rdr As Mono.Data.Sqlite.SqliteDataReader = cmd.ExecuteReader()
+                    While rdr.Read()
+                        For i As Integer = 0 To rdr.FieldCount - 1
+                            strText &= If(i > 0, ";", "") & rdr.GetValue(i).ToString
+                        Next
+                        strText &= "/"
+                    End While
+                End Using
+            End Using
+        End Using
+        Return strText
     End Function
 
     Private Shared Sub SelectField(ByVal objList As ListBox, ByVal strField As String)
@@ -179,9 +211,10 @@ Public Class RapidReportTests
     End Function
 
     ''' <summary>
-    ''' Steps 1 to 3: Region as row headings, Product as column headings, Amount as pivot data.
+    ''' Steps 1 to 3: Region as row headings, Product as column headings, Amount as pivot data
+    ''' (and strOther, when given, as a further data field).
     ''' </summary>
-    Private Shared Function Steps1To3() As RapidReport.frmSetupData_Step3
+    Private Shared Function Steps1To3(Optional ByVal strOther As String = Nothing) As RapidReport.frmSetupData_Step3
         Dim frm1 As New RapidReport.frmSetupRow_Step1
         frm1.StartAsNew = True
         frm1.Show()
@@ -203,20 +236,29 @@ Public Class RapidReportTests
         frm3.Show()
         SelectField(CType(Ctl(frm3, "lstAllFields"), ListBox), "Amount")
         Click(frm3, "btnAdd_Click")
+        If strOther IsNot Nothing Then
+            SelectField(CType(Ctl(frm3, "lstAllFields"), ListBox), strOther)
+            Click(frm3, "btnAdd_Click")
+        End If
         Click(frm3, "btnNext_Click")
         Assert.Equal("Next", frm3.UserNextAction)
         Return frm3
     End Function
 
     ''' <summary>
-    ''' Step 4 with no conditions, then the preview, as GoNextStep hands the values on.
+    ''' Step 4 (strCondition, when given, as condition 1 on a red background), then the preview,
+    ''' as GoNextStep hands the values on.
     ''' </summary>
-    Private Shared Function FormattingAndPreview(ByVal frm3 As RapidReport.frmSetupData_Step3) As RapidReport.frmPreView
+    Private Shared Function FormattingAndPreview(ByVal frm3 As RapidReport.frmSetupData_Step3, Optional ByVal strCondition As String = Nothing) As RapidReport.frmPreView
         Dim frm4 As New RapidReport.frmFormatting
         frm4.StartAsNew = True
         frm4.TotalOtherPivot = frm3.TotalOtherPivot
         frm4.UsingFirstReturn = frm3.UsingFirstReturn
         frm4.Show()
+        If strCondition IsNot Nothing Then
+            CType(Ctl(frm4, "txtCondition1"), TextBox).Text = strCondition
+            CType(Ctl(frm4, "lblCondition1"), Label).BackColor = Drawing.Color.Red
+        End If
         Click(frm4, "btnNext_Click")
         Assert.Equal("Next", frm4.UserNextAction)
 
@@ -361,6 +403,85 @@ Public Class RapidReportTests
             Assert.Empty(objWatch.Messages)
             Dim dtbSheets As DataTable = Query(strXls, "SELECT name FROM sqlite_master WHERE name LIKE 'Sheet%'")
             Assert.True(dtbSheets.Rows.Count >= 2)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The preview with Qty (Amount / 10) as a second data field beside Amount.
+    ''' </summary>
+    Private Shared Function TwoFieldPreview(ByVal strName As String, ByVal objWatch As DialogWatcher) As RapidReport.frmPreView
+        Dim strDb As String = StartBehindLicence(strName, objWatch)
+        Exec(strDb, "ALTER TABLE tSales ADD COLUMN Qty INTEGER")
+        Exec(strDb, "UPDATE tSales SET Qty = Amount / 10")
+        Step0()
+        Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3("Qty"))
+        Assert.Equal(1, frmPreview.TotalOtherPivot)
+        Assert.Empty(objWatch.Messages)
+        CallModule("InitilizeExcelPosition")
+        Return frmPreview
+    End Function
+
+    ''' <summary>
+    ''' "Show additional pivot values in columns" (checked by default): each product heading is
+    ''' merged over two columns, Amount in the first and Qty in the second.
+    ''' </summary>
+    <Fact>
+    Public Sub MultiColumnExportPutsEachDataFieldInItsOwnColumn()
+        Using objWatch As New DialogWatcher
+            Dim frmPreview As RapidReport.frmPreView = TwoFieldPreview("MultiColumn", objWatch)
+            Dim strXls As String = Path.Combine(s_strRoot, "MultiColumn.xls")
+            Assert.True(CType(Ctl(frmPreview, "chkMutipleColumns"), CheckBox).Checked)
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            Dim dtbSheet As DataTable = Query(strXls, "SELECT * FROM Sheet1")
+            Assert.Equal("Apple", dtbSheet.Columns(1).ColumnName)
+            Assert.Equal("Pear", dtbSheet.Columns(3).ColumnName)
+            Assert.Contains("North;10;1;20;2/", SheetText(strXls, "Sheet1"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' With the columns option off, Amount and Qty share one cell, one per line.
+    ''' </summary>
+    <Fact>
+    Public Sub SoftReturnExportPutsTheDataFieldsInOneCell()
+        Using objWatch As New DialogWatcher
+            Dim frmPreview As RapidReport.frmPreView = TwoFieldPreview("SoftReturn", objWatch)
+            Dim strXls As String = Path.Combine(s_strRoot, "SoftReturn.xls")
+            CType(Ctl(frmPreview, "chkMutipleColumns"), CheckBox).Checked = False
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            Assert.Contains("North;10" & vbCrLf & "1;20" & vbCrLf & "2/", SheetText(strXls, "Sheet1"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A wide report with a condition (amounts over 250 on red) takes the multi-sheet export that
+    ''' formats the cells; every value still reaches a sheet.
+    ''' </summary>
+    <Fact>
+    Public Sub WideReportWithFormattingIsSplitOverSeveralWorksheets()
+        Using objWatch As New DialogWatcher
+            Dim strDb As String = StartBehindLicence("WideFormat", objWatch)
+            Exec(strDb, "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 300) INSERT INTO tSales SELECT 'West', 'P' || i, i FROM n")
+            Step0()
+            Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3(), "[Amount] > 250")
+            Assert.Contains("multiple", Assert.Single(objWatch.Messages))
+            objWatch.Messages.Clear()
+            Assert.True(frmPreview.ApplyConditionalFormatting)
+            Dim strXls As String = Path.Combine(s_strRoot, "WideFormat.xls")
+            CallModule("InitilizeExcelPosition")
+            frmPreview.MultipleExcelWorksheets = True
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            ' The 300 West amounts, spread over the sheets after the region column.
+            Dim aWest As New HashSet(Of String)
+            For Each drSheet As DataRow In Query(strXls, "SELECT name FROM sqlite_master WHERE name LIKE 'Sheet%'").Rows
+                For Each strRow As String In SheetText(strXls, CStr(drSheet(0))).Split("/"c)
+                    If strRow.StartsWith("West;") Then aWest.UnionWith(strRow.Split(";"c).Skip(1).Where(Function(v) v <> ""))
+                Next
+            Next
+            Assert.Equal(300, aWest.Count)
         End Using
     End Sub
 
