@@ -513,7 +513,9 @@ Public Class frmExtraDupchecking
             Cursor = Cursors.Default
 
             frmCheckingData = New frmExtraShowTables
-            frmCheckingData.UserSourceDataset = Me.UserSourceDataset
+            ' The copy of the source rows (strTempTableName) is made in the target database, so the
+            ' source grid reads it there.
+            frmCheckingData.UserSourceDataset = Me.UserTargetDataset
             frmCheckingData.UserTargetDataset = Me.UserTargetDataset
 
             frmCheckingData.DupCheckingFieldsSource = aDupCheckingFieldsSource

@@ -195,7 +195,7 @@ Public Class frmReport_PrimaryKey
 
         Try
             'just ignore if value is less than two
-            strSQL = "SELECT SiteID, CountOfPK FROM tblTempCheckPK WHERE CountOfPK > 1 ORDER BY SiteID"
+            strSQL = "SELECT " & Me.FieldAsPrimaryKey & ", CountOfPK FROM tblTempCheckPK WHERE CountOfPK > 1 ORDER BY " & Me.FieldAsPrimaryKey
             objOleDBConnection = New System.Data.OleDb.OleDbConnection(objCurrentDb.ConnectionString)
             objOleDataAdapter = New System.Data.OleDb.OleDbDataAdapter
             objOleDataAdapter.SelectCommand = New System.Data.OleDb.OleDbCommand(strSQL, objOleDBConnection)
@@ -213,7 +213,7 @@ Public Class frmReport_PrimaryKey
                     objVVL = New EltaTix.clsValidValueList
                     objVVL.FieldName = "PK"
                     objVVL.FieldTableName = "tblTempCheckPK"
-                    objVVL.FieldValidValue = objRow("SiteID").ToString
+                    objVVL.FieldValidValue = objRow(Me.FieldAsPrimaryKey).ToString
                     objVVL.FieldDescription = objRow("CountOfPK").ToString
                     aCompleteListOfPK.Add(objVVL)
                     Me.lstPKs.Items.Add(objVVL)

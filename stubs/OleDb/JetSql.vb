@@ -270,7 +270,9 @@ Namespace Global.System.Data.OleDb
                 Return SelectInto(conn, t, aParams)
             ElseIf t(0).IsWord("DELETE") Then
                 Dim iFrom As Integer = FindWord(t, 1, t.Count, "FROM")
+                Dim tkTarget As JetToken = If(iFrom > 1 AndAlso t(1).IsName, t(1), Nothing)
                 If iFrom > 1 Then t.RemoveRange(1, iFrom - 1)
+                DeleteJoin(t, tkTarget)
             ElseIf t(0).IsWord("DROP") AndAlso t.Count >= 3 Then
                 If t(1).IsWord("INDEX") AndAlso t.Count >= 5 AndAlso t(3).IsWord("ON") Then
                     t.RemoveRange(3, t.Count - 3)
@@ -410,6 +412,24 @@ Namespace Global.System.Data.OleDb
                 aResult.AddRange(t.GetRange(iWhere + 1, t.Count - iWhere - 1))
                 aResult.Add(New JetToken(JetTokenKind.RParen, ")"))
             End If
+            t.Clear()
+            t.AddRange(aResult)
+        End Sub
+
+        ''' <summary>DELETE [a.*] FROM a INNER JOIN b ON cond [WHERE w]: SQLite deletes from one table,
+        ''' so the rows of the target (named before FROM, else the first table) are picked by rowid:
+        ''' DELETE FROM a WHERE a.rowid IN (SELECT a.rowid FROM a INNER JOIN b ON cond [WHERE w]).</summary>
+        Private Shared Sub DeleteJoin(ByVal t As List(Of JetToken), ByVal tkTarget As JetToken)
+            If t.Count < 5 OrElse Not t(1).IsWord("FROM") OrElse FindWord(t, 2, t.Count, "JOIN") < 0 Then Exit Sub
+            If tkTarget Is Nothing Then tkTarget = t.Skip(2).FirstOrDefault(Function(x) x.IsName)
+            If tkTarget Is Nothing Then Exit Sub
+            Dim aResult As New List(Of JetToken)(Tokenize("DELETE FROM", False))
+            aResult.AddRange({NameToken(tkTarget.Name), New JetToken(JetTokenKind.Word, "WHERE")})
+            aResult.AddRange({NameToken(tkTarget.Name), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Word, "rowid")})
+            aResult.AddRange(Tokenize("IN (SELECT", False))
+            aResult.AddRange({NameToken(tkTarget.Name), New JetToken(JetTokenKind.Dot, "."), New JetToken(JetTokenKind.Word, "rowid")})
+            aResult.AddRange(t.GetRange(1, t.Count - 1))
+            aResult.Add(New JetToken(JetTokenKind.RParen, ")"))
             t.Clear()
             t.AddRange(aResult)
         End Sub
@@ -679,6 +699,21 @@ Namespace Global.System.Data.OleDb
                 End If
                 If Not t(4).IsWord("COLUMN") Then t.Insert(4, New JetToken(JetTokenKind.Word, "COLUMN"))
                 MapColumnDefinitions(t, 5, False)
+                ' ADD COLUMN a TEXT(255), b TEXT(255): SQLite adds one column per statement.
+                Dim aParts As New List(Of List(Of JetToken)) From {New List(Of JetToken)}
+                Dim intLevel As Integer = 0
+                For k As Integer = 5 To t.Count - 1
+                    If t(k).Kind = JetTokenKind.LParen Then intLevel += 1
+                    If t(k).Kind = JetTokenKind.RParen Then intLevel -= 1
+                    If intLevel = 0 AndAlso t(k).Kind = JetTokenKind.Comma Then aParts.Add(New List(Of JetToken)) Else aParts(aParts.Count - 1).Add(t(k))
+                Next
+                If aParts.Count > 1 Then
+                    For Each aPart As List(Of JetToken) In aParts
+                        conn.ExecuteInner(Join(t.Take(5)) & " " & Join(aPart))
+                    Next
+                    p.Done = True
+                    Return True
+                End If
                 Dim iKey As Integer = FindWord(t, 6, t.Count, "PRIMARY")
                 If iKey > 0 Then
                     ' SQLite adds no key column: add it plain, number the rows in order, make it the key.

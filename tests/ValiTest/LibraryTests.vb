@@ -1,0 +1,79 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ' The report on a dataset with a parameter library holding the given parameters (written by
+    ' ValiTest's own library writer from the templates beside the program).
+    Private Shared Function NewReportWithLibrary(ByVal strDB As String, ByRef strLibrary As String, ByVal ParamArray aobjParameters() As EltaTix.clsParameter) As ValiTest.frmReport
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        strLibrary = Path.Combine(Path.GetDirectoryName(strDB), "Parameters.xml")
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
+        Assert.True(CBool(tLibrary.GetMethod("SaveParameterGroupSingle").Invoke(Nothing, New Object() {New ArrayList(aobjParameters), True, strLibrary})))
+        objPV.LibraryParameterTemplatePath = strLibrary
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ' Answers Yes to the message box of that title.
+    Private Shared Sub AnswerYes(ByVal strTitle As String)
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> strTitle Then Return False
+                        f.DialogResult = DialogResult.Yes
+                        Return True
+                    End Function
+    End Sub
+
+    Private Shared Sub SelectOnly(ByVal lst As ListBox, ByVal strItem As String)
+        lst.ClearSelected()
+        lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = strItem)
+    End Sub
+
+    Private Shared Function LibraryRow(ByVal strLibrary As String, ByVal strName As String) As DataRow
+        Dim ds As New DataSet
+        ds.ReadXml(strLibrary)
+        Return ds.Tables("Parameter").Select("ParameterName = '" & strName & "'").FirstOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' Parameter tab against the library: batch rename to the library name found by CAS number,
+    ''' add a parameter to the library, add a parameter as alias of a library one.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportRenamesAndAddsParametersToTheLibrary()
+        Dim strDB As String = NewDataset("Library")
+        Scalar(strDB, "INSERT INTO tData (Parameter) VALUES ('Benzol')")
+        Dim strLibrary As String = Nothing
+        Dim frm As ValiTest.frmReport = NewReportWithLibrary(strDB, strLibrary, New EltaTix.clsParameter("Methylbenzene", "108-88-3"))
+        Dim lstDB As ListBox = Find(Of ListBox)(frm, "lstParameterFromDB")
+
+        SelectOnly(lstDB, "Toluene")
+        AnswerYes("Rename")
+        CallPrivate(frm, "cmnuBatchRenameP_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(0L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Parameter = 'Toluene'"))
+        Assert.Equal(1L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Parameter = 'Methylbenzene'"))
+
+        SelectOnly(lstDB, "Benzene")
+        AnswerYes("Add To Library")
+        CallPrivate(frm, "cmnuAddToLibraryP_Click", Nothing, EventArgs.Empty)
+        Assert.NotNull(LibraryRow(strLibrary, "Benzene"))
+        Assert.NotNull(LibraryRow(strLibrary, "Methylbenzene"))
+
+        SelectOnly(lstDB, "Benzol")
+        SelectOnly(Find(Of ListBox)(frm, "lstParameterFromLib"), "Benzene")
+        AnswerYes("Add Alias")
+        CallPrivate(frm, "cmnuAddAliasP_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Contains("Benzol", LibraryRow(strLibrary, "Benzene")("AltNames").ToString)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+End Class

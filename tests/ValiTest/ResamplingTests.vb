@@ -1,0 +1,118 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ' Five Benzene results at MW-1, a day apart, beside the rows of NewDataset.
+    Private Shared Function NewSeries() As String
+        Dim strDB As String = NewDataset("Series")
+        Scalar(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES " & _
+            "('2021-01-01 00:00:00', 'MW-1', 'Benzene', '1'), ('2021-01-02 00:00:00', 'MW-1', 'Benzene', '2'), ('2021-01-03 00:00:00', 'MW-1', 'Benzene', '3'), ('2021-01-04 00:00:00', 'MW-1', 'Benzene', '4')")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Return strDB
+    End Function
+
+    Private Shared Function AccessDataset(ByVal strDB As String) As EltaTix.clsEpiphinyDataset
+        Dim objDataset As New EltaTix.clsEpiphinyDataset
+        objDataset.ConnectionTypeIndex = 0
+        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
+        Return objDataset
+    End Function
+
+    ' The field list the report reads from the table and hands to the forms it opens.
+    Private Shared Function FieldsOf(ByVal strDB As String) As ArrayList
+        Dim aFields As New ArrayList
+        GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modAction").GetMethod("GetFieldsNameFromDatabaseAndMakeVVLArray").Invoke(Nothing, New Object() {AccessDataset(strDB), "tData", aFields, True})
+        Return aFields
+    End Function
+
+    ''' <summary>Quick resampling keeps every 2nd result of the pair chosen, by date, and deletes the rest.</summary>
+    <Fact>
+    Public Sub QuickResamplingKeepsEveryNthResultOfThePair()
+        Dim strDB As String = NewSeries()
+        Dim frm As New ValiTest.frmShowTableQuickResampling
+        frm.SelectedDataset = AccessDataset(strDB)
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = FieldsOf(strDB)
+        frm.LocationList = New ArrayList From {New EltaTix.clsLocation("MW-1")}
+        frm.ParameterList = New ArrayList From {New EltaTix.clsParameter("Benzene")}
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtCount").Text = "2"
+        CallPrivate(frm, "btnOK_Click", Nothing, EventArgs.Empty)
+        Assert.Contains(" 3 of 7 records will be kept and 2 of 7 ", frm.UpdatesDescription)
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        CallPrivate(frm, "btnOK_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+
+        Assert.False(frm.UserCanceled)
+        Assert.Equal("12.5,2,4", Scalar(strDB, "SELECT group_concat(TextResult) FROM (SELECT TextResult FROM tData WHERE SampleLocation = 'MW-1' AND Parameter = 'Benzene' ORDER BY SampleDate)"))
+        Assert.Equal(5L, Scalar(strDB, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal(0L, Scalar(strDB, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'tblShouldRemove%'"))
+        Assert.Empty(lstMessages)
+    End Sub
+
+    ''' <summary>Resampling one location and parameter by count keeps every 2nd row and saves on close.</summary>
+    <Fact>
+    Public Sub ResamplingByCountSavesTheKeptRows()
+        Dim strDB As String = NewSeries()
+        Dim frm As New ValiTest.frmShowTableResample
+        frm.SelectedDataset = AccessDataset(strDB)
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = FieldsOf(strDB)
+        frm.SelectedParameter = "Benzene"
+        frm.SelectedLocation = "MW-1"
+        frm.Show()
+        Application.DoEvents()
+        Assert.True(Not frm.IsDisposed, String.Join(" | ", lstMessages))
+        Find(Of RadioButton)(frm, "optCount").Checked = True
+        Find(Of TextBox)(frm, "txtCount").Text = "2"
+        CallPrivate(frm, "btnRUN_Click", Nothing, EventArgs.Empty)
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        frm.Close()
+        actOnForm = Nothing
+
+        Assert.True(frm.UpdatedChanges)
+        Assert.Equal(3L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE SampleLocation = 'MW-1' AND Parameter = 'Benzene'"))
+        Assert.Empty(lstMessages)
+    End Sub
+
+    ''' <summary>Potential overlaps: the records of the table whose location, parameter, date and result are also in another database.</summary>
+    <Fact>
+    Public Sub PotentialOverlapsShowTheRecordsInBothDatabases()
+        Dim strNew As String = NewSeries()
+        Dim strOld As String = NewDataset("Compared")
+        Scalar(strOld, "DELETE FROM tData WHERE ID = 3")
+        Dim frm As New ValiTest.frmExtraDupchecking
+        frm.UserSelectedFiledNamesListFromDB = FieldsOf(strNew)
+        frm.InputDataTableName = "tData"
+        frm.UserSourceDataset = AccessDataset(strNew)
+        frm.UserTargetDataset = AccessDataset(strOld)
+        frm.UserSelectedTableName_Target = "tData"
+        frm.Show()
+        Application.DoEvents()
+        Dim aintRows() As Integer = Nothing
+        actOnForm = Function(f As Form)
+                        If TypeOf f Is EltaTix.frmAskForClick AndAlso f.Visible Then
+                            f.Close()
+                        ElseIf TypeOf f Is ValiTest.frmExtraShowTables AndAlso f.Visible Then
+                            aintRows = {Find(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow), Find(Of DataGridView)(f, "DataGridView2").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)}
+                            f.Close()
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "btnShowDups_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.True(aintRows IsNot Nothing, String.Join(" | ", lstMessages))
+        Assert.Equal(New Integer() {2, 2}, aintRows)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+End Class

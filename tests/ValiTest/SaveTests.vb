@@ -1,0 +1,58 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ' Answers Mono's file dialog with the path given (its name box and its Open/Save button).
+    Private Shared Function AnswerFileDialog(ByVal f As Form, ByVal strPath As String) As Boolean
+        If Not f.Visible OrElse Not f.GetType().FullName.Contains("DialogForm") Then Return False
+        Dim lstControls As New List(Of Control)
+        Dim stkOpen As New Stack(Of Control)(New Control() {f})
+        While stkOpen.Count > 0
+            For Each c As Control In stkOpen.Pop().Controls
+                lstControls.Add(c) : stkOpen.Push(c)
+            Next
+        End While
+        Dim btnOK As Button = lstControls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
+        lstControls.OfType(Of ComboBox).First(Function(c) Math.Abs(c.Top - btnOK.Top) < 5).Text = strPath
+        btnOK.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Finalize: save the log as a file, and save the result as a copy of the database.</summary>
+    <Fact>
+    Public Sub ReportSavesTheLogAndACopyOfTheResult()
+        ' A working database as an import leaves it: the output table beside GEMS's tData and tSystem.
+        Dim strDB As String = NewDataset("Saved")
+        Scalar(strDB, "ALTER TABLE tData RENAME TO tblData_User; CREATE TABLE tData AS SELECT * FROM tblData_User WHERE 0; CREATE TABLE tSystem (Category TEXT, Qualifier TEXT, Data TEXT, Modifier1 TEXT, Modifier2 TEXT, Modifier3 TEXT)")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tblData_User"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Dim strLog As String = Path.Combine(Path.GetDirectoryName(strDB), "Report.log")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strLog)
+        CallPrivate(frm, "btnSaveLog_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Contains("QA/QC of table [tblData_User]", File.ReadAllText(strLog))
+        Assert.Equal(strLog, Find(Of Label)(frm, "lblLogPath").Text)
+
+        Dim strCopy As String = Path.Combine(Path.GetDirectoryName(strDB), "Copy.mdb")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strCopy) OrElse (TypeOf f Is EltaTix.frmAskForClick AndAlso f.Visible AndAlso CBool(Function()
+                                                                                                                                                  f.Close()
+                                                                                                                                                  Return True
+                                                                                                                                              End Function()))
+        CallPrivate(frm, "btnResult_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(3L, Scalar(strCopy, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal(2L, Scalar(strCopy, "SELECT COUNT(*) FROM tSystem WHERE Category = 'ParameterGroups'"))
+        Assert.Equal(2L, Scalar(strCopy, "SELECT COUNT(*) FROM tSystem WHERE Category = 'LocationGroups'"))
+        Assert.Equal(2, lstMessages.Count)
+        Assert.All(lstMessages, Sub(m) Assert.Contains("saved successfully", m))
+        frm.Dispose()
+    End Sub
+
+End Class
