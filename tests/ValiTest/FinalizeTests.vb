@@ -60,4 +60,38 @@ Partial Public Class ValiTestTests
         Assert.Contains("Result database was appended to", lstMessages(0))
     End Sub
 
+    ''' <summary>Data checker: rename a value of a field, remove line feeds from its values, assign a value to a field.</summary>
+    <Fact>
+    Public Sub DataCheckerRenamesCleansAndAssignsValues()
+        Dim strDB As String = NewDataset("Checker")
+        Scalar(strDB, "UPDATE tData SET SampleLocation = 'MW' || char(10) || '-3' WHERE ID = 1")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboSelectedFieldFromDB")
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "SampleLocation")
+        SelectOnly(Find(Of ListBox)(frm, "lstAllValuesFromDB"), "MW-2")
+        Find(Of TextBox)(frm, "txtSelectedValueTo").Text = "MW-02"
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        CallPrivate(frm, "btnRenameFieldValue_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(2L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE SampleLocation = 'MW-02'"))
+
+        CallPrivate(frm, "cmnuRemoveHiddenChars_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("MW-3", Scalar(strDB, "SELECT SampleLocation FROM tData WHERE ID = 1"))
+
+        Dim cbo2 As ComboBox = Find(Of ComboBox)(frm, "cboSelectedFieldFromDB2")
+        cbo2.SelectedIndex = cbo2.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Medium")
+        Find(Of TextBox)(frm, "txtAssignValue").Text = "Groundwater"
+        CallPrivate(frm, "btnAssignFieldValue_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(3L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Medium = 'Groundwater'"))
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
 End Class

@@ -76,4 +76,28 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Library editor: the parameters shown, with their aliases, are exported to an Access library.</summary>
+    <Fact>
+    Public Sub LibraryEditorExportsToAnAccessLibrary()
+        Dim strDB As String = NewDataset("Export")
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim strLibrary As String = Path.Combine(Path.GetDirectoryName(strDB), "Parameters.xml")
+        Dim objBenzene As New EltaTix.clsParameter("Benzene", "71-43-2", New String() {"Benzol"}, New String() {"71432"})
+        GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary").GetMethod("SaveParameterGroupSingle").Invoke(Nothing, New Object() {New ArrayList From {objBenzene, New EltaTix.clsParameter("Toluene", "108-88-3")}, True, strLibrary})
+        Dim frm As New ValiTest.frmLibraryParameter With {.WorkingOnGroupPath = strLibrary}
+        frm.Show()
+        Application.DoEvents()
+        Dim strAccess As String = Path.Combine(Path.GetDirectoryName(strDB), "Library.mdb")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strAccess)
+        CallPrivate(frm, "cmnuExportToAccess_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+
+        Assert.Equal("Benzene,Toluene", Scalar(strAccess, "SELECT group_concat(ParameterName) FROM (SELECT ParameterName FROM tblParameter ORDER BY ParameterName)"))
+        Assert.Equal("Benzol,71432", Scalar(strAccess, "SELECT group_concat(OtherName) FROM (SELECT OtherName FROM tblAlias ORDER BY AliasType DESC)"))
+        Assert.Equal(1, lstMessages.Count)
+        Assert.Contains("saved successfully", lstMessages(0))
+        frm.Dispose()
+    End Sub
+
 End Class

@@ -1,0 +1,70 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ''' <summary>Unit editor: a conversion inserted before the selected one is saved, in the order shown, as a new template.</summary>
+    <Fact>
+    Public Sub UnitEditorSavesAnInsertedConversion()
+        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Units"))
+        SetUpAsEpiphiny(Path.Combine(strFolder, "Units.mdb"))
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
+        Dim strUnits As String = Path.Combine(strFolder, "Units.xml")
+        Dim objUgToMg As New EltaTix.clsValidValueList With {.FieldTableName = "Unit", .FieldName = "Unit", .FieldDataFormat = "System.String", .FieldValidValue = "ug/L to mg/L", .FieldDescription = "[X] / 1000"}
+        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {New ArrayList From {objUgToMg}, True, strUnits})))
+
+        Dim frm As New ValiTest.frmUnitConversionManagement With {.SelectedTemplatePath = strUnits}
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal("[X] / 1000", Find(Of TextBox)(frm, "txtUnitUserFormula").Text)
+        Find(Of TextBox)(frm, "txtName").Text = "mg/L to ug/L"
+        Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] * 1000"
+        CallPrivate(frm, "btnInsert_Click", Nothing, EventArgs.Empty)
+        Assert.True(frm.WorkingOnGroupHasBeenChanged)
+
+        Dim strSaved As String = Path.Combine(strFolder, "Units2.xml")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strSaved)
+        CallPrivate(frm, "btnSaveUnit_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Dim aSaved As New ArrayList
+        Assert.True(CBool(tLibrary.GetMethod("OpenValidValueListTemplate").Invoke(Nothing, New Object() {strSaved, aSaved, False})))
+        Assert.Equal(New String() {"mg/L to ug/L=[X] * 1000", "ug/L to mg/L=[X] / 1000"}, aSaved.Cast(Of EltaTix.clsValidValueList).Select(Function(v) v.FieldValidValue & "=" & v.FieldDescription).ToArray())
+        Assert.False(frm.WorkingOnGroupHasBeenChanged)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+    ''' <summary>Dictionary editor: a user name added to a field's matching names is saved in the dictionary.</summary>
+    <Fact>
+    Public Sub DictionaryEditorSavesAnAddedMatchingName()
+        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Dictionary"))
+        SetUpAsEpiphiny(Path.Combine(strFolder, "Dictionary.mdb"))
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
+        Dim strDic As String = Path.Combine(strFolder, "ValiTest.dic")
+        Dim aEntries As New ArrayList
+        For Each astrEntry As String() In New String()() {New String() {"SampleLocation", "Location"}, New String() {"Parameter", "Chemical"}}
+            aEntries.Add(New EltaTix.clsValidValueList With {.FieldTableName = "tData", .FieldName = astrEntry(0), .FieldDataFormat = "System.String", .FieldValidValue = astrEntry(1), .FieldDescription = "Matching Fields Dictionary"})
+        Next
+        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {aEntries, True, strDic})))
+
+        Dim frm As New ValiTest.frmDictionaryEditor With {.DictionaryPath = strDic}
+        frm.Show()
+        Application.DoEvents()
+        SelectOnly(Find(Of ListBox)(frm, "lstGEMS"), "Parameter")
+        Assert.Equal(New Object() {"Chemical"}, Find(Of ListBox)(frm, "lstUser").Items.Cast(Of Object).ToArray())
+        Find(Of TextBox)(frm, "txtInput").Text = "Analyte"
+        CallPrivate(frm, "btnInsert_Click", Nothing, EventArgs.Empty)
+        CallPrivate(frm, "btnSave_Click", Nothing, EventArgs.Empty)
+
+        Dim dsSaved As New DataSet
+        dsSaved.ReadXml(strDic)
+        Assert.Equal(New String() {"Analyte", "Chemical"}, dsSaved.Tables("FieldsValidValueList").Select("FieldName = 'Parameter'", "FieldValidValue").Select(Function(r) r("FieldValidValue").ToString).ToArray())
+        Assert.Equal(1, lstMessages.Count)
+        Assert.Contains("is saved", lstMessages(0))
+        frm.Dispose()
+    End Sub
+
+End Class
