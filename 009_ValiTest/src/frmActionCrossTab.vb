@@ -450,6 +450,7 @@ Public Class frmActionCrossTab
         Me.Hide()
 
         aWrite2AccessDB.CurrentWorkingOnDatabasePath = strAccessPath
+        aWrite2AccessDB.InputDataTableName = "tData"
         aWrite2AccessDB.OriginalDataSourcePath = SelectedDataName & " of " & SelectedExampleFilePath
 
 

@@ -442,7 +442,7 @@ Public Class frmActionsEditor
     Private Function SaveTheCurrentFile(ByVal strGivenFilePath As String) As Boolean
         Try
 
-            SaveTheCurrentFile = True
+            SaveTheCurrentFile = SaveValidValueListCollection(aActionsReadFromMetaFile, True, strGivenFilePath)
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) 'give the user a form level error msg
             SaveTheCurrentFile = False

@@ -112,7 +112,7 @@ Public Class frmSystemSetup_VT
     Private Sub frmSystemSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' The same path is written back by SaveIniFile.
-            strDefaultINIPath = g_strMyDocumentFolder & "\EPIPHINY\System\" & "ValiTest.ini"
+            strDefaultINIPath = g_strMyDocumentFolder & "\OBVIRO\System\" & "ValiTest.ini"
             ' The labels below copy g_strINIOriginals and g_strTemplatePath, so this read must
             ' come first.
             ReadAndFillSystemINI(strDefaultINIPath, False, "", False)

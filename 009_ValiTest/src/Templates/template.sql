@@ -2,3 +2,5 @@
 -- folder (CheckAndCopyTemplateDB) and builds its output table in. SQLite file for the OleDb
 -- stand-in, made by: sqlite3 template.mdb < template.sql
 PRAGMA user_version = 1;
+-- The data table that the cross-tab imports append to (frmActionCrossTab: "Select * From tData").
+CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, Source TEXT, LogDateTime DATETIME);

@@ -1,0 +1,58 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class ValiTestTests
+
+    ''' <summary>
+    ''' Saved actions: the actions editor shows a group template (.act) and saves it as another;
+    ''' the report's data checker opens that template and runs the action it picks on its table.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedActionTemplateIsEditedSavedAndRunByTheReport()
+        Dim strDB As String = NewDataset("Actions")
+        Dim strFolder As String = Path.GetDirectoryName(strDB)
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
+        ' What frmSaveTemplate writes: the action in a file of its own, and its entry in the group template.
+        Dim strSQL As String = "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'"
+        Dim strSingle As String = Path.Combine(strFolder, "Medium.xml")
+        Dim strAct As String = Path.Combine(strFolder, "Group.act")
+        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {New ArrayList From {New EltaTix.clsValidValueList With {.FieldTableName = "tData", .FieldName = "Medium", .FieldDataFormat = "SavedAction", .FieldValidValue = strSQL, .FieldDescription = "Water to GW"}}, True, strSingle})))
+        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {New ArrayList From {New EltaTix.clsValidValueList With {.FieldTableName = "Cleanup", .FieldName = "Medium to GW", .FieldCategory = strSingle, .FieldDataFormat = "SavedAction", .FieldValidValue = strSQL, .FieldDescription = "Water to GW"}}, True, strAct})))
+
+        Dim frmEditor As New ValiTest.frmActionsEditor With {.UserSetMetaFilePath = strAct}
+        frmEditor.Show()
+        Application.DoEvents()
+        Assert.Equal(New Object() {"Cleanup"}, Find(Of ComboBox)(frmEditor, "cboGroups").Items.Cast(Of Object).ToArray())
+        Assert.Equal("Medium to GW", Find(Of ListBox)(frmEditor, "lstItems").SelectedItem.ToString)
+        Assert.Equal(strSQL, Find(Of TextBox)(frmEditor, "txtFieldDescription").Text)
+        Assert.Equal(strSingle, Find(Of TextBox)(frmEditor, "txtSingleItemFilePath").Text)
+        Dim strSaved As String = Path.Combine(strFolder, "Saved.act")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strSaved)
+        CallPrivate(frmEditor, "btnSave_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(strSaved, Find(Of TextBox)(frmEditor, "txtActionFilePath").Text)
+        frmEditor.Dispose()
+
+        CType(GetGlobal("g_strINIOriginals"), String())(6) = strSaved
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
+        Find(Of TabControl)(frm, "TabControl_dataChecker_savedActions").SelectedIndex = 1
+        Find(Of ComboBox)(frm, "cboActionGroup").SelectedIndex = 0
+        Find(Of ComboBox)(frm, "cboActionSingle").SelectedIndex = 0
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        CallPrivate(frm, "btnRunSavedAction_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(3L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Medium = 'GW'"))
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+End Class
