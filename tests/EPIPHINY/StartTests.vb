@@ -49,6 +49,8 @@ Public Class StartTests
         Private WithEvents m_objTimer As New Timer With {.Interval = 200}
         ''' <summary>The button to press (e.g. "Yes"); with none the window is closed.</summary>
         Private ReadOnly m_strAnswer As String
+        ''' <summary>Sees each modal window first; True when it has dealt with the window itself.</summary>
+        Public OnModal As Func(Of Form, Boolean)
 
         Public Sub New(Optional ByVal strAnswer As String = "")
             m_strAnswer = strAnswer
@@ -58,12 +60,19 @@ Public Class StartTests
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
                 If Not objForm.Modal Then Continue For
+                If TypeOf objForm Is EltaTix.frmOpenELF Then
+                    ' No licence file beside EltaTix: the user takes the default trial, which EltaTix writes itself.
+                    CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                    CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                    Continue For
+                End If
                 Dim strText As String = objForm.Text
                 ' Mono's message box keeps its text in a private string field.
                 For Each fi As Reflection.FieldInfo In objForm.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                     If fi.FieldType Is GetType(String) Then strText &= " | " & CStr(fi.GetValue(objForm))
                 Next
                 Messages.Add(strText)
+                If OnModal IsNot Nothing AndAlso OnModal(objForm) Then Continue For
                 Dim btn As Button = objForm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = m_strAnswer)
                 If btn Is Nothing Then objForm.Close() Else btn.PerformClick()
             Next
@@ -114,6 +123,32 @@ Public Class StartTests
         SetG("MyProject", objProject)
         Return objProject
     End Function
+
+    ''' <summary>The main window shown on the current project, as after a .epi on the command line.</summary>
+    Private Shared Function ShowMainWindow() As frmMain
+        Config().HideInstantHelp = True
+        SetG("g_blnHideProjectInitilizeWindow", True)
+        Dim frm As New frmMain
+        Try
+            frm.Show()
+        Finally
+            SetG("g_blnHideProjectInitilizeWindow", False)
+        End Try
+        Return frm
+    End Function
+
+    ''' <summary>Fills Mono's open/save file dialog with a path and presses its OK button.</summary>
+    Private Shared Function ChooseFile(ByVal objForm As Form, ByVal strPath As String) As Boolean
+        If objForm.GetType().Name <> "DialogForm" Then Return False
+        Dim objDialog As Object = objForm.GetType().GetField("owner", Flags).GetValue(objForm)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strPath
+        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+        Return True
+    End Function
+
+    Private Shared Sub ClickMenu(ByVal frm As frmMain, ByVal strMenu As String)
+        CType(Ctl(frm, strMenu), MenuItem).PerformClick()
+    End Sub
 
     <Fact>
     Public Sub NewProjectFromTemplatesOpensAsEpiFile()
@@ -191,7 +226,11 @@ Public Class StartTests
         Try
             Using objWatcher As New DialogWatcher, frm As New frmMain
                 frm.Show()
-                frm.SendCommendToMainButtonsPool("Export")
+                ' A main button sends the command its Tag holds.
+                Dim btn As Button = CType(Ctl(frm, "btnAction6"), Button)
+                btn.Tag = "Export"
+                btn.Visible = True
+                btn.PerformClick()
                 Assert.Contains(frm.MdiChildren, Function(f) TypeOf f Is frmExportMain)
             End Using
         Finally
@@ -326,4 +365,157 @@ Public Class StartTests
         Assert.Equal("Bay", item.SubItems(1).Text)
         frm.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub ExitAsksThenPrintsAndWritesTheLogAndReleasesTheLock()
+        Dim objProject As clsEpiphinyProject = OpenProjectWithDatabase("Cove")
+        Config().DefaultWorklogFolder = NewFolder()
+        Dim objItem As New clsLogItem With {.LogType = "Test", .LogEvent = "Cove was looked at"}
+        M("modLog", "InsertLogItem", objItem)
+        Config().AskBeforeExit = True
+        Config().PrintLogWhenExit = True
+        Try
+            Using objWatcher As New DialogWatcher("Yes"), frm As frmMain = ShowMainWindow()
+                ClickMenu(frm, "mnuExit")
+                Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Exit EPIPHINY?"))
+                Assert.False(frm.Visible)
+            End Using
+        Finally
+            Config().AskBeforeExit = False
+            Config().PrintLogWhenExit = False
+        End Try
+        Dim aLogs() As String = Directory.GetFiles(objProject.DirectoryOfMetaLog)
+        Assert.Contains(aLogs, Function(f) f.EndsWith("_PRN.log") AndAlso File.ReadAllText(f).Contains("Cove was looked at"))
+        Assert.Contains(aLogs, Function(f) Not f.EndsWith("_PRN.log") AndAlso File.ReadAllText(f).Contains("Cove was looked at"))
+        Assert.Contains("Cove was looked at", File.ReadAllText(Path.Combine(Config().DefaultWorklogFolder, "OBVIRO.log")))
+        Dim strLock As String = Path.Combine(Config().DefaultUserEpiphinyDirectoryRoot, "Projects", "Epiphiny.loc")
+        Assert.False(File.Exists(strLock) AndAlso File.ReadAllText(strLock).Contains(objProject.ProjectTemplatePath))
+    End Sub
+
+    <Fact>
+    Public Sub CopyAllMessagesPutsTheStatusMessagesOnTheClipboard()
+        Using frm As New frmMain
+            frm.InsertMessageToMainWindow("first", False)
+            frm.InsertMessageToMainWindow("second", True)
+            ClickMenu(frm, "cmnuCopyAllMsgToClipBoard")
+        End Using
+        Assert.Equal("first" & vbCrLf & "Error (1): second" & vbCrLf, Clipboard.GetText())
+    End Sub
+
+    <Fact>
+    Public Sub OpenProjectFolderMenuHandsTheProjectFolderToTheShell()
+        ' The folder goes to the shell, which has no file manager here and refuses it.
+        SetG("MyProject", NewProject("Glen"))
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            ClickMenu(frm, "cmnuOpenTempFolder")
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Cannot find the specified file"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveProjectMenuSavesAProjectWithoutItsFileWhereTheUserPicks()
+        Dim objProject As clsEpiphinyProject = NewProject("Fjord")
+        Dim strTarget As String = objProject.ProjectTemplatePath
+        File.Delete(strTarget)
+        SetG("MyProject", objProject)
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            objWatcher.OnModal = Function(f) ChooseFile(f, strTarget)
+            ClickMenu(frm, "cmnuSaveProject")
+            Assert.Equal("Project Fjord is saved.", CType(Ctl(frm, "stpMessage"), StatusBarPanel).Text)
+        End Using
+        Dim objOpened As New clsEpiphinyProject
+        Assert.True(objOpened.ReadFromEpiFile(strTarget, 0))
+        Assert.Equal("Fjord", objOpened.ProjectName)
+        objOpened.RemoveEpiFromLockList(strTarget)
+    End Sub
+
+    <Fact>
+    Public Sub ShowInstantHelpMenuShowsHelpInsideTheMainWindow()
+        OpenProjectWithDatabase("Loch")
+        Dim frmKept As Object = GetG("g_frmMyInstantHelp")
+        SetG("g_frmMyInstantHelp", New frmInstantHelp)
+        Try
+            Using objWatcher As New DialogWatcher, frm As frmMain = ShowMainWindow()
+                ClickMenu(frm, "cmnuShowInstantHelp")
+                Dim frmHelp As Form = GetG("g_frmMyInstantHelp")
+                Assert.Same(frm, frmHelp.MdiParent)
+                Assert.True(frmHelp.Visible, String.Join(" / ", objWatcher.Messages))
+            End Using
+        Finally
+            SetG("g_frmMyInstantHelp", frmKept)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AboutAndActivateMenusOpenTheAboutWindowOnTheirPages()
+        Dim aPages As New List(Of String)
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            objWatcher.OnModal = Function(f)
+                                     If Not TypeOf f Is frmAbout Then Return False
+                                     Dim strStatus As String = CType(Ctl(f, "lblMain"), Label).Text
+                                     ' Wait until its Load has shown the licence status.
+                                     If Not strStatus.StartsWith("Current status") Then Return True
+                                     aPages.Add(CType(Ctl(f, "TabControl1"), TabControl).SelectedIndex & " " & strStatus)
+                                     Return False
+                                 End Function
+            ClickMenu(frm, "mnuAbout")
+            ClickMenu(frm, "mnuSysUtAc")
+        End Using
+        ' Activation stays refused: this machine holds no activation.
+        Assert.Equal(2, aPages.Count)
+        Assert.StartsWith("0 Current status: Not activated", aPages(0))
+        Assert.StartsWith("1 Current status: Not activated", aPages(1))
+    End Sub
+
+    <Fact>
+    Public Sub OpenProjectMenuOpensTheChosenEpiFile()
+        SetG("MyProject", NewProject("Moor"))
+        Dim objOther As clsEpiphinyProject = NewProject("Tarn")
+        Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
+            objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath)
+            ClickMenu(frm, "mnuOpenProject")
+        End Using
+        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Assert.Equal("Tarn", objProject.ProjectName)
+        objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
+    End Sub
+
+    <Fact>
+    Public Sub PrintLogTaskWritesThePrintableLog()
+        Dim objProject As clsEpiphinyProject = NewProject("Heath")
+        SetG("MyProject", objProject)
+        M("modLog", "InsertLogItem", New clsLogItem With {.LogType = "Test", .LogEvent = "Heath was printed"})
+        Using frm As New frmMain
+            Assert.True(frm.SendCommendToTaskPool("Print Log"))
+        End Using
+        Assert.Contains(Directory.GetFiles(objProject.DirectoryOfMetaLog), Function(f) f.EndsWith("_PRN.log") AndAlso File.ReadAllText(f).Contains("Heath was printed"))
+    End Sub
+
+    <Fact>
+    Public Sub ValidValueListTaskOpensTheEditorOnTheProjectsList()
+        Dim objProject As clsEpiphinyProject = NewProject("Marsh")
+        SetG("MyProject", objProject)
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            Assert.True(frm.SendCommendToTaskPool("Open Valid Value List Editor"), String.Join(" / ", objWatcher.Messages))
+            Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith(" Valid Value List Editor"))
+        End Using
+        ' The editor starts the project's list from the shipped template.
+        Assert.True(File.Exists(objProject.DirectoryOfMetaUI & "\AllValidValueList.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub SensorDataFastLaneTaskOpensItOnTheProjectFolders()
+        Dim objFolder As EltaTix.clsAiFolder = GetG("g_objAiFolder")
+        objFolder.ProjectFolder = NewFolder()
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            Assert.True(frm.SendCommendToTaskPool("Launch Sensor Data Fast Lane"), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim frmFast As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.GetType().Name = "frmMain_TDFL")
+        Try
+            Assert.Equal(objFolder.ProjectFolder, CType(Ctl(frmFast, "AiFolder"), EltaTix.clsAiFolder).ProjectFolder)
+        Finally
+            frmFast.Close()
+        End Try
+    End Sub
+
 End Class

@@ -67,7 +67,8 @@ Partial Public Class frmMain
                 SaveFileDialog_saveProject.Filter = "EPIPHINY Project (*.epi)|*.epi"
                 SaveFileDialog_saveProject.InitialDirectory = g_objAiFolder.SelectFolder
                 If SaveFileDialog_saveProject.ShowDialog() <> DialogResult.OK Then Exit Sub
-                blnSaved = MyProject.SaveAsEpiphinyProjectTemplate(SaveFileDialog_saveProject.FileName)
+                MyProject.ProjectTemplatePath = SaveFileDialog_saveProject.FileName
+                blnSaved = MakeCopyFromLatestTemplate_Project(MyProject.ProjectTemplatePath) AndAlso MyProject.SaveEpiphinyProjectTemplate()
             End If
             If blnSaved Then InsertMessageToMainWindow("Project " & MyProject.ProjectName & " is saved.", False)
         Catch ex As Exception

@@ -149,6 +149,7 @@ Partial Public Class frmMain
                     objAllValidValueTemplate.TemplatePath = MyProject.DirectoryOfMetaUI & "\AllValidValueList.xml"
                     dlgFiledVV.InitilialSelection = objAllValidValueTemplate
                     dlgFiledVV.ShowDialog()
+                    Return True
                 ' This label contains a trademark sign, so a caller's string must contain it too.
                 Case UCase("Launch SampleOptimizer™")
                     Return RunSamplingOptimizer()
@@ -159,7 +160,7 @@ Partial Public Class frmMain
                 Case UCase("Print Log")
                     Dim Title As String = ""
                     Dim Content As String = ""
-                    MakePrintableLog(Title, Content)
+                    Return MakePrintableLog(Title, Content)
                 Case Else
                     Return False
             End Select
