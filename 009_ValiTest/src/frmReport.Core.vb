@@ -321,11 +321,6 @@ Partial Public Class frmReport
                 Next
             End If
         Catch exp As Exception
-        Finally
-            Try
-                If trdProgressFromParent IsNot Nothing AndAlso trdProgressFromParent.IsAlive Then trdProgressFromParent.Abort()
-            Catch exThread As Exception
-            End Try
         End Try
     End Sub
 
