@@ -120,23 +120,6 @@ Partial Public Class frmReport_General
         End Try
     End Sub
 
-    Private Sub frmReport_General_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
-        Try
-            ' Edits made in the grid of the new records are written back when the user agrees.
-            If dstShowResultNew.Tables.Contains("NewTable") AndAlso dstShowResultNew.HasChanges Then
-                Select Case MessageBox.Show("Do you want to save the changes while leaving the report window?", EPI_ProductName_VT, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-                    Case DialogResult.Yes
-                        adpCurrentTableNew.Update(dstShowResultNew, "NewTable")
-                        UpdatedChanges = True
-                    Case DialogResult.Cancel
-                        e.Cancel = True
-                End Select
-            End If
-        Catch ex As Exception
-            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        End Try
-    End Sub
-
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.Close()
     End Sub
