@@ -125,8 +125,7 @@ Partial Public Class frmQueryMainNew2
         Next
         Dim cbo As ComboBox
         For Each cbo In New ComboBox() {cboFFValueModifier, cboFFValueQualifier, cboFFValueSource, cboFFValueCustomFlag}
-            ErrorProvider1.SetError(cbo, "")
-            If cbo.Items.Count > 0 Then cbo.SelectedIndex = 0
+            ResetFixedField(cbo)
         Next
         ClearFlexibleField(cboFFFieldName1, cboFFFieldValue1)
         ClearFlexibleField(cboFFFieldName2, cboFFFieldValue2)
