@@ -23,18 +23,18 @@ Namespace Global.Gigasoft.ProEssentials
         Private m_Layout As ChartLayout
         Private ReadOnly m_Menu As New ContextMenuStrip()
 
-        Public Event PeCustomMenu As CustomMenuEventHandler
-        Public Event PeMainTitle As TitleHotSpotEventHandler
-        Public Event PeSubTitle As TitleHotSpotEventHandler
-        Public Event PeXAxisLabel As XAxisLabelEventHandler
-        Public Event PeYAxisLabel As YAxisLabelEventHandler
-        Public Event PeXAxis As XAxisEventHandler
-        Public Event PeYAxis As YAxisEventHandler
-        Public Event PeDataHotSpot As DataHotSpotEventHandler
+        Public Event PeCustomMenu As EventHandler(Of CustomMenuEventArgs)
+        Public Event PeMainTitle As EventHandler(Of TitleHotSpotEventArgs)
+        Public Event PeSubTitle As EventHandler(Of TitleHotSpotEventArgs)
+        Public Event PeXAxisLabel As EventHandler(Of XAxisLabelEventArgs)
+        Public Event PeYAxisLabel As EventHandler(Of YAxisLabelEventArgs)
+        Public Event PeXAxis As EventHandler(Of XAxisEventArgs)
+        Public Event PeYAxis As EventHandler(Of YAxisEventArgs)
+        Public Event PeDataHotSpot As EventHandler(Of DataHotSpotEventArgs)
         Public Event PeCursorMoved As EventHandler
-        Public Event PeXAxisAnnotHotSpot As GraphAnnotHotSpotEventHandler
-        Public Event PeYAxisAnnotHotSpot As GraphAnnotHotSpotEventHandler
-        Public Event PeSubsetHotSpot As SubsetHotSpotEventHandler
+        Public Event PeXAxisAnnotHotSpot As EventHandler(Of GraphAnnotHotSpotEventArgs)
+        Public Event PeYAxisAnnotHotSpot As EventHandler(Of GraphAnnotHotSpotEventArgs)
+        Public Event PeSubsetHotSpot As EventHandler(Of SubsetHotSpotEventArgs)
 
         Public Sub New()
             SyncLock s_Charts
@@ -534,7 +534,7 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
 
         ''' <summary>The chart as a picture of the given size.</summary>
-        Public Function RenderBitmap(ByVal intWidth As Integer, ByVal intHeight As Integer) As Bitmap
+        Private Function RenderBitmap(ByVal intWidth As Integer, ByVal intHeight As Integer) As Bitmap
             Dim bmp As New Bitmap(Math.Max(intWidth, 50), Math.Max(intHeight, 50))
             Using g As Graphics = Graphics.FromImage(bmp)
                 DrawChart(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
@@ -625,7 +625,7 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
 
         ''' <summary>The right-click menu: the custom items ("|" = separator), then export, print, maximize, customize.</summary>
-        Friend Function BuildChartMenu() As ContextMenuStrip
+        Private Sub ShowChartMenu(ByVal pt As Point)
             m_Menu.Items.Clear()
             For i As Integer = 0 To State.CustomMenuText.Length() - 1
                 Dim strText As String = State.CustomMenuText(i)
@@ -642,11 +642,7 @@ Namespace Global.Gigasoft.ProEssentials
             m_Menu.Items.Add("Print...", Nothing, Sub(sender, args) PrintChart(True, 0, 0))
             m_Menu.Items.Add("Maximize", Nothing, Sub(sender, args) ShowMaximized())
             If State.AllowCustomization Then m_Menu.Items.Add("Customize...", Nothing, Sub(sender, args) ShowCustomizeDialog())
-            Return m_Menu
-        End Function
-
-        Private Sub ShowChartMenu(ByVal pt As Point)
-            BuildChartMenu().Show(Me, pt)
+            m_Menu.Show(Me, pt)
         End Sub
 
         ''' <summary>Raises PeCustomMenu as a click on custom menu item intIndex does.</summary>
@@ -659,7 +655,7 @@ Namespace Global.Gigasoft.ProEssentials
 #Region " dialogs, files "
 
         ''' <summary>All points as tab-delimited text: subset label, point, X, Y.</summary>
-        Public Function DataAsText() As String
+        Private Function DataAsText() As String
             Dim sb As New System.Text.StringBuilder()
             sb.AppendLine("Subset" & vbTab & "Point" & vbTab & "X" & vbTab & "Y")
             For s As Integer = 0 To Math.Max(State.Subsets, 1) - 1
@@ -675,7 +671,7 @@ Namespace Global.Gigasoft.ProEssentials
             Return sb.ToString()
         End Function
 
-        Public Function ExportToFile(ByVal strPath As String) As Boolean
+        Private Function ExportToFile(ByVal strPath As String) As Boolean
             Select Case Path.GetExtension(strPath).ToLowerInvariant()
                 Case ".png", ".bmp", ".jpg"
                     Using bmp As Bitmap = RenderBitmap(Math.Max(Width, 640), Math.Max(Height, 480))
@@ -717,57 +713,44 @@ Namespace Global.Gigasoft.ProEssentials
         End Function
 
         ''' <summary>The same chart (same data) in a large window of its own.</summary>
-        Friend Function CreateMaximizedForm() As Form
-            Dim frm As New Form()
-            frm.Text = State.MainTitle
-            frm.WindowState = FormWindowState.Maximized
-            Dim c As PeChartBase = CreateSameKind()
-            c.State = State
-            c.Dock = DockStyle.Fill
-            frm.Controls.Add(c)
-            Return frm
-        End Function
-
         Friend Sub ShowMaximized()
-            Using frm As Form = CreateMaximizedForm()
+            Using frm As New Form()
+                frm.Text = State.MainTitle
+                frm.WindowState = FormWindowState.Maximized
+                Dim c As PeChartBase = CreateSameKind()
+                c.State = State
+                c.Dock = DockStyle.Fill
+                frm.Controls.Add(c)
                 frm.ShowDialog(Me)
             End Using
             Invalidate()
         End Sub
 
         ''' <summary>A small dialog for the titles and axis label of axis 0.</summary>
-        Friend Function CreateCustomizeForm() As Form
-            Dim frm As New Form()
-            frm.Text = "Customize"
-            frm.FormBorderStyle = FormBorderStyle.FixedDialog
-            frm.ClientSize = New Size(360, 170)
-            Dim names() As String = {"Main title", "Sub title", "X axis label", "Y axis label"}
-            Dim values() As String = {State.MainTitle, State.SubTitle, State.XAxisLabel, State.YAxisLabel.GetValue(0)}
-            Dim boxes(3) As TextBox
-            For i As Integer = 0 To 3
-                frm.Controls.Add(New Label() With {.Text = names(i), .Location = New Point(8, 12 + i * 30), .AutoSize = True})
-                boxes(i) = New TextBox() With {.Text = values(i), .Location = New Point(110, 8 + i * 30), .Width = 240, .Name = "txt" & i}
-                frm.Controls.Add(boxes(i))
-            Next
-            Dim ok As New Button() With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(194, 135)}
-            Dim cancel As New Button() With {.Text = "Cancel", .DialogResult = DialogResult.Cancel, .Location = New Point(275, 135)}
-            frm.Controls.Add(ok) : frm.Controls.Add(cancel)
-            frm.AcceptButton = ok : frm.CancelButton = cancel
-            AddHandler frm.FormClosed, Sub(sender, e)
-                                           If frm.DialogResult = DialogResult.OK Then
-                                               State.MainTitle = boxes(0).Text
-                                               State.SubTitle = boxes(1).Text
-                                               State.XAxisLabel = boxes(2).Text
-                                               State.YAxisLabel.SetValue(0, boxes(3).Text)
-                                               Invalidate()
-                                           End If
-                                       End Sub
-            Return frm
-        End Function
-
         Friend Function ShowCustomizeDialog() As Boolean
-            Using frm As Form = CreateCustomizeForm()
-                Return frm.ShowDialog(Me) = DialogResult.OK
+            Using frm As New Form()
+                frm.Text = "Customize"
+                frm.FormBorderStyle = FormBorderStyle.FixedDialog
+                frm.ClientSize = New Size(360, 170)
+                Dim names() As String = {"Main title", "Sub title", "X axis label", "Y axis label"}
+                Dim values() As String = {State.MainTitle, State.SubTitle, State.XAxisLabel, State.YAxisLabel.GetValue(0)}
+                Dim boxes(3) As TextBox
+                For i As Integer = 0 To 3
+                    frm.Controls.Add(New Label() With {.Text = names(i), .Location = New Point(8, 12 + i * 30), .AutoSize = True})
+                    boxes(i) = New TextBox() With {.Text = values(i), .Location = New Point(110, 8 + i * 30), .Width = 240}
+                    frm.Controls.Add(boxes(i))
+                Next
+                Dim ok As New Button() With {.Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(194, 135)}
+                Dim cancel As New Button() With {.Text = "Cancel", .DialogResult = DialogResult.Cancel, .Location = New Point(275, 135)}
+                frm.Controls.Add(ok) : frm.Controls.Add(cancel)
+                frm.AcceptButton = ok : frm.CancelButton = cancel
+                If frm.ShowDialog(Me) <> DialogResult.OK Then Return False
+                State.MainTitle = boxes(0).Text
+                State.SubTitle = boxes(1).Text
+                State.XAxisLabel = boxes(2).Text
+                State.YAxisLabel.SetValue(0, boxes(3).Text)
+                Invalidate()
+                Return True
             End Using
         End Function
 

@@ -5,7 +5,6 @@ Namespace Global.Gigasoft.ProEssentials.Enums
     Public Enum AllowZooming
         None = 0
         Horizontal = 1
-        Vertical = 2
         HorzAndVert = 3
     End Enum
 
@@ -38,7 +37,6 @@ Namespace Global.Gigasoft.ProEssentials.Enums
 
     Public Enum DataShadows
         None = 0
-        [Shadows] = 1
     End Enum
 
     Public Enum FontSize
@@ -50,13 +48,8 @@ Namespace Global.Gigasoft.ProEssentials.Enums
     Public Enum GraphPlottingMethod
         Line = 0
         Bar = 1
-        Point = 2
-        Area = 3
         OverlappedBar = 4
-        PointsPlusSpline = 15
-        Spline = 16
         PointsPlusLine = 17
-        [Step] = 21
     End Enum
 
     Public Enum SGraphPlottingMethod
@@ -65,9 +58,7 @@ Namespace Global.Gigasoft.ProEssentials.Enums
         Point = 2
         Area = 3
         PointsPlusSpline = 15
-        Spline = 16
         PointsPlusLine = 17
-        [Step] = 21
         ContourColors = 30
     End Enum
 
@@ -80,7 +71,6 @@ Namespace Global.Gigasoft.ProEssentials.Enums
         Top = 0
         Bottom = 1
         Left = 2
-        Right = 3
     End Enum
 
     Public Enum LineAnnotationType

@@ -69,14 +69,4 @@ Namespace Global.Gigasoft.ProEssentials.EventArg
         End Sub
     End Class
 
-    Public Delegate Sub CustomMenuEventHandler(ByVal sender As Object, ByVal e As CustomMenuEventArgs)
-    Public Delegate Sub TitleHotSpotEventHandler(ByVal sender As Object, ByVal e As TitleHotSpotEventArgs)
-    Public Delegate Sub XAxisLabelEventHandler(ByVal sender As Object, ByVal e As XAxisLabelEventArgs)
-    Public Delegate Sub YAxisLabelEventHandler(ByVal sender As Object, ByVal e As YAxisLabelEventArgs)
-    Public Delegate Sub XAxisEventHandler(ByVal sender As Object, ByVal e As XAxisEventArgs)
-    Public Delegate Sub YAxisEventHandler(ByVal sender As Object, ByVal e As YAxisEventArgs)
-    Public Delegate Sub DataHotSpotEventHandler(ByVal sender As Object, ByVal e As DataHotSpotEventArgs)
-    Public Delegate Sub GraphAnnotHotSpotEventHandler(ByVal sender As Object, ByVal e As GraphAnnotHotSpotEventArgs)
-    Public Delegate Sub SubsetHotSpotEventHandler(ByVal sender As Object, ByVal e As SubsetHotSpotEventArgs)
-
 End Namespace
