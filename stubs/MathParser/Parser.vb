@@ -7,15 +7,12 @@ Namespace MathParser
     Public Enum Mode
         Arithmetic
         Rad
-        Deg
     End Enum
 
     Public Class Parser
-        Private ReadOnly m_Mode As Mode
         Private m_dblResult As Double
 
         Public Sub New(ByVal givenMode As Mode)
-            m_Mode = givenMode
         End Sub
 
         ' The value of the last formula that Evaluate accepted.
