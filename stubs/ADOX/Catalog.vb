@@ -46,10 +46,4 @@ Public Class Procedures
         If con Is Nothing Then Throw New InvalidOperationException("The connection cannot be used to perform this operation. It is either closed or invalid in this context.")
         con.Execute("CREATE VIEW [" & Name.Replace("]", "]]") & "] AS " & cmd.CommandText)
     End Sub
-
-    ''' <summary>Removes the saved query of that name.</summary>
-    Public Sub Delete(ByVal Item As Object)
-        Dim con As ADODB.Connection = TryCast(m_objCatalog.ActiveConnection, ADODB.Connection)
-        con.Execute("DROP VIEW [" & CStr(Item).Replace("]", "]]") & "]")
-    End Sub
 End Class

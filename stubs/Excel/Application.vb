@@ -43,12 +43,6 @@ Public Class Application
         End Set
     End Property
 
-    Public ReadOnly Property ActiveWorkbook() As Workbook
-        Get
-            Return m_objWorkbooks.ActiveWorkbook
-        End Get
-    End Property
-
     Public ReadOnly Property ActiveSheet() As Object
         Get
             If m_objWorkbooks.ActiveWorkbook Is Nothing Then Return Nothing
@@ -76,12 +70,8 @@ Public Enum XlFileFormat
     xlCSV = 6
     xlExcel9795 = 43
     xlExcel8 = 56
-    xlWorkbookNormal = -4143
-    xlOpenXMLWorkbook = 51
 End Enum
 
 Public Enum XlSaveAsAccessMode
     xlNoChange = 1
-    xlShared = 2
-    xlExclusive = 3
 End Enum

@@ -5,23 +5,15 @@ Imports System.Text
 Imports System.Globalization
 
 Public Class Workbook
-    Private m_objApplication As Application
     Private m_objSheets As Sheets
     Private m_objActiveSheet As Worksheet
     Private m_strName As String
     Private m_strFullName As String = ""
 
-    Friend Sub New(ByVal objApplication As Application, ByVal strName As String)
-        m_objApplication = objApplication
+    Friend Sub New(ByVal strName As String)
         m_strName = strName
         m_objSheets = New Sheets(Me)
     End Sub
-
-    Public ReadOnly Property Application() As Application
-        Get
-            Return m_objApplication
-        End Get
-    End Property
 
     Public ReadOnly Property Name() As String
         Get

@@ -17,12 +17,6 @@ Public Class Workbooks
         End Get
     End Property
 
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return m_aBooks.Count
-        End Get
-    End Property
-
     Friend ReadOnly Property ActiveWorkbook() As Workbook
         Get
             Return m_objActive
@@ -33,7 +27,7 @@ Public Class Workbooks
     ''' A new workbook with three empty sheets, Sheet1 to Sheet3; it becomes the active one.
     ''' </summary>
     Public Function Add() As Workbook
-        Dim objBook As New Workbook(m_objApplication, "Book" & (m_aBooks.Count + 1))
+        Dim objBook As New Workbook("Book" & (m_aBooks.Count + 1))
         Dim i As Integer
         For i = 1 To 3
             objBook.Worksheets.AddSheet(Nothing, Nothing)
@@ -54,7 +48,7 @@ Public Class Workbooks
         Dim chrDelimiter As Char = ControlChars.Tab
         If Path.GetExtension(Filename).ToLower = ".csv" Then chrDelimiter = ","c
 
-        Dim objBook As New Workbook(m_objApplication, Path.GetFileName(Filename))
+        Dim objBook As New Workbook(Path.GetFileName(Filename))
         Dim objSheet As Worksheet = objBook.Worksheets.AddSheet(Nothing, Nothing)
         objSheet.Name = Path.GetFileNameWithoutExtension(Filename)
         objBook.ActiveSheet = objSheet

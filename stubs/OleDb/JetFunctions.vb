@@ -185,13 +185,6 @@ Namespace Global.System.Data.OleDb
             Return a(i)
         End Function
 
-        Private Shared Function AnyNull(ByVal a As Object()) As Boolean
-            For Each o As Object In a
-                If JetValues.IsNull(o) Then Return True
-            Next
-            Return False
-        End Function
-
         Friend Shared Function Invoke(ByVal strName As String, ByVal a As Object()) As Object
             Dim d As Date
             Select Case strName

@@ -1,5 +1,5 @@
 ' Stand-in for System.Data.OleDb.OleDbCommand, OleDbParameter, OleDbParameterCollection,
-' OleDbDataReader, OleDbTransaction, OleDbException, OleDbType and OleDbSchemaGuid (Mono's throw
+' OleDbDataReader, OleDbException, OleDbType and OleDbSchemaGuid (Mono's throw
 ' NotImplementedException). Commands translate the Jet SQL (JetSql.vb) and run it on the connection's
 ' SQLite or MySQL connection; parameters bind by position, as OLE DB does. Part of stubs/OleDb.
 Imports System
@@ -59,7 +59,6 @@ Namespace Global.System.Data.OleDb
         Public Shared ReadOnly Views As New Guid("c8b5222c-5cf3-11ce-ade5-00aa0044773d")
         Public Shared ReadOnly Procedures As New Guid("c8b52224-5cf3-11ce-ade5-00aa0044773d")
         Public Shared ReadOnly Primary_Keys As New Guid("c8b5222f-5cf3-11ce-ade5-00aa0044773d")
-        Public Shared ReadOnly Indexes As New Guid("c8b5221e-5cf3-11ce-ade5-00aa0044773d")
     End Class
 
     <Serializable>
@@ -73,41 +72,9 @@ Namespace Global.System.Data.OleDb
         End Sub
     End Class
 
-    Friend NotInheritable Class OleDbTransaction
-        Inherits DbTransaction
-        Private ReadOnly m_objConnection As OleDbConnection
-        Friend ReadOnly InnerTransaction As DbTransaction
-        Friend Sub New(ByVal conn As OleDbConnection, ByVal tx As DbTransaction)
-            m_objConnection = conn
-            InnerTransaction = tx
-        End Sub
-        Public Shadows ReadOnly Property Connection() As OleDbConnection
-            Get
-                Return m_objConnection
-            End Get
-        End Property
-        Protected Overrides ReadOnly Property DbConnection() As DbConnection
-            Get
-                Return m_objConnection
-            End Get
-        End Property
-        Public Overrides ReadOnly Property IsolationLevel() As IsolationLevel
-            Get
-                Return InnerTransaction.IsolationLevel
-            End Get
-        End Property
-        Public Overrides Sub Commit()
-            InnerTransaction.Commit()
-        End Sub
-        Public Overrides Sub Rollback()
-            InnerTransaction.Rollback()
-        End Sub
-    End Class
-
 #Region " Parameters "
     Friend NotInheritable Class OleDbParameter
         Inherits DbParameter
-        Implements ICloneable
 
         Private m_strName As String = ""
         Private m_enuType As OleDbType = OleDbType.VarWChar
@@ -124,16 +91,10 @@ Namespace Global.System.Data.OleDb
             m_strName = name
             m_objValue = value
         End Sub
-        Public Sub New(ByVal name As String, ByVal dataType As OleDbType)
+        Public Sub New(ByVal name As String, ByVal dataType As OleDbType, ByVal size As Integer, ByVal srcColumn As String)
             m_strName = name
             OleDbType = dataType
-        End Sub
-        Public Sub New(ByVal name As String, ByVal dataType As OleDbType, ByVal size As Integer)
-            Me.New(name, dataType)
             m_intSize = size
-        End Sub
-        Public Sub New(ByVal name As String, ByVal dataType As OleDbType, ByVal size As Integer, ByVal srcColumn As String)
-            Me.New(name, dataType, size)
             m_strSourceColumn = srcColumn
         End Sub
 
@@ -254,9 +215,6 @@ Namespace Global.System.Data.OleDb
             End Set
         End Property
 
-        Public Property Precision() As Byte
-        Public Property Scale() As Byte
-
         ''' <summary>The value as it goes to SQLite (dates as sortable text, Booleans as 1/0) or MySQL.</summary>
         Friend Function InnerValue(ByVal blnMySql As Boolean) As Object
             Dim o As Object = m_objValue
@@ -285,17 +243,6 @@ Namespace Global.System.Data.OleDb
             Return o
         End Function
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Dim p As New OleDbParameter(m_strName, m_enuType, m_intSize, m_strSourceColumn)
-            p.m_blnTypeSet = m_blnTypeSet
-            p.Value = m_objValue
-            p.Direction = m_enuDirection
-            p.SourceVersion = m_enuVersion
-            p.SourceColumnNullMapping = SourceColumnNullMapping
-            p.IsNullable = IsNullable
-            Return p
-        End Function
-
         Public Overrides Function ToString() As String
             Return m_strName
         End Function
@@ -310,17 +257,8 @@ Namespace Global.System.Data.OleDb
             m_aItems.Add(value)
             Return value
         End Function
-        Public Overloads Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType) As OleDbParameter
-            Return Add(New OleDbParameter(parameterName, oleDbType))
-        End Function
-        Public Overloads Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType, ByVal size As Integer) As OleDbParameter
-            Return Add(New OleDbParameter(parameterName, oleDbType, size))
-        End Function
         Public Overloads Function Add(ByVal parameterName As String, ByVal oleDbType As OleDbType, ByVal size As Integer, ByVal sourceColumn As String) As OleDbParameter
             Return Add(New OleDbParameter(parameterName, oleDbType, size, sourceColumn))
-        End Function
-        Public Overloads Function Add(ByVal parameterName As String, ByVal value As Object) As OleDbParameter
-            Return Add(New OleDbParameter(parameterName, value))
         End Function
         Public Overloads Overrides Function Add(ByVal value As Object) As Integer
             m_aItems.Add(CType(value, OleDbParameter))
@@ -428,11 +366,9 @@ Namespace Global.System.Data.OleDb
 #Region " Command "
     Friend NotInheritable Class OleDbCommand
         Inherits DbCommand
-        Implements ICloneable
 
         Private m_strCommandText As String = ""
         Private m_objConnection As OleDbConnection
-        Private m_objTransaction As OleDbTransaction
         Private ReadOnly m_aParameters As New OleDbParameterCollection
         Private m_intTimeout As Integer = 30
         Private m_enuType As CommandType = CommandType.Text
@@ -441,16 +377,9 @@ Namespace Global.System.Data.OleDb
 
         Public Sub New()
         End Sub
-        Public Sub New(ByVal cmdText As String)
-            m_strCommandText = cmdText
-        End Sub
         Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
             m_strCommandText = cmdText
             m_objConnection = connection
-        End Sub
-        Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection, ByVal transaction As OleDbTransaction)
-            Me.New(cmdText, connection)
-            m_objTransaction = transaction
         End Sub
 
         Public Overrides Property CommandText() As String
@@ -503,20 +432,13 @@ Namespace Global.System.Data.OleDb
                 Return m_aParameters
             End Get
         End Property
-        Public Shadows Property Transaction() As OleDbTransaction
-            Get
-                Return m_objTransaction
-            End Get
-            Set(ByVal value As OleDbTransaction)
-                m_objTransaction = value
-            End Set
-        End Property
+        ' no caller uses transactions
         Protected Overrides Property DbTransaction() As DbTransaction
             Get
-                Return m_objTransaction
+                Return Nothing
             End Get
             Set(ByVal value As DbTransaction)
-                m_objTransaction = CType(value, OleDbTransaction)
+                If value IsNot Nothing Then Throw New NotSupportedException("Transactions are not supported.")
             End Set
         End Property
         Public Overrides Property DesignTimeVisible() As Boolean
@@ -543,9 +465,6 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Function CreateDbParameter() As DbParameter
             Return New OleDbParameter()
         End Function
-        Public Shadows Function CreateParameter() As OleDbParameter
-            Return New OleDbParameter()
-        End Function
 
         Private Function OpenConnection() As OleDbConnection
             If m_objConnection Is Nothing Then Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized.")
@@ -564,7 +483,6 @@ Namespace Global.System.Data.OleDb
                 p = JetSql.Prepare(conn, strText, m_aParameters)
                 If p.Done Then Return Nothing
                 Dim cmd As DbCommand = conn.InnerCommand(p.Sql, m_aParameters, p.ParameterCount)
-                If m_objTransaction IsNot Nothing Then cmd.Transaction = m_objTransaction.InnerTransaction
                 Return cmd
             Catch ex As OleDbException
                 Throw
@@ -628,20 +546,6 @@ Namespace Global.System.Data.OleDb
 
         Public Shadows Function ExecuteReader() As OleDbDataReader
             Return CType(ExecuteDbDataReader(CommandBehavior.Default), OleDbDataReader)
-        End Function
-        Public Shadows Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
-            Return CType(ExecuteDbDataReader(behavior), OleDbDataReader)
-        End Function
-
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Dim c As New OleDbCommand(m_strCommandText, m_objConnection, m_objTransaction)
-            c.CommandType = m_enuType
-            c.CommandTimeout = m_intTimeout
-            c.UpdatedRowSource = m_enuUpdated
-            For Each p As OleDbParameter In m_aParameters
-                c.Parameters.Add(CType(p.Clone(), OleDbParameter))
-            Next
-            Return c
         End Function
     End Class
 #End Region

@@ -18,7 +18,6 @@ Namespace Global.System.Data.OleDb
 
     Friend NotInheritable Class OleDbConnection
         Inherits DbConnection
-        Implements ICloneable
 
         Friend Enum SourceKind
             Access
@@ -78,11 +77,6 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public ReadOnly Property Provider() As String
-            Get
-                Return m_strProvider
-            End Get
-        End Property
 
         Public Overrides ReadOnly Property ServerVersion() As String
             Get
@@ -141,28 +135,13 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Protected Overrides Function BeginDbTransaction(ByVal isolationLevel As IsolationLevel) As DbTransaction
-            Return New OleDbTransaction(Me, Inner.BeginTransaction())
-        End Function
-
-        Public Shadows Function BeginTransaction() As OleDbTransaction
-            Return CType(BeginDbTransaction(IsolationLevel.Unspecified), OleDbTransaction)
-        End Function
-
-        Public Shadows Function BeginTransaction(ByVal isolationLevel As IsolationLevel) As OleDbTransaction
-            Return CType(BeginDbTransaction(isolationLevel), OleDbTransaction)
+            Throw New NotSupportedException("Transactions are not supported.")
         End Function
 
         Protected Overrides Function CreateDbCommand() As DbCommand
             Return New OleDbCommand("", Me)
         End Function
 
-        Public Shadows Function CreateCommand() As OleDbCommand
-            Return New OleDbCommand("", Me)
-        End Function
-
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Return New OleDbConnection(m_strConnectionString)
-        End Function
 #End Region
 
 #Region " Connection string "

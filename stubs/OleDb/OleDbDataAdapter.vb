@@ -41,21 +41,14 @@ Namespace Global.System.Data.OleDb
 
     Friend NotInheritable Class OleDbDataAdapter
         Inherits DbDataAdapter
-        Implements ICloneable
 
         Public Event RowUpdating As OleDbRowUpdatingEventHandler
         Public Event RowUpdated As OleDbRowUpdatedEventHandler
 
         Public Sub New()
         End Sub
-        Public Sub New(ByVal selectCommand As OleDbCommand)
-            Me.SelectCommand = selectCommand
-        End Sub
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
             Me.SelectCommand = New OleDbCommand(selectCommandText, selectConnection)
-        End Sub
-        Public Sub New(ByVal selectCommandText As String, ByVal selectConnectionString As String)
-            Me.SelectCommand = New OleDbCommand(selectCommandText, New OleDbConnection(selectConnectionString))
         End Sub
 
         Public Shadows Property SelectCommand() As OleDbCommand
@@ -104,14 +97,6 @@ Namespace Global.System.Data.OleDb
             RaiseEvent RowUpdated(Me, CType(value, OleDbRowUpdatedEventArgs))
         End Sub
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Dim a As New OleDbDataAdapter()
-            If SelectCommand IsNot Nothing Then a.SelectCommand = CType(SelectCommand.Clone(), OleDbCommand)
-            If InsertCommand IsNot Nothing Then a.InsertCommand = CType(InsertCommand.Clone(), OleDbCommand)
-            If UpdateCommand IsNot Nothing Then a.UpdateCommand = CType(UpdateCommand.Clone(), OleDbCommand)
-            If DeleteCommand IsNot Nothing Then a.DeleteCommand = CType(DeleteCommand.Clone(), OleDbCommand)
-            Return a
-        End Function
     End Class
 
     Friend NotInheritable Class OleDbCommandBuilder
@@ -182,14 +167,8 @@ Namespace Global.System.Data.OleDb
             End If
             RowUpdatingHandler(e)
         End Sub
-        Public Shadows Function GetInsertCommand() As OleDbCommand
-            Return CType(MyBase.GetInsertCommand(), OleDbCommand)
-        End Function
         Public Shadows Function GetUpdateCommand() As OleDbCommand
             Return CType(MyBase.GetUpdateCommand(), OleDbCommand)
-        End Function
-        Public Shadows Function GetDeleteCommand() As OleDbCommand
-            Return CType(MyBase.GetDeleteCommand(), OleDbCommand)
         End Function
     End Class
 
