@@ -12,45 +12,7 @@ Imports Xunit
 ''' </summary>
 <Collection("EPIPHINY")>
 Public Class DataTests
-    Private Shared ReadOnly s_asmApp As Assembly = GetType(EPIPHINY.frmJobList).Assembly
-    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
-
 #Region "Helpers"
-    ''' <summary>Calls a module member by name (the overload with as many parameters as given);
-    ''' ByRef arguments are written back into aArgs.</summary>
-    Private Shared Function M(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
-        Dim typ As Type = s_asmApp.GetType("EPIPHINY." & strModule)
-        For Each mi As MethodInfo In typ.GetMethods(Flags)
-            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(Nothing, aArgs)
-        Next
-        Throw New MissingMethodException(strModule, strName)
-    End Function
-
-    Private Shared Function G(ByVal strModule As String, ByVal strName As String) As Object
-        Return s_asmApp.GetType("EPIPHINY." & strModule).GetField(strName, Flags).GetValue(Nothing)
-    End Function
-
-    Private Shared Sub SetG(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
-        s_asmApp.GetType("EPIPHINY." & strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
-    End Sub
-
-    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
-        Dim p As PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
-        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
-        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
-    End Function
-
-    Private Shared Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
-        For Each mi As MethodInfo In objForm.GetType().GetMethods(Flags)
-            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(objForm, aArgs)
-        Next
-        Throw New MissingMethodException(objForm.GetType().Name, strName)
-    End Function
-
-    Private Shared Sub Click(ByVal objForm As Object, ByVal strHandler As String)
-        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
-    End Sub
-
     ''' <summary>A program folder of its own holding the shipped Templates, set as g_strApplPath,
     ''' and a project in it whose Access dataset is an empty file.</summary>
     Private Shared Function NewProject() As clsEpiphinyProject
@@ -79,29 +41,6 @@ Public Class DataTests
             Exec(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES ('2020-01-01 00:00:00', @p0, @p1, @p2)", aRow)
         Next
         Return strDB
-    End Function
-
-    Private Shared Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
-        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
-            cnn.Open()
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
-                cmd.CommandText = strSQL
-                For i As Integer = 0 To aValues.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
-        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
-            cnn.Open()
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
-                cmd.CommandText = strSQL
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
     End Function
 
     ''' <summary>Closes any modal window (message boxes, dialogs) the code opens and keeps its text.</summary>

@@ -13,36 +13,8 @@ Imports Xunit
 <Collection("EPIPHINY")>
 Public Class QueryTests
     Private Shared ReadOnly s_strRoot As String = Path.Combine(Path.GetTempPath(), "EpiphinyQueryTests")
-    Private Shared ReadOnly s_asmApp As Assembly = GetType(EPIPHINY.frmQueryMainNew2).Assembly
-    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
 #Region "Helpers"
-    Private Shared Function ModuleType(ByVal strName As String) As Type
-        Return s_asmApp.GetType("EPIPHINY." & strName)
-    End Function
-
-    Private Shared Function GetGlobal(ByVal strModule As String, ByVal strName As String) As Object
-        Return ModuleType(strModule).GetField(strName, Flags).GetValue(Nothing)
-    End Function
-
-    Private Shared Sub SetGlobal(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
-        ModuleType(strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
-    End Sub
-
-    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
-        Dim p As PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
-        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
-        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
-    End Function
-
-    Private Shared Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
-        Return objForm.GetType().GetMethod(strName, Flags).Invoke(objForm, aArgs)
-    End Function
-
-    Private Shared Sub Click(ByVal objForm As Object, ByVal strHandler As String)
-        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
-    End Sub
-
     ''' <summary>
     ''' Answers the modal windows the code opens: a file dialog gets the next path of Files and its
     ''' Save/Open button, a form named in Answers gets its answer, any other window (message
@@ -98,29 +70,6 @@ Public Class QueryTests
         End Sub
     End Class
 
-    Private Shared Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
-        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
-            cnn.Open()
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
-                cmd.CommandText = strSQL
-                For i As Integer = 0 To aValues.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
-    Private Shared Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
-        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
-            cnn.Open()
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
-                cmd.CommandText = strSQL
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     ''' <summary>
     ''' A tData table with the reserved fields: Benzene and Lead at MW-1 and MW-2; Benzene at MW-1 has
     ''' two results on 2020-01-01 (three rows, two distinct dates). The project points at it.
@@ -166,7 +115,7 @@ Public Class QueryTests
         objProject.ProjectCurrentSelectedDB = strPath
         objProject.MetaUIFieldsSelectorTemplate = Path.Combine(s_strRoot, strName & "_FieldsSelector.xml")
         File.Delete(objProject.MetaUIFieldsSelectorTemplate)
-        SetGlobal("modSystem", "MyProject", objProject)
+        SetG("modSystem", "MyProject", objProject)
         Return strPath
     End Function
 
@@ -203,7 +152,7 @@ Public Class QueryTests
         ' The main window examines the dataset when it opens: fields, statistics, all-parameter and
         ' all-location groups.
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
         Dim frmResult As New EPIPHINY.frmQueryResult
         frmResult.QueryCurrent.SQL_Select = "SELECT *"
@@ -212,14 +161,14 @@ Public Class QueryTests
         frmResult.QueryCurrent.SQL_SingleFromSource = "tData"
         frmResult.Tag = "tmpQuery_T" & Guid.NewGuid().ToString("N").Substring(0, 6)
         frmResult.Text = "Query_T (Query result view as a table)"
-        frmResult.MyLocalDataTable = GetGlobal("modSystem", "GlobalCurrentDataTable")
+        frmResult.MyLocalDataTable = G("modSystem", "GlobalCurrentDataTable")
         frmResult.Show()
         Return frmResult
     End Function
 
     ''' <summary>The program folder is the test's own (it holds the shipped Templates).</summary>
     Private Shared Sub SetProgramFolder()
-        SetGlobal("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        SetG("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
     End Sub
 
     Private Shared Function NewFile(ByVal strName As String) As String
@@ -295,7 +244,7 @@ Public Class QueryTests
     Public Sub QueryWindow_SeeResultsOpensTheResultWindow()
         MakeDataset("Flow")
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
         Using objWatcher As New DialogWatcher, frmQuery As New EPIPHINY.frmQueryMainNew2
             frmQuery.Show()
@@ -334,9 +283,9 @@ Public Class QueryTests
     ''' <summary>A query window of the project's dataset, shown as the main window's Query button shows it.</summary>
     Private Shared Function OpenQueryWindow() As EPIPHINY.frmQueryMainNew2
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
-        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
         Dim frmQuery As New EPIPHINY.frmQueryMainNew2
         frmQuery.Show()
         CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 1, 1)
@@ -346,14 +295,14 @@ Public Class QueryTests
 
     ''' <summary>The result windows opened since the test began, closed when the test ends.</summary>
     Private Shared Function ResultWindows() As EPIPHINY.frmQueryResult()
-        Return CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).OfType(Of EPIPHINY.frmQueryResult).ToArray()
+        Return CType(G("modSystem", "g_aFrmResult"), ArrayList).OfType(Of EPIPHINY.frmQueryResult).ToArray()
     End Function
 
     Private Shared Sub CloseResultWindows()
         For Each frmResult As EPIPHINY.frmQueryResult In ResultWindows()
             frmResult.Close()
         Next
-        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
     End Sub
 
     ''' <summary>
@@ -363,7 +312,7 @@ Public Class QueryTests
     Public Sub SqlView_EditedWhereRunsIntoResultWindow()
         MakeDataset("SqlView")
         Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
-            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
+            Dim frmSql As EPIPHINY.frmQuerySqlView = G("modSystem", "frmMyQuerySqlView")
             Try
                 Click(frmQuery, "cmnuReviewSQL_Click")
                 Dim rtfWhere As RichTextBox = Ctl(frmSql, "rtfSQLwhere")
@@ -383,7 +332,7 @@ Public Class QueryTests
     Public Sub CustomizedQuery_RunQueryShowsItsRows()
         MakeDataset("Customized")
         Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
-            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
+            Dim frmSql As EPIPHINY.frmQuerySqlView = G("modSystem", "frmMyQuerySqlView")
             Try
                 Click(frmQuery, "cmnuReviewSQL_Click")
                 objWatcher.Answers.Add("frmQueryCustomized",
@@ -438,12 +387,12 @@ Public Class QueryTests
     <Fact>
     Public Sub ResultCombine_OverlapOfTwoResults()
         MakeDataset("Combine")
-        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = Path.GetDirectoryName(NewFile("x"))
-        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = Path.GetDirectoryName(NewFile("x"))
+        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
         Using objWatcher As New DialogWatcher, frmCombine As New EPIPHINY.frmResultTableControl
             Try
                 For Each strWhere As String In {"Parameter = 'Benzene'", "SampleLocation = 'MW-1'"}
-                    CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Add(OpenResultWindow("SELECT * FROM tData WHERE " & strWhere))
+                    CType(G("modSystem", "g_aFrmResult"), ArrayList).Add(OpenResultWindow("SELECT * FROM tData WHERE " & strWhere))
                 Next
                 frmCombine.Show()
                 frmCombine.RefreshResultList()
@@ -779,7 +728,7 @@ Public Class QueryTests
     Public Sub Result_QaQcHandsTheResultToValiTest()
         Dim strPath As String = MakeDataset("QaQc")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
             frmResult.QueryCurrent.SQL_Where = " WHERE Parameter = 'Lead'"
             Click(frmResult, "cmnuRunQAQC_Click")
@@ -992,7 +941,7 @@ Public Class QueryTests
     <Fact>
     Public Sub Export_EnviroInsiteAsksForTheMissingProgram()
         MakeDataset("ExportEI")
-        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).ExeEnviroInsite = ""
+        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).ExeEnviroInsite = ""
         Dim strAsked As String = ""
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
             objWatcher.Answers.Add("frmAddon",
@@ -1013,7 +962,7 @@ Public Class QueryTests
     Public Sub Report_CopiesResultAndOpensRapidReport()
         MakeDataset("Report")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
             Click(frmResult, "cmnuReport_Click")
             ' RapidReport opens as a DLL (it then calls itself "OBVIRO Report Generator"); where its
@@ -1054,11 +1003,11 @@ Public Class QueryTests
     Public Sub Report_ReportWindowReportsTheQueryWindowsQuery()
         MakeDataset("ReportQuery")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
-        Dim frmQuery As EPIPHINY.frmQueryMainNew2 = GetGlobal("modSystem", "frmMyQueryCriteria")
+        Dim frmQuery As EPIPHINY.frmQueryMainNew2 = G("modSystem", "frmMyQueryCriteria")
         Using objWatcher As New DialogWatcher, frmReport As New EPIPHINY.frmReportMain
             Try
                 ' What the main window's Query button does (frmMain.ShowModuleWindow).

@@ -11,34 +11,8 @@ Imports Xunit
 ''' </summary>
 <Collection("EPIPHINY")>
 Public Class StartTests
-    Private Shared ReadOnly s_asmApp As Reflection.Assembly = GetType(EPIPHINY.frmMain).Assembly
-    Private Const Flags As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
-
-    ''' <summary>Calls a member of a program module (the modules are Friend) by name.</summary>
-    Private Shared Function M(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
-        For Each mi As Reflection.MethodInfo In s_asmApp.GetType("EPIPHINY." & strModule).GetMethods(Flags)
-            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(Nothing, aArgs)
-        Next
-        Throw New MissingMethodException(strModule, strName)
-    End Function
-
     Private Shared Function Config() As EltaTix.clsEpiphinyConfigurations
-        Return s_asmApp.GetType("EPIPHINY.modSystem").GetField("g_objEpiphinyConfig", Flags).GetValue(Nothing)
-    End Function
-
-    ''' <summary>A control of a form (the designer fields are Friend).</summary>
-    Private Shared Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
-        Dim p As Reflection.PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
-        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
-        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
-    End Function
-
-    Private Shared Sub SetG(ByVal strName As String, ByVal objValue As Object)
-        s_asmApp.GetType("EPIPHINY.modSystem").GetField(strName, Flags).SetValue(Nothing, objValue)
-    End Sub
-
-    Private Shared Function GetG(ByVal strName As String) As Object
-        Return s_asmApp.GetType("EPIPHINY.modSystem").GetField(strName, Flags).GetValue(Nothing)
+        Return G("modSystem", "g_objEpiphinyConfig")
     End Function
 
     ''' <summary>Answers every modal window (message boxes, dialogs) the code opens and keeps its text,
@@ -89,7 +63,7 @@ Public Class StartTests
         For Each strSub As String In {"System", "Projects", "WorkLog", "Temp"}
             Directory.CreateDirectory(Path.Combine(strRoot, strSub))
         Next
-        s_asmApp.GetType("EPIPHINY.modSystem").GetField("g_strApplPath", Flags).SetValue(Nothing, AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        SetG("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
         Config().DefaultUserInterfaceTemplate = Path.Combine(NewFolder(), "MainUITemplate.xml")
         Config().DefaultConfigTemplatePath = Path.Combine(NewFolder(), "Epiphiny.xml")
     End Sub
@@ -120,19 +94,19 @@ Public Class StartTests
         Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objNew.ProjectCurrentSelectedDB))
         Dim objProject As New clsEpiphinyProject
         Assert.True(objProject.ReadFromEpiFile(objNew.ProjectTemplatePath, 0))
-        SetG("MyProject", objProject)
+        SetG("modSystem", "MyProject", objProject)
         Return objProject
     End Function
 
     ''' <summary>The main window shown on the current project, as after a .epi on the command line.</summary>
     Private Shared Function ShowMainWindow() As frmMain
         Config().HideInstantHelp = True
-        SetG("g_blnHideProjectInitilizeWindow", True)
+        SetG("modSystem", "g_blnHideProjectInitilizeWindow", True)
         Dim frm As New frmMain
         Try
             frm.Show()
         Finally
-            SetG("g_blnHideProjectInitilizeWindow", False)
+            SetG("modSystem", "g_blnHideProjectInitilizeWindow", False)
         End Try
         Return frm
     End Function
@@ -222,7 +196,7 @@ Public Class StartTests
         ' its Load first shows frmInitial.
         OpenProjectWithDatabase("Sea")
         Config().HideInstantHelp = True
-        SetG("g_blnHideProjectInitilizeWindow", True)
+        SetG("modSystem", "g_blnHideProjectInitilizeWindow", True)
         Try
             Using objWatcher As New DialogWatcher, frm As New frmMain
                 frm.Show()
@@ -234,14 +208,14 @@ Public Class StartTests
                 Assert.Contains(frm.MdiChildren, Function(f) TypeOf f Is frmExportMain)
             End Using
         Finally
-            SetG("g_blnHideProjectInitilizeWindow", False)
+            SetG("modSystem", "g_blnHideProjectInitilizeWindow", False)
         End Try
     End Sub
 
     <Fact>
     Public Sub InitialWindowOpensARecentProject()
         Dim objProject As clsEpiphinyProject = NewProject("Pond")
-        SetG("MyProject", New clsEpiphinyProject)
+        SetG("modSystem", "MyProject", New clsEpiphinyProject)
         Config().ResetRecentProjectList()
         Config().AddNewRecentProject(objProject.ProjectTemplatePath)
         Using objWatcher As New DialogWatcher, frm As New frmInitial
@@ -253,20 +227,20 @@ Public Class StartTests
             Assert.True(frm.IsDisposed, String.Join(" / ", objWatcher.Messages))
             Assert.False(frm.CreateNewProject Or frm.StartAsEmptyTempProject)
         End Using
-        Assert.Equal("Pond", CType(GetG("MyProject"), clsEpiphinyProject).ProjectName)
-        CType(GetG("MyProject"), clsEpiphinyProject).RemoveEpiFromLockList(objProject.ProjectTemplatePath)
+        Assert.Equal("Pond", CType(G("modSystem", "MyProject"), clsEpiphinyProject).ProjectName)
+        CType(G("modSystem", "MyProject"), clsEpiphinyProject).RemoveEpiFromLockList(objProject.ProjectTemplatePath)
     End Sub
 
     <Fact>
     Public Sub InitialWindowCancelStartsTheTemporaryProject()
-        SetG("MyProject", New clsEpiphinyProject)
+        SetG("modSystem", "MyProject", New clsEpiphinyProject)
         Config().ResetRecentProjectList()
         Using objWatcher As New DialogWatcher, frm As New frmInitial
             frm.Show()
             CType(Ctl(frm, "btnCancel"), Button).PerformClick()
             Assert.True(frm.StartAsEmptyTempProject, String.Join(" / ", objWatcher.Messages))
         End Using
-        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
         Assert.Equal("SysTempProject", objProject.ProjectName)
         Assert.True(File.Exists(objProject.ProjectTemplatePath))
         Assert.True(File.Exists(objProject.ProjectCurrentSelectedDB))
@@ -290,7 +264,7 @@ Public Class StartTests
             ' The user is asked before the open project is closed.
             Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Creek is still open"))
         End Using
-        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
         Assert.Equal("Delta", objProject.ProjectName)
         Assert.Equal(objOther.ProjectTemplatePath, Config().RecentProjectList(1))
         objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
@@ -405,7 +379,7 @@ Public Class StartTests
     <Fact>
     Public Sub OpenProjectFolderMenuHandsTheProjectFolderToTheShell()
         ' The folder goes to the shell, which has no file manager here and refuses it.
-        SetG("MyProject", NewProject("Glen"))
+        SetG("modSystem", "MyProject", NewProject("Glen"))
         Using objWatcher As New DialogWatcher, frm As New frmMain
             ClickMenu(frm, "cmnuOpenTempFolder")
             Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Cannot find the specified file"))
@@ -417,7 +391,7 @@ Public Class StartTests
         Dim objProject As clsEpiphinyProject = NewProject("Fjord")
         Dim strTarget As String = objProject.ProjectTemplatePath
         File.Delete(strTarget)
-        SetG("MyProject", objProject)
+        SetG("modSystem", "MyProject", objProject)
         Using objWatcher As New DialogWatcher, frm As New frmMain
             objWatcher.OnModal = Function(f) ChooseFile(f, strTarget)
             ClickMenu(frm, "cmnuSaveProject")
@@ -432,17 +406,17 @@ Public Class StartTests
     <Fact>
     Public Sub ShowInstantHelpMenuShowsHelpInsideTheMainWindow()
         OpenProjectWithDatabase("Loch")
-        Dim frmKept As Object = GetG("g_frmMyInstantHelp")
-        SetG("g_frmMyInstantHelp", New frmInstantHelp)
+        Dim frmKept As Object = G("modSystem", "g_frmMyInstantHelp")
+        SetG("modSystem", "g_frmMyInstantHelp", New frmInstantHelp)
         Try
             Using objWatcher As New DialogWatcher, frm As frmMain = ShowMainWindow()
                 ClickMenu(frm, "cmnuShowInstantHelp")
-                Dim frmHelp As Form = GetG("g_frmMyInstantHelp")
+                Dim frmHelp As Form = G("modSystem", "g_frmMyInstantHelp")
                 Assert.Same(frm, frmHelp.MdiParent)
                 Assert.True(frmHelp.Visible, String.Join(" / ", objWatcher.Messages))
             End Using
         Finally
-            SetG("g_frmMyInstantHelp", frmKept)
+            SetG("modSystem", "g_frmMyInstantHelp", frmKept)
         End Try
     End Sub
 
@@ -469,13 +443,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub OpenProjectMenuOpensTheChosenEpiFile()
-        SetG("MyProject", NewProject("Moor"))
+        SetG("modSystem", "MyProject", NewProject("Moor"))
         Dim objOther As clsEpiphinyProject = NewProject("Tarn")
         Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
             objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath)
             ClickMenu(frm, "mnuOpenProject")
         End Using
-        Dim objProject As clsEpiphinyProject = GetG("MyProject")
+        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
         Assert.Equal("Tarn", objProject.ProjectName)
         objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
     End Sub
@@ -483,7 +457,7 @@ Public Class StartTests
     <Fact>
     Public Sub PrintLogTaskWritesThePrintableLog()
         Dim objProject As clsEpiphinyProject = NewProject("Heath")
-        SetG("MyProject", objProject)
+        SetG("modSystem", "MyProject", objProject)
         M("modLog", "InsertLogItem", New clsLogItem With {.LogType = "Test", .LogEvent = "Heath was printed"})
         Using frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Print Log"))
@@ -494,7 +468,7 @@ Public Class StartTests
     <Fact>
     Public Sub ValidValueListTaskOpensTheEditorOnTheProjectsList()
         Dim objProject As clsEpiphinyProject = NewProject("Marsh")
-        SetG("MyProject", objProject)
+        SetG("modSystem", "MyProject", objProject)
         Using objWatcher As New DialogWatcher, frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Open Valid Value List Editor"), String.Join(" / ", objWatcher.Messages))
             Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith(" Valid Value List Editor"))
@@ -505,7 +479,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub SensorDataFastLaneTaskOpensItOnTheProjectFolders()
-        Dim objFolder As EltaTix.clsAiFolder = GetG("g_objAiFolder")
+        Dim objFolder As EltaTix.clsAiFolder = G("modSystem", "g_objAiFolder")
         objFolder.ProjectFolder = NewFolder()
         Using objWatcher As New DialogWatcher, frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Launch Sensor Data Fast Lane"), String.Join(" / ", objWatcher.Messages))

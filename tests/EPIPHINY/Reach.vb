@@ -1,0 +1,73 @@
+Imports System.Reflection
+
+''' <summary>
+''' Reflection and dataset helpers shared by the EPIPHINY tests: the program's modules and the
+''' designer fields of its forms are Friend, so they are reached by name; the "Access" datasets
+''' are SQLite files.
+''' </summary>
+Friend Module Reach
+    Friend ReadOnly s_asmApp As Assembly = GetType(EPIPHINY.frmMain).Assembly
+    Friend Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Friend Function ModuleType(ByVal strName As String) As Type
+        Return s_asmApp.GetType("EPIPHINY." & strName)
+    End Function
+
+    ''' <summary>Calls a module member by name (the overload with as many parameters as given);
+    ''' ByRef arguments are written back into aArgs.</summary>
+    Friend Function M(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        For Each mi As MethodInfo In ModuleType(strModule).GetMethods(Flags)
+            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(Nothing, aArgs)
+        Next
+        Throw New MissingMethodException(strModule, strName)
+    End Function
+
+    Friend Function G(ByVal strModule As String, ByVal strName As String) As Object
+        Return ModuleType(strModule).GetField(strName, Flags).GetValue(Nothing)
+    End Function
+
+    Friend Sub SetG(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
+        ModuleType(strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
+    End Sub
+
+    ''' <summary>A control of a form (the designer fields are Friend).</summary>
+    Friend Function Ctl(ByVal objForm As Object, ByVal strName As String) As Object
+        Dim p As PropertyInfo = objForm.GetType().GetProperty(strName, Flags)
+        If p IsNot Nothing Then Return p.GetValue(objForm, Nothing)
+        Return objForm.GetType().GetField(strName, Flags).GetValue(objForm)
+    End Function
+
+    Friend Function CallForm(ByVal objForm As Object, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+        For Each mi As MethodInfo In objForm.GetType().GetMethods(Flags)
+            If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(objForm, aArgs)
+        Next
+        Throw New MissingMethodException(objForm.GetType().Name, strName)
+    End Function
+
+    Friend Sub Click(ByVal objForm As Object, ByVal strHandler As String)
+        CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
+    End Sub
+
+    Friend Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                For i As Integer = 0 To aValues.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, aValues(i))
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Friend Function Scalar(ByVal strPath As String, ByVal strSQL As String) As Object
+        Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
+            cnn.Open()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+End Module
