@@ -79,15 +79,11 @@ Partial Public Class frmEpiLiveMain
             Dim intEpiLiveProcessCount As Integer = 0
             Dim epi As System.Diagnostics.Process
             ' The count includes this process, so more than one match means another instance is
-            ' already running and this one quits. Names are compared case-insensitively.
+            ' already running and this one quits.
             For Each epi In Process.GetProcesses()
-                Try
-                    If epi.ProcessName.ToUpper = "TalneLio".ToUpper Then
-                        intEpiLiveProcessCount += 1
-                    End If
-                Catch exEnded As InvalidOperationException
-                    ' The process ended while the list was read: it is not a TalneLio running.
-                End Try
+                If IsProgramProcess(epi, "TalneLio") Then
+                    intEpiLiveProcessCount += 1
+                End If
             Next
             If intEpiLiveProcessCount > 1 Then
                 NotifyIcon1.Visible = False

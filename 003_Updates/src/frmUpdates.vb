@@ -45,7 +45,7 @@ Partial Public Class frmUpdates
             ' (2) Search and kill obviro first!
             Try
                 For i = 0 To CurrentProcesses.Length - 1
-                    If UCase(CurrentProcesses(i).ProcessName) = UCase("TalneLio") Then
+                    If IsProgramProcess(CurrentProcesses(i), "TalneLio") Then
                         CurrentProcesses(i).Kill()
                         Thread.Sleep(1000)
                     End If
@@ -58,7 +58,7 @@ Partial Public Class frmUpdates
                 ProgressBar1.Value = i
                 ProgressBar1.PerformStep()
                 ' (2.1) Search and kill X-factors one by one ...
-                If UCase(CurrentProcesses(i).ProcessName) = UCase("Obviro") Then
+                If IsProgramProcess(CurrentProcesses(i), "Obviro") Then
                     rtfStatus.Text = rtfStatus.Text + vbCrLf + vbCrLf + "Obviro is quiting for updates ..."
                     CurrentProcesses(i).Kill()
                     ProgressBar1.Value = ProcessCounter
@@ -268,6 +268,35 @@ Partial Public Class frmUpdates
             Me.Close()
         End Try
     End Sub
+
+    Private Declare Function readlink Lib "libc" (ByVal strPath As String, ByVal bytBuffer() As Byte, ByVal intSize As IntPtr) As IntPtr
+    ''' <summary>
+    ''' True when the process runs the program strName (no extension) of this program's folder.
+    ''' Windows names a process after its program file, in any letter case; Mono names every other
+    ''' managed program mono-sgen, so there the program file is the first argument of the process's
+    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option, taken from its working folder. A
+    ''' process that has ended is no match.
+    ''' </summary>
+    Private Function IsProgramProcess(ByVal p As Process, ByVal strName As String) As Boolean
+        Try
+            If UCase(p.ProcessName) = UCase(strName) Then Return True
+            Dim strProc As String = "/proc/" & p.Id.ToString & "/"
+            If Not File.Exists(strProc & "cmdline") Then Return False
+            Dim bytFolder(4095) As Byte
+            Dim intLength As Integer = readlink(strProc & "cwd", bytFolder, New IntPtr(bytFolder.Length)).ToInt32
+            If intLength <= 0 Then Return False
+            Dim strFolder As String = System.Text.Encoding.UTF8.GetString(bytFolder, 0, intLength)
+            For Each strArg As String In File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
+                If Not strArg.StartsWith("-") Then
+                    Return UCase(Path.GetFullPath(Path.Combine(strFolder, strArg.Replace("\", "/")))) = _
+                        UCase(Path.GetFullPath((Path.GetDirectoryName(Application.ExecutablePath) + "\" + strName + ".exe").Replace("\", "/")))
+                End If
+            Next
+        Catch exEnded As InvalidOperationException
+        Catch exEnded As IOException
+        End Try
+        Return False
+    End Function
 
     Private Sub frmUpdates_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try

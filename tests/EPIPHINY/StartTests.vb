@@ -492,4 +492,116 @@ Public Class StartTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CheckForUpdatesTaskWritesTheVersionFileIntoTheShippedSystemFolder()
+        ' The download site is not reached here; the version file is written before that.
+        Dim strVersion As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "System", "OBVIRO.version")
+        Using objWatcher As New DialogWatcher, frm As New frmMain
+            Try
+                Assert.False(frm.SendCommendToTaskPool("Check for Updates"))
+                Assert.True(File.Exists(strVersion), String.Join(" / ", objWatcher.Messages))
+                Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Could not download the file."))
+            Finally
+                File.Delete(strVersion)
+                For Each frmAbout As Form In Application.OpenForms.OfType(Of frmAbout).ToArray()
+                    frmAbout.Close()
+                Next
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RunTalneLioMenuStartsNoSecondCopyOfTheProgramFoldersTalneLio()
+        ' A script stands for TalneLio.exe in a program folder of its own; Mono names a program it
+        ' runs by its interpreter (mono-sgen), so only the command line names the program.
+        Dim strFolder As String = NewFolder()
+        Dim strTalneLio As String = Path.Combine(strFolder, "TalneLio.exe")
+        File.WriteAllText(strTalneLio, "#!/bin/sh" & vbLf & "echo started >> """ & strFolder & "/started.txt""" & vbLf & "while :; do sleep 1; done" & vbLf)
+        Process.Start("chmod", "+x """ & strTalneLio & """").WaitForExit()
+        Dim strApplPath As String = G("modSystem", "g_strApplPath")
+        Dim objRunning As Process = Process.Start(New ProcessStartInfo("/bin/sh", """" & strTalneLio & """") With {.UseShellExecute = False})
+        Try
+            Threading.Thread.Sleep(1000)
+            SetG("modSystem", "g_strApplPath", strFolder)
+            Using objWatcher As New DialogWatcher, frm As New frmMain
+                ClickMenu(frm, "cmnuRunTalneLio")
+                Threading.Thread.Sleep(2000)
+                Assert.Empty(objWatcher.Messages)
+            End Using
+            Assert.Equal("started" & vbLf, File.ReadAllText(Path.Combine(strFolder, "started.txt")))
+        Finally
+            SetG("modSystem", "g_strApplPath", strApplPath)
+            objRunning.Kill()
+            objRunning.WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TaskLinksOpenTheQueryResultScreensSqlViewAndNewParameterGroup()
+        Dim objProject As clsEpiphinyProject = OpenProjectWithDatabase("Ridge")
+        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate))
+        Dim strGroup As String = Path.Combine(NewFolder(), "Metals.xml")
+        ' The screens the tasks open are kept in the module; fresh ones here, as the main window
+        ' closed at the end takes its screens with it.
+        Dim aScreens As New Dictionary(Of String, Form) From {
+            {"frmMyGraphMain", New frmGraphMain}, {"frmMyReportMain", New frmReportMain}, {"frmAllResultForms", New frmResultTableControl},
+            {"frmMyQueryCriteria", New frmQueryMainNew2}, {"frmMyQuerySqlView", New frmQuerySqlView}}
+        Dim aKept As New Dictionary(Of String, Object)
+        For Each strName As String In aScreens.Keys
+            aKept(strName) = G("modSystem", strName)
+            SetG("modSystem", strName, aScreens(strName))
+        Next
+        Try
+            Using objWatcher As New DialogWatcher("Yes"), frm As frmMain = ShowMainWindow()
+                objWatcher.OnModal = Function(f) ChooseFile(f, strGroup)
+                ' Graph and Report are on the default Task tab, the other three in its More menu.
+                Assert.Equal("Graph Query Result", CType(Ctl(frm, "lnkTask3"), LinkLabel).Text)
+                CallForm(frm, "lnkTask3_LinkClicked", Nothing, Nothing)
+                Assert.Equal("Make Report on Query Result", CType(Ctl(frm, "lnkTask4"), LinkLabel).Text)
+                CallForm(frm, "lnkTask4_LinkClicked", Nothing, Nothing)
+                For Each strTask As String In {"Query Results Management", "Create a New Parameter Group", "Review SQL"}
+                    If strTask = "Review SQL" Then
+                        ' The SQL of the query window's criteria (the Create task opened that window).
+                        CType(Ctl(aScreens("frmMyQueryCriteria"), "dtpStart"), DateTimePicker).Value = New Date(2000, 1, 1)
+                    End If
+                    CType(Ctl(frm, "ctxMoreShoucuts"), ContextMenu).MenuItems.Cast(Of MenuItem).Single(Function(mi) mi.Text = strTask).PerformClick()
+                Next
+                Dim strMessages As String = String.Join(" / ", objWatcher.Messages)
+                Assert.Same(frm, aScreens("frmMyGraphMain").MdiParent)
+                Assert.True(aScreens("frmMyGraphMain").Visible, strMessages)
+                Assert.True(aScreens("frmMyReportMain").Visible, strMessages)
+                Assert.True(aScreens("frmAllResultForms").Visible, strMessages)
+                Assert.True(aScreens("frmMyQuerySqlView").Visible, strMessages)
+                Assert.Contains("[tData].[SampleDate] >= #2000-01-01", CType(Ctl(aScreens("frmMyQuerySqlView"), "rtfSQLwhere"), RichTextBox).Text)
+                ' The new group is listed in the project's parameter groups; its editor was closed.
+                Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
+                Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Parameter Group Editor"))
+            End Using
+        Finally
+            For Each strName As String In aKept.Keys
+                aScreens(strName).Dispose()
+                SetG("modSystem", strName, aKept(strName))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TaskTabShowsMoreOnlyWhileItsMenuHoldsShortcuts()
+        OpenProjectWithDatabase("Dune")
+        Using objWatcher As New DialogWatcher, frm As frmMain = ShowMainWindow()
+            ' Preferences bring the Task tab back.
+            frm.UserAddTaskTabBack()
+            Dim pgTask As TabPage = Ctl(frm, "tabTask")
+            CType(Ctl(frm, "TabControl1"), TabControl).SelectedTab = pgTask
+            Dim lnkMore As LinkLabel = Ctl(frm, "lnkTaskMore")
+            Dim ctxMore As ContextMenu = Ctl(frm, "ctxMoreShoucuts")
+            ctxMore.MenuItems.Clear()
+            pgTask.Refresh()
+            Assert.False(lnkMore.Visible)
+            ctxMore.MenuItems.Add("Review SQL")
+            pgTask.Refresh()
+            Assert.True(lnkMore.Visible)
+        End Using
+    End Sub
+
 End Class

@@ -11,7 +11,9 @@ Public Module Driver
         ' Each job is a function of its own, so that only the program it runs must lie beside it.
         Select Case Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER")
             Case "Updates-Cancel"
-                Return UpdatesCancel()
+                Return UpdatesPress("btnCancel")
+            Case "Updates-OK"
+                Return UpdatesPress("btnClose")
             Case "Search"
                 Return Search()
             Case "TalneLio-Setup"
@@ -23,11 +25,11 @@ Public Module Driver
     End Function
 
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Function UpdatesCancel() As Integer
+    Private Function UpdatesPress(ByVal strButton As String) As Integer
         Dim frmUpd As New Updates.frmUpdates
         frmUpd.Show()
         Application.DoEvents()
-        CType(frmUpd.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+        CType(frmUpd.Controls.Find(strButton, True)(0), Button).PerformClick()
         Return 0
     End Function
 

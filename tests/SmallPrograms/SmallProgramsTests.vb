@@ -175,6 +175,68 @@ Public Class SmallProgramsTests
     End Sub
 
     <Fact>
+    Public Sub TalneLioQuitsWhenACopyStartedLikeEpiphinyStartsItRunsAlready()
+        ' mono <folder>/TalneLio.exe, as EPIPHINY's RunTalneLio starts it: Mono names that process
+        ' mono-sgen, so only the program file of its command line tells it apart.
+        Dim strFolder As String = NewProgramFolder("TalneLio.exe", "EltaTix.dll")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNews.xml"), NewsFile("20260101120000"))
+        Dim dicEnvironment As New Dictionary(Of String, String) From {
+            {"HOME", HomeWithOptions("OFF")}, {"EltaTix_WebDownloadUrl", "http://127.0.0.1:9/"}, {"EltaTix_InternetCheckUrl", "http://127.0.0.1:9/"}}
+        Dim objFirst As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), "True", dicEnvironment)
+        Try
+            Threading.Thread.Sleep(5000)
+            Dim objSecond As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), "True", dicEnvironment)
+            Dim blnEnded As Boolean = objSecond.WaitForExit(30000)
+            StopProgram(objSecond)
+            Assert.True(blnEnded, "a second TalneLio kept running beside the first")
+            Assert.False(objFirst.HasExited, "the first TalneLio keeps running")
+        Finally
+            StopProgram(objFirst)
+        End Try
+    End Sub
+
+    ''' <summary>Starts a shell script that stands for a program of the folder (its command line is
+    ''' "/bin/sh &lt;folder&gt;/&lt;name&gt;", as "mono &lt;folder&gt;/&lt;name&gt;" for a program of the suite).</summary>
+    Private Shared Function StartScript(ByVal strPath As String, ByVal strScript As String) As Process
+        IO.File.WriteAllText(strPath, "#!/bin/sh" & vbLf & strScript & vbLf)
+        Process.Start("chmod", "+x """ & strPath & """").WaitForExit()
+        Return Process.Start(New ProcessStartInfo("/bin/sh", """" & strPath & """") With {.UseShellExecute = False})
+    End Function
+
+    <Fact>
+    Public Sub UpdatesOkEndsTalneLioAndObviroInstallsAndRestartsObviro()
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "Obviro.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
+        ' The new Obviro.exe writes a file when the update starts it again.
+        Dim strNewObviro As String = "touch """ & strFolder & "/restarted"""
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "Obviro.web"), "#!/bin/sh" & vbLf & strNewObviro & vbLf)
+        Process.Start("chmod", "+x """ & IO.Path.Combine(strFolder, "Obviro.web") & """").WaitForExit()
+        Dim objObviro As Process = StartScript(IO.Path.Combine(strFolder, "Obviro.exe"), "while :; do sleep 1; done")
+        Dim objTalneLio As Process = StartScript(IO.Path.Combine(strFolder, "TalneLio.exe"), "while :; do sleep 1; done")
+        Try
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "'" & strFolder & "\System\Obviro.version'",
+                                              New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK"}})
+            Dim blnEnded As Boolean = objRun.WaitForExit(60000)
+            StopProgram(objRun)
+            Assert.True(blnEnded)
+            Assert.True(objTalneLio.WaitForExit(5000), "TalneLio was not ended")
+            Assert.True(objObviro.WaitForExit(5000), "Obviro was not ended")
+            Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "EltaTix.dll")))
+            Assert.Contains(strNewObviro, IO.File.ReadAllText(IO.Path.Combine(strFolder, "Obviro.exe")))
+            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strFolder, "restarted")), 10), "Obviro was not started again")
+            Assert.Equal("2", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "Obviro.version")))
+            Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "Obviro.web")))
+        Finally
+            StopProgram(objObviro)
+            StopProgram(objTalneLio)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WowRegCopiesTheProductIdToTheWow6432NodeKey()
         ' A registry of its own (Mono keeps it as files under MONO_REGISTRY_PATH).
         Dim strRegistry As String = IO.Path.Combine(IO.Path.GetTempPath(), "registry-" & Guid.NewGuid().ToString("N").Substring(0, 10))

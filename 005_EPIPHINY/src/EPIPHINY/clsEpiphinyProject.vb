@@ -1262,8 +1262,7 @@ Public Class clsEpiphinyProject
             Dim intCounter As Integer = 0
             For Each pckp In Process.GetProcesses
                 ' The count includes this copy, so more than one means another copy is running.
-                ' Matching is by process name only, ignoring case.
-                If pckp.ProcessName.ToUpper = "Epiphiny".ToUpper Then
+                If IsProgramProcess(pckp, "Epiphiny") Then
                     intCounter += 1
                 End If
             Next
@@ -1363,7 +1362,7 @@ Public Class clsEpiphinyProject
 
             Dim intCounter As Integer = 0
             For Each pckp In Process.GetProcesses
-                If pckp.ProcessName.ToUpper = "Epiphiny".ToUpper Then
+                If IsProgramProcess(pckp, "Epiphiny") Then
                     intCounter += 1
                 End If
 

@@ -166,6 +166,13 @@ Partial Public Class frmMain
     Private Sub mnuSysUtPref_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSysUtPref.Click
         SendCommendToTaskPool("Change System Preferences")
     End Sub
+
+    ''' <summary>
+    ''' The "More" link is shown only while its menu holds shortcuts.
+    ''' </summary>
+    Private Sub tabTask_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles tabTask.Paint
+        lnkTaskMore.Visible = ctxMoreShoucuts.MenuItems.Count > 0
+    End Sub
 #End Region
 
 End Class

@@ -385,9 +385,8 @@ Public Class frmAbout
                 strFileName = g_strApplPath + "\TalneLio.exe"
 
                 Dim cnt As Integer = 0
-                ' The "ToUpper()" method is used to compare procces names of differernt case
                 For Each p As Process In Process.GetProcesses()
-                    If p.ProcessName.ToUpper() = "TalneLio".ToUpper() Then
+                    If IsProgramProcess(p, "TalneLio") Then
                         p.Kill()
                     End If
                 Next

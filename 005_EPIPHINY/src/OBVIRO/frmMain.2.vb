@@ -138,6 +138,25 @@ Partial Public Class frmMain
                 Case UCase("Define a Query")
                     OpenQueryMain()
                     Return True
+                Case UCase("Graph Query Result")
+                    OpenGraphMain()
+                    Return True
+                Case UCase("Make Report on Query Result")
+                    OpenReportMain()
+                    Return True
+                Case UCase("Query Results Management")
+                    frmAllResultForms.Show()
+                    Return True
+                ' The query window's own menu items, on the query window's current criteria and
+                ' group lists.
+                Case UCase("Review SQL")
+                    OpenQueryMain()
+                    frmMyQueryCriteria.ReviewSQLWindow()
+                    Return True
+                Case UCase("Create a New Parameter Group")
+                    OpenQueryMain()
+                    frmMyQueryCriteria.cmnuCreateNewGroupOfParameter.PerformClick()
+                    Return True
                 Case UCase("Import GEMS V6 Dataset")
                     Dim dlgGEMSimport As New frmModule_OldGEMS_Start
                     dlgGEMSimport.ShowDialog()
