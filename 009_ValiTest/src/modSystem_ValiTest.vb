@@ -179,6 +179,8 @@ Module modSystem_ValiTest
             InitializeReservedUserFieldsOfLimits(strGivenConfigurationPath)
             InitializeReservedObviroFieldsOfVVL()
             InitializeReservedUserFieldsOfVVL(strGivenConfigurationPath)
+            ' The report opened from outside reads no ValiTest.ini: its actions file is the mode's one.
+            If Len(g_strINIOriginals(6)) = 0 Then ResetActionTemplateFile()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

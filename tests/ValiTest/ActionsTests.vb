@@ -55,4 +55,48 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Data QA/QC (005 opens the report, no ValiTest.ini is read): the last data checker
+    ''' operation is saved as a template of its own and listed in the project's actions file.
+    ''' </summary>
+    <Fact>
+    Public Sub SavingAnOperationFromQaQcUsesTheProjectActionsFile()
+        Dim strDB As String = NewDataset("QAQC")
+        Dim strFolder As String = Path.GetDirectoryName(strDB)
+        Directory.CreateDirectory(Path.Combine(strFolder, "OBVIRO", "System"))
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        CType(GetGlobal("g_strINIOriginals"), String())(6) = Nothing
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
+        objOperation.FieldValidValue = "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'"
+        objOperation.FieldDescription = "Water to GW"
+        Dim blnAsked As Boolean
+        actOnForm = Function(f As Form)
+                        If f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                            f.DialogResult = DialogResult.Yes
+                        ElseIf TypeOf f Is ValiTest.frmSaveTemplate AndAlso f.Visible AndAlso Not blnAsked Then
+                            blnAsked = True
+                            Find(Of TextBox)(f, "txtSaveAsPath").Text = Path.Combine(strFolder, "Medium.xml")
+                            Find(Of TextBox)(f, "txtGroupName").Text = "Cleanup"
+                            Find(Of TextBox)(f, "txtActionName").Text = "Medium to GW"
+                            Find(Of Button)(f, "btnOK").PerformClick()
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "lnkSaveOperation_LinkClicked", Nothing, Nothing)
+        actOnForm = Nothing
+        Assert.Empty(lstMessages)
+        Assert.True(blnAsked)
+        Assert.Contains("Medium to GW", File.ReadAllText(Path.Combine(strFolder, "OBVIRO", "System", "Test.act")))
+        frm.Dispose()
+    End Sub
+
 End Class

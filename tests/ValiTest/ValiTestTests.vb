@@ -357,14 +357,16 @@ Partial Public Class ValiTestTests
     End Sub
 
     ''' <summary>
-    ''' Make new parameter: the results are joined by location to a table of another Access file
-    ''' and the formula is evaluated on each row.
+    ''' Make new parameter on the tData of the shipped template (as the imports make it): the
+    ''' results are joined by location to a table of another Access file and the formula is
+    ''' evaluated on each row.
     ''' </summary>
     <Fact>
     Public Sub CalculateMakesANewParameterFromAJoinedTable()
-        Dim strDB As String = NewDataset("Calc")
-        Scalar(strDB, "ALTER TABLE tData ADD COLUMN Modifier TEXT; UPDATE tData SET NumericResult = 12.5")
         Dim strOther As String = NewDataset("Factors")
+        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strOther), "Calc.mdb")
+        File.Copy(Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "template.mdb"), strDB)
+        Scalar(strDB, "ATTACH '" & strOther & "' AS o; INSERT INTO tData (ID, SampleDate, SampleLocation, Parameter, TextResult, NumericResult) SELECT ID, SampleDate, SampleLocation, Parameter, TextResult, 12.5 FROM o.tData")
         Scalar(strOther, "CREATE TABLE tFactor (ID INTEGER PRIMARY KEY, Location TEXT, Factor DOUBLE); INSERT INTO tFactor (Location, Factor) VALUES ('MW-1', 2), ('MW-2', 4)")
         SetUpAsEpiphiny(strDB)
         Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")

@@ -3,4 +3,6 @@
 -- stand-in, made by: sqlite3 template.mdb < template.sql
 PRAGMA user_version = 1;
 -- The data table that the cross-tab imports append to (frmActionCrossTab: "Select * From tData").
-CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, Source TEXT, LogDateTime DATETIME);
+-- Its columns are the reserved fields of tData (modSystem_ValiTest InitializeReservedObviroFieldsOfTdata)
+-- and the systemFlag and QAFlag that the report and its forms read and set.
+CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT, TextResult TEXT, Medium TEXT, Units TEXT, CAS TEXT, Qualifier TEXT, GraphicResult DOUBLE, NumericResult DOUBLE, DetectionLimit DOUBLE, RDL DOUBLE, PQL DOUBLE, Modifier TEXT, Source TEXT, CustomFlag TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, ReportDate DATETIME, LogDateTime DATETIME, systemFlag TEXT, QAFlag TEXT);
