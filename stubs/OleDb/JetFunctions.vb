@@ -279,6 +279,7 @@ Namespace Global.System.Data.OleDb
                     Dim intDigits As Integer = If(a.Length >= 2 AndAlso Not JetValues.IsNull(a(1)), CInt(JetValues.ToNumber(a(1))), 2)
                     Return JetValues.ToNumber(a(0)).ToString("N" & intDigits, CultureInfo.CurrentCulture)
                 Case "CDATE", "CVDATE" : Return JetValues.DateText(JetValues.ToDate(a(0)))
+                Case "JETDATE" : Return If(JetValues.TryDate(a(0), d), CObj(JetValues.DateText(d)), a(0))
                 Case "DATEVALUE" : Return JetValues.DateText(JetValues.ToDate(a(0)).Date)
                 Case "TIMEVALUE" : Return JetValues.DateText(New Date(1899, 12, 30).Add(JetValues.ToDate(a(0)).TimeOfDay))
                 Case "NOW", "GETDATE" : Return JetValues.DateText(Date.Now)
@@ -380,6 +381,7 @@ Namespace Global.System.Data.OleDb
     <SqliteFunction(Name:="FORMAT", Arguments:=-1, FuncType:=FunctionType.Scalar)> Friend Class JetFnFormat : Inherits JetScalar : End Class
     <SqliteFunction(Name:="FORMATNUMBER", Arguments:=-1, FuncType:=FunctionType.Scalar)> Friend Class JetFnFormatNumber : Inherits JetScalar : End Class
     <SqliteFunction(Name:="CDATE", Arguments:=1, FuncType:=FunctionType.Scalar)> Friend Class JetFnCDate : Inherits JetScalar : End Class
+    <SqliteFunction(Name:="JETDATE", Arguments:=1, FuncType:=FunctionType.Scalar)> Friend Class JetFnJetDate : Inherits JetScalar : End Class
     <SqliteFunction(Name:="CVDATE", Arguments:=1, FuncType:=FunctionType.Scalar)> Friend Class JetFnCVDate : Inherits JetScalar : End Class
     <SqliteFunction(Name:="DATEVALUE", Arguments:=1, FuncType:=FunctionType.Scalar)> Friend Class JetFnDateValue : Inherits JetScalar : End Class
     <SqliteFunction(Name:="TIMEVALUE", Arguments:=1, FuncType:=FunctionType.Scalar)> Friend Class JetFnTimeValue : Inherits JetScalar : End Class

@@ -297,9 +297,32 @@ Namespace Global.System.Data.OleDb
 
             ' Parts of any statement.
             p.ParameterCount = RewriteExpressions(conn, t, blnJet)
+            DateComparisons(t, aParams)
             p.Sql = Join(t)
             Return p
         End Function
+
+        ''' <summary>name = ? with a date parameter, after WHERE: Jet compares them as dates, so the
+        ''' name's value is compared as the date text the parameter is bound as (a date kept as text
+        ''' such as '2020-01-02' then matches 2020-01-02 00:00:00).</summary>
+        Private Shared Sub DateComparisons(ByVal t As List(Of JetToken), ByVal aParams As OleDbParameterCollection)
+            Dim i As Integer = FindWord(t, 0, t.Count, "WHERE") + 3
+            While i > 2 AndAlso i < t.Count
+                Dim n As Integer
+                If t(i).Kind = JetTokenKind.Param AndAlso t(i - 1).IsOp("=") AndAlso t(i - 2).IsName AndAlso aParams IsNot Nothing AndAlso Integer.TryParse(t(i).Text.Substring(2), n) AndAlso n < aParams.Count AndAlso _
+                        (aParams(n).OleDbType = OleDbType.Date OrElse aParams(n).OleDbType = OleDbType.DBDate OrElse aParams(n).OleDbType = OleDbType.DBTimeStamp) Then
+                    Dim iName As Integer = i - 2
+                    While iName >= 2 AndAlso t(iName - 1).Kind = JetTokenKind.Dot AndAlso t(iName - 2).IsName
+                        iName -= 2
+                    End While
+                    t.Insert(i - 1, New JetToken(JetTokenKind.RParen, ")"))
+                    t.Insert(iName, New JetToken(JetTokenKind.LParen, "("))
+                    t.Insert(iName, New JetToken(JetTokenKind.Word, "JETDATE"))
+                    i += 3
+                End If
+                i += 1
+            End While
+        End Sub
 
         ''' <summary>Rewrites everything that lives inside expressions, and numbers the parameters.</summary>
         Friend Shared Function RewriteExpressions(ByVal conn As OleDbConnection, ByVal t As List(Of JetToken), ByVal blnJet As Boolean) As Integer
@@ -731,6 +754,14 @@ Namespace Global.System.Data.OleDb
                     Return True
                 End If
                 If Not t(4).IsWord("COLUMN") Then t.Insert(4, New JetToken(JetTokenKind.Word, "COLUMN"))
+                ' DROP COLUMN a, b: SQLite drops one column per statement.
+                If t.Skip(5).Any(Function(x) x.Kind = JetTokenKind.Comma) Then
+                    For Each tk As JetToken In t.Skip(5).Where(Function(x) x.Kind <> JetTokenKind.Comma).ToList()
+                        conn.ExecuteInner(Join(t.Take(5)) & " " & Join({tk}))
+                    Next
+                    p.Done = True
+                    Return True
+                End If
             ElseIf t(3).IsWord("ALTER") Then
                 Dim iName As Integer = If(t(4).IsWord("COLUMN"), 5, 4)
                 Dim strColumn As String = t(iName).Name

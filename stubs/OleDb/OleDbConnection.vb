@@ -3,7 +3,8 @@
 ' with Extended Properties Excel to a workbook that is a SQLite file with one table per sheet (see
 ' OleDbFiles.vb); text and dBase to the CSV/DBF files of the Data Source folder; OleMySQL to MariaDB
 ' or MySQL through MySqlConnector; SQLOLEDB and OraOLEDB (no server can be had here) to one SQLite
-' file per server and database under OLEDB_STANDIN_DIR (default ~/.oledb-standin). Part of stubs/OleDb.
+' file per server and database under OLEDB_STANDIN_DIR (default ~/.oledb-standin); a server or
+' database without its file is not there. Part of stubs/OleDb.
 Imports System
 Imports System.Collections.Generic
 Imports System.Data
@@ -113,7 +114,13 @@ Namespace Global.System.Data.OleDb
                     If Not Directory.Exists(m_strPath) Then Throw New OleDbException("'" & m_strPath & "' is not a valid path.  Make sure that the path name is spelled correctly and that you are connected to the server on which the file resides.")
                     OpenSqlite(":memory:")
                 Case Else
-                    Directory.CreateDirectory(Path.GetDirectoryName(m_strPath))
+                    ' a server or database without its file is one that isn't there
+                    If Not Directory.Exists(Path.GetDirectoryName(m_strPath)) Then
+                        Throw New OleDbException(If(m_enuKind = SourceKind.Oracle, "ORA-12154: TNS:could not resolve the connect identifier specified", "[DBNETLIB][ConnectionOpen (Connect()).]SQL Server does not exist or access denied."))
+                    End If
+                    If Not File.Exists(m_strPath) Then
+                        Throw New OleDbException(If(m_enuKind = SourceKind.Oracle, "ORA-12514: TNS:listener does not currently know of service requested in connect descriptor", "Cannot open database """ & Part("Initial Catalog", "Database") & """ requested by the login. The login failed."))
+                    End If
                     OpenSqlite(m_strPath)
             End Select
             OnStateChange(New StateChangeEventArgs(ConnectionState.Closed, ConnectionState.Open))
@@ -446,10 +453,17 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>For a connection to a folder of text or dBase files: the table standing for a file
-        ''' the SQL names, loaded on first use; Nothing when the name is no file there.</summary>
+        ''' the SQL names, loaded on first use; Nothing when the name is no file there. For a workbook:
+        ''' the cells of a sheet range the SQL names (Sheet1$A7:C80), loaded on first use.</summary>
         Friend Function FolderTable(ByVal strName As String) As String
-            If m_enuKind <> SourceKind.Text AndAlso m_enuKind <> SourceKind.DBase Then Return Nothing
+            Dim blnRange As Boolean = m_enuKind = SourceKind.Excel AndAlso Text.RegularExpressions.Regex.IsMatch(strName, "\$[A-Za-z]+\d*(:[A-Za-z]+\d*)?$")
+            If m_enuKind <> SourceKind.Text AndAlso m_enuKind <> SourceKind.DBase AndAlso Not blnRange Then Return Nothing
             If m_dicLoaded.ContainsKey(strName) Then Return m_dicLoaded(strName)
+            If blnRange Then
+                OleDbFiles.LoadSheet(Me, "main", strName, m_blnHeader, strName)
+                m_dicLoaded(strName) = JetSql.QuoteName(strName)
+                Return m_dicLoaded(strName)
+            End If
             Dim strFile As String = FindFile(m_strPath, strName, If(m_enuKind = SourceKind.DBase, ".dbf", ".csv"))
             If Not File.Exists(strFile) Then Return Nothing
             If m_enuKind = SourceKind.DBase Then

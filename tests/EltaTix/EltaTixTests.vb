@@ -376,7 +376,13 @@ Public Class EltaTixTests
     Public Sub ConnectionTestOpensOracleAndRefusesEmptyOrUnreachableDatabases()
         ' SQL Server and Oracle profiles reach the OleDb stand-in's SQLite files, MySQL the local
         ' MariaDB (the SQL Server and MySQL successes are in tests/OleDb).
-        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N")))
+        Dim strServers As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strServers)
+        ' the stand-in's databases that exist: Oracle XE on orahost, an empty one on the SQL Server LAB
+        IO.Directory.CreateDirectory(IO.Path.Combine(strServers, "oracle", "orahost"))
+        IO.File.WriteAllBytes(IO.Path.Combine(strServers, "oracle", "orahost", "xe.sqlite"), New Byte() {})
+        IO.Directory.CreateDirectory(IO.Path.Combine(strServers, "sqlserver", "lab"))
+        IO.File.WriteAllBytes(IO.Path.Combine(strServers, "sqlserver", "lab", "nothing.sqlite"), New Byte() {})
         Dim lstMessages As New List(Of String)
         Dim tmrAnswer As Timer = AnswerDialogs(lstMessages)
         Dim objActions As New EltaTix.clsTemplateActions

@@ -53,7 +53,10 @@ Public Class OleDbTests
 
     <Fact>
     Public Sub SqlServerProfileTestOpensItsStandInDatabase()
-        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", NewFolder())
+        Dim strServers As String = NewFolder()
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strServers)
+        IO.Directory.CreateDirectory(IO.Path.Combine(strServers, "sqlserver", "labserver_sqlexpress"))
+        IO.File.WriteAllBytes(IO.Path.Combine(strServers, "sqlserver", "labserver_sqlexpress", "results.sqlite"), New Byte() {})
         Dim objProfile As New EltaTix.clsConnectionSQL
         objProfile.ConnectionTypeIndex = 1
         objProfile.ServerName = "LABSERVER\SQLEXPRESS"
@@ -190,7 +193,9 @@ Public Class OleDbTests
             Run(cn, "ALTER TABLE [tMW1] ALTER COLUMN [Note] MEMO")
             Run(cn, "ALTER TABLE [tMW1] ADD PRIMARY KEY (ID)")
             Assert.Equal(1, cn.GetOleDbSchemaTable(OleDbSchemaGuid.Primary_Keys, New Object() {Nothing, Nothing, "tMW1"}).Rows.Count)
-            Run(cn, "ALTER TABLE [tMW1] DROP COLUMN [Note]")
+            ' frmJoinUpdate's append: a list of columns
+            Run(cn, "ALTER TABLE [tMW1] DROP COLUMN [Note], systemFlag")
+            Assert.Equal(8, Query(cn, "SELECT * FROM [tMW1]").Columns.Count)
             Run(cn, "CREATE INDEX [SiteID] ON [tMW1] ([SiteID])")
             Run(cn, "DROP INDEX [SiteID] ON [tMW1]")
             Assert.Equal(1, Run(cn, "DELETE * FROM [tMW1] WHERE [SiteID] = 'MW-5'"))

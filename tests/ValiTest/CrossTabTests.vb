@@ -59,4 +59,36 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>
+    ''' Cross-tab with ranges: the window reads the row keys (A2:B4), the parameter header row
+    ''' (C1:E1) and the results (C2:E4) of the converted workbook's sheet, each range on its own.
+    ''' </summary>
+    <Fact>
+    Public Sub CrossTabRangesReadEachBlockOfTheSheet()
+        Dim strCsv As String = Path.ChangeExtension(NewDataset("Ranges"), ".csv")
+        File.WriteAllText(strCsv, "Location,Date,Benzene,Toluene,Xylene" & vbCrLf & "MW-1,2020-01-02,12.5,ND,1" & vbCrLf & "MW-2,2020-02-03,<1,3,2" & vbCrLf & "MW-3,2020-03-04,4,5,6" & vbCrLf)
+        StartWatch()
+        Dim frmMain As New ValiTest.frmMain_ValiTest
+        Find(Of ListBox)(frmMain, "lstFiles").Items.Add(strCsv)
+        Assert.True(CBool(CallPrivate(frmMain, "ConvertToExcel")), String.Join(" | ", lstMessages))
+        frmMain.Dispose()
+        SetUpImport(Path.ChangeExtension(strCsv, ".xls"))
+
+        Dim frm As New ValiTest.frmActionCrossTabRange
+        frm.SelectedExampleFilePath = Path.ChangeExtension(strCsv, ".xls")
+        frm.SelectedDataName = "FromCSV"
+        frm.SelectedFileType = ".xls"
+        frm.SelectedRangeColumn = "A2:B4"
+        frm.SelectedRangeRow = "C1:E1"
+        frm.SelectedRangeData = "C2:E4"
+        frm.Show()
+        Application.DoEvents()
+        Assert.Empty(lstMessages)
+        Assert.Equal(New String() {"12.5", "ND", "1"}, CType(Find(Of DataGrid)(frm, "DataGridValue").DataSource, DataView)(0).Row.ItemArray.Select(Function(o) o.ToString).ToArray())
+        Assert.Equal("Toluene", CType(Find(Of DataGrid)(frm, "DataGridRow").DataSource, DataView)(0)(1).ToString)
+        Assert.Equal("MW-3", CType(Find(Of DataGrid)(frm, "DataGridColumn").DataSource, DataView)(2)(0).ToString)
+        Assert.Equal("2", Find(Of Label)(frm, "lblTotalColumn").Text)
+        frm.Dispose()
+    End Sub
+
 End Class

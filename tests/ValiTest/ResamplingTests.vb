@@ -55,10 +55,12 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
-    ''' <summary>Resampling one location and parameter by count keeps every 2nd row and saves on close.</summary>
+    ''' <summary>Resampling one location and parameter by count keeps every 2nd row and saves on
+    ''' close; the dates are kept as text 'yyyy-MM-dd' (as imports store them).</summary>
     <Fact>
     Public Sub ResamplingByCountSavesTheKeptRows()
         Dim strDB As String = NewSeries()
+        Scalar(strDB, "UPDATE tData SET SampleDate = substr(SampleDate, 1, 10)")
         Dim frm As New ValiTest.frmShowTableResample
         frm.SelectedDataset = AccessDataset(strDB)
         frm.CurrentDatabasePath = strDB

@@ -36,6 +36,11 @@ Partial Public Class ValiTestTests
 
         Assert.Equal(New Object() {"tData", "tLab"}, Find(Of ListBox)(frm, "lstTables").Items.Cast(Of Object).OrderBy(Function(o) o.ToString).ToArray())
         Assert.Equal("Connected: 2 tables.", Find(Of Label)(frm, "lblMessage").Text)
+        ' A server that isn't there fails as a missing server does, and leaves nothing behind.
+        Find(Of TextBox)(frm, "txtServerName").Text = "NoSuchServer"
+        Find(Of Button)(frm, "btnTest").PerformClick()
+        Assert.StartsWith("Unable to connect: [DBNETLIB]", Find(Of Label)(frm, "lblMessage").Text)
+        Assert.False(Directory.Exists(Path.Combine(Environment.GetEnvironmentVariable("OLEDB_STANDIN_DIR"), "sqlserver", "nosuchserver")))
         frm.Dispose()
         Assert.Empty(lstMessages)
     End Sub
