@@ -1,7 +1,7 @@
 ' Stand-in for the SQL dialect of the Jet/ACE engine (Access): turns the Jet SQL that the code sends
 ' (TOP n, #dates#, & joins, UPDATE ... JOIN, "text", * in LIKE, First/Last/Left/Right/IsNull, DELETE *, SELECT ... INTO,
 ' TRANSFORM ... PIVOT, ALTER/DROP forms, [C:\other.mdb].[table], [dBase IV;...], [Excel 8.0;...],
-' [Text;...] sources, ? and @name parameters) into SQLite SQL. Part of the OleDb stand-in (stubs/OleDb).
+' [Text;...] sources, ? and @name parameters, and T-SQL CONVERT date styles) into SQLite SQL. Part of the OleDb stand-in (stubs/OleDb).
 Imports System
 Imports System.Collections.Generic
 Imports System.Globalization
@@ -321,6 +321,12 @@ Namespace Global.System.Data.OleDb
                     Case JetTokenKind.BackTick
                         t(i) = New JetToken(JetTokenKind.Bracket, QuoteName(tk.Name))
                     Case JetTokenKind.Word
+                        ' tLimits.Limit: a word after a dot is a name, also one SQLite keeps as a keyword.
+                        If i > 0 AndAlso t(i - 1).Kind = JetTokenKind.Dot Then
+                            t(i) = New JetToken(JetTokenKind.Bracket, QuoteName(tk.Text))
+                            i += 1
+                            Continue While
+                        End If
                         If nxt IsNot Nothing AndAlso nxt.Kind = JetTokenKind.LParen Then
                             If tk.IsWord("LEFT") Then t(i) = New JetToken(JetTokenKind.Word, "JETLEFT")
                             If tk.IsWord("RIGHT") Then t(i) = New JetToken(JetTokenKind.Word, "JETRIGHT")
@@ -334,6 +340,7 @@ Namespace Global.System.Data.OleDb
                             t(i + 1) = New JetToken(JetTokenKind.Str, nxt.Text.Replace("*", "%"))
                         End If
                         If tk.IsWord("SELECT") Then Top(t, i)
+                        If tk.IsWord("CONVERT") AndAlso nxt IsNot Nothing AndAlso nxt.Kind = JetTokenKind.LParen AndAlso conn.Dialect = OleDbConnection.SqlDialect.TSql Then TSqlConvert(t, i)
                 End Select
                 i += 1
             End While
@@ -494,6 +501,32 @@ Namespace Global.System.Data.OleDb
             End While
             t.Insert(j, New JetToken(JetTokenKind.Word, "LIMIT"))
             t.Insert(j + 1, New JetToken(JetTokenKind.Number, strCount))
+        End Sub
+
+        ''' <summary>T-SQL CONVERT(varchar, expr, style) with the date styles the code sends (101
+        ''' mm/dd/yyyy, 112 yyyymmdd) becomes strftime(format, expr).</summary>
+        Private Shared Sub TSqlConvert(ByVal t As List(Of JetToken), ByVal iConvert As Integer)
+            Dim iClose As Integer = ClosingParen(t, iConvert + 1)
+            If iClose < 0 Then Exit Sub
+            Dim aArgs As New List(Of List(Of JetToken)) From {New List(Of JetToken)}
+            Dim intDepth As Integer = 0
+            For k As Integer = iConvert + 2 To iClose - 1
+                If t(k).Kind = JetTokenKind.LParen Then intDepth += 1
+                If t(k).Kind = JetTokenKind.RParen Then intDepth -= 1
+                If intDepth = 0 AndAlso t(k).Kind = JetTokenKind.Comma Then aArgs.Add(New List(Of JetToken)) Else aArgs(aArgs.Count - 1).Add(t(k))
+            Next
+            If aArgs.Count <> 3 Then Exit Sub
+            Dim strFormat As String
+            Select Case Join(aArgs(2))
+                Case "101" : strFormat = "%m/%d/%Y"
+                Case "112" : strFormat = "%Y%m%d"
+                Case Else : Exit Sub
+            End Select
+            Dim aNew As New List(Of JetToken) From {New JetToken(JetTokenKind.Word, "strftime"), New JetToken(JetTokenKind.LParen, "("), New JetToken(JetTokenKind.Str, QuoteText(strFormat)), New JetToken(JetTokenKind.Comma, ",")}
+            aNew.AddRange(aArgs(1))
+            aNew.Add(New JetToken(JetTokenKind.RParen, ")"))
+            t.RemoveRange(iConvert, iClose - iConvert + 1)
+            t.InsertRange(iConvert, aNew)
         End Sub
 
         ''' <summary>a &amp; b &amp; c becomes JETCAT(a, b, c): Jet joins text with Null taken as empty.</summary>

@@ -371,6 +371,30 @@ Public Class DataTests
         Assert.Contains("LabHost", strList)
     End Sub
 
+    ''' <summary>A SQL Server dataset taken as the current one counts its sample dates (through the
+    ''' T-SQL the code sends the server).</summary>
+    <Fact>
+    Public Sub SqlServerDatasetStatisticsCountTheSampleDates()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strServers As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "servers")
+        Environment.SetEnvironmentVariable("OLEDB_STANDIN_DIR", strServers)
+        Directory.CreateDirectory(Path.Combine(strServers, "sqlserver", "labhost"))
+        Dim strFile As String = Path.Combine(strServers, "sqlserver", "labhost", "results.sqlite")
+        Exec(strFile, "CREATE TABLE tData (ID INTEGER PRIMARY KEY, SampleDate DATETIME, SampleLocation TEXT, Parameter TEXT)")
+        For Each strDate As String In {"2020-01-01 00:00:00", "2020-01-01 00:00:00", "2020-02-01 00:00:00"}
+            Exec(strFile, "INSERT INTO tData (SampleDate, SampleLocation, Parameter) VALUES (@p0, 'MW-1', 'Benzene')", strDate)
+        Next
+        Dim objSql As New EltaTix.clsConnectionSQL
+        objSql.ConnectionTypeIndex = 1
+        objSql.ServerName = "LabHost"
+        objSql.DatabaseName = "Results"
+        Dim aArgs() As Object = {objSql, True, False, New clsResultStatistics}
+        Using objWatcher As New DialogWatcher
+            Assert.True(CBool(M("modGroup", "CollectDatasetStatisticsAndFieldVVLs_SQL", aArgs)), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(2, CType(aArgs(3), clsResultStatistics).DateNumbers)
+    End Sub
+
     ''' <summary>The lithology query shows the boring logs of the GEMS dataset and narrows them by
     ''' the major soil type picked.</summary>
     <Fact>
@@ -385,7 +409,7 @@ Public Class DataTests
             M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmGemsLithologyQuery_Load")
             Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
-            Assert.True(grd.DataSource IsNot Nothing, String.Join(" / ", objWatcher.Messages))
+            Assert.True(grd.DataSource IsNot Nothing AndAlso objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
             Assert.Equal(3, CType(grd.DataSource, DataView).Count)
             Dim cboMajor As ComboBox = CType(Ctl(frm, "cboMajor"), ComboBox)
             cboMajor.SelectedIndex = cboMajor.Items.IndexOf("SAND")
@@ -445,12 +469,15 @@ Public Class DataTests
         Dim strSource As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Gems.mdb")
         File.Copy(strGems, strSource)
         Exec(strSource, "INSERT INTO tSystem (Category, Data, Qualifier) VALUES ('ParameterGroups', 'VOC', 'Benzene')")
+        Exec(strSource, "INSERT INTO tLimits (Regulation, Parameter, Medium, ""Limit"", Units, Qual) VALUES ('MCL', 'Benzene', 'Water', 5, 'ug/L', '<')")
 
         Using frmStart As New frmModule_OldGEMS_Start, objWatcher As New DialogWatcher("Yes")
             CType(Ctl(frmStart, "txtDatabasePath"), TextBox).Text = strSource
             Dim frmStep As frmModule_OldGEMS_Step1 = frmStart.PrepareNextStep()
             Click(frmStep, "frmModuleWizardStep02_Load")
             Assert.Equal(1, CType(Ctl(frmStep, "chklstParameterGroup"), CheckedListBox).CheckedItems.Count)
+            ' The limits step lists the regulations of tLimits.
+            Assert.True(CType(Ctl(frmStep, "chklstLimits"), CheckedListBox).Items.Count = 1, String.Join(" / ", objWatcher.Messages))
             Click(frmStep, "btnNext_Click")
             Assert.True(frmStep.CloseParent, String.Join(" / ", objWatcher.Messages))
         End Using
@@ -724,9 +751,28 @@ Public Class DataTests
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"})
         Dim aSave() As Object = {"SELECT * FROM tData", "qAllData", strDB, ""}
         Assert.True(CBool(M("modGeneralDatabase", "SaveSQLAsQuerySilentlyInAccess", aSave)), CStr(aSave(3)))
-        Using frmQueries As New frmPanelViewQueries, frmTables As New frmPanelViewTable, objWatcher As New DialogWatcher
-            Click(frmQueries, "frmPanelViewQueries_Load")
-            Assert.Contains("qAllData", CType(Ctl(frmQueries, "lstQueryName"), ListBox).Items.Cast(Of Object).Select(Function(o) CStr(o)))
+        Using frmTables As New frmPanelViewTable, objWatcher As New DialogWatcher
+            ' The Data screen's View tab opens the queries panel by its link.
+            Dim frmData As Form = CType(G("modSystem", "frmMyDataMain"), Form)
+            frmData.Show()
+            Dim lnk As LinkLabel = CType(Ctl(frmData, "lnkViewQueries"), LinkLabel)
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Flags).Invoke(lnk, {New LinkLabelLinkClickedEventArgs(lnk.Links(0))})
+            Dim frmQueries As frmPanelViewQueries = CType(Ctl(frmData, "pnlData"), Panel).Controls.OfType(Of frmPanelViewQueries)().Single()
+            Dim lstQueries As ListBox = CType(Ctl(frmQueries, "lstQueryName"), ListBox)
+            Assert.Contains("qAllData", lstQueries.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+            ' Nothing in front of the list covers it.
+            Assert.DoesNotContain(frmQueries.Controls.Cast(Of Control)().Take(frmQueries.Controls.GetChildIndex(lstQueries)), Function(c) c.Visible AndAlso c.Bounds.IntersectsWith(lstQueries.Bounds))
+            ' A double-click shows the query's rows.
+            lstQueries.SelectedItem = "qAllData"
+            Dim intRows As Integer = -1
+            objWatcher.Drive("frmModuleTableView") =
+                Sub(f)
+                    intRows = CType(Ctl(f, "dgvTable"), DataGridView).RowCount
+                    f.Close()
+                End Sub
+            Click(frmQueries, "lstQueryName_DoubleClick")
+            Assert.Equal(1, intRows)
+            frmData.Hide()
             Click(frmTables, "frmPanelViewTable_Load")
             Assert.Contains("tData", CType(Ctl(frmTables, "lstTableName"), ListBox).Items.Cast(Of Object).Select(Function(o) o.ToString))
             Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
@@ -933,9 +979,9 @@ Public Class DataTests
 
     ''' <summary>The checker on tWell exports the selected rows, with the fields picked in the field
     ''' selector, as a shapefile whose table holds those rows and whose extent spans their
-    ''' coordinates (taken from the dataset's "_All" location group).</summary>
+    ''' coordinates (taken from the dataset's "_All" location group); and the whole column.</summary>
     <Fact>
-    Public Sub DataCheckerExportsSelectedRowsAsAShapefile()
+    Public Sub DataCheckerExportsSelectedRowsAndWholeColumnAsShapefiles()
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-3", "Benzene", "3"})
         For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}, New Object() {"MW-3", 900.0, 900.0}}
             Exec(strDB, "INSERT INTO tWell (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
@@ -946,32 +992,36 @@ Public Class DataTests
         Using New DialogWatcher
             M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
         End Using
-        Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher("Yes")
-            frm.CurrentWorkingOnDatabasePath = strDB
-            frm.InputDataTableName = "tWell"
-            frm.FieldAsPrimaryKey = "SiteID"
-            Click(frm, "frmGenericDataChecker_Load")
-            Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
-            grd.ClearSelection()
-            For Each row As DataGridViewRow In grd.Rows
-                If {"MW-1", "MW-2"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("SiteID").Selected = True
-            Next
-            objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") =
-                Sub(f)
-                    Dim chk As CheckedListBox = CType(Ctl(f, "chklstFields"), CheckedListBox)
-                    For i As Integer = 0 To chk.Items.Count - 1
-                        chk.SetItemChecked(i, {"EastCoordinate", "NorthCoordinate"}.Contains(CStr(chk.Items(i).FieldName)))
-                    Next
-                    Press(f, "btnOK")
-                End Sub
-            objWatcher.Files.Enqueue(strShape)
-            Click(frm, "cmnuExportSelectedRowsToShapefile_Click")
-            Assert.True(objWatcher.Drive.Count = 0 AndAlso File.Exists(strShape), String.Join(" / ", objWatcher.Messages))
-        End Using
-        ' The dBase table beside it holds the two selected rows (record count at byte 4).
+        Dim strAll As String = Path.Combine(objProject.DirectoryOfProjectRoot, "all.shp")
+        ' The selected rows, then (in a new checker) the whole column, with all the fields (also
+        ' systemFlag, which the checker adds to the table as it opens).
+        For Each blnWhole As Boolean In {False, True}
+            Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher("Yes")
+                frm.CurrentWorkingOnDatabasePath = strDB
+                frm.InputDataTableName = "tWell"
+                frm.FieldAsPrimaryKey = "SiteID"
+                Click(frm, "frmGenericDataChecker_Load")
+                Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+                grd.ClearSelection()
+                For Each row As DataGridViewRow In grd.Rows
+                    If {"MW-1", "MW-2"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("SiteID").Selected = True
+                Next
+                objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") =
+                    Sub(f)
+                        Press(f, "btnAll")
+                        Press(f, "btnOK")
+                        If f.Visible Then Press(f, "btnCancel")
+                    End Sub
+                objWatcher.Files.Enqueue(If(blnWhole, strAll, strShape))
+                Click(frm, If(blnWhole, "cmnuExportWholeColumnToShapefile_Click", "cmnuExportSelectedRowsToShapefile_Click"))
+                Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
+            End Using
+        Next
+        ' The dBase table beside it holds the two selected rows (record count at byte 4), or all three.
         Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
         Dim aShp() As Byte = File.ReadAllBytes(strShape)
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+        Assert.Equal(3, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strAll, ".DBF")), 4))
     End Sub
 #End Region
 

@@ -121,7 +121,7 @@ Partial Public Class frmGenericDataChecker
             ' why the count checks below apply only to a partial selection.
             If blnGivenUsingWholeColumn = True Then   '//The whole column is set as selected 
                 For i = 0 To Me.DataGridView1.RowCount - 1
-                    Me.DataGridView1.Rows(i).Cells("systemFlag").Value = "Selected"
+                    If (Me.DataGridView1.Rows(i).IsNewRow = False) Then Me.DataGridView1.Rows(i).Cells("systemFlag").Value = "Selected"
                 Next
             Else
                 ' A row counts as selected when any one of its cells is selected.

@@ -333,7 +333,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
                 'select the whole column
                 For intI = 0 To DataGridView1.RowCount - 1
 
-                    DataGridView1.Rows(intI).Cells("systemFlag").Value = "Selected"
+                    If Not DataGridView1.Rows(intI).IsNewRow Then DataGridView1.Rows(intI).Cells("systemFlag").Value = "Selected"
 
                 Next
 

@@ -90,6 +90,8 @@ Partial Class frmPanelViewQueries
         Me.Controls.Add(Me.cboShowOptions)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Name = "frmPanelViewQueries"
+        ' The queries are listed in lstQueryName; the inherited tree would cover it.
+        Me.treShowAll.Visible = False
         Me.ResumeLayout(False)
 
     End Sub

@@ -85,6 +85,25 @@ Public Class frmPanelViewQueries
 
     Private Sub lstQueryName_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstQueryName.DoubleClick
 
+        ' With nothing selected, SelectedItem is Nothing and its length counts as 0.
+        Dim strQueryName As String = CStr(lstQueryName.SelectedItem)
+        If Len(strQueryName) = 0 Then Exit Sub
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            ' A new view each time, as it reads its query when it loads.
+            frmViewQuery = New frmModuleTableView()
+            frmViewQuery.strCNN = strConnection
+            frmViewQuery.strTableSelectedName = strQueryName
+            frmViewQuery.Text = "Query View of: " & strQueryName & " (Read Only)"
+            frmViewQuery.lblStatus.Text = "Database: " & strCurrentDBName
+
+            frmViewQuery.ShowDialog()
+        Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub btnOptionsForward_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOptionsForward.Click

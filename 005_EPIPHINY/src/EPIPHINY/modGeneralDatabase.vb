@@ -346,8 +346,7 @@ Module modGeneralDatabase
                 End If
             Next
 
-            ' The new list is replaced on the next line. The caller receives the schema list read
-            ' before any column is added, so a field added below is not in it.
+            ' The new list is replaced on the next line, and read again once a field is added below.
             If aReturnFieldListAsCollectionOfTableFieldClass Is Nothing Then
                 aReturnFieldListAsCollectionOfTableFieldClass = New ArrayList
             End If
@@ -375,6 +374,7 @@ Module modGeneralDatabase
                 End If
                 g_objConnString.TableAndFieldNameHandler(strGivenDbTypeIndex, strSQL)
                 RunQueryGeneral(strSQL, strGivenDbConnection)
+                InitializeFieldsArrayListGeneralByReadingSchemaTable(strGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aReturnFieldListAsCollectionOfTableFieldClass)
             End If
 
         Catch ex As Exception

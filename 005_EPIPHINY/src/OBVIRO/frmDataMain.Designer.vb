@@ -21,6 +21,7 @@ Partial Class frmDataMain
     Friend WithEvents lnkQATest As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkLimits As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkViewTables As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkViewQueries As System.Windows.Forms.LinkLabel
     Friend WithEvents tabView As System.Windows.Forms.TabPage
     Friend WithEvents tabOthers As System.Windows.Forms.TabPage
     Friend WithEvents Label4 As System.Windows.Forms.Label
@@ -106,6 +107,7 @@ Partial Class frmDataMain
         Me.cboDataQA = New System.Windows.Forms.ComboBox
         Me.Label6 = New System.Windows.Forms.Label
         Me.lnkViewTables = New System.Windows.Forms.LinkLabel
+        Me.lnkViewQueries = New System.Windows.Forms.LinkLabel
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.StatusBar1 = New System.Windows.Forms.StatusBar
         Me.stpFront = New System.Windows.Forms.StatusBarPanel
@@ -466,6 +468,7 @@ Partial Class frmDataMain
         Me.tabView.Controls.Add(Me.cboDataQA)
         Me.tabView.Controls.Add(Me.Label6)
         Me.tabView.Controls.Add(Me.lnkViewTables)
+        Me.tabView.Controls.Add(Me.lnkViewQueries)
         Me.tabView.Location = New System.Drawing.Point(4, 40)
         Me.tabView.Name = "tabView"
         Me.tabView.Size = New System.Drawing.Size(264, 224)
@@ -524,6 +527,15 @@ Partial Class frmDataMain
         Me.lnkViewTables.TabIndex = 16
         Me.lnkViewTables.TabStop = True
         Me.lnkViewTables.Text = "View Internal Tables"
+        '
+        'lnkViewQueries
+        '
+        Me.lnkViewQueries.Location = New System.Drawing.Point(140, 16)
+        Me.lnkViewQueries.Name = "lnkViewQueries"
+        Me.lnkViewQueries.Size = New System.Drawing.Size(112, 16)
+        Me.lnkViewQueries.TabIndex = 17
+        Me.lnkViewQueries.TabStop = True
+        Me.lnkViewQueries.Text = "View Stored Queries"
         '
         'ImageList1
         '

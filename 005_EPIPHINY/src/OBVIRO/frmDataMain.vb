@@ -381,7 +381,7 @@ Public Class frmDataMain
     End Sub
 
     ' Stored Queries Button 
-    Private Sub lnkViewQueries_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkViewQueries_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkViewQueries.LinkClicked
         Try
             pnlData.Controls.Clear()
             pnlData.Controls.Add(frmMyViewQuery)
