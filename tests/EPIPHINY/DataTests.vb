@@ -408,6 +408,7 @@ Public Class DataTests
         Dim objProject As clsEpiphinyProject = NewProject()
         Dim strVat As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "lab.vat")
         File.WriteAllText(strVat, "")
+        WriteFastLaneIni(objProject.ProjectCurrentSelectedDB, objProject.DirectoryOfProjectCurrent)
         Using frm As New frmImportMain, objWatcher As New DialogWatcher
             Click(frm, "frmImportMain_Load")
             Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))

@@ -48,6 +48,17 @@ Friend Module Reach
         CallForm(objForm, strHandler, Nothing, EventArgs.Empty)
     End Sub
 
+    ''' <summary>Writes Sensor Data Fast Lane's INI beside the running program (the test host's
+    ''' folder) through the library's own writer, as its setup window saves it: the target database
+    ''' and a temp/log folder. Without it the start opens its first-run setup.</summary>
+    Friend Sub WriteFastLaneIni(ByVal strTargetDb As String, ByVal strFolder As String)
+        Dim t As Type = GetType(SensorDataFastLane.frmMain_TDFL).Assembly.GetType("SensorDataFastLane.modSystem_TDFL", True)
+        t.GetField("g_strDefaultDatabasePath", Flags).SetValue(Nothing, strTargetDb)
+        t.GetField("g_strDefaultTempFolder", Flags).SetValue(Nothing, strFolder)
+        t.GetField("g_strDefaultLogFolder", Flags).SetValue(Nothing, strFolder)
+        t.GetMethod("WriteBackSystemINI", Flags).Invoke(Nothing, New Object() {IO.Path.Combine(IO.Path.GetDirectoryName(Windows.Forms.Application.ExecutablePath), "SensorDataFastLane.ini")})
+    End Sub
+
     Friend Sub Exec(ByVal strPath As String, ByVal strSQL As String, ByVal ParamArray aValues() As Object)
         Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strPath)
             cnn.Open()

@@ -47,7 +47,7 @@ Public Class StartTests
                 Next
                 Messages.Add(strText)
                 If OnModal IsNot Nothing AndAlso OnModal(objForm) Then Continue For
-                Dim btn As Button = objForm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = m_strAnswer)
+                Dim btn As Button = If(m_strAnswer.Length = 0, Nothing, objForm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = m_strAnswer))
                 If btn Is Nothing Then objForm.Close() Else btn.PerformClick()
             Next
         End Sub
@@ -481,6 +481,9 @@ Public Class StartTests
     Public Sub SensorDataFastLaneTaskOpensItOnTheProjectFolders()
         Dim objFolder As EltaTix.clsAiFolder = G("modSystem", "g_objAiFolder")
         objFolder.ProjectFolder = NewFolder()
+        Dim strDb As String = Path.Combine(objFolder.ProjectFolder, "target.mdb")
+        File.WriteAllBytes(strDb, New Byte() {})
+        WriteFastLaneIni(strDb, objFolder.ProjectFolder)
         Using objWatcher As New DialogWatcher, frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Launch Sensor Data Fast Lane"), String.Join(" / ", objWatcher.Messages))
         End Using

@@ -183,7 +183,8 @@ Public Class EltaTixTests
         Dim frmEAC As New EltaTix.frmOpenEAC
         Assert.Equal("stdTrial", frmEAC.MySimpleReg.EPI_ReleasedLicenseName)
         Assert.False(frmEAC.MySimpleReg.Actived)
-        Assert.True(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EltaTix.frmOpenEAC).Assembly.Location), "Obviro.elf")))
+        Dim strElf As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(EltaTix.frmOpenEAC).Assembly.Location), "Obviro.elf")
+        Assert.True(IO.File.Exists(strElf))
 
         frmEAC.Show()
         frmEAC.Controls.Find("txtActivationCode", True)(0).Text = "867867464517501891"
@@ -192,6 +193,8 @@ Public Class EltaTixTests
         Assert.True(intWarnings > 0)
         Assert.False(frmEAC.PassExam)
         frmEAC.Dispose()
+        ' the trial lies in the build output: removed again
+        IO.File.Delete(strElf)
     End Sub
 
     <Fact>

@@ -527,6 +527,8 @@ Public Class RapidReportTests
             Assert.True(frm.AddFieldSuccess)
             Assert.True(CBool(GetGlobal("g_blnOrioginalFileChange")))
             Assert.True(File.Exists(CStr(GetGlobal("g_strDbPathBackup")).Replace("\", "/")))
+            ' the backup lies in <app>\Temp, the build output: removed again
+            File.Delete(CStr(GetGlobal("g_strDbPathBackup")).Replace("\", "/"))
             Dim dtb As DataTable = Query(strDb, "SELECT Double_Amount FROM tSales WHERE Region = 'East'")
             Assert.Equal(100.0, CDbl(dtb.Rows(0)(0)))
             SetGlobal("g_blnOrioginalFileChange", False)

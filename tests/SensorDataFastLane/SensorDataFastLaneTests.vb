@@ -385,12 +385,17 @@ Public Class SensorDataFastLaneTests
         Dim dts As New DataSet
         dts.Tables.Add(tbl)
         dts.WriteXml(Path.Combine(strSite, "RealFlow.version.xml"))
-        ' the program's own folder (the test host's): Templates and Help ship with it, the template and version file do not
+        ' the program's own folder (the test host's): Templates and Help ship with it, the start makes System and
+        ' the INI the setup window reads; the template and version file are not there
         Dim strTemplate As String = Path.Combine(ProgramFolder(), "Templates", "ValidValueListTemplate.xml")
         Dim strHelp As String = Path.Combine(ProgramFolder(), "Help", "help.chm")
         Dim strVersion As String = Path.Combine(ProgramFolder(), "System", "RealFlow.version")
-        Directory.CreateDirectory(Path.GetDirectoryName(strTemplate))
-        Directory.CreateDirectory(Path.GetDirectoryName(strHelp))
+        For Each f As String In New String() {strTemplate, strHelp, strVersion}
+            Directory.CreateDirectory(Path.GetDirectoryName(f))
+        Next
+        Dim strDb As String = Path.Combine(strSite, "target.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 1, 800)
+        WriteProgramIni(strDb, strSite)
         For Each f As String In New String() {strTemplate, strHelp, strVersion}
             File.Delete(f)
         Next

@@ -10,6 +10,18 @@ Imports Xunit
 ''' .mdb path, which the OleDb stand-in reads).
 ''' </summary>
 Partial Public Class ValiTestTests
+    Implements IDisposable
+
+    ' Tests that take the build output (bin/) as ValiTest's folder leave there the Log folder its ini
+    ' reader makes and the dictionary editor's backup: removed after each test.
+    Private Shared ReadOnly s_astrInBin As String() = Array.ConvertAll({"Log", "ValiTest.bak"}, Function(s) Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), s))
+    Private ReadOnly m_astrHad As String() = s_astrInBin.Where(Function(s) File.Exists(s) OrElse Directory.Exists(s)).ToArray()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each s As String In s_astrInBin.Except(m_astrHad)
+            If Directory.Exists(s) Then Directory.Delete(s, True) Else File.Delete(s)
+        Next
+    End Sub
 
     Private Shared blnLicenceAnswered As Boolean
     Private Shared lstMessages As New List(Of String)
