@@ -975,5 +975,180 @@ Public Class DataTests
     End Sub
 #End Region
 
+#Region "New groups, regulations and valid-value lists"
+    ''' <summary>A parameter group made with "Create New Group" is filled in the group editor from
+    ''' the dataset's "_All" group; its properties are saved and it goes to Access.</summary>
+    <Fact>
+    Public Sub NewParameterGroupIsFilledInTheEditor()
+        NewDataset({"MW-1", "Lead", "4"})
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Metals.xml")
+        Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Lib.mdb")
+        Using frm As New frmPanelParameter, objWatcher As New DialogWatcher("Yes")
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            Click(frm, "frmPanelParameter_Load")
+            objWatcher.Files.Enqueue(strGroup)
+            Click(frm, "cmnuCreateNewGroup_Click")
+            objWatcher.Drive("frmGroupEditorParameter") =
+                Sub(f)
+                    Dim cbo As ComboBox = CType(Ctl(f, "cboOtherSourceGroup"), ComboBox)
+                    cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.GroupListName).StartsWith("_All"))
+                    Dim lst As ListBox = CType(Ctl(f, "lstSource"), ListBox)
+                    lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString().Contains("Lead"))
+                    Press(f, "btnAdd")
+                    Press(f, "btnSaveGroupWorkingOn")
+                    f.Close()
+                End Sub
+            Click(frm, "cmnuEdit_Click")
+            objWatcher.Drive("frmEditGroupProperties") =
+                Sub(f)
+                    CType(Ctl(f, "txtGroupDescription"), TextBox).Text = "Heavy metals"
+                    Press(f, "btnSave")
+                    Press(f, "btnClose")
+                End Sub
+            Click(frm, "cmnuEditGroupProperties_Click")
+            objWatcher.Files.Enqueue(strLibrary)
+            Click(frm, "cmnuExportToAccess_Click")
+            Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Messages.Count = 2, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim aRead() As Object = {strGroup, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.Equal("Lead", CType(aRead(1), ArrayList)(0).ParameterName)
+        Assert.Contains("Heavy metals", File.ReadAllText(strGroup))
+        Assert.Equal(1L, CLng(Scalar(strLibrary, "SELECT Count(*) FROM tblParameter WHERE ParameterName = 'Lead'")))
+    End Sub
+    ''' <summary>A location group made with "New" is filled in the group editor from the dataset's
+    ''' "_All" group; its shapefile spans the wells.</summary>
+    <Fact>
+    Public Sub NewLocationGroupIsFilledAndExportedAsShapefile()
+        Dim strDB As String = NewDataset({"MW-1", "Lead", "4"}, {"MW-2", "Lead", "5"})
+        For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}}
+            Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
+        Next
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "NorthWells.xml")
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "north.shp")
+        Using frm As New frmPanelLocation, objWatcher As New DialogWatcher("Yes")
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            Click(frm, "frmPanelLocation_Load")
+            objWatcher.Files.Enqueue(strGroup)
+            Click(frm, "cmnuLocationNew_Click")
+            objWatcher.Drive("frmGroupEditorLocation") =
+                Sub(f)
+                    Dim cbo As ComboBox = CType(Ctl(f, "cboOtherSourceGroup"), ComboBox)
+                    cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.GroupListName).StartsWith("_All"))
+                    Press(f, "btnSelectAll")
+                    Press(f, "btnAdd")
+                    Press(f, "btnSaveGroupWorkingOn")
+                    f.Close()
+                End Sub
+            Click(frm, "cmnuEdit_Click")
+            objWatcher.Files.Enqueue(strShape)
+            Click(frm, "cmnuExportToArcShape_Click")
+            Assert.True(objWatcher.Drive.Count = 0, String.Join(" / ", objWatcher.Messages))
+            Assert.DoesNotContain(objWatcher.Messages, Function(s) s.Contains("Invalid"))
+        End Using
+        Dim aShp() As Byte = File.ReadAllBytes(strShape)
+        Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+    End Sub
+    ''' <summary>The limits panel loads a regulation file and makes a new one; their items are
+    ''' edited in the editor's grid and saved, the query window offers both, and Delete removes
+    ''' one.</summary>
+    <Fact>
+    Public Sub RegulationsAreLoadedEditedOfferedAndDeleted()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strLoaded As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Drinking.xml")
+        Dim aItems As New ArrayList
+        For Each strName As String In {"Benzene", "Toluene", "Xylene", "Lead"}
+            aItems.Add(New EltaTix.clsLimitsItem("Drinking", strName, "", 5.0, "Water", "ug/L", "", "", ""))
+        Next
+        Assert.True(CBool(M("modGroup", "SaveLimitsGroupSingle", aItems, True, strLoaded)))
+        Dim strNew As String = Path.Combine(objProject.DirectoryOfMetaLimits, "Soil.xml")
+        Dim actEdit As Action(Of Form) =
+            Sub(f)
+                Dim grd As DataGrid = CType(Ctl(f, "grdLimitsItem"), DataGrid)
+                Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables(grd.DataMember)
+                If tbl.Rows.Count = 0 Then
+                    tbl.Rows.Add(tbl.NewRow())
+                    tbl.Rows(0)("RegulationName") = "Soil"
+                    tbl.Rows(0)("ParameterName") = "Lead"
+                Else
+                    Assert.Equal(4, tbl.Rows.Count)
+                End If
+                tbl.Rows(0)("LimitsValue") = "7"
+                CallForm(f, "grdLimitsItem_KeyPress", grd, New KeyPressEventArgs("7"c))
+                f.Close()
+            End Sub
+        Using frm As New frmPanelLimits, objWatcher As New DialogWatcher("Yes")
+            Click(frm, "frmPanelLimits_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            objWatcher.Files.Enqueue(strLoaded)
+            Click(frm, "cmnuLoadXML_Click")
+            Assert.Equal(4, tre.Nodes(0).Nodes(0).Nodes.Count)
+            tre.SelectedNode = tre.Nodes(0).Nodes(0).Nodes(0)
+            objWatcher.Drive("frmEditLimits") = actEdit
+            Click(frm, "cmnuEditAllItemsInOneGroup_Click")
+            Assert.Equal("7", tre.Nodes(0).Nodes(0).Nodes(0).Tag)
+
+            objWatcher.Files.Enqueue(strNew)
+            objWatcher.Drive("frmEditLimits") = actEdit
+            Click(frm, "cmnuCreateAsNew_Click")
+            Assert.Equal("7", tre.Nodes(0).Nodes(1).Nodes(0).Tag)
+            ' Two "update permanently?" questions and the new file's "Empty Limits File" before its edit.
+            Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
+
+            Using frmQuery As New frmQueryMainNew2
+                frmQuery.LoadLimits()
+                Assert.Equal(2, CType(Ctl(frmQuery, "cboLimitsName"), ComboBox).Items.Count)
+            End Using
+
+            tre.SelectedNode = tre.Nodes(0).Nodes(0)
+            objWatcher.Drive("frmConfirmDelete") = Sub(f) Press(f, "btnOK")
+            Click(frm, "cmnuDelete_Click")
+            Assert.Equal(New String() {"New Regulation"}, tre.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+            Assert.True(objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+    ''' <summary>A valid-value list made with "Create New" from the shipped template is listed and
+    ''' refreshed without a message.</summary>
+    <Fact>
+    Public Sub NewValidValueListIsRefreshedWithoutMessages()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strList As String = Path.Combine(objProject.DirectoryOfMetaUI, "SiteCodes.xml")
+        Using frm As New frmPanelValidValueList, objWatcher As New DialogWatcher
+            Click(frm, "frmPanelValidValueList_Load")
+            objWatcher.Files.Enqueue(strList)
+            Click(frm, "cmnuValidValueListNew_Click")
+            Click(frm, "cmnuRefreshAll_Click")
+            Assert.True(objWatcher.Files.Count = 0 AndAlso objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+            Assert.Equal("SiteCodes", CType(Ctl(frm, "treShowAll"), TreeView).Nodes(0).LastNode.Text)
+        End Using
+    End Sub
+    ''' <summary>A project opened from a new folder has its regulation list rewritten there, and
+    ''' the limits panel still reads it.</summary>
+    <Fact>
+    Public Sub RegulationListStaysReadableWhenTheProjectIsMoved()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_Project", objProject.ProjectTemplatePath)))
+        Assert.True(objProject.SaveEpiphinyProjectTemplate())
+        ' The group lists the new-project wizard copies from the shipped templates.
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate)))
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
+        Assert.True(CBool(M("modGroup", "MakeCopyFromTemplate_LimitsMeta", objProject.MetaLimitsTemplate)))
+        Dim strMoved As String = objProject.DirectoryOfProjectCurrent & "-moved"
+        Directory.Move(objProject.DirectoryOfProjectCurrent, strMoved)
+        Dim objOpened As New clsEpiphinyProject
+        Dim strEpi As String = Path.Combine(strMoved, Path.GetFileName(objProject.ProjectTemplatePath))
+        Using objWatcher As New DialogWatcher("Yes"), frm As New frmPanelLimits
+            ' The user agrees to update the project to its new folder.
+            Assert.True(objOpened.ReadFromEpiFile(strEpi, 0))
+            SetG("modSystem", "MyProject", objOpened)
+            Click(frm, "frmPanelLimits_Load")
+            Assert.True(objWatcher.Messages.Count = 1, String.Join(" / ", objWatcher.Messages))
+        End Using
+        objOpened.RemoveEpiFromLockList(strEpi)
+    End Sub
+#End Region
+
 
 End Class

@@ -148,7 +148,7 @@ Partial Module modGroup
                 objRow("LimitsFilePath") = m_strLimitsFilePath
             Next
 
-            objDs.WriteXml(strGivenDestinationPath)
+            objDs.WriteXml(strGivenDestinationPath, System.Data.XmlWriteMode.WriteSchema)
 
             objMetaDataTable.Dispose()
 

@@ -290,7 +290,7 @@ Partial Module modGroup
             m_Table.AcceptChanges()
 
             m_DataSet.AcceptChanges()
-            m_DataSet.WriteXml(strGivenGroupTemplatePath)
+            m_DataSet.WriteXml(strGivenGroupTemplatePath, System.Data.XmlWriteMode.WriteSchema)
             m_DataSet.Dispose()
 
             Return True

@@ -173,7 +173,7 @@ Public Class frmEditLimits
 
             ' globally assign the selected Limits File item to get editted
             grdLimitsItem.DataSource = dasLimits
-            grdLimitsItem.DataMember = dasLimits.Tables(0).TableName
+            grdLimitsItem.DataMember = dtbLimits.TableName
 
             Return True
         Catch ex As Exception
@@ -197,7 +197,7 @@ Public Class frmEditLimits
             Next
 
             ' XML from table
-            dasLimits.WriteXml(SelectedLimitsFile.LimitsFilePath)
+            dasLimits.WriteXml(SelectedLimitsFile.LimitsFilePath, System.Data.XmlWriteMode.WriteSchema)
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -437,7 +437,7 @@ Partial Module modGroup
 
             ' The file is always rewritten, so removed entries are gone for good even if the
             ' caller ignores the result.
-            objDataSet.WriteXml(strGivenMetaFilePath)
+            objDataSet.WriteXml(strGivenMetaFilePath, System.Data.XmlWriteMode.WriteSchema)
             objDataTable.Dispose()
 
             Return True
