@@ -123,9 +123,11 @@ Partial Public Class frmPreView
 
             If ExportToExcel(strTargetExcelPath) Then
                 System.Threading.Thread.Sleep(1000)    'back to main thread and let threat end while
-                ' The progress dialog is closed on its own thread first: under Mono an aborted
-                ' ShowDialog leaves its modal state behind and this form could never close.
+                ' The progress dialog is closed on its own thread first and its ShowDialog left to
+                ' return: under Mono an aborted ShowDialog leaves its modal state behind and this
+                ' form could never close, nor the next message box.
                 If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
+                p_objProgressBar.Join(5000)
                 p_objProgressBar.Abort()
                 Me.Cursor = Cursors.Default
                 ' The wizard closes only on success; on failure the form stays open with Finish
@@ -136,6 +138,7 @@ Partial Public Class frmPreView
             Else
                 System.Threading.Thread.Sleep(1000)   'back to main thread and let threat end while
                 If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
+                p_objProgressBar.Join(5000)
                 p_objProgressBar.Abort()
                 btnFinish.Enabled = True
                 Me.Cursor = Cursors.Default
@@ -146,6 +149,7 @@ Partial Public Class frmPreView
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             If frmMyprogress.Visible Then frmMyprogress.Invoke(New MethodInvoker(AddressOf frmMyprogress.Close))
+            If p_objProgressBar.IsAlive Then p_objProgressBar.Join(5000)
             p_objProgressBar.Abort()
             MessageBox.Show(Err.Description, "Error number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
             UserNextAction = "CloseAll"

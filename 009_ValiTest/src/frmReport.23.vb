@@ -657,12 +657,12 @@ Partial Public Class frmReport
 					' This changes the shared g_FieldAutoPilot, so later saves reuse this copy and
 					' skip the lookup.
 					g_FieldAutoPilot.AutoPilotPath = strCandidateDestAP
+					g_FieldAutoPilot.Enabled = True
 				End If
 
-				' Name and Enabled are set even when no source file exists. AutoPilotPath then
-				' stays Nothing, so the lookup runs again on the next save.
+				' The name is set even when no source file exists. AutoPilotPath then stays
+				' Nothing and the field autopilot off, so the lookup runs again on the next save.
 				g_FieldAutoPilot.AutoPilotName = System.IO.Path.GetFileNameWithoutExtension(strPathToDestinationXML)
-				g_FieldAutoPilot.Enabled = True
 			End If
 			AutopilotDataRow("FieldValidValue") = g_FieldAutoPilot.AutoPilotPath
 			AutopilotDataRow("FieldDescription") = g_FieldAutoPilot.AutoPilotName

@@ -191,9 +191,24 @@ Partial Public Class frmReport
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            ' The progress window that frmFieldMatching started for the loading ends here.
+            ' The progress window that frmFieldMatching started for the loading ends here. It is
+            ' closed on its own thread and its thread left to end: under Mono an aborted
+            ' ShowDialog leaves every other window disabled. This window's own ShowDialog has
+            ' disabled it too, and a disabled form ignores Close.
             Try
-                If trdProgressFromParent IsNot Nothing AndAlso trdProgressFromParent.IsAlive Then trdProgressFromParent.Abort()
+                If trdProgressFromParent IsNot Nothing AndAlso trdProgressFromParent.IsAlive Then
+                    For Each frmOpen As Form In Application.OpenForms
+                        If TypeOf frmOpen Is frmProcessing Then
+                            frmOpen.Invoke(New MethodInvoker(Sub()
+                                                                 frmOpen.Enabled = True
+                                                                 frmOpen.Close()
+                                                             End Sub))
+                            Exit For
+                        End If
+                    Next
+                    trdProgressFromParent.Join(5000)
+                    If trdProgressFromParent.IsAlive Then trdProgressFromParent.Abort()
+                End If
             Catch exThread As Exception
             End Try
             GC.Collect()

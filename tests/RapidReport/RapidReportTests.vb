@@ -272,6 +272,31 @@ Public Class RapidReportTests
     End Function
 #End Region
 
+    ''' <summary>
+    ''' The welcome window (not opened as a DLL) as its start shows it once the licence check has
+    ''' passed: its Load, which holds the check, is left out here.
+    ''' </summary>
+    <Fact>
+    Public Sub WelcomeWindowOpensWithItsButtons()
+        Using objWatch As New DialogWatcher
+            StartBehindLicence("Welcome", objWatch)
+            Dim frmMain As New RapidReport.frmMain_RR
+            GetType(Form).GetEvent("Load").RemoveEventHandler(frmMain, [Delegate].CreateDelegate(GetType(EventHandler), frmMain, GetType(RapidReport.frmMain_RR).GetMethod("frmMain_Load", Flags)))
+            frmMain.Show()
+            Application.DoEvents()
+            Assert.True(frmMain.Visible)
+            For Each strButton As String In {"btnCancel", "btnOK", "btnAuto", "btnHelp", "btnAbout"}
+                Dim btn As Button = CType(Ctl(frmMain, strButton), Button)
+                Assert.True(btn.Visible AndAlso btn.Width > 0, strButton)
+                btn.DrawToBitmap(New Drawing.Bitmap(btn.Width, btn.Height), btn.ClientRectangle)
+            Next
+            Assert.NotNull(frmMain.btnHelp.Image)
+            Assert.NotNull(CType(Ctl(frmMain, "btnAbout"), Button).Image)
+            Assert.Empty(objWatch.Messages)
+            frmMain.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Step0CopiesTheChosenTableIntoTheWorkingDatabase()
         Using objWatch As New DialogWatcher
@@ -403,6 +428,28 @@ Public Class RapidReportTests
             Assert.Empty(objWatch.Messages)
             Dim dtbSheets As DataTable = Query(strXls, "SELECT name FROM sqlite_master WHERE name LIKE 'Sheet%'")
             Assert.True(dtbSheets.Rows.Count >= 2)
+            ' Each amount of the input in its product's column and its region's row, on some sheet.
+            Dim aCells As New Dictionary(Of String, String)
+            For Each drSheet As DataRow In dtbSheets.Rows
+                Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strXls)
+                    cnn.Open()
+                    Using cmd As Mono.Data.Sqlite.SqliteCommand = cnn.CreateCommand()
+                        cmd.CommandText = "SELECT * FROM " & CStr(drSheet(0))
+                        Using rdr As Mono.Data.Sqlite.SqliteDataReader = cmd.ExecuteReader()
+                            While rdr.Read()
+                                For i As Integer = 1 To rdr.FieldCount - 1
+                                    If rdr.GetValue(i).ToString <> "" Then aCells.Add(rdr.GetValue(0).ToString & "/" & rdr.GetName(i), rdr.GetValue(i).ToString)
+                                Next
+                            End While
+                        End Using
+                    End Using
+                End Using
+            Next
+            Dim aExpected As New Dictionary(Of String, String)
+            For Each dr As DataRow In Query(strDb, "SELECT Region, Product, Amount FROM tSales").Rows
+                aExpected.Add(dr(0).ToString & "/" & dr(1).ToString, dr(2).ToString)
+            Next
+            Assert.Equal(aExpected.OrderBy(Function(kv) kv.Key), aCells.OrderBy(Function(kv) kv.Key))
         End Using
     End Sub
 
@@ -531,6 +578,49 @@ Public Class RapidReportTests
             Assert.Equal(100.0, CDbl(dtb.Rows(0)(0)))
             SetGlobal("g_blnOrioginalFileChange", False)
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Finish after a calculated field, several times in a row: the progress window that Finish
+    ''' shows on its own thread ends with its dialog, so the question whether to keep the changed
+    ''' file is answered and the other windows answer again.
+    ''' </summary>
+    <Fact>
+    Public Sub FinishAfterACalculatedFieldLeavesTheProgramUsable()
+        Dim frmHost As New Form
+        frmHost.Show()
+        For intRun As Integer = 1 To 2
+            Using objWatch As New DialogWatcher
+                StartBehindLicence("Finish" & intRun, objWatch)
+                SetGlobal("g_strDbTableNameOriginal", "tSales")
+                Dim frmField As New RapidReport.frmAddNewField
+                frmField.Show()
+                CType(Ctl(frmField, "txtNewFieldName"), TextBox).Text = "Total"
+                CType(Ctl(frmField, "txtNewFieldCalculation"), TextBox).Text = "[Amount] * 2"
+                Click(frmField, "btnOK_Click")
+                frmField.Close()
+                Step0()
+                Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
+                Dim strXls As String = Path.Combine(s_strRoot, "Finish" & intRun & ".xls")
+                objWatch.Act = Function(frm As Form)
+                                   If frm.GetType().Name <> "DialogForm" Then Return False
+                                   Dim objDialog As Object = frm.GetType().GetField("owner", Flags).GetValue(frm)
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strXls
+                                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+                                   ' The question that follows is kept and closed (not No: the change stays).
+                                   objWatch.Act = Nothing
+                                   Return True
+                               End Function
+                Click(frmPreview, "btnFinish_Click")
+                Assert.Contains("South", SheetText(strXls, "Sheet1"))
+                Assert.Contains("save the change", Assert.Single(objWatch.Messages))
+                Dim frmProgress As Form = CType(GetGlobal("frmMyprogress"), Form)
+                Assert.False(frmProgress.Visible OrElse frmProgress.Modal)
+                Assert.True(frmHost.Enabled)
+            End Using
+        Next
+        frmHost.Close()
+        File.Delete(CStr(GetGlobal("g_strDbPathBackup")).Replace("\", "/"))
     End Sub
 
     <Fact>

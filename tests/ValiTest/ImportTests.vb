@@ -67,7 +67,7 @@ Partial Public Class ValiTestTests
 
     ' RunValiTest's chain: frmPreOpen picks the first table, frmFieldMatching (filled by AutoFill
     ' unless an autopilot fills it) runs the import; actOnReport sees the report it opens.
-    Private Shared Function RunImport(ByVal strInput As String, ByVal blnAutoFill As Boolean, ByVal actOnReport As Action(Of ValiTest.frmReport)) As ValiTest.frmFieldMatching
+    Private Shared Function RunImport(ByVal strInput As String, ByVal blnAutoFill As Boolean, ByVal actOnReport As Action(Of ValiTest.frmReport), Optional ByVal blnRun As Boolean = True) As ValiTest.frmFieldMatching
         Dim frmPre As New ValiTest.frmPreOpen
         frmPre.SelectedFilePath = strInput
         frmPre.SelectedFileType = Path.GetExtension(strInput)
@@ -93,7 +93,7 @@ Partial Public Class ValiTestTests
         frmMatch.Show()
         Application.DoEvents()
         If blnAutoFill Then Find(Of Button)(frmMatch, "btnAutoFill").PerformClick()
-        Find(Of Button)(frmMatch, "btnRun").PerformClick()
+        If blnRun Then Find(Of Button)(frmMatch, "btnRun").PerformClick()
         Return frmMatch
     End Function
 
@@ -120,6 +120,8 @@ Partial Public Class ValiTestTests
             frmMain.Dispose()
         End If
         SetUpImport(strInput)
+        Dim frmHost As New Form
+        frmHost.Show()
 
         Dim strReportDB As String = Nothing, strReportTable As String = Nothing
         Dim frmMatch As ValiTest.frmFieldMatching = RunImport(strInput, True, Sub(f)
@@ -134,6 +136,40 @@ Partial Public Class ValiTestTests
         ' Only the warning that optional fields were left empty.
         Assert.Equal(1, lstMessages.Count)
         Assert.Contains("Field entry is empty", lstMessages(0))
+        ' The progress window shown while the report loaded is gone and the windows answer again.
+        Application.DoEvents()
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is ValiTest.frmProcessing)
+        Assert.True(frmHost.Enabled)
+        frmHost.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Field matching's right-click Pre-Check marks a field that names a column the input lacks;
+    ''' editing the field clears the mark, and Pre-Check All then warns of the empty required field
+    ''' alone, also while the window stays open afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub PreCheckMarksAnUnknownColumnAndWarnsOfAnEmptyRequiredField()
+        Dim strInput As String = NewCsv()
+        SetUpImport(strInput)
+        Dim frmMatch As ValiTest.frmFieldMatching = RunImport(strInput, True, Nothing, False)
+        Dim pnlText As Panel = Find(Of Panel)(frmMatch, "pnlText")
+        Dim txt As Control = pnlText.Controls.Cast(Of Control).First(Function(c) CStr(c.Tag) = "Parameter")
+        Dim lbl As Control = Find(Of Panel)(frmMatch, "pnlLabel").Controls(pnlText.Controls.IndexOf(txt))
+        CallPrivate(frmMatch, "First20LableIndividual_MouseDown", lbl, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+        Dim objErrors As ErrorProvider = CType(frmMatch.GetType().GetField("_ErrorProvider1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmMatch), ErrorProvider)
+        txt.Text = "[Nope]"
+        CallPrivate(frmMatch, "cmnuPreCheck_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("Not in the input file: [Nope]", objErrors.GetError(txt))
+        txt.Text = ""
+        Assert.Equal("", objErrors.GetError(txt))
+        CallPrivate(frmMatch, "cmnuPreCheckAll_Click", Nothing, EventArgs.Empty)
+        Dim datUntil As Date = Now.AddSeconds(1)
+        Do While Now < datUntil
+            Application.DoEvents()
+        Loop
+        Assert.Contains("Field entry is empty: Parameter", Assert.Single(lstMessages))
+        frmMatch.Close()
     End Sub
 
     ''' <summary>

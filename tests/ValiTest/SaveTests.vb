@@ -55,4 +55,41 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Finalize → Save Autopilot from a QA/QC (no field matching beside the database): a new
+    ''' import window loads the .vat and turns autopilot on, with the field autopilot left off.
+    ''' </summary>
+    <Fact>
+    Public Sub AutopilotSavedFromAQaQcLoadsAgain()
+        Dim strDB As String = NewDataset("QaPilot")
+        SetUpAsEpiphiny(strDB)
+        ' The autopilot template is read from Templates beside ValiTest.dll.
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim tAutoPilot As Type = GetGlobal("g_FieldAutoPilot").GetType()
+        SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
+        SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Dim strVat As String = Path.Combine(Path.GetDirectoryName(strDB), "Monthly.vat")
+        actOnForm = Function(f As Form) AnswerFileDialog(f, strVat)
+        CallPrivate(frm, "btnSaveAutoPilot_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        frm.Dispose()
+        Assert.Contains("saved successfully", Assert.Single(lstMessages))
+
+        lstMessages.Clear()
+        Dim frmMain As New ValiTest.frmMain_ValiTest(New Form)
+        CallPrivate(frmMain, "ApplyAutopilot", strVat)
+        frmMain.Dispose()
+        Assert.Empty(lstMessages)
+        Assert.True(CBool(tAutoPilot.GetField("Enabled").GetValue(GetGlobal("g_RunAutoPilot"))))
+        Assert.False(CBool(tAutoPilot.GetField("Enabled").GetValue(GetGlobal("g_FieldAutoPilot"))))
+        SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
+        SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
+    End Sub
+
 End Class
