@@ -578,8 +578,8 @@ Public Class frmFormatting
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         UserNextAction = "Back"
 
-        ' Just hide this form so the data stays current (in case they move forward again)
-        Me.Hide()
+        ' A closed modal dialog keeps its data (in case they move forward again)
+        Me.Close()
 
     End Sub
 
@@ -616,8 +616,8 @@ Public Class frmFormatting
                 ' Ready to move on
                 UserNextAction = "Next"
 
-                ' Just hide this form so the data stays current (in case they move backwards again)
-                Me.Hide()
+                ' A closed modal dialog keeps its data (in case they move backwards again)
+                Me.Close()
             End If
         Catch ex As Exception
             MessageBox.Show("System failed: " & vbCrLf & Err.Description, "System Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)

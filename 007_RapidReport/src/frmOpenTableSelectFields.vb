@@ -318,8 +318,9 @@ Public Class frmOpenTableSelectFields
 
     Private Sub GotoNextStep()
         UserNextAction = "Next"
-        ' Hide keeps the form loaded so the caller can read UserNextAction.
-        Me.Hide()
+        ' A closed modal dialog stays loaded, so the caller can read UserNextAction. (Under Mono a
+        ' dialog ended by Hide the first time it is shown leaves the other windows disabled.)
+        Me.Close()
     End Sub
 #End Region
 

@@ -379,10 +379,10 @@ Public Class frmSetupColumn_Step2
             If WriteBackXML_Step2(g_strStep2Path) Then
                 'Next Screen
                 UserNextAction = "Next"
-                ' Hide rather than Close keeps the form alive for the caller to read
-                ' UserNextAction. When the write fails, UserNextAction keeps its earlier value,
-                ' CloseAll unless something changed it.
-                Me.Hide()
+                ' A closed modal dialog stays alive for the caller to read UserNextAction.
+                ' When the write fails, UserNextAction keeps its earlier value, CloseAll unless
+                ' something changed it.
+                Me.Close()
             Else
                 'Stay on the same screen
                 'Do nothing, the caller would look at the action
@@ -396,7 +396,7 @@ Public Class frmSetupColumn_Step2
 
     Private Sub btnBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBack.Click
         UserNextAction = "Back"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpen.Click

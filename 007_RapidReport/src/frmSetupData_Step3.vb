@@ -356,7 +356,7 @@ Public Class frmSetupData_Step3
             Me.UserNextAction = "Next"
             Me.TotalOtherPivot = lstOtherPivotData.Items.Count
             Me.UsingFirstReturn = optFirst.Checked
-            Me.Hide()
+            Me.Close()
             Exit Sub
         Catch exError As Exception
 
@@ -365,7 +365,7 @@ Public Class frmSetupData_Step3
 
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         Me.UserNextAction = "Back"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

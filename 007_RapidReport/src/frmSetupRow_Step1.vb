@@ -256,7 +256,7 @@ Public Class frmSetupRow_Step1
 
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         UserNextAction = "Back"
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -271,7 +271,7 @@ Public Class frmSetupRow_Step1
             ' succeeds.
             If WriteBackXML_Step1(g_strStep1Path) = True Then
                 UserNextAction = "Next"
-                Me.Hide()
+                Me.Close()
             End If
         Catch ex As Exception
 

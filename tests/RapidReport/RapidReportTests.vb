@@ -341,12 +341,17 @@ Public Class RapidReportTests
                                End If
                                Return True
                            End Function
+            Dim frmHost As New Form
+            frmHost.Show()
             Dim frmMain As New RapidReport.frmMain_RR
             frmMain.GivenDBPath = strDb
             frmMain.GivenTableName = "tSales"
             frmMain.OpenedAsDLL = True
             CallForm(frmMain, "GoNextStepAsDll")
             Assert.Empty(objWatch.Messages)
+            ' The step dialogs, ended one after another, leave the other windows answering.
+            Assert.True(frmHost.Enabled)
+            frmHost.Close()
             Dim strSheet As String = ""
             For Each dr As DataRow In Query(strXls, "SELECT * FROM Sheet1").Rows
                 strSheet &= String.Join(";", Array.ConvertAll(dr.ItemArray, Function(o) o.ToString)) & "/"
