@@ -256,7 +256,11 @@ Namespace Global.System.Data.OleDb
                 Case "STR"
                     Dim dblValue As Double = JetValues.ToNumber(a(0))
                     Return If(dblValue >= 0, " ", "") & dblValue.ToString(CultureInfo.InvariantCulture)
-                Case "CSTR" : Return JetValues.ToText(a(0))
+                Case "CSTR"
+                    ' A date (kept as its text here) becomes text the way Jet writes it, so the column is text, not a date.
+                    Dim strText As String = JetValues.ToText(a(0))
+                    If strText.Length >= 10 AndAlso strText(4) = "-"c AndAlso JetValues.TryDate(strText, d) Then Return JetValues.Format(d, "General Date")
+                    Return strText
                 Case "CDBL", "CSNG", "CCUR", "CDEC" : Return JetValues.ToNumber(a(0))
                 Case "CINT", "CLNG" : Return CLng(Math.Round(JetValues.ToNumber(a(0)), MidpointRounding.ToEven))
                 Case "CBYTE" : Return CLng(Math.Round(JetValues.ToNumber(a(0)), MidpointRounding.ToEven))

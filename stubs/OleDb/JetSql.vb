@@ -899,6 +899,15 @@ Namespace Global.System.Data.OleDb
             Next
             Dim aResult As New List(Of JetToken)(aSelect)
             aResult.InsertRange(iFrom, aCols)
+            ' ORDER BY names the fields, also where a row heading takes a field's name
+            ' (cStr([SampleDate]) AS SampleDate); SQLite would sort by the heading, but a name with
+            ' a unary + is looked up among the fields first.
+            Dim iOrder As Integer = FindWord(aResult, iFrom, aResult.Count, "ORDER")
+            If iOrder > 0 Then
+                For k As Integer = aResult.Count - 1 To iOrder + 2 Step -1
+                    If aResult(k).IsName AndAlso (k = iOrder + 2 OrElse aResult(k - 1).Kind = JetTokenKind.Comma) Then aResult.Insert(k, New JetToken(JetTokenKind.Op, "+"))
+                Next
+            End If
             Return aResult
         End Function
 #End Region

@@ -194,9 +194,11 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>On the opened window too, where a Filter/Flag box unchecked checks its partner.</summary>
     <Fact>
     Public Sub QueryWindow_ClearAllResetsOrderFiltersOthersAndDepth()
-        Using frmQuery As New EPIPHINY.frmQueryMainNew2
+        MakeDataset("ClearAll")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
             Ctl(frmQuery, "lblO1").Text = "1"
             Ctl(frmQuery, "lblAD2").Text = "DESC"
             Ctl(frmQuery, "chkFilterModifier").Checked = True
@@ -206,6 +208,7 @@ Public Class QueryTests
             Assert.Equal("", Ctl(frmQuery, "lblO1").Text)
             Assert.Equal("ASC", Ctl(frmQuery, "lblAD2").Text)
             Assert.False(Ctl(frmQuery, "chkFilterModifier").Checked)
+            Assert.False(Ctl(frmQuery, "chkFlagModifier").Checked)
             Assert.Equal("", Ctl(frmQuery, "txtSetNumMax").Text)
             Assert.Equal("", Ctl(frmQuery, "txtDepthTop").Text)
         End Using
@@ -486,6 +489,7 @@ Public Class QueryTests
                         Ctl(frmValues, "btnClose").PerformClick()
                     End Sub)
                 Click(frmQuery, "lblFFNameQualifier_DoubleClick")
+                Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
                 Assert.Equal("Multiple Selection", CType(Ctl(frmQuery, "cboFFValueQualifier"), ComboBox).SelectedItem)
                 Ctl(frmQuery, "chkFlagQualifier").Checked = True
                 Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
@@ -804,7 +808,10 @@ Public Class QueryTests
         Assert.Equal(6, dst.Tables("CurrentQueryResult").Rows.Count)
     End Sub
 
-    ''' <summary>CSV through the text export options (header, delimiter chosen there).</summary>
+    ''' <summary>
+    ''' CSV through the text export options (header, delimiter chosen there) with the selected
+    ''' columns: the first column, the key, is in the header as in every row, checked or not.
+    ''' </summary>
     <Fact>
     Public Sub Export_CsvWritesHeaderAndRows()
         MakeDataset("ExportCsv")
@@ -817,12 +824,14 @@ Public Class QueryTests
                     Ctl(frmText, "btnNext").PerformClick()
                 End Sub)
             objWatcher.Files.Enqueue(strFile)
+            Assert.True(Ctl(frmResult, "cmnuExportSelectionOnly").Checked)
+            Dim chklstFields As CheckedListBox = Ctl(frmResult, "chklstFields")
+            For i As Integer = 0 To chklstFields.Items.Count - 1
+                If {"SampleLocation", "Parameter"}.Contains(CType(chklstFields.Items(i), EltaTix.clsTableField).FieldName) Then chklstFields.SetItemChecked(i, False)
+            Next
             Click(frmResult, "cmnuExportToCSV_Click")
         End Using
-        Dim aLines() As String = File.ReadAllLines(strFile)
-        Assert.Equal(3, aLines.Length)
-        Assert.Contains("SampleLocation", aLines(0))
-        Assert.Contains("MW-2", aLines(2))
+        Assert.Equal({"SampleLocation,NumericResult", "MW-1,10", "MW-2,20"}, File.ReadAllLines(strFile))
     End Sub
 
     ''' <summary>Access: a new database from the DummyTable template holding the result as a table.</summary>
@@ -1029,14 +1038,19 @@ Public Class QueryTests
 
     ''' <summary>
     ''' Trends analysis copies the result into a table named by the window and opens a tab per
-    ''' location (rows = trips, columns = dates); the date groups set there split the trips in two
-    ''' and the location's link adds their rank sums and opens the look-up table.
+    ''' location (rows = sample dates, a column per parameter) with its chart of the dates; the
+    ''' date groups set there split the dates in two and each location's link ranks the results
+    ''' and adds the rank sums of both groups (a rising, a mixed and a falling well).
     ''' </summary>
     <Fact>
-    Public Sub Trends_GroupsAndRankSumsPerLocation()
+    Public Sub Trends_RanksAndRankSumsPerLocation()
         Dim strPath As String = MakeDataset("Trends")
-        For i As Integer = 1 To 6
-            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult, CustomFlag) VALUES (@p0, 'MW-1', 'Benzene', @p1, @p2)", New Date(2021, i, 1).ToString("yyyy-MM-dd HH:mm:ss"), CStr(i), "T" & i)
+        Dim aValues As New Dictionary(Of String, Integer()) From {{"BH-01", {1, 2, 3, 4, 5, 6, 7, 8}}, {"BH-02", {4, 7, 2, 6, 5, 1, 8, 3}}, {"BH-03", {8, 7, 6, 5, 4, 3, 2, 1}}}
+        For Each kv As KeyValuePair(Of String, Integer()) In aValues
+            For i As Integer = 0 To 7
+                Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult, CustomFlag) VALUES (@p0, @p1, 'Arsenic', @p2, @p3)",
+                     New Date(2019, 1, 15).AddMonths(3 * i).ToString("yyyy-MM-dd HH:mm:ss"), kv.Key, (kv.Value(i) * 1.5).ToString(Globalization.CultureInfo.InvariantCulture), CStr(i + 1))
+            Next
         Next
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE CustomFlag IS NOT NULL")
             frmResult.QueryCurrent.SQL_Where = " WHERE CustomFlag IS NOT NULL"
@@ -1044,23 +1058,30 @@ Public Class QueryTests
             Dim frmTrends As EPIPHINY.frmTrendsAnalysis = Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysis).FirstOrDefault()
             Assert.True(frmTrends IsNot Nothing, String.Join(" / ", objWatcher.Messages))
             Try
-                Dim tabTrends As TabControl = Ctl(frmTrends, "TabControl1")
-                Assert.Equal({"MW-1"}, tabTrends.TabPages.Cast(Of TabPage).Skip(1).Select(Function(t) t.Text).ToArray())
+                Application.DoEvents()
+                Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+                Dim objChart As Gigasoft.ProEssentials.Pego = CType(Ctl(frmTrends, "aChartCollection"), ArrayList)(1)
+                Assert.Equal(8, objChart.PeData.Points)
+                Assert.Equal(New Date(2020, 10, 15).ToOADate(), objChart.PeData.X(0, 7))
+                Assert.Equal(1.5 * 7, objChart.PeData.Y(0, 1))
                 objWatcher.Answers.Add("frmTrendsAnalysisSetDateGroup",
                     Sub(frmGroups)
                         Click(frmGroups, "cmnuDefault_Click")
                         Ctl(frmGroups, "btnOK").PerformClick()
                     End Sub)
                 Click(frmTrends, "SetTrendsAnalysisGroupToolStripMenuItem_Click")
-                Dim lnkMW1 As LinkLabel = CType(Ctl(frmTrends, "aLinkLabelsCollection"), ArrayList)(0)
-                CallForm(frmTrends, "LinkLabel_LinkClicked", lnkMW1, Nothing)
-                Dim dtbMW1 As DataTable = CType(CType(Ctl(frmTrends, "aDatagridViewCollection"), ArrayList)(0), DataGridView).DataSource
-                Assert.Equal(8, dtbMW1.Rows.Count)
-                Assert.Equal("RANK SUM of N2 (3)", dtbMW1.Rows(6)(0).ToString)
-                Assert.Equal("RANK SUM of N1 (3)", dtbMW1.Rows(7)(0).ToString)
-                Dim frmLookup As EPIPHINY.frmTrendsAnalysisLookupTable = Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysisLookupTable).First()
-                Assert.True(CType(Ctl(frmLookup, "DataGridView1"), DataGridView).Rows.Count > 0)
-                frmLookup.Close()
+                Dim aSums As New List(Of String)
+                For i As Integer = 0 To 2
+                    objWatcher.Messages.Clear()
+                    CallForm(frmTrends, "LinkLabel_LinkClicked", CType(Ctl(frmTrends, "aLinkLabelsCollection"), ArrayList)(i), Nothing)
+                    Dim strRanks As String = objWatcher.Messages.First(Function(m) m.Contains("RANK as"))
+                    aSums.Add(String.Join(",", Text.RegularExpressions.Regex.Matches(strRanks, "RANK as (\S+) ").Cast(Of Text.RegularExpressions.Match).Take(8).Select(Function(m) m.Groups(1).Value)))
+                    Dim dtb As DataTable = CType(CType(Ctl(frmTrends, "aDatagridViewCollection"), ArrayList)(i), DataGridView).DataSource
+                    Assert.Equal({"RANK SUM of N2 (4)", "RANK SUM of N1 (4)"}, {dtb.Rows(8)(0).ToString, dtb.Rows(9)(0).ToString})
+                    aSums.Add(dtb.Rows(9)(1).ToString & "/" & dtb.Rows(8)(1).ToString)
+                Next
+                Assert.Equal({"1,2,3,4,5,6,7,8", "10/26", "4,7,2,6,5,1,8,3", "19/17", "8,7,6,5,4,3,2,1", "26/10"}, aSums.ToArray())
+                Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysisLookupTable).First().Close()
             Finally
                 frmTrends.Close()
             End Try

@@ -118,23 +118,28 @@ Partial Public Class frmQueryMainNew2
     ''' </summary>
     Private Sub ClearFilters()
         Dim chk As CheckBox
+        ' The boxes are unchecked with the flag off, so the Filter/Flag pair handlers do not check
+        ' the partner box again.
+        Dim blnNowState As Boolean = blnAllControlStartReactNow
+        blnAllControlStartReactNow = False
         For Each chk In New CheckBox() {chkFilterModifier, chkFilterQualifier, chkFilterSource, chkFilterCustomFlag, chkFilterField1, chkFilterField2, _
                                         chkFlagModifier, chkFlagQualifier, chkFlagSource, chkFlagCustomFlag, chkFlagField1, chkFlagField2, _
                                         chkNullModifier, chkNullQualifier, chkNullSource, chkNullCustomFlag, chkNullField1, chkNullField2}
             chk.Checked = False
         Next
+        blnAllControlStartReactNow = blnNowState
         Dim cbo As ComboBox
         For Each cbo In New ComboBox() {cboFFValueModifier, cboFFValueQualifier, cboFFValueSource, cboFFValueCustomFlag}
             ResetFixedField(cbo)
         Next
         ClearFlexibleField(cboFFFieldName1, cboFFFieldValue1)
         ClearFlexibleField(cboFFFieldName2, cboFFFieldValue2)
-        aPreviousSelectionFixed1 = Nothing
-        aPreviousSelectionFixed2 = Nothing
-        aPreviousSelectionFixed3 = Nothing
-        aPreviousSelectionFixed4 = Nothing
-        aPreviousSelectionFlexible1 = Nothing
-        aPreviousSelectionFlexible2 = Nothing
+        aPreviousSelectionFixed1.Clear()
+        aPreviousSelectionFixed2.Clear()
+        aPreviousSelectionFixed3.Clear()
+        aPreviousSelectionFixed4.Clear()
+        aPreviousSelectionFlexible1.Clear()
+        aPreviousSelectionFlexible2.Clear()
     End Sub
 
     Private Sub ClearFlexibleField(ByVal cboName As ComboBox, ByVal cboValue As ComboBox)
@@ -223,12 +228,12 @@ Partial Public Class frmQueryMainNew2
 
     Private Sub cmnuResetSingleField_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuResetSingleField.Click
         Select Case CStr(ctxSelectFFField.Tag)
-            Case "1" : ResetFixedField(cboFFValueModifier) : aPreviousSelectionFixed1 = Nothing
-            Case "2" : ResetFixedField(cboFFValueQualifier) : aPreviousSelectionFixed2 = Nothing
-            Case "3" : ResetFixedField(cboFFValueSource) : aPreviousSelectionFixed3 = Nothing
-            Case "4" : ResetFixedField(cboFFValueCustomFlag) : aPreviousSelectionFixed4 = Nothing
-            Case "5" : ClearFlexibleField(cboFFFieldName1, cboFFFieldValue1) : aPreviousSelectionFlexible1 = Nothing
-            Case "6" : ClearFlexibleField(cboFFFieldName2, cboFFFieldValue2) : aPreviousSelectionFlexible2 = Nothing
+            Case "1" : ResetFixedField(cboFFValueModifier) : aPreviousSelectionFixed1.Clear()
+            Case "2" : ResetFixedField(cboFFValueQualifier) : aPreviousSelectionFixed2.Clear()
+            Case "3" : ResetFixedField(cboFFValueSource) : aPreviousSelectionFixed3.Clear()
+            Case "4" : ResetFixedField(cboFFValueCustomFlag) : aPreviousSelectionFixed4.Clear()
+            Case "5" : ClearFlexibleField(cboFFFieldName1, cboFFFieldValue1) : aPreviousSelectionFlexible1.Clear()
+            Case "6" : ClearFlexibleField(cboFFFieldName2, cboFFFieldValue2) : aPreviousSelectionFlexible2.Clear()
         End Select
     End Sub
 

@@ -236,13 +236,12 @@ Partial Public Class frmQueryMainNew2
     Private m_blnTblDataChanged As Boolean
 
     ''' <summary>
-    ''' Six independent lists; the two flexible ones start empty, the fixed ones are Nothing until created. Filling one
-    ''' does not affect the others.
+    ''' Six independent lists, all starting empty. Filling one does not affect the others.
     ''' </summary>
-    Private aPreviousSelectionFixed1 As ArrayList
-    Private aPreviousSelectionFixed2 As ArrayList
-    Private aPreviousSelectionFixed3 As ArrayList
-    Private aPreviousSelectionFixed4 As ArrayList
+    Private aPreviousSelectionFixed1 As New ArrayList
+    Private aPreviousSelectionFixed2 As New ArrayList
+    Private aPreviousSelectionFixed3 As New ArrayList
+    Private aPreviousSelectionFixed4 As New ArrayList
     Private aPreviousSelectionFlexible1 As New ArrayList
     Private aPreviousSelectionFlexible2 As New ArrayList
 

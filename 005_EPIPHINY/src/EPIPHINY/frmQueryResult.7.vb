@@ -107,7 +107,8 @@ Partial Public Class frmQueryResult
                 ' dtbResult.Columns. Rows(0) needs at least one grid row, which the empty check
                 ' above requires.
                 strFieldNameLook = DataGridView1.Rows(0).Cells(lngRowIndex).OwningColumn.Name
-                If FieldIsSelectedByUser(strFieldNameLook) = True Then
+                ' Column 0, the key, is written in every row, so it is taken as selected.
+                If lngRowIndex = 0 OrElse FieldIsSelectedByUser(strFieldNameLook) = True Then
                     '29 AUG 2005
                     arySelectedIndicator(lngRowIndex) = True
                 Else
@@ -122,7 +123,7 @@ Partial Public Class frmQueryResult
             If blnUsingHeaderForExport = True Then
                 ' intSelectedField counts the header names written so far, so the delimiter goes
                 ' before every name except the first. Header names are wrapped in the text
-                ' qualifier, and only checked columns appear, column 0 included.
+                ' qualifier: column 0 and the checked columns, as in the rows.
                 intSelectedField = 0
                 For lngRowIndex = 0 To dtbResult.Columns.Count - 1
                     strFieldNameLook = DataGridView1.Rows(0).Cells(lngRowIndex).OwningColumn.Name

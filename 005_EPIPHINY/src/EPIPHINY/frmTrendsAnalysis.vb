@@ -161,28 +161,28 @@ Public Class frmTrendsAnalysis
                 NewPego.Name = "PegoAll_" & strCurrentLocationName
                 NewPego.Size = New System.Drawing.Size(581, 138)
                 ' The chart's Tag holds the grid column currently plotted; 1 matches the column
-                ' drawn at the end of this iteration.
+                ' drawn when the form is shown.
                 NewPego.Tag = 1
 
                 Me.aChartCollection.Add(NewPego)
 
 
-                ' Crosstab with one row per trip-or-magic-number value, converted to text so it
-                ' lands in column 0. There is one column per distinct sample date-time, holding
-                ' the first text result. Quotes in the location name are doubled for the string
-                ' literal. Row position j is what the sample date lists index by, so the ORDER BY
-                ' decides group membership.
+                ' Crosstab with one row per sample date-time, converted to text so it lands in
+                ' column 0. There is one column per parameter, holding the first text result.
+                ' Quotes in the location name are doubled for the string literal. Row position j
+                ' is what the sample date lists index by, so the ORDER BY decides group
+                ' membership.
                 strSqlString = "TRANSFORM First([" & _
                 modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Text_Result) & _
                 "]) AS FirstOfTextResult " & _
-                " SELECT cStr([" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Trip_Or_Magic_Number) & "]) AS " & _
-                modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Trip_Or_Magic_Number) & _
+                " SELECT cStr([" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & "]) AS " & _
+                modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & _
                 " FROM " & Me.UserTrendsDataTableName & _
                 " WHERE [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Location) & "] = '" & Replace(strCurrentLocationName, "'", "''") & "' " & _
-                "GROUP BY [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Trip_Or_Magic_Number) & "] " & _
-                " ORDER BY [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Trip_Or_Magic_Number) & "], [" & _
-                modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & "] " & _
-                " PIVOT [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & "]"
+                "GROUP BY [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & "] " & _
+                " ORDER BY [" & modTableStructure.astrReservedFieldTranslated_tData(tData.fld_Sample_DateTime) & "], [" & _
+                modTableStructure.astrReservedFieldTranslated_tData(tData.Parameter) & "] " & _
+                " PIVOT [" & modTableStructure.astrReservedFieldTranslated_tData(tData.Parameter) & "]"
 
 
                 ' The same adapter is reused for each location, with a new select command each
@@ -201,16 +201,6 @@ Public Class frmTrendsAnalysis
                 NewTableLayoutPanel.ResumeLayout(False)
                 NewTableLayoutPanel.PerformLayout()
                 Me.TabControl1.TabPages.Add(NewTabPage)
-
-                ' Starts on column 1, the first pivot column, since column 0 is the row key.
-                Me.GrawProfileChart(NewPego, strCurrentLocationName, NewDataGridView, 1)
-
-                Dim col As DataGridViewColumn
-                ' Sorting stays off so grid row j keeps matching item j of the sample date lists.
-                ' Header clicks choose the chart column instead.
-                For Each col In NewDataGridView.Columns
-                    col.SortMode = DataGridViewColumnSortMode.NotSortable
-                Next
             Next i
 
             Me.TabControl1.ResumeLayout()
@@ -226,6 +216,25 @@ Public Class frmTrendsAnalysis
         End Try
 
 
+    End Sub
+
+    ''' <summary>
+    ''' The grids have their columns only once the form is shown (under Mono they appear after
+    ''' Load), so each location's chart is drawn here.
+    ''' </summary>
+    Private Sub frmTrendsAnalysis_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Dim i As Integer
+        For i = 0 To Me.aDatagridViewCollection.Count - 1
+            ' Starts on column 1, the first pivot column, since column 0 is the row key.
+            Me.GrawProfileChart(Me.aChartCollection(i), Me.UserLocationCollection(i).ToString, Me.aDatagridViewCollection(i), 1)
+
+            Dim col As DataGridViewColumn
+            ' Sorting stays off so grid row j keeps matching item j of the sample date lists.
+            ' Header clicks choose the chart column instead.
+            For Each col In Me.aDatagridViewCollection(i).Columns
+                col.SortMode = DataGridViewColumnSortMode.NotSortable
+            Next
+        Next i
     End Sub
 
     ''' <summary>
