@@ -82,3 +82,20 @@ Friend Module Reach
         End Using
     End Function
 End Module
+
+''' <summary>The EPIPHINY tests share the program's modules, so they run one after another.</summary>
+<Xunit.CollectionDefinition("EPIPHINY")>
+Public Class EpiphinyCollection
+    Implements Xunit.ICollectionFixture(Of DocumentsFolders)
+End Class
+
+''' <summary>The start's configuration object looks for &lt;Documents&gt;\EPIPHINY and its folders:
+''' made once, before the first EPIPHINY test of any class.</summary>
+Public Class DocumentsFolders
+    Public Sub New()
+        Dim strRoot As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "EPIPHINY")
+        For Each strSub As String In {"System", "Projects", "WorkLog", "Temp"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(strRoot, strSub))
+        Next
+    End Sub
+End Class

@@ -58,11 +58,6 @@ Public Class StartTests
     End Class
 
     Public Sub New()
-        ' The configuration object of the start looks for &lt;Documents&gt;\EPIPHINY and its folders.
-        Dim strRoot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "EPIPHINY")
-        For Each strSub As String In {"System", "Projects", "WorkLog", "Temp"}
-            Directory.CreateDirectory(Path.Combine(strRoot, strSub))
-        Next
         SetG("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
         Config().DefaultUserInterfaceTemplate = Path.Combine(NewFolder(), "MainUITemplate.xml")
         Config().DefaultConfigTemplatePath = Path.Combine(NewFolder(), "Epiphiny.xml")
