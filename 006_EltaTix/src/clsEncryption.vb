@@ -129,7 +129,12 @@ Public NotInheritable Class clsEncryption
             strRetunrWholeString = MakeRandomString(64)
 
             Dim sysRan As New System.Random
-            strRetunrKeyPosition = sysRan.Next(10000000, 99999999).ToString
+            ' One position from 1 to 8 in each block of 8 characters: a 0 or 9 would put the key's
+            ' character into the next block, where the next one could overwrite it.
+            strRetunrKeyPosition = ""
+            For intI = 1 To 8
+                strRetunrKeyPosition &= sysRan.Next(1, 9).ToString
+            Next
 
             'ie. 76581768
             Dim intAssignedKeyIndex As Integer = 0

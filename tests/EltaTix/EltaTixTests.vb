@@ -159,6 +159,24 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub DefaultTrialThatEltaTixWritesReadsBackEveryTime()
+        ' The default trial is written with random key positions; each one written must read back,
+        ' or the program stops at its start with "System Error (Error# H001)".
+        Dim objReg As New EltaTix.clsObviroSimpleReg(False)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim strElf As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".elf")
+        Dim miRead As Reflection.MethodInfo = GetType(EltaTix.clsObviroSimpleReg).GetMethod("ReadLicenseFile", flags)
+        ' An empty licence file is refused; the reader has then taken the trial's name as its key.
+        IO.File.WriteAllText(strElf, "")
+        Assert.False(CBool(miRead.Invoke(objReg, {strElf})))
+        For i As Integer = 1 To 60
+            Assert.True(CBool(GetType(EltaTix.clsObviroSimpleReg).GetMethod("CreateDefaultELF", flags).Invoke(objReg, {strElf})))
+            Assert.True(CBool(miRead.Invoke(objReg, {strElf})), "trial " & i)
+        Next
+        IO.File.Delete(strElf)
+    End Sub
+
+    <Fact>
     Public Sub LicenceDialogsKeepTheChecksInForce()
         ' Without a licence file beside EltaTix the licence class asks for one (frmOpenELF); the
         ' user takes the default trial, which EltaTix writes itself. The activation dialog then
