@@ -368,6 +368,23 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>The depth options copy tSampleCollection from an EPIPHINY dataset into the working
+    ''' database (the shipped template) and fill the imported rows from it.</summary>
+    <Fact>
+    Public Sub DepthOptionsFillTheImportFromTheDatasetsSampleCollection()
+        Dim strSource As String = NewDataset("Site")
+        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strSource), "Work.mdb")
+        Dim strBin As String = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)
+        File.Copy(Path.Combine(strBin, "Templates", "template.mdb"), strDB)
+        File.Copy(Path.Combine(strBin, "Templates", "Demo.mdb"), strSource, True)
+        Scalar(strSource, "INSERT INTO tSampleCollection (SampleId, SiteID, LayerTop, LayerBottom, Workby, ""Date"") VALUES ('S-1', 'MW-9', 2, 4, 'JD', '2020-03-04 00:00:00')")
+        Scalar(strDB, "CREATE TABLE tImport (ID INTEGER PRIMARY KEY, FieldSampleID TEXT, SampBegDepth DOUBLE, SampEndDepth DOUBLE, SampleLocation TEXT, SampledBy TEXT, SampleDate DATETIME); INSERT INTO tImport (FieldSampleID) VALUES ('S-1')")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As New ValiTest.frmLocationMoreOptions With {.InputDataTableName = "tImport", .CurrentWorkingOnDatabasePath = strDB}
+        Assert.True(CBool(CallPrivate(frm, "ReadDepthInfoFromSampleCollection", strSource, "")), String.Join(" | ", lstMessages))
+        Assert.Equal("MW-9 2.0 4.0 JD", CStr(Scalar(strDB, "SELECT SampleLocation || ' ' || SampBegDepth || ' ' || SampEndDepth || ' ' || SampledBy FROM tImport")))
+    End Sub
+
     ''' <summary>
     ''' Make new parameter on the tData of the shipped template (as the imports make it): the
     ''' results are joined by location to a table of another Access file and the formula is
