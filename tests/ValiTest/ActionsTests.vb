@@ -37,12 +37,7 @@ Partial Public Class ValiTestTests
         frmEditor.Dispose()
 
         CType(GetGlobal("g_strINIOriginals"), String())(6) = strSaved
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
         Find(Of TabControl)(frm, "TabControl_dataChecker_savedActions").SelectedIndex = 1
         Find(Of ComboBox)(frm, "cboActionGroup").SelectedIndex = 0
@@ -67,12 +62,7 @@ Partial Public Class ValiTestTests
         SetUpAsEpiphiny(strDB)
         Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
         CType(GetGlobal("g_strINIOriginals"), String())(6) = Nothing
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
         objOperation.FieldValidValue = "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'"
         objOperation.FieldDescription = "Water to GW"

@@ -66,12 +66,7 @@ Partial Public Class ValiTestTests
         Dim strDB As String = NewDataset("Checker")
         Scalar(strDB, "UPDATE tData SET SampleLocation = 'MW' || char(10) || '-3' WHERE ID = 1")
         SetUpAsEpiphiny(strDB)
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
         Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboSelectedFieldFromDB")
         cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "SampleLocation")

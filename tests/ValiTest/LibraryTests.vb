@@ -13,12 +13,7 @@ Partial Public Class ValiTestTests
         Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
         Assert.True(CBool(tLibrary.GetMethod("SaveParameterGroupSingle").Invoke(Nothing, New Object() {New ArrayList(aobjParameters), True, strLibrary})))
         objPV.LibraryParameterTemplatePath = strLibrary
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Return frm
     End Function
 

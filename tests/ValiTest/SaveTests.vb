@@ -27,12 +27,7 @@ Partial Public Class ValiTestTests
         Dim strDB As String = NewDataset("Saved")
         Scalar(strDB, "ALTER TABLE tData RENAME TO tblData_User; CREATE TABLE tData AS SELECT * FROM tblData_User WHERE 0; CREATE TABLE tSystem (Category TEXT, Qualifier TEXT, Data TEXT, Modifier1 TEXT, Modifier2 TEXT, Modifier3 TEXT)")
         SetUpAsEpiphiny(strDB)
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tblData_User"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tblData_User")
         Dim strLog As String = Path.Combine(Path.GetDirectoryName(strDB), "Report.log")
         actOnForm = Function(f As Form) AnswerFileDialog(f, strLog)
         CallPrivate(frm, "btnSaveLog_Click", Nothing, EventArgs.Empty)
@@ -68,12 +63,7 @@ Partial Public Class ValiTestTests
         Dim tAutoPilot As Type = GetGlobal("g_FieldAutoPilot").GetType()
         SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
         SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Dim strVat As String = Path.Combine(Path.GetDirectoryName(strDB), "Monthly.vat")
         actOnForm = Function(f As Form) AnswerFileDialog(f, strVat)
         CallPrivate(frm, "btnSaveAutoPilot_Click", Nothing, EventArgs.Empty)

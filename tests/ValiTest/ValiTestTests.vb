@@ -112,6 +112,17 @@ Partial Public Class ValiTestTests
         End With
     End Sub
 
+    ' The report as 005 opens it on a table of the dataset.
+    Private Shared Function ShowReport(ByVal strDBPath As String, ByVal strTable As String) As ValiTest.frmReport
+        Dim frm As New ValiTest.frmReport(New Form)
+        frm.CurrentWorkingOnDatabasePath = strDBPath
+        frm.InputDataTableName = strTable
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
     Private Shared Function Find(Of T As Control)(ByVal frm As Form, ByVal strName As String) As T
         Return CType(frm.Controls.Find(strName, True)(0), T)
     End Function
@@ -173,12 +184,7 @@ Partial Public Class ValiTestTests
     Public Sub ReportRenamesAParameterOfTheDataset()
         Dim strDB As String = NewDataset("Rename")
         SetUpAsEpiphiny(strDB)
-        Dim frm As New ValiTest.frmReport(New Form)
-        frm.CurrentWorkingOnDatabasePath = strDB
-        frm.InputDataTableName = "tData"
-        frm.OutSideCallToInitializeAll("")
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Dim lst As ListBox = Find(Of ListBox)(frm, "lstParameterFromDB")
         lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ParameterName = "Toluene")
         Assert.Equal("Toluene", Find(Of Label)(frm, "lblSelectedParameterFrom").Text)
