@@ -282,9 +282,16 @@ Partial Public Class frmFieldMatching
 
         Me.Visible = False
         ' The progress window runs modally on its own thread while the report form is built and
-        ' loaded. The thread object is handed to frmReport.
+        ' loaded. The thread object is handed to frmReport. Under Mono, text drawn by two threads at
+        ' once corrupts the memory of its text library, so there the window opens on this thread.
         Dim thread1 As System.Threading.Thread = New System.Threading.Thread(AddressOf Me.OpenTheProgressWindow)
-        thread1.Start()
+        If Type.GetType("Mono.Runtime") Is Nothing Then
+            thread1.Start()
+        Else
+            Dim frmProcessingDialog As New frmProcessing
+            frmProcessingDialog.Show()
+            frmProcessingDialog.Refresh()
+        End If
 
         Dim strTemp As String = ""
         Dim frmReportDialog As New frmReport(thread1)

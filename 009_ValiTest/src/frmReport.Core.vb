@@ -194,9 +194,10 @@ Partial Public Class frmReport
             ' The progress window that frmFieldMatching started for the loading ends here. It is
             ' closed on its own thread and its thread left to end: under Mono an aborted
             ' ShowDialog leaves every other window disabled. This window's own ShowDialog has
-            ' disabled it too, and a disabled form ignores Close.
+            ' disabled it too, and a disabled form ignores Close. Under Mono the thread is not started
+            ' and the window is on this thread.
             Try
-                If trdProgressFromParent IsNot Nothing AndAlso trdProgressFromParent.IsAlive Then
+                If trdProgressFromParent IsNot Nothing AndAlso (trdProgressFromParent.IsAlive OrElse trdProgressFromParent.ThreadState = Threading.ThreadState.Unstarted) Then
                     For Each frmOpen As Form In Application.OpenForms
                         If TypeOf frmOpen Is frmProcessing Then
                             frmOpen.Invoke(New MethodInvoker(Sub()
@@ -206,8 +207,7 @@ Partial Public Class frmReport
                             Exit For
                         End If
                     Next
-                    trdProgressFromParent.Join(5000)
-                    If trdProgressFromParent.IsAlive Then trdProgressFromParent.Abort()
+                    If trdProgressFromParent.IsAlive AndAlso Not trdProgressFromParent.Join(5000) Then trdProgressFromParent.Abort()
                 End If
             Catch exThread As Exception
             End Try

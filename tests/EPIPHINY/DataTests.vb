@@ -75,6 +75,7 @@ Public Class DataTests
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                WaitForFolderList(objForm)
                 If TypeOf objForm Is EltaTix.frmOpenELF Then
                     ' No licence file beside EltaTix: the user takes the default trial, which
                     ' EltaTix writes itself.

@@ -45,6 +45,7 @@ Public Class QueryTests
             ' Only the topmost modal window is answered: the ones below wait for it.
             Dim objForm As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal)
             If objForm IsNot Nothing Then
+                WaitForFolderList(objForm)
                 Dim fi As FieldInfo = objForm.GetType().GetField("msgbox_text", Flags)
                 Messages.Add(objForm.GetType().Name & ": " & objForm.Text & If(fi Is Nothing, "", " | " & CStr(fi.GetValue(objForm))))
                 Dim btnSave As Button = Find(Of Button)(objForm, Function(b) b.Text = "Save" OrElse b.Text = "Open")

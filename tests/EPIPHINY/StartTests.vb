@@ -34,6 +34,7 @@ Public Class StartTests
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
                 If Not objForm.Modal Then Continue For
+                WaitForFolderList(objForm)
                 If TypeOf objForm Is EltaTix.frmOpenELF Then
                     ' No licence file beside EltaTix: the user takes the default trial, which EltaTix writes itself.
                     CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True

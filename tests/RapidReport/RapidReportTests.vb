@@ -57,6 +57,7 @@ Public Class RapidReportTests
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_objTimer.Tick
             For Each objForm As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
+                WaitForFolderList(objForm)
                 If objForm.GetType().Name = "frmOpenELF" Then
                     ' EltaTix's first-run licence file choice, made at module load: the user's
                     ' offered choice of the default trial licence. The licence check itself stays.

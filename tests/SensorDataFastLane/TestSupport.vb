@@ -152,6 +152,7 @@ Public Module TestSupport
                                    For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
                                        If Not seen.Contains(f) AndAlso f.Visible Then
                                            seen.Add(f)
+                                           WaitForFolderList(f)
                                            ' Run the handler from the message loop, not inside Tick, so a window it opens is answered too.
                                            Dim target As Form = f
                                            f.BeginInvoke(New MethodInvoker(Sub() handler(target)))

@@ -47,6 +47,7 @@ Partial Public Class ValiTestTests
 
     Private Shared Sub tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrWatch.Tick
         For Each frmOpen As Form In Application.OpenForms
+            WaitForFolderList(frmOpen)
             If actOnForm IsNot Nothing AndAlso actOnForm(frmOpen) Then
                 Exit For
             ElseIf TypeOf frmOpen Is EltaTix.frmOpenELF Then
