@@ -9,13 +9,36 @@ Imports System.Windows.Forms
 ''' </summary>
 Friend Module MonoFileDialog
 
+    Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Private Function DialogOf(ByVal objForm As Form) As FileDialog
+        Return TryCast(objForm.GetType().GetField("owner", Flags)?.GetValue(objForm), FileDialog)
+    End Function
+
     ''' <summary>Waits until the file dialog behind this window, if it is one, has listed its folder.</summary>
     Friend Sub WaitForFolderList(ByVal objForm As Form)
-        Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim objDialog As FileDialog = TryCast(objForm.GetType().GetField("owner", Flags)?.GetValue(objForm), FileDialog)
-        If objDialog Is Nothing Then Return
+        Dim objDialog As FileDialog = DialogOf(objForm)
+        If objDialog IsNot Nothing Then WaitForFolderList(objDialog)
+    End Sub
+
+    Private Sub WaitForFolderList(ByVal objDialog As FileDialog)
         Dim objList As Object = GetType(FileDialog).GetField("vfs", Flags).GetValue(objDialog)
         CType(objList.GetType().GetField("worker", Flags).GetValue(objList), Threading.Thread)?.Join()
+    End Sub
+
+    ''' <summary>Types strPath as the file name of the file dialog behind this window and presses
+    ''' Open/Save; False when the window is no file dialog.</summary>
+    Friend Function ChooseFile(ByVal objForm As Form, ByVal strPath As String) As Boolean
+        Dim objDialog As FileDialog = DialogOf(objForm)
+        If objDialog Is Nothing Then Return False
+        ChooseFile(objDialog, strPath)
+        Return True
+    End Function
+
+    Friend Sub ChooseFile(ByVal objDialog As FileDialog, ByVal strPath As String)
+        WaitForFolderList(objDialog)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strPath
+        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
     End Sub
 
 End Module

@@ -82,9 +82,7 @@ Public Class DataTests
                     CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
                     CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
                 ElseIf objForm.GetType().Name = "DialogForm" AndAlso Files.Count > 0 Then
-                    Dim objDialog As Object = objForm.GetType().GetField("owner", Flags).GetValue(objForm)
-                    CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = Files.Dequeue()
-                    CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+                    ChooseFile(objForm, Files.Dequeue())
                 ElseIf objForm.Modal AndAlso Drive.ContainsKey(objForm.GetType().Name) Then
                     Dim actSteps As Action(Of Form) = Drive(objForm.GetType().Name)
                     Drive.Remove(objForm.GetType().Name)

@@ -57,8 +57,7 @@ Public Class QueryTests
                 ElseIf Answers.ContainsKey(objForm.Name) Then
                     Answers(objForm.Name)(objForm)
                 ElseIf objForm.GetType().Name = "DialogForm" AndAlso btnSave IsNot Nothing AndAlso Files.Count > 0 Then
-                    Find(Of ComboBox)(objForm, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Files.Dequeue()
-                    btnSave.PerformClick()
+                    ChooseFile(objForm, Files.Dequeue())
                 Else
                     objForm.Close()
                 End If

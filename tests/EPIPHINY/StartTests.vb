@@ -107,15 +107,6 @@ Public Class StartTests
         Return frm
     End Function
 
-    ''' <summary>Fills Mono's open/save file dialog with a path and presses its OK button.</summary>
-    Private Shared Function ChooseFile(ByVal objForm As Form, ByVal strPath As String) As Boolean
-        If objForm.GetType().Name <> "DialogForm" Then Return False
-        Dim objDialog As Object = objForm.GetType().GetField("owner", Flags).GetValue(objForm)
-        CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strPath
-        CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
-        Return True
-    End Function
-
     Private Shared Sub ClickMenu(ByVal frm As frmMain, ByVal strMenu As String)
         CType(Ctl(frm, strMenu), MenuItem).PerformClick()
     End Sub

@@ -329,10 +329,7 @@ Public Class RapidReportTests
                                    SelectField(CType(Ctl(frm, "lstAllFields"), ListBox), aFields(strType))
                                    Click(frm, "btnAdd_Click")
                                End If
-                               If strType = "DialogForm" Then
-                                   Dim objDialog As Object = frm.GetType().GetField("owner", Flags).GetValue(frm)
-                                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strXls
-                                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+                               If ChooseFile(frm, strXls) Then
                                ElseIf strType = "frmPreView" AndAlso CType(Ctl(frm, "btnFinish"), Button).Enabled Then
                                    Click(frm, "btnFinish_Click")
                                ElseIf strType.StartsWith("frmSetup") OrElse strType = "frmOpenTableSelectFields" OrElse strType = "frmFormatting" Then
@@ -611,10 +608,7 @@ Public Class RapidReportTests
                 Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3())
                 Dim strXls As String = Path.Combine(s_strRoot, "Finish" & intRun & ".xls")
                 objWatch.Act = Function(frm As Form)
-                                   If frm.GetType().Name <> "DialogForm" Then Return False
-                                   Dim objDialog As Object = frm.GetType().GetField("owner", Flags).GetValue(frm)
-                                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(objDialog), ComboBox).Text = strXls
-                                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(objDialog), Button).PerformClick()
+                                   If Not ChooseFile(frm, strXls) Then Return False
                                    ' The question that follows is kept and closed (not No: the change stays).
                                    objWatch.Act = Nothing
                                    Return True

@@ -199,7 +199,7 @@ Public Class SensorDataFastLaneTests
                 dlg = GetControl(Of SaveFileDialog)(st, "SaveFileDialog1")
                 CallPrivate(st, "cmnuSaveSC_Click", st, EventArgs.Empty)
             End Sub,
-            Sub(f As Form) AnswerFileDialog(dlg, strTxt))
+            Sub(f As Form) ChooseFile(dlg, strTxt))
         Assert.Equal(3, messages.Count)
         Assert.Equal("DrawDown is saved as MW1_DD_t01", messages(0))
         Assert.Equal(12L, CountRows(strDb, "SELECT COUNT(*) FROM MW1_DD_t01"))
@@ -216,7 +216,7 @@ Public Class SensorDataFastLaneTests
         MakeGemsDatabase(strOther, GWE, "MW-2", 2, 700)
         Dim messages As New List(Of String)
         Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
-            WithModalDriver(Driver(messages, Nothing, Sub(f As Form) AnswerFileDialog(GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1"), strOther)),
+            WithModalDriver(Driver(messages, Nothing, Sub(f As Form) ChooseFile(GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1"), strOther)),
                 Sub() CallPrivate(frm, "btnFindGEMSDB_Click", frm, EventArgs.Empty))
             Assert.Equal(strOther, GetControl(Of TextBox)(frm, "txtDB").Text)
         End Using
@@ -244,7 +244,7 @@ Public Class SensorDataFastLaneTests
             Dim dlg As OpenFileDialog = GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1")
             WithModalDriver(Driver(New List(Of String), Nothing, Sub(f As Form)
                                                                     strStart = dlg.InitialDirectory
-                                                                    AnswerFileDialog(dlg, strCsv)
+                                                                    ChooseFile(dlg, strCsv)
                                                                 End Sub),
                 Sub() CallPrivate(frm, "btnAddFiles_Click", frm, EventArgs.Empty))
             Assert.Equal(strCsv, GetControl(Of ListBox)(frm, "lstFiles").Items(1).ToString())

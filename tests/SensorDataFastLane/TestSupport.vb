@@ -110,12 +110,6 @@ Public Module TestSupport
         Return obj.GetType().GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
     End Function
 
-    ''' <summary>Answers Mono's open/save dialog window of dlg: types strPath as the file name and presses Open/Save.</summary>
-    Public Sub AnswerFileDialog(ByVal dlg As FileDialog, ByVal strPath As String)
-        CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), ComboBox).Text = strPath
-        CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button).PerformClick()
-    End Sub
-
     Public Function CountRows(ByVal strDbPath As String, ByVal strSql As String) As Long
         Using cnn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strDbPath)
             cnn.Open()

@@ -30,7 +30,7 @@ Partial Public Class ValiTestTests
         Assert.Equal(strSQL, Find(Of TextBox)(frmEditor, "txtFieldDescription").Text)
         Assert.Equal(strSingle, Find(Of TextBox)(frmEditor, "txtSingleItemFilePath").Text)
         Dim strSaved As String = Path.Combine(strFolder, "Saved.act")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strSaved)
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strSaved)
         CallPrivate(frmEditor, "btnSave_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         Assert.Equal(strSaved, Find(Of TextBox)(frmEditor, "txtActionFilePath").Text)

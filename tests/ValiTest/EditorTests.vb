@@ -25,7 +25,7 @@ Partial Public Class ValiTestTests
         Assert.True(frm.WorkingOnGroupHasBeenChanged)
 
         Dim strSaved As String = Path.Combine(strFolder, "Units2.xml")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strSaved)
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strSaved)
         CallPrivate(frm, "btnSaveUnit_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         Dim aSaved As New ArrayList

@@ -84,7 +84,7 @@ Partial Public Class ValiTestTests
         frm.Show()
         Application.DoEvents()
         Dim strAccess As String = Path.Combine(Path.GetDirectoryName(strDB), "Library.mdb")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strAccess)
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strAccess)
         CallPrivate(frm, "cmnuExportToAccess_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
 

@@ -4,22 +4,6 @@ Imports Xunit
 
 Partial Public Class ValiTestTests
 
-    ' Answers Mono's file dialog with the path given (its name box and its Open/Save button).
-    Private Shared Function AnswerFileDialog(ByVal f As Form, ByVal strPath As String) As Boolean
-        If Not f.Visible OrElse Not f.GetType().FullName.Contains("DialogForm") Then Return False
-        Dim lstControls As New List(Of Control)
-        Dim stkOpen As New Stack(Of Control)(New Control() {f})
-        While stkOpen.Count > 0
-            For Each c As Control In stkOpen.Pop().Controls
-                lstControls.Add(c) : stkOpen.Push(c)
-            Next
-        End While
-        Dim btnOK As Button = lstControls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save" OrElse b.Text.Replace("&", "") = "Open")
-        lstControls.OfType(Of ComboBox).First(Function(c) Math.Abs(c.Top - btnOK.Top) < 5).Text = strPath
-        btnOK.PerformClick()
-        Return True
-    End Function
-
     ''' <summary>Finalize: save the log as a file, and save the result as a copy of the database.</summary>
     <Fact>
     Public Sub ReportSavesTheLogAndACopyOfTheResult()
@@ -29,14 +13,14 @@ Partial Public Class ValiTestTests
         SetUpAsEpiphiny(strDB)
         Dim frm As ValiTest.frmReport = ShowReport(strDB, "tblData_User")
         Dim strLog As String = Path.Combine(Path.GetDirectoryName(strDB), "Report.log")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strLog)
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strLog)
         CallPrivate(frm, "btnSaveLog_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         Assert.Contains("QA/QC of table [tblData_User]", File.ReadAllText(strLog))
         Assert.Equal(strLog, Find(Of Label)(frm, "lblLogPath").Text)
 
         Dim strCopy As String = Path.Combine(Path.GetDirectoryName(strDB), "Copy.mdb")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strCopy) OrElse (TypeOf f Is EltaTix.frmAskForClick AndAlso f.Visible AndAlso CBool(Function()
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strCopy) OrElse (TypeOf f Is EltaTix.frmAskForClick AndAlso f.Visible AndAlso CBool(Function()
                                                                                                                                                   f.Close()
                                                                                                                                                   Return True
                                                                                                                                               End Function()))
@@ -65,7 +49,7 @@ Partial Public Class ValiTestTests
         SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
         Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
         Dim strVat As String = Path.Combine(Path.GetDirectoryName(strDB), "Monthly.vat")
-        actOnForm = Function(f As Form) AnswerFileDialog(f, strVat)
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strVat)
         CallPrivate(frm, "btnSaveAutoPilot_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         frm.Dispose()
