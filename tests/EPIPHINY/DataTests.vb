@@ -637,6 +637,38 @@ Public Class DataTests
         End Using
         Assert.Equal("4", CStr(Scalar(strDB, "SELECT TextResult FROM tData WHERE Parameter = 'Lead'")))
     End Sub
+
+    ''' <summary>After the Refresh link refills either checker's grid (on tSampleLocation, as the
+    ''' Data screen and the location panel open them), an edit saves itself alone: no blank row.</summary>
+    <Fact>
+    Public Sub DataCheckersSaveNoBlankRowAfterARefill()
+        Dim strDB As String = NewDataset()
+        Dim aGroup As New ArrayList
+        For i As Integer = 1 To 5
+            Exec(strDB, "INSERT INTO tSampleLocation (SiteID) VALUES (@p0)", "HB-0" & i)
+            aGroup.Add(New EltaTix.clsValidValueList("tSampleLocation", "SiteID", "HB-0" & i))
+        Next
+        For Each frm As Object In New Form() {New frmGenericDataChecker, New frmGenericDataCheckerWithGroup With {.UserGroupSelectionAsVVL = aGroup}}
+            Using objWatcher As New DialogWatcher("Yes")
+                frm.CurrentWorkingOnDatabasePath = strDB
+                frm.InputDataTableName = "tSampleLocation"
+                frm.FieldAsPrimaryKey = "SiteID"
+                frm.Show()
+                CType(Ctl(frm, "TabControl1"), TabControl).SelectedTab = CType(Ctl(frm, "tabQuery"), TabPage)
+                CallForm(frm, "linkRefreshSelection_LinkClicked", Nothing, Nothing)
+                Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+                Dim row As DataGridViewRow = grd.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("SiteID").Value) = "HB-03")
+                grd.CurrentCell = row.Cells("SiteType")
+                row.Cells("SiteType").Value = frm.GetType().Name
+                grd.CurrentCell = grd.Rows(0).Cells("SiteID")
+                CallForm(frm, "CommitUserChangesToDBBasedOnUserSetSelectons", False)
+                frm.Close()
+                Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+            End Using
+            Assert.Equal(5L, CLng(Scalar(strDB, "SELECT Count(*) FROM tSampleLocation")))
+            Assert.Equal(frm.GetType().Name, CStr(Scalar(strDB, "SELECT SiteType FROM tSampleLocation WHERE SiteID = 'HB-03'")))
+        Next
+    End Sub
 #End Region
 
 #Region "Groups: Access and GEMS, shapefile, partial selection, properties, file lists"

@@ -299,15 +299,15 @@ Partial Public Class frmGenericDataChecker
             ' result for update and delete.
             cmdbCurrentDbNew = New OleDb.OleDbCommandBuilder(adpCurrentTableNew)
 
+            ' Unbinding first makes the grid rebuild its columns for the new table, whose columns
+            ' may differ, and keeps it from adding a blank row while the data set is refilled.
+            Me.DataGridView1.DataSource = Nothing
             'Clear data set first
             dstShowResultNew.Clear()
             adpCurrentTableNew.Fill(dstShowResultNew, "NewSelection")
 
             'Create a dataview
             dtbShowResultNew = dstShowResultNew.Tables("NewSelection")
-            ' Unbinding first makes the grid rebuild its columns for the new table, whose columns
-            ' may differ.
-            Me.DataGridView1.DataSource = Nothing
             Me.DataGridView1.DataSource = dstShowResultNew
             Me.DataGridView1.DataMember = dstShowResultNew.Tables("NewSelection").TableName
             'Return the number of records retrieved to be a global variable
@@ -434,6 +434,7 @@ Partial Public Class frmGenericDataChecker
                 cmdbCurrentDbNew = New OleDb.OleDbCommandBuilder(adpCurrentTableNew)
 
                 'Clear all the dataset
+                Me.DataGridView1.DataSource = Nothing
                 dstShowResultNew.Clear()
 
                 'Fill a new dataset
@@ -443,7 +444,6 @@ Partial Public Class frmGenericDataChecker
                 dtbShowResultNew = dstShowResultNew.Tables("NewSelection")
 
                 'Set datagrid view's source to dstNewSelection
-                Me.DataGridView1.DataSource = Nothing
                 Me.DataGridView1.DataSource = dstShowResultNew
                 Me.DataGridView1.DataMember = dstShowResultNew.Tables("NewSelection").TableName
 

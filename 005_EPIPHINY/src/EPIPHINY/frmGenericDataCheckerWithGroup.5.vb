@@ -603,12 +603,12 @@ Exit_for:
             cmdbCurrentDbNew = New OleDbCommandBuilder(adpCurrentTableNew)
 
             ' dataset should clear before the adapter fill the new table     
+            DataGridView1.DataSource = Nothing
             dstShowResultNew.Clear()
             adpCurrentTableNew.Fill(dstShowResultNew, "NewSelection")
             dtbShowResultNew = dstShowResultNew.Tables("NewSelection")
 
             'Binding result from Adapter to DataGridView
-            DataGridView1.DataSource = Nothing
             DataGridView1.DataSource = dstShowResultNew
             DataGridView1.DataMember = dstShowResultNew.Tables("NewSelection").TableName
             intTotalRecords_All = dstShowResultNew.Tables("NewSelection").Rows.Count

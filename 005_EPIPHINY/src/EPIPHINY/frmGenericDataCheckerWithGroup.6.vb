@@ -94,12 +94,12 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
             ' Fill adds to an existing table, so the data set is cleared first, or rows from the
             ' previous query would remain.
+            ' Clearing the source first makes the grid rebuild its columns for the new result.
+            DataGridView1.DataSource = Nothing
             dstShowResultNew.Clear()
             adpCurrentTableNew.Fill(dstShowResultNew, "NewSelection")
 
             dtbShowResultNew = dstShowResultNew.Tables("NewSelection")
-            ' Clearing the source first makes the grid rebuild its columns for the new result.
-            DataGridView1.DataSource = Nothing
 
             DataGridView1.DataSource = dstShowResultNew
             DataGridView1.DataMember = dstShowResultNew.Tables("NewSelection").TableName
