@@ -1009,21 +1009,36 @@ Public Class DataTests
         Assert.Contains(strCopy, File.ReadAllText(objProject.MetaDatasetTemplate))
     End Sub
 
-    ''' <summary>The checker on tWell exports the selected rows, with the fields picked in the field
-    ''' selector, as a shapefile whose table holds those rows and whose extent spans their
-    ''' coordinates (taken from the dataset's "_All" location group); and the whole column.</summary>
-    <Fact>
-    Public Sub DataCheckerExportsSelectedRowsAndWholeColumnAsShapefiles()
+    ''' <summary>A dataset with the wells MW-1 (100/200), MW-2 (150/180) and MW-3 (900/900) in tWell,
+    ''' tSampleLocation and tData, opened as the Data screen opens it (making its "_All" location group).</summary>
+    Private Shared Function WellsDataset() As String
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-3", "Benzene", "3"})
         For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}, New Object() {"MW-3", 900.0, 900.0}}
             Exec(strDB, "INSERT INTO tWell (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
             Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
         Next
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
-        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
         Using New DialogWatcher
             M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
         End Using
+        Return strDB
+    End Function
+
+    ''' <summary>The user's steps in the shapefile export's field selector: all the fields, OK.</summary>
+    Private Shared ReadOnly AllFieldsOK As Action(Of Form) =
+        Sub(f)
+            Press(f, "btnAll")
+            Press(f, "btnOK")
+            If f.Visible Then Press(f, "btnCancel")
+        End Sub
+
+    ''' <summary>The checker on tWell exports the selected rows, with the fields picked in the field
+    ''' selector, as a shapefile whose table holds those rows and whose extent spans their
+    ''' coordinates (taken from the dataset's "_All" location group); and the whole column.</summary>
+    <Fact>
+    Public Sub DataCheckerExportsSelectedRowsAndWholeColumnAsShapefiles()
+        Dim strDB As String = WellsDataset()
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
         Dim strAll As String = Path.Combine(objProject.DirectoryOfProjectRoot, "all.shp")
         ' The selected rows, then (in a new checker) the whole column, with all the fields (also
         ' systemFlag, which the checker adds to the table as it opens).
@@ -1038,12 +1053,7 @@ Public Class DataTests
                 For Each row As DataGridViewRow In grd.Rows
                     If {"MW-1", "MW-2"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("SiteID").Selected = True
                 Next
-                objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") =
-                    Sub(f)
-                        Press(f, "btnAll")
-                        Press(f, "btnOK")
-                        If f.Visible Then Press(f, "btnCancel")
-                    End Sub
+                objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") = AllFieldsOK
                 objWatcher.Files.Enqueue(If(blnWhole, strAll, strShape))
                 Click(frm, If(blnWhole, "cmnuExportWholeColumnToShapefile_Click", "cmnuExportSelectedRowsToShapefile_Click"))
                 Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
@@ -1054,6 +1064,45 @@ Public Class DataTests
         Dim aShp() As Byte = File.ReadAllBytes(strShape)
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
         Assert.Equal(3, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strAll, ".DBF")), 4))
+    End Sub
+
+    ''' <summary>A right click on a selected cell opens the shortcut menu with the selection kept:
+    ''' either checker exports both selected rows as a shapefile.</summary>
+    <Fact>
+    Public Sub DataCheckersExportTheRightClickedSelectionAsShapefile()
+        Dim strDB As String = WellsDataset()
+        Dim aGroup As New ArrayList
+        For Each strSite As String In {"MW-1", "MW-2", "MW-3"}
+            aGroup.Add(New EltaTix.clsValidValueList("tWell", "SiteID", strSite))
+        Next
+        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        For Each frm As Object In New Form() {New frmGenericDataChecker, New frmGenericDataCheckerWithGroup With {.UserGroupSelectionAsVVL = aGroup}}
+            Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, If(TypeOf frm Is frmGenericDataChecker, "rows.shp", "group.shp"))
+            Using objWatcher As New DialogWatcher("Yes")
+                frm.CurrentWorkingOnDatabasePath = strDB
+                frm.InputDataTableName = "tWell"
+                frm.FieldAsPrimaryKey = "SiteID"
+                frm.Show()
+                Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+                grd.ClearSelection()
+                grd.Rows(0).Cells("SiteID").Selected = True
+                grd.Rows(2).Cells("SiteID").Selected = True
+                ' The user right-clicks the selected MW-3 cell (through the grid's own mouse-down) and
+                ' picks the menu item once the window has handled its messages.
+                Dim rct As Drawing.Rectangle = grd.GetCellDisplayRectangle(grd.Columns("SiteID").Index, 2, False)
+                CallForm(grd, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, rct.X + 2, rct.Y + 2, 0))
+                Application.DoEvents()
+                objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") = AllFieldsOK
+                objWatcher.Files.Enqueue(strShape)
+                CType(Ctl(frm, "cmnuExportSelectedRowsToShapefile"), ToolStripMenuItem).PerformClick()
+                Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
+                frm.Close()
+            End Using
+            ' The dBase table holds the two rows (record count at byte 4); the extent spans both points.
+            Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
+            Dim aShp() As Byte = File.ReadAllBytes(strShape)
+            Assert.Equal(New Double() {100, 200, 900, 900}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+        Next
     End Sub
 #End Region
 

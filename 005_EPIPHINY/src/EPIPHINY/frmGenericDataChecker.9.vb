@@ -510,6 +510,16 @@ GOTO_ShowVVLsFromDB:
    End Try
    End Sub
 
+   Private Sub DataGridView1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseDown
+      ' Mono's grid moves the selection to a right-clicked cell after this event. A right click on a
+      ' selected cell gets the selection back, so the shortcut menu acts on all the selected rows.
+      Dim objHit As DataGridView.HitTestInfo = Me.DataGridView1.HitTest(e.X, e.Y)
+      If e.Button = Windows.Forms.MouseButtons.Right AndAlso objHit.Type = DataGridViewHitTestType.Cell AndAlso Me.DataGridView1(objHit.ColumnIndex, objHit.RowIndex).Selected Then
+         Dim aKept() As DataGridViewCell = Me.DataGridView1.SelectedCells.Cast(Of DataGridViewCell).ToArray()
+         Me.BeginInvoke(New Action(Sub() Array.ForEach(aKept, Sub(c) c.Selected = True)))
+      End If
+   End Sub
+
    Private Sub DataGridView1_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
       Try
          ' RowIndex -1 is the header row. The header has its own menu, so only data cells open the
