@@ -303,7 +303,7 @@ Public Class DataTests
     <Fact>
     Public Sub GemsGeologyTemplatesAreValidValueLists()
         NewProject()
-        Dim aArgs() As Object = {CStr(G("modSystem", "g_strApplPath")) & "\Templates\Geology\Geology_Major.xml", New ArrayList}
+        Dim aArgs() As Object = {CStr(G("modSystem", "g_strApplPath")) & "\Templates\Geology\Geology_Major.xml", New ArrayList, False}
         Assert.True(CBool(M("modGroup", "OpenValidValueListTemplate", aArgs)))
         Dim aList As ArrayList = CType(aArgs(1), ArrayList)
         Assert.True(aList.Count > 0)
@@ -1159,8 +1159,8 @@ Public Class DataTests
             Assert.True(objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
         End Using
     End Sub
-    ''' <summary>A valid-value list made with "Create New" from the shipped template is listed and
-    ''' refreshed without a message.</summary>
+    ''' <summary>A valid-value list made with "Create New" from the shipped template is listed
+    ''' empty and refreshed without a message.</summary>
     <Fact>
     Public Sub NewValidValueListIsRefreshedWithoutMessages()
         Dim objProject As clsEpiphinyProject = NewProject()
@@ -1172,6 +1172,7 @@ Public Class DataTests
             Click(frm, "cmnuRefreshAll_Click")
             Assert.True(objWatcher.Files.Count = 0 AndAlso objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
             Assert.Equal("SiteCodes", CType(Ctl(frm, "treShowAll"), TreeView).Nodes(0).LastNode.Text)
+            Assert.Empty(CType(Ctl(frm, "treShowAll"), TreeView).Nodes(0).LastNode.Nodes)
         End Using
     End Sub
     ''' <summary>A project opened from a new folder has its regulation list rewritten there, and

@@ -86,6 +86,10 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
         Assert.True(blnAsked)
         Assert.Contains("Medium to GW", File.ReadAllText(Path.Combine(strFolder, "OBVIRO", "System", "Test.act")))
+        ' The saved-action tab lists only that group: nothing comes from the template the file was made from.
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
+        Find(Of TabControl)(frm, "TabControl_dataChecker_savedActions").SelectedIndex = 1
+        Assert.Equal(New Object() {"Cleanup"}, Find(Of ComboBox)(frm, "cboActionGroup").Items.Cast(Of Object).ToArray())
         frm.Dispose()
     End Sub
 

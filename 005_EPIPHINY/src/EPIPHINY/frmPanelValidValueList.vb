@@ -1373,7 +1373,7 @@ Public Class frmPanelValidValueList
                 aValidValueListGroup = New ArrayList
                 aValidValueListGroup.Clear()
                 If aGroupListMeta.Item(i).GroupListAvailable Then
-                    OpenValidValueListTemplate(CStr(aGroupListMeta.Item(i).GroupListPath), aValidValueListGroup)
+                    OpenValidValueListTemplate(CStr(aGroupListMeta.Item(i).GroupListPath), aValidValueListGroup, True)
                 End If
                 aAllValidValueListGroupList.Add(aValidValueListGroup)
             Next
@@ -1419,7 +1419,7 @@ Public Class frmPanelValidValueList
                 ' Every item is unflagged first, so each value is attached to at most one pair
                 ' node while the tree is built. A value is flagged as soon as it is placed.
                 ResetAllExtTempFlag()
-                If aGroupListMeta.Item(i).GroupListAvailable Then
+                If aGroupListMeta.Item(i).GroupListAvailable AndAlso aAllValidValueListGroupList.Item(i).Count > 0 Then
                     aValidValueList = New ArrayList
                     If SacnValidValueListArraylist(CType(aAllValidValueListGroupList.Item(i), ArrayList), aValidValueList) Then
                         aAllTableFiledPairList.Add(aValidValueList)

@@ -245,11 +245,12 @@ Partial Module modGroup
 
     ''' <summary>
     ''' Loads the FieldsValidValueList rows into aReturnList as clsValidValueList objects. A missing
-    ''' table, no rows, or no usable rows returns False after a message.
+    ''' table, no rows, or no usable rows (unless blnAllowEmpty) returns False after a message.
     ''' </summary>
     Public Function OpenValidValueListTemplate( _
     ByVal strGivenPath As String, _
-    ByRef aReturnList As ArrayList) As Boolean
+    ByRef aReturnList As ArrayList, _
+    Optional ByVal blnAllowEmpty As Boolean = False) As Boolean
 
         Try
             Dim oXDset As New DataSet
@@ -323,7 +324,7 @@ Partial Module modGroup
                 aReturnList.Add(objValidValueList)
             Next
 
-            If aReturnList.Count = 0 Then
+            If aReturnList.Count = 0 AndAlso Not blnAllowEmpty Then
                 Dim strMsg As String = "The template file does not have valid entries." + ControlChars.NewLine + _
                 strGivenPath
                 MessageBox.Show(strMsg, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
