@@ -214,6 +214,16 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>Reload tells in the status bar that the lists were reloaded.</summary>
+    <Fact>
+    Public Sub QueryWindow_ReloadMessageShowsInTheStatusBar()
+        MakeDataset("Reload")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Click(frmQuery, "btnRefresh_Click")
+            Assert.Equal("All lists were reloaded.", CType(Ctl(frmQuery, "stpMessage"), StatusBarPanel).Text)
+        End Using
+    End Sub
+
     ''' <summary>A double click on one group clears that group only.</summary>
     <Fact>
     Public Sub QueryWindow_GroupDoubleClickClearsOnlyThatGroup()

@@ -155,10 +155,10 @@ Partial Public Class frmQueryMainNew2
     Private aLimitsFileList As New ArrayList
 
     ''' <summary>
-    ''' Declared without bounds, so the array is Nothing until it is dimensioned. The three Integer
-    ''' fields below start at 0, and nothing here ties them to the array's length.
+    ''' Keeps up to 100 status-bar messages. The three Integer fields below start at 0, and nothing
+    ''' here ties them to the array's length.
     ''' </summary>
-    Private strAllMsgs() As String
+    Private strAllMsgs(99) As String
     Private intErrMsgCount As Integer
     Private intAllMsgCount As Integer
     Private intMsgIndex As Integer
