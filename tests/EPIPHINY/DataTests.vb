@@ -1159,6 +1159,22 @@ Public Class DataTests
             Assert.True(objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
         End Using
     End Sub
+    ''' <summary>Load from GEMS shows the regulations of the database's tLimits in the limits tree
+    ''' at once, each with its items.</summary>
+    <Fact>
+    Public Sub RegulationsLoadedFromGemsShowInTheTree()
+        Dim strGems As String = NewDataset()
+        Exec(strGems, "INSERT INTO tLimits (Regulation, Parameter, Medium, ""Limit"", Units) VALUES ('MCL', 'Benzene', 'Water', 5, 'ug/L'), ('MCL', 'Lead', 'Water', 15, 'ug/L'), ('StateGW', 'Benzene', 'Water', 1, 'ug/L')")
+        Using frm As New frmPanelLimits, objWatcher As New DialogWatcher
+            Click(frm, "frmPanelLimits_Load")
+            objWatcher.Files.Enqueue(strGems)
+            objWatcher.Drive("frmModule_OldGEMS_Step1") = Sub(f) Press(f, "btnNext")
+            Click(frm, "cmnuLoadFromGEMS_Click")
+            Dim aNodes = CType(Ctl(frm, "treShowAll"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).OrderBy(Function(n) n.Text)
+            Assert.Equal(New String() {"MCL", "StateGW"}, aNodes.Select(Function(n) n.Text).ToArray())
+            Assert.Equal(New Integer() {2, 1}, aNodes.Select(Function(n) n.Nodes.Count).ToArray())
+        End Using
+    End Sub
     ''' <summary>A valid-value list made with "Create New" from the shipped template is listed and
     ''' refreshed without a message.</summary>
     <Fact>

@@ -734,9 +734,9 @@ Public Class frmPanelLimits
             frmNew.WorkingTabIndex = 2
             frmNew.ShowDialog()
             ' AskBeforeClose set to False is taken as a completed load. Only then is the tree
-            ' refreshed and the event logged.
+            ' rebuilt from the meta file, which the load has written, and the event logged.
             If frmNew.AskBeforeClose = False Then
-                RefreshList()
+                PopulateTreeNode()
 
                 '   insert the log for this event
                 Dim aLogItem As New clsLogItem
