@@ -409,6 +409,7 @@ Partial Public Class frmPanelParameter
         Try
 
             'this is just to add one node, while not loading the window
+            treShowAll.Nodes.Clear()
             treShowAll.Nodes.AddRange(New System.Windows.Forms.TreeNode() {New System.Windows.Forms.TreeNode("Parameter Groups")})
 
             ' Every load restores the delete preferences to asking before each group or item
