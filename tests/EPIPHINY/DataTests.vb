@@ -700,19 +700,23 @@ Public Class DataTests
         End Using
         Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'ParameterGroups' AND Data = '_Solvents'")))
     End Sub
-    ''' <summary>The data window's link shows the parameter panel again (as after a project
-    ''' switch); under Mono that runs its Load again, and the tree keeps one root with the group.</summary>
+    ''' <summary>The data window's links show the parameter, location and valid value list panels
+    ''' again (as after a project switch); under Mono that runs their Load again, and each tree
+    ''' keeps one root (the parameter tree with its group).</summary>
     <Fact>
-    Public Sub ParameterPanelShownAgainKeepsOneRoot()
+    Public Sub GroupPanelsShownAgainKeepOneRoot()
         NewDataset()
         PanelWithSolvents(CType(G("modSystem", "MyProject"), clsEpiphinyProject)).Dispose()
         Using frmData As New frmDataMain, objWatcher As New DialogWatcher
             frmData.Show()
-            CallForm(frmData, "lnkParameter_LinkClicked", Nothing, Nothing)
-            CallForm(frmData, "lnkParameter_LinkClicked", Nothing, Nothing)
-            Dim tre As TreeView = CType(Ctl(CType(Ctl(frmData, "pnlData"), Panel).Controls(0), "treShowAll"), TreeView)
-            Assert.Equal(New String() {"Parameter Groups"}, tre.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
-            Assert.Contains(tre.Nodes(0).Nodes.Cast(Of TreeNode), Function(n) n.Text = "Solvents")
+            For Each aLink() As String In New String()() {New String() {"lnkParameter", "Parameter Groups"},
+                    New String() {"lnkLocation", "User Defined Location Groups"}, New String() {"lnkVVL", "Valid Value List Collection"}}
+                CallForm(frmData, aLink(0) & "_LinkClicked", Nothing, Nothing)
+                CallForm(frmData, aLink(0) & "_LinkClicked", Nothing, Nothing)
+                Dim tre As TreeView = CType(Ctl(CType(Ctl(frmData, "pnlData"), Panel).Controls(0), "treShowAll"), TreeView)
+                Assert.Equal(New String() {aLink(1)}, tre.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                If aLink(0) = "lnkParameter" Then Assert.Contains(tre.Nodes(0).Nodes.Cast(Of TreeNode), Function(n) n.Text = "Solvents")
+            Next
         End Using
     End Sub
     ''' <summary>The location panel exports a group with coordinates to an Access library, a

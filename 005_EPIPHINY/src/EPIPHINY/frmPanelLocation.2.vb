@@ -501,6 +501,7 @@ Partial Public Class frmPanelLocation
             ' The root node must exist before population. Its text must match the literal tested
             ' in the mouse handlers, which choose the group menu by comparing a parent's text
             ' against it.
+            treShowAll.Nodes.Clear()
             treShowAll.Nodes.AddRange(New TreeNode() {New TreeNode("User Defined Location Groups")})
             aClipBoardWindows.Clear()
 

@@ -77,6 +77,7 @@ Public Class frmPanelValidValueList
     Private Sub frmPanelValidValueList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
+            treShowAll.Nodes.Clear()
             treShowAll.Nodes.AddRange(New System.Windows.Forms.TreeNode() {New System.Windows.Forms.TreeNode("Valid Value List Collection")})
             aClipBoardWindows_1.Clear()
             aClipBoardWindows_N.Clear()
