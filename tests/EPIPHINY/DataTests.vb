@@ -760,6 +760,32 @@ Public Class DataTests
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
         Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'LocationGroups' AND Data = '_Wells'")))
     End Sub
+    ''' <summary>On a new project (its location meta made from the shipped template, as the new
+    ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
+    ''' message; a location property set added there is listed with its fields when the panel
+    ''' opens again.</summary>
+    <Fact>
+    Public Sub SampleLocationPropertiesPanelAddsASetAndOpensAgain()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
+        Dim strSet As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
+        File.WriteAllText(strSet, "<NewDataSet><FieldsDefinationAndSelection><FieldName>SiteType</FieldName><FieldValue>Well</FieldValue></FieldsDefinationAndSelection></NewDataSet>")
+        For intOpen As Integer = 1 To 2
+            Using frmData As New frmDataMain, objWatcher As New DialogWatcher
+                frmData.Show()
+                CallForm(frmData, "lnkWhere_LinkClicked", Nothing, Nothing)
+                Dim frm As Control = CType(Ctl(frmData, "pnlData"), Panel).Controls(0)
+                Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+                If intOpen = 1 Then
+                    tre.SelectedNode = tre.Nodes(0)
+                    objWatcher.Files.Enqueue(strSet)
+                    Click(frm, "cmnuLoadFromXML_Click")
+                End If
+                Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+                Assert.Equal({"Wells", "SiteType"}, {tre.Nodes(0).Nodes(0).Text, tre.Nodes(0).Nodes(0).Nodes(0).Text})
+            End Using
+        Next
+    End Sub
 #End Region
 
 #Region "Views, template lists"
