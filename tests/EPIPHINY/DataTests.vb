@@ -732,6 +732,25 @@ Public Class DataTests
         End Using
         Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'ParameterGroups' AND Data = '_Solvents'")))
     End Sub
+    ''' <summary>The data window's links show the parameter, location and valid value list panels
+    ''' again (as after a project switch); under Mono that runs their Load again, and each tree
+    ''' keeps one root (the parameter tree with its group).</summary>
+    <Fact>
+    Public Sub GroupPanelsShownAgainKeepOneRoot()
+        NewDataset()
+        PanelWithSolvents(CType(G("modSystem", "MyProject"), clsEpiphinyProject)).Dispose()
+        Using frmData As New frmDataMain, objWatcher As New DialogWatcher
+            frmData.Show()
+            For Each aLink() As String In New String()() {New String() {"lnkParameter", "Parameter Groups"},
+                    New String() {"lnkLocation", "User Defined Location Groups"}, New String() {"lnkVVL", "Valid Value List Collection"}}
+                CallForm(frmData, aLink(0) & "_LinkClicked", Nothing, Nothing)
+                CallForm(frmData, aLink(0) & "_LinkClicked", Nothing, Nothing)
+                Dim tre As TreeView = CType(Ctl(CType(Ctl(frmData, "pnlData"), Panel).Controls(0), "treShowAll"), TreeView)
+                Assert.Equal(New String() {aLink(1)}, tre.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                If aLink(0) = "lnkParameter" Then Assert.Contains(tre.Nodes(0).Nodes.Cast(Of TreeNode), Function(n) n.Text = "Solvents")
+            Next
+        End Using
+    End Sub
     ''' <summary>The location panel exports a group with coordinates to an Access library, a
     ''' shapefile (whose extent spans the points) and a GEMS database's tSystem.</summary>
     <Fact>
@@ -772,6 +791,32 @@ Public Class DataTests
         Dim aShp() As Byte = File.ReadAllBytes(strShape)
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
         Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'LocationGroups' AND Data = '_Wells'")))
+    End Sub
+    ''' <summary>On a new project (its location meta made from the shipped template, as the new
+    ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
+    ''' message; a location property set added there is listed with its fields when the panel
+    ''' opens again.</summary>
+    <Fact>
+    Public Sub SampleLocationPropertiesPanelAddsASetAndOpensAgain()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
+        Dim strSet As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
+        File.WriteAllText(strSet, "<NewDataSet><FieldsDefinationAndSelection><FieldName>SiteType</FieldName><FieldValue>Well</FieldValue></FieldsDefinationAndSelection></NewDataSet>")
+        For intOpen As Integer = 1 To 2
+            Using frmData As New frmDataMain, objWatcher As New DialogWatcher
+                frmData.Show()
+                CallForm(frmData, "lnkWhere_LinkClicked", Nothing, Nothing)
+                Dim frm As Control = CType(Ctl(frmData, "pnlData"), Panel).Controls(0)
+                Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+                If intOpen = 1 Then
+                    tre.SelectedNode = tre.Nodes(0)
+                    objWatcher.Files.Enqueue(strSet)
+                    Click(frm, "cmnuLoadFromXML_Click")
+                End If
+                Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+                Assert.Equal({"Wells", "SiteType"}, {tre.Nodes(0).Nodes(0).Text, tre.Nodes(0).Nodes(0).Nodes(0).Text})
+            End Using
+        Next
     End Sub
 #End Region
 
@@ -1238,6 +1283,22 @@ Public Class DataTests
             Click(frm, "cmnuDelete_Click")
             Assert.Equal(New String() {"New Regulation"}, tre.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
             Assert.True(objWatcher.Messages.Count = 3, String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+    ''' <summary>Load from GEMS shows the regulations of the database's tLimits in the limits tree
+    ''' at once, each with its items.</summary>
+    <Fact>
+    Public Sub RegulationsLoadedFromGemsShowInTheTree()
+        Dim strGems As String = NewDataset()
+        Exec(strGems, "INSERT INTO tLimits (Regulation, Parameter, Medium, ""Limit"", Units) VALUES ('MCL', 'Benzene', 'Water', 5, 'ug/L'), ('MCL', 'Lead', 'Water', 15, 'ug/L'), ('StateGW', 'Benzene', 'Water', 1, 'ug/L')")
+        Using frm As New frmPanelLimits, objWatcher As New DialogWatcher
+            Click(frm, "frmPanelLimits_Load")
+            objWatcher.Files.Enqueue(strGems)
+            objWatcher.Drive("frmModule_OldGEMS_Step1") = Sub(f) Press(f, "btnNext")
+            Click(frm, "cmnuLoadFromGEMS_Click")
+            Dim aNodes = CType(Ctl(frm, "treShowAll"), TreeView).Nodes(0).Nodes.Cast(Of TreeNode).OrderBy(Function(n) n.Text)
+            Assert.Equal(New String() {"MCL", "StateGW"}, aNodes.Select(Function(n) n.Text).ToArray())
+            Assert.Equal(New Integer() {2, 1}, aNodes.Select(Function(n) n.Nodes.Count).ToArray())
         End Using
     End Sub
     ''' <summary>A valid-value list made with "Create New" from the shipped template is listed
