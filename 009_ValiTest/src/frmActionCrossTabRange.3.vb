@@ -252,6 +252,7 @@ Partial Public Class frmActionCrossTabRange
 
             Dim frmAppendReview As New frmReport
             frmAppendReview.CurrentWorkingOnDatabasePath = strFinalInternalDBPath
+            frmAppendReview.InputDataTableName = "tData"
             frmAppendReview.OriginalDataSourcePath = SelectedDataName & " of " & Me.SelectedExampleFilePath
 
             If GetTempDirectoryReady() Then

@@ -4,15 +4,11 @@ Imports Xunit
 
 Partial Public Class ValiTestTests
 
-    ''' <summary>
-    ''' Cross-tab by headers (frmMain_ValiTest's branch for a cross-tab sheet without ranges): the
-    ''' two key columns are location and date, the header row holds the parameters; each result
-    ''' cell becomes a row of tData in a copy of the template database, which the report opens.
-    ''' </summary>
-    <Fact>
-    Public Sub CrossTabHeadersTurnEachResultCellIntoARow()
-        Dim strCsv As String = Path.ChangeExtension(NewDataset("Cross"), ".csv")
-        File.WriteAllText(strCsv, "Location,Date,Benzene,Toluene" & vbCrLf & "MW-1,2020-01-02,12.5,ND" & vbCrLf & "MW-2,2020-02-03,<1,3" & vbCrLf)
+    ' The CSV saved as a workbook (as frmMain_ValiTest offers) and opened by frmPreOpen as a
+    ' cross-tab, with the ranges given as pairs of box name and cell.
+    Private Shared Function PreOpenCrossTab(ByVal strName As String, ByVal strText As String, ByVal ParamArray astrRanges() As String) As ValiTest.frmPreOpen
+        Dim strCsv As String = Path.ChangeExtension(NewDataset(strName), ".csv")
+        File.WriteAllText(strCsv, strText)
         StartWatch()
         Dim frmMain As New ValiTest.frmMain_ValiTest
         Find(Of ListBox)(frmMain, "lstFiles").Items.Add(strCsv)
@@ -27,8 +23,22 @@ Partial Public Class ValiTestTests
         frmPre.Show()
         Application.DoEvents()
         Find(Of CheckBox)(frmPre, "chkCrossTab").Checked = True
+        For i As Integer = 0 To astrRanges.Length - 1 Step 2
+            Find(Of TextBox)(frmPre, astrRanges(i)).Text = astrRanges(i + 1)
+        Next
         Find(Of Button)(frmPre, "btnOK").PerformClick()
-        Assert.True(frmPre.OpenSuccessful AndAlso frmPre.OpenAsCrossTabData AndAlso Not frmPre.OpenWithRange, String.Join(" | ", lstMessages))
+        Assert.True(frmPre.OpenSuccessful AndAlso frmPre.OpenAsCrossTabData AndAlso frmPre.OpenWithRange = (astrRanges.Length > 0), String.Join(" | ", lstMessages))
+        Return frmPre
+    End Function
+
+    ''' <summary>
+    ''' Cross-tab by headers (frmMain_ValiTest's branch for a cross-tab sheet without ranges): the
+    ''' two key columns are location and date, the header row holds the parameters; each result
+    ''' cell becomes a row of tData in a copy of the template database, which the report opens.
+    ''' </summary>
+    <Fact>
+    Public Sub CrossTabHeadersTurnEachResultCellIntoARow()
+        Dim frmPre As ValiTest.frmPreOpen = PreOpenCrossTab("Cross", "Location,Date,Benzene,Toluene" & vbCrLf & "MW-1,2020-01-02,12.5,ND" & vbCrLf & "MW-2,2020-02-03,<1,3" & vbCrLf)
 
         Dim strReportDB As String = Nothing
         actOnForm = Function(f As Form)
@@ -61,26 +71,21 @@ Partial Public Class ValiTestTests
 
     ''' <summary>
     ''' Cross-tab with ranges: the window reads the row keys (A2:B4), the parameter header row
-    ''' (C1:E1) and the results (C2:E4) of the converted workbook's sheet, each range on its own.
+    ''' (C1:E1) and the results (C2:E4) of the converted workbook's sheet, each range on its own;
+    ''' each result cell becomes a row of tData, which the report opens.
     ''' </summary>
     <Fact>
-    Public Sub CrossTabRangesReadEachBlockOfTheSheet()
-        Dim strCsv As String = Path.ChangeExtension(NewDataset("Ranges"), ".csv")
-        File.WriteAllText(strCsv, "Location,Date,Benzene,Toluene,Xylene" & vbCrLf & "MW-1,2020-01-02,12.5,ND,1" & vbCrLf & "MW-2,2020-02-03,<1,3,2" & vbCrLf & "MW-3,2020-03-04,4,5,6" & vbCrLf)
-        StartWatch()
-        Dim frmMain As New ValiTest.frmMain_ValiTest
-        Find(Of ListBox)(frmMain, "lstFiles").Items.Add(strCsv)
-        Assert.True(CBool(CallPrivate(frmMain, "ConvertToExcel")), String.Join(" | ", lstMessages))
-        frmMain.Dispose()
-        SetUpImport(Path.ChangeExtension(strCsv, ".xls"))
-
+    Public Sub CrossTabRangesImportEachBlockOfTheSheetToTheReport()
+        Dim frmPre As ValiTest.frmPreOpen = PreOpenCrossTab("Ranges", "Location,Date,Benzene,Toluene,Xylene" & vbCrLf & "MW-1,2020-01-02,12.5,ND,1" & vbCrLf & "MW-2,2020-02-03,<1,3,2" & vbCrLf & "MW-3,2020-03-04,4,5,6" & vbCrLf, _
+            "txtC1", "A2", "txtC2", "B4", "txtR1", "C1", "txtR2", "E1", "txtD1", "C2", "txtD2", "E4")
         Dim frm As New ValiTest.frmActionCrossTabRange
-        frm.SelectedExampleFilePath = Path.ChangeExtension(strCsv, ".xls")
-        frm.SelectedDataName = "FromCSV"
-        frm.SelectedFileType = ".xls"
-        frm.SelectedRangeColumn = "A2:B4"
-        frm.SelectedRangeRow = "C1:E1"
-        frm.SelectedRangeData = "C2:E4"
+        frm.SelectedExampleFilePath = frmPre.SelectedFilePath
+        frm.SelectedDataName = frmPre.SelectedDataName
+        frm.SelectedFileType = Path.GetExtension(frmPre.SelectedFilePath)
+        frm.SelectedRange = frmPre.SelectedRange
+        frm.SelectedRangeRow = frmPre.SelectedRangeRow
+        frm.SelectedRangeColumn = frmPre.SelectedRangeColumn
+        frm.SelectedRangeData = frmPre.SelectedRangeData
         frm.Show()
         Application.DoEvents()
         Assert.Empty(lstMessages)
@@ -88,7 +93,29 @@ Partial Public Class ValiTestTests
         Assert.Equal("Toluene", CType(Find(Of DataGrid)(frm, "DataGridRow").DataSource, DataView)(0)(1).ToString)
         Assert.Equal("MW-3", CType(Find(Of DataGrid)(frm, "DataGridColumn").DataSource, DataView)(2)(0).ToString)
         Assert.Equal("2", Find(Of Label)(frm, "lblTotalColumn").Text)
-        frm.Dispose()
+
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabSetup")
+        Dim lstFields As ListBox = Find(Of ListBox)(frm, "lstFieldsAll")
+        For Each strField As String In {"SampleLocation", "SampleDate", "Parameter"}
+            lstFields.SelectedItem = strField
+            Find(Of Button)(frm, If(strField = "Parameter", "btnAddR", "btnAddC")).PerformClick()
+        Next
+        Dim strReportDB As String = Nothing
+        Dim astrParameters() As String = Nothing
+        actOnForm = Function(f As Form)
+                        If Not TypeOf f Is ValiTest.frmReport OrElse Not f.Visible OrElse Application.OpenForms.Cast(Of Form).Any(Function(o) o.GetType().Name.Contains("MessageBox")) Then Return False
+                        strReportDB = CType(f, ValiTest.frmReport).CurrentWorkingOnDatabasePath
+                        astrParameters = Find(Of ListBox)(f, "lstParameterFromDB").Items.Cast(Of Object).Select(Function(o) CStr(o.ParameterName)).ToArray()
+                        f.Close()
+                        Return True
+                    End Function
+        Find(Of Button)(frm, "btnOK").PerformClick()
+        actOnForm = Nothing
+
+        Assert.Empty(lstMessages)
+        Assert.True(frm.OpenSuccessful)
+        Assert.Equal(9L, Scalar(strReportDB, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal(New String() {"Benzene", "Toluene", "Xylene"}, astrParameters)
     End Sub
 
 End Class
