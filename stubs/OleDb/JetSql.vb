@@ -1,5 +1,5 @@
 ' Stand-in for the SQL dialect of the Jet/ACE engine (Access): turns the Jet SQL that the code sends
-' (TOP n, #dates#, & joins, UPDATE ... JOIN, "text", * in LIKE, First/Last/Left/Right/IsNull, DELETE *, SELECT ... INTO,
+' (TOP n, #dates#, & joins, UPDATE ... JOIN, "text", * in LIKE, First/Last/Left/Right/IsNull, DELETE *, SELECT ... INTO, INSERT ... SELECT * by name,
 ' TRANSFORM ... PIVOT, ALTER/DROP forms, [C:\other.mdb].[table], [dBase IV;...], [Excel 8.0;...],
 ' [Text;...] sources, ? and @name parameters, and T-SQL CONVERT date styles) into SQLite SQL. Part of the OleDb stand-in (stubs/OleDb).
 Imports System
@@ -298,9 +298,34 @@ Namespace Global.System.Data.OleDb
             ' Parts of any statement.
             p.ParameterCount = RewriteExpressions(conn, t, blnJet)
             DateComparisons(t, aParams)
+            If blnJet AndAlso t(0).IsWord("INSERT") Then InsertByName(conn, t, aParams, p.ParameterCount)
             p.Sql = Join(t)
             Return p
         End Function
+
+        ''' <summary>INSERT INTO t SELECT * (or x.*) FROM ...: Jet appends the fields by name (the table
+        ''' fills those the query lacks, such as an AutoNumber key), SQLite by position: both lists
+        ''' come to the fields the table and the query have in common.</summary>
+        Private Shared Sub InsertByName(ByVal conn As OleDbConnection, ByVal t As List(Of JetToken), ByVal aParams As OleDbParameterCollection, ByVal intCount As Integer)
+            Dim iStar As Integer = If(t.Count > 5 AndAlso t(4).IsOp("*"), 4, If(t.Count > 7 AndAlso t(5).Kind = JetTokenKind.Dot AndAlso t(6).IsOp("*"), 6, -1))
+            If iStar < 0 OrElse Not (t(1).IsWord("INTO") AndAlso t(2).IsName AndAlso t(3).IsWord("SELECT") AndAlso t(iStar + 1).IsWord("FROM")) Then Exit Sub
+            Dim aTarget As List(Of Object()) = conn.ColumnsOf(t(2).Name)
+            Dim aNames As List(Of String) = conn.QueryInner("SELECT * FROM (" & Join(t.Skip(3)) & ") LIMIT 0", aParams, intCount).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).Where(Function(n) aTarget.Any(Function(c) String.Equals(CStr(c(0)), n, StringComparison.OrdinalIgnoreCase))).ToList()
+            If aNames.Count = 0 Then Exit Sub
+            Dim aColumns As New List(Of JetToken) From {New JetToken(JetTokenKind.LParen, "(")}
+            Dim aSelect As New List(Of JetToken)
+            For Each strName As String In aNames
+                If aSelect.Count > 0 Then aSelect.Add(New JetToken(JetTokenKind.Comma, ","))
+                If aColumns.Count > 1 Then aColumns.Add(New JetToken(JetTokenKind.Comma, ","))
+                aSelect.AddRange(t.GetRange(4, iStar - 4))
+                aSelect.Add(New JetToken(JetTokenKind.Bracket, QuoteName(strName)))
+                aColumns.Add(New JetToken(JetTokenKind.Bracket, QuoteName(strName)))
+            Next
+            aColumns.Add(New JetToken(JetTokenKind.RParen, ")"))
+            t.RemoveRange(4, iStar - 3)
+            t.InsertRange(4, aSelect)
+            t.InsertRange(3, aColumns)
+        End Sub
 
         ''' <summary>name = ? with a date parameter, after WHERE: Jet compares them as dates, so the
         ''' name's value is compared as the date text the parameter is bound as (a date kept as text

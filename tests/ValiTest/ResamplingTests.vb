@@ -83,6 +83,46 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Join calculation in append mode (its default): the rows joined by location to a
+    ''' table of another Access file are appended to the table with the value set from it.</summary>
+    <Fact>
+    Public Sub JoinCalculationAppendsTheJoinedRowsWithTheNewValues()
+        Dim strDB As String = NewSeries()
+        Dim strOther As String = NewDataset("Kinds")
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Scalar(strOther, "CREATE TABLE tKind (ID INTEGER PRIMARY KEY, Location TEXT, Kind TEXT); INSERT INTO tKind (Location, Kind) VALUES ('MW-1', 'Well'), ('MW-2', 'Spring')")
+        Dim frm As New ValiTest.frmJoinUpdate
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = FieldsOf(strDB)
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
+        Find(Of Label)(frm, "lblJoinTableName").Text = "tKind"
+        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
+        Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
+        lstOther.SelectedIndex = 1                                  ' Location
+        Find(Of Button)(frm, "btnJoin").PerformClick()
+        lstOther.SelectedIndex = 2                                  ' Kind
+        Find(Of Button)(frm, "btnAddCal").PerformClick()
+        SelectOnly(Find(Of ListBox)(frm, "lstAllFieldsFromLocalTable"), "SampleLocation")
+        Find(Of Button)(frm, "btnJoinSource").PerformClick()
+        Find(Of TabControl)(frm, "TabControl1_overall").SelectedTab = Find(Of TabPage)(frm, "tabUpdates")
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboAllFieldsForUpdateSet")
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Medium")
+        Find(Of TextBox)(frm, "txtFormular").Text = "[Kind]"
+        Find(Of Button)(frm, "btnAddSetup").PerformClick()
+        Find(Of Button)(frm, "btnCreate").PerformClick()
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        frm.Close()
+        actOnForm = Nothing
+
+        Assert.Empty(lstMessages)
+        Assert.False(frm.UserCanceled)
+        Assert.Equal(14L, Scalar(strDB, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal("Spring,Spring,Well,Well,Well,Well,Well", Scalar(strDB, "SELECT group_concat(Medium) FROM (SELECT Medium FROM tData WHERE ID > 7 ORDER BY Medium)"))
+    End Sub
+
     ''' <summary>Potential overlaps: the records of the table whose location, parameter, date and result are also in another database.</summary>
     <Fact>
     Public Sub PotentialOverlapsShowTheRecordsInBothDatabases()
