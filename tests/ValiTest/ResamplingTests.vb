@@ -83,6 +83,21 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ' The window shown, with what its file dialog and table pick (btnFind) leave: the table of the
+    ' other Access file, its 2nd field joined on and its 3rd to calculate with.
+    Private Shared Sub PickOtherTable(ByVal frm As Form, ByVal strOther As String, ByVal strTable As String)
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
+        Find(Of Label)(frm, "lblJoinTableName").Text = strTable
+        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
+        Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
+        lstOther.SelectedIndex = 1
+        Find(Of Button)(frm, "btnJoin").PerformClick()
+        lstOther.SelectedIndex = 2
+        Find(Of Button)(frm, "btnAddCal").PerformClick()
+    End Sub
+
     ''' <summary>Join calculation in append mode (its default): the rows joined by location to a
     ''' table of another Access file are appended to the table with the value set from it.</summary>
     <Fact>
@@ -95,16 +110,7 @@ Partial Public Class ValiTestTests
         frm.CurrentDatabasePath = strDB
         frm.InputDataTableName = "tData"
         frm.aFiledNamesListFromDB = FieldsOf(strDB)
-        frm.Show()
-        Application.DoEvents()
-        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
-        Find(Of Label)(frm, "lblJoinTableName").Text = "tKind"
-        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
-        Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
-        lstOther.SelectedIndex = 1                                  ' Location
-        Find(Of Button)(frm, "btnJoin").PerformClick()
-        lstOther.SelectedIndex = 2                                  ' Kind
-        Find(Of Button)(frm, "btnAddCal").PerformClick()
+        PickOtherTable(frm, strOther, "tKind")                      ' joined on Location, Kind to calculate with
         SelectOnly(Find(Of ListBox)(frm, "lstAllFieldsFromLocalTable"), "SampleLocation")
         Find(Of Button)(frm, "btnJoinSource").PerformClick()
         Find(Of TabControl)(frm, "TabControl1_overall").SelectedTab = Find(Of TabPage)(frm, "tabUpdates")

@@ -416,16 +416,7 @@ Partial Public Class ValiTestTests
         frm.CurrentDatabasePath = strDB
         frm.InputDataTableName = "tData"
         frm.aFiledNamesListFromDB = aFields
-        frm.Show()
-        Application.DoEvents()
-        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
-        Find(Of Label)(frm, "lblJoinTableName").Text = "tFactor"
-        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
-        Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
-        lstOther.SelectedIndex = 1                                  ' Location
-        Find(Of Button)(frm, "btnJoin").PerformClick()
-        lstOther.SelectedIndex = 2                                  ' Factor
-        Find(Of Button)(frm, "btnAddCal").PerformClick()
+        PickOtherTable(frm, strOther, "tFactor")                    ' joined on Location, Factor to calculate with
         Dim lstSource As ListBox = Find(Of ListBox)(frm, "lstSourceFields")
         lstSource.SelectedIndex = lstSource.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "SampleLocation")
         Find(Of Button)(frm, "btnJoinSource").PerformClick()
