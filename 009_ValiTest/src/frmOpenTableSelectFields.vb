@@ -94,8 +94,10 @@ Public Class frmOpenTableSelectFields
 
     Private Sub frmOpenTableSelectFields_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Try
-            ' When open, the listbox is cleared
+            ' When open, the listbox is cleared; the grid shows an empty table until one is picked
+            ' (Mono's DataGrid ends the edit of its source when it loses the focus, and fails with none)
             lstLinkTables.Items.Clear()
+            DataGrid1.DataSource = New DataTable
 
             ' We don't refresh data in the list box right now
             blnRefreshNow = False

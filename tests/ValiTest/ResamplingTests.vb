@@ -83,14 +83,28 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
-    ' The window shown, with what its file dialog and table pick (btnFind) leave: the table of the
-    ' other Access file, its 2nd field joined on and its 3rd to calculate with.
+    ' The window shown, the other Access file chosen in its file dialog (btnFind) and the table in
+    ' its table pick, whose list the user clicks; then its 2nd field joined on and its 3rd to calculate with.
     Private Shared Sub PickOtherTable(ByVal frm As Form, ByVal strOther As String, ByVal strTable As String)
         frm.Show()
         Application.DoEvents()
-        Find(Of TextBox)(frm, "txtLinkDBPath").Text = strOther
-        Find(Of Label)(frm, "lblJoinTableName").Text = strTable
-        Assert.True(CBool(CallPrivate(frm, "RefreshWhenTableChanged")), String.Join(" | ", lstMessages))
+        actOnForm = Function(f As Form)
+                        If Not f.Visible Then Return False
+                        If ChooseFile(f, strOther) Then Return True
+                        If Not TypeOf f Is ValiTest.frmOpenTableSelectFields Then Return False
+                        Dim lst As ListBox = Find(Of ListBox)(f, "lstLinkTables")
+                        Try                                         ' the list clicked: the focus leaves the grid it had at open
+                            lst.Select()
+                        Catch ex As Exception                       ' kept, as the watch stops on a throw
+                            lstMessages.Add(ex.ToString)
+                        End Try
+                        lst.SelectedItem = strTable
+                        Find(Of Button)(f, "btnOK").PerformClick()
+                        Return True
+                    End Function
+        Find(Of Button)(frm, "btnFind").PerformClick()
+        actOnForm = Nothing
+        Assert.True(Find(Of Label)(frm, "lblJoinTableName").Text = strTable, String.Join(" | ", lstMessages))
         Dim lstOther As ListBox = Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable")
         lstOther.SelectedIndex = 1
         Find(Of Button)(frm, "btnJoin").PerformClick()
