@@ -116,8 +116,10 @@ Public Class frmOpenTableSelectFields
             ' Any way of leaving the form other than Next ends the wizard.
             UserNextAction = "CloseAll"
 
-            ' When open, the listbox is cleared
+            ' When open, the listbox is cleared; the grid shows an empty table until one is picked
+            ' (Mono's DataGrid ends the edit of its source when it loses the focus, and fails with none)
             lstLinkTables.Items.Clear()
+            DataGrid1.DataSource = New DataTable
 
             ' We don't refresh data in the list box right now
             blnRefreshNow = False

@@ -207,6 +207,9 @@ Public Class RapidReportTests
         Dim frm As New RapidReport.frmOpenTableSelectFields
         frm.InitialIndex = 0
         frm.Show()
+        ' The user's click on the preview grid, then on the table list: the focus leaves the grid.
+        CType(Ctl(frm, "DataGrid1"), DataGrid).Select()
+        CType(Ctl(frm, "lstLinkTables"), ListBox).Select()
         Click(frm, "btnNext_Click")
         Return frm
     End Function
@@ -298,10 +301,21 @@ Public Class RapidReportTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' First on the file before its table exists: list and preview grid empty, the step stays open
+    ''' and Next asks for a table. Then with tSales, which Next copies into the working database.
+    ''' </summary>
     <Fact>
     Public Sub Step0CopiesTheChosenTableIntoTheWorkingDatabase()
         Using objWatch As New DialogWatcher
-            StartBehindLicence("Step0", objWatch)
+            Dim strDb As String = StartBehindLicence("Step0", objWatch)
+            Exec(strDb, "DROP TABLE tSales")
+            Dim frmNone As RapidReport.frmOpenTableSelectFields = Step0()
+            Assert.True(frmNone.Visible)
+            Assert.Contains("Please select a table", Assert.Single(objWatch.Messages))
+            frmNone.Close()
+            objWatch.Messages.Clear()
+            MakeDataset("Step0")
             Dim frm As RapidReport.frmOpenTableSelectFields = Step0()
             Assert.Empty(objWatch.Messages)
             Assert.Equal("Next", frm.UserNextAction)
