@@ -211,8 +211,8 @@ Partial Public Class frmUpdates
                     ProgressBar1.PerformStep()
                     ' (8) Obviro.Exe
                     If blnUpdateObviro Then
-                        Dim dllFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\Obviro.exe"
-                        Dim webFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\Obviro.web"
+                        Dim dllFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\OBVIRO.exe"
+                        Dim webFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\OBVIRO.web"
 
                         '    (i) check all dll file exists
                         If Not (File.Exists(dllFile)) Or Not (File.Exists(webFile)) Then
@@ -232,7 +232,7 @@ Partial Public Class frmUpdates
                     End If
 
                     ' 2. Restart Obviro again
-                    Dim toBeRunProcess As String = Path.GetDirectoryName(Application.ExecutablePath) + "\Obviro.exe"
+                    Dim toBeRunProcess As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "OBVIRO.exe")
                     ProgressBar1.Value = CInt(ProcessCounter * 6.7)
                     ProgressBar1.PerformStep()
                     Thread.Sleep(3000)    ' force to wait for 3 sec
@@ -327,7 +327,8 @@ Partial Public Class frmUpdates
                     ' Ok, qualified
                     ' Close it if it is very old or not current used version file
                     Dim strCurrentVersionLocation As String = Path.GetDirectoryName(Application.ExecutablePath) + "\System\Obviro.version"
-                    If strCurrentVersionLocation.ToUpper <> strLocationOfObviroVersionFile.ToUpper Then
+                    ' "/" and "\" count as the same separator (the About windows hand on the path made with the system's).
+                    If strCurrentVersionLocation.Replace("/", "\").ToUpper <> strLocationOfObviroVersionFile.Replace("/", "\").ToUpper Then
                         ' unknown version file origin, close
                         MessageBox.Show("You are not supposed to run it directly here.", "Obviro Updates Error: 4", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Me.Close()
@@ -339,7 +340,7 @@ Partial Public Class frmUpdates
             Dim intCounter As Integer = 1
             Dim strList As String = ""
 
-            Dim webFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\Obviro.web"
+            Dim webFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\OBVIRO.web"
             If File.Exists(webFile) Then
 
                 blnUpdateObviro = True
@@ -441,7 +442,7 @@ Partial Public Class frmUpdates
             ProgressBar1.Visible = False
 
             ' Replace Obviro.version file by web one
-            Dim strDestFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\System\Obviro.version"
+            Dim strDestFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\System\OBVIRO.version"
             Dim webFile As String
             webFile = Path.GetDirectoryName(Application.ExecutablePath) + "\System\WebObviro.version"
             If blnGivenReplaceOldVersionFile And File.Exists(strDestFile) And File.Exists(webFile) Then
@@ -452,7 +453,7 @@ Partial Public Class frmUpdates
             If File.Exists(webFile) Then File.Delete(webFile)
 
             ' Delete Web Obviro.exe file
-            webFile = Path.GetDirectoryName(Application.ExecutablePath) + "\Obviro.web"
+            webFile = Path.GetDirectoryName(Application.ExecutablePath) + "\OBVIRO.web"
             If File.Exists(webFile) Then File.Delete(webFile)
 
             ' EltaTix.web

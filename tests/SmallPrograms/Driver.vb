@@ -8,6 +8,11 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module Driver
     Public Function Main() As Integer
+        ' Copied as the new OBVIRO.exe that Updates installs and starts again: marks its own folder.
+        If Application.ExecutablePath.EndsWith("OBVIRO.exe") Then
+            IO.File.WriteAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "restarted"), "")
+            Return 0
+        End If
         ' Each job is a function of its own, so that only the program it runs must lie beside it.
         Select Case Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER")
             Case "Updates-Cancel"

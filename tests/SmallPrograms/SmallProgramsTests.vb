@@ -155,14 +155,14 @@ Public Class SmallProgramsTests
     Public Sub UpdatesCancelDeletesTheDownloadedFiles()
         Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe")
         IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
-        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "Obviro.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.web"), "new")
-        ' The About forms start it as Updates.exe <program folder>\System\<name>.version (quoted
-        ' here, as Mono splits the arguments the way a shell does).
-        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "'" & strFolder & "\System\Obviro.version'",
+        ' README's start: Updates.exe <program folder>\System\OBVIRO.version (quoted here, as Mono
+        ' splits the arguments the way a shell does).
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "'" & strFolder & "\System\OBVIRO.version'",
                                           New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-Cancel"}})
         Dim blnEnded As Boolean = objRun.WaitForExit(30000)
         StopProgram(objRun)
@@ -171,7 +171,7 @@ Public Class SmallProgramsTests
         Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "ValiTest.web")))
         Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "System", "WebObviro.version")))
         Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(strFolder, "EltaTix.dll")))
-        Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "Obviro.version")))
+        Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version")))
     End Sub
 
     <Fact>
@@ -207,18 +207,18 @@ Public Class SmallProgramsTests
     Public Sub UpdatesOkEndsTalneLioAndObviroInstallsAndRestartsObviro()
         Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe")
         IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
-        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "Obviro.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
-        ' The new Obviro.exe writes a file when the update starts it again.
-        Dim strNewObviro As String = "touch """ & strFolder & "/restarted"""
-        IO.File.WriteAllText(IO.Path.Combine(strFolder, "Obviro.web"), "#!/bin/sh" & vbLf & strNewObviro & vbLf)
-        Process.Start("chmod", "+x """ & IO.Path.Combine(strFolder, "Obviro.web") & """").WaitForExit()
-        Dim objObviro As Process = StartScript(IO.Path.Combine(strFolder, "Obviro.exe"), "while :; do sleep 1; done")
+        ' The new OBVIRO.exe is a copy of the driver, which started as OBVIRO.exe marks the folder it
+        ' takes for its own.
+        IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.web"))
+        Dim objObviro As Process = StartScript(IO.Path.Combine(strFolder, "OBVIRO.exe"), "while :; do sleep 1; done")
         Dim objTalneLio As Process = StartScript(IO.Path.Combine(strFolder, "TalneLio.exe"), "while :; do sleep 1; done")
         Try
-            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "'" & strFolder & "\System\Obviro.version'",
+            ' As EPIPHINY's About window starts it: <program folder>/System/OBVIRO.version.
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "System", "OBVIRO.version"),
                                               New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK"}})
             Dim blnEnded As Boolean = objRun.WaitForExit(60000)
             StopProgram(objRun)
@@ -226,10 +226,10 @@ Public Class SmallProgramsTests
             Assert.True(objTalneLio.WaitForExit(5000), "TalneLio was not ended")
             Assert.True(objObviro.WaitForExit(5000), "Obviro was not ended")
             Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "EltaTix.dll")))
-            Assert.Contains(strNewObviro, IO.File.ReadAllText(IO.Path.Combine(strFolder, "Obviro.exe")))
-            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strFolder, "restarted")), 10), "Obviro was not started again")
-            Assert.Equal("2", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "Obviro.version")))
-            Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "Obviro.web")))
+            Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe")), IO.File.ReadAllBytes(IO.Path.Combine(strFolder, "OBVIRO.exe")))
+            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strFolder, "restarted")), 20), "OBVIRO was not started again as the program of its folder")
+            Assert.Equal("2", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version")))
+            Assert.False(IO.File.Exists(IO.Path.Combine(strFolder, "OBVIRO.web")))
         Finally
             StopProgram(objObviro)
             StopProgram(objTalneLio)

@@ -580,8 +580,10 @@ Public Class frmAbout
             ProgressBar1.Value = 11
             ProgressBar1.PerformStep()
             If blnClassUpdateDone = True Then
-                strFileName = g_strApplPath + "\Updates.exe"
-                strVersionFile = g_strApplPath + "\System\OBVIRO.version"
+                ' Made with the system's separator: under Mono a program started as <folder>\x.exe
+                ' takes the folder above for its own, and an unquoted "\" in its arguments is lost.
+                strFileName = System.IO.Path.Combine(g_strApplPath, "Updates.exe")
+                strVersionFile = System.IO.Path.Combine(g_strApplPath, "System", "OBVIRO.version")
                 If System.IO.File.Exists(strVersionFile) = False Then
                     MessageBox.Show("System self updates failed." & ControlChars.CrLf & "File is missing: " & strVersionFile, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Me.CleanDownloadedTrash(False, False, False)
