@@ -442,6 +442,44 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ProjectOpenInAnotherCopyIsRefusedAndTheLastCopyToCloseEmptiesTheLockList()
+        ' Two copies of the program run from the program folder (here they stop at the licence
+        ' check, on a registry of their own); this test host does what the copies do with a project.
+        Dim strLock As String = Path.Combine(Config().DefaultUserEpiphinyDirectoryRoot, "Projects", "Epiphiny.loc")
+        Dim objOther As clsEpiphinyProject = NewProject("Kettle")
+        Dim objSecond As clsEpiphinyProject = NewProject("Mere")
+        SetG("modSystem", "MyProject", objSecond)
+        Dim strProgram As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "OBVIRO.exe")
+        Dim dicRegistry As New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", NewFolder()}}
+        Dim aCopies() As Process = {StartMono(strProgram, "", dicRegistry), StartMono(strProgram, "", dicRegistry)}
+        Try
+            Threading.Thread.Sleep(1000)
+            ' The first copy opens the project through Project > Open Project (the dialog gives the
+            ' path of a file picked in it with "/").
+            Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
+                objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath.Replace("\", "/"))
+                ClickMenu(frm, "mnuOpenProject")
+            End Using
+            Dim objFirst As clsEpiphinyProject = G("modSystem", "MyProject")
+            Assert.Equal("Kettle", objFirst.ProjectName)
+            Dim strListed As String = File.ReadAllLines(strLock).Last()
+            ' The second copy is refused it.
+            Using objWatcher As New DialogWatcher
+                Assert.False(objSecond.CheckIfProjectIsOpenedAlready(strListed))
+                Assert.Contains(objWatcher.Messages, Function(m) m.Contains(strListed & vbNewLine & "is already opened."))
+            End Using
+            ' The first copy closes while the second runs on; then the second closes alone.
+            objFirst.RemoveEpiFromLockList(objFirst.ProjectTemplatePath)
+            Assert.DoesNotContain(strListed, File.ReadAllLines(strLock))
+            StopProgram(aCopies(1))
+            objSecond.RemoveEpiFromLockList(objSecond.ProjectTemplatePath)
+            Assert.False(File.Exists(strLock))
+        Finally
+            Array.ForEach(aCopies, AddressOf StopProgram)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PrintLogTaskWritesThePrintableLog()
         Dim objProject As clsEpiphinyProject = NewProject("Heath")
         SetG("modSystem", "MyProject", objProject)

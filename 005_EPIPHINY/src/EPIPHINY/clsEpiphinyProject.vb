@@ -1262,7 +1262,7 @@ Public Class clsEpiphinyProject
             Dim intCounter As Integer = 0
             For Each pckp In Process.GetProcesses
                 ' The count includes this copy, so more than one means another copy is running.
-                If IsProgramProcess(pckp, "Epiphiny") Then
+                If IsProgramProcess(pckp, "OBVIRO") Then
                     intCounter += 1
                 End If
             Next
@@ -1285,9 +1285,9 @@ Public Class clsEpiphinyProject
                     ' is found first.
                     Do While sr.Peek <> -1
                         strEPI = sr.ReadLine()
-                        ' Entries are one path per line and are compared ignoring case, the same
-                        ' way RemoveEpiFromLockList compares them.
-                        If strEPI.ToLower = strGivenEpiPath.ToLower Then
+                        ' Entries are one path per line and are compared ignoring case and "/" or
+                        ' "\", the same way RemoveEpiFromLockList compares them.
+                        If strEPI.Replace("/", "\").ToLower = strGivenEpiPath.Replace("/", "\").ToLower Then
                             bolAlreadyOpened = True
                             Exit Do
                         End If
@@ -1362,7 +1362,7 @@ Public Class clsEpiphinyProject
 
             Dim intCounter As Integer = 0
             For Each pckp In Process.GetProcesses
-                If IsProgramProcess(pckp, "Epiphiny") Then
+                If IsProgramProcess(pckp, "OBVIRO") Then
                     intCounter += 1
                 End If
 
@@ -1385,9 +1385,9 @@ Public Class clsEpiphinyProject
                 ' the file is rewritten.
                 Do While sr.Peek <> -1
                     strEPI = sr.ReadLine()
-                    ' Every line equal to the path, ignoring case, is dropped, so duplicate
-                    ' entries for the same project go together.
-                    If strEPI.ToLower = strGivenEpiPath.ToLower Then
+                    ' Every line equal to the path, ignoring case and "/" or "\", is dropped, so
+                    ' duplicate entries for the same project go together.
+                    If strEPI.Replace("/", "\").ToLower = strGivenEpiPath.Replace("/", "\").ToLower Then
                         Continue Do
                     Else
                         strContent = strContent & strEPI & vbNewLine
