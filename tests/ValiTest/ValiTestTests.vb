@@ -13,8 +13,9 @@ Partial Public Class ValiTestTests
     Implements IDisposable
 
     ' Tests that take the build output (bin/) as ValiTest's folder leave there the Log folder its ini
-    ' reader makes and the dictionary editor's backup: removed after each test.
-    Private Shared ReadOnly s_astrInBin As String() = Array.ConvertAll({"Log", "ValiTest.bak"}, Function(s) Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), s))
+    ' reader makes, the dictionary editor's backup and the default trial licence file that EltaTix
+    ' writes beside itself when the watch takes the trial: removed after each test.
+    Private Shared ReadOnly s_astrInBin As String() = Array.ConvertAll({"Log", "ValiTest.bak", "Obviro.elf"}, Function(s) Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), s))
     Private ReadOnly m_astrHad As String() = s_astrInBin.Where(Function(s) File.Exists(s) OrElse Directory.Exists(s)).ToArray()
 
     Public Sub Dispose() Implements IDisposable.Dispose
