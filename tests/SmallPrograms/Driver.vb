@@ -25,8 +25,21 @@ Public Module Driver
                 Return TalneLioSetup()
             Case "TalneLio-Browse", "TalneLio-Link", "TalneLio-W"
                 Return TalneLioMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
+            Case "EPIPHINY-RunTalneLio"
+                Return EpiphinyRunTalneLio()
         End Select
         Return 2
+    End Function
+
+    Private Function EpiphinyRunTalneLio() As Integer
+        ' EPIPHINY's main window, made behind the licence check that stops its start here, with the
+        ' program folder its Sub main sets; then Help > Run TalneLio.
+        Const cFlags As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
+        Dim asmApp As Reflection.Assembly = Reflection.Assembly.LoadFrom(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OBVIRO.exe"))
+        asmApp.GetType("EPIPHINY.modSystem").GetField("g_strApplPath", cFlags).SetValue(Nothing, IO.Path.GetDirectoryName(Application.ExecutablePath))
+        Dim frmEpiphiny As Object = Activator.CreateInstance(asmApp.GetType("EPIPHINY.frmMain"))
+        CType(frmEpiphiny.GetType().GetProperty("cmnuRunTalneLio", cFlags).GetValue(frmEpiphiny), MenuItem).PerformClick()
+        Return 0
     End Function
 
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>

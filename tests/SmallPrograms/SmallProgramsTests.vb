@@ -195,6 +195,39 @@ Public Class SmallProgramsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EpiphinyRunTalneLioStartsTalneLioAsTheProgramOfItsFolder()
+        ' EPIPHINY's Help > Run TalneLio in the driver, from a program folder holding EPIPHINY and
+        ' TalneLio: TalneLio, started by the user, fetches the site's newer news into its folder.
+        ' With the folder above for its own, it can't load EltaTix.dll beside it and fetches none.
+        Dim strSite As String = IO.Path.Combine(IO.Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        IO.Directory.CreateDirectory(strSite)
+        Dim strSiteNews As String = NewsFile("20260101120000", "20260201120000")
+        IO.File.WriteAllText(IO.Path.Combine(strSite, "WebNews.xml"), strSiteNews)
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "SmallPrograms.Tests.exe.config", "OBVIRO.exe", "TalneLio.exe", "EltaTix.dll",
+                                                   "System.Resources.Extensions.dll", "System.Memory.dll", "System.Runtime.CompilerServices.Unsafe.dll")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNews.xml"), NewsFile("20251201120000"))
+        Using objSite As New LocalWebServer(strSite)
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "", New Dictionary(Of String, String) From {
+                {"SMALLPROGRAMS_DRIVER", "EPIPHINY-RunTalneLio"}, {"HOME", HomeWithOptions("OFF")},
+                {"EltaTix_WebDownloadUrl", objSite.BaseUrl}, {"EltaTix_InternetCheckUrl", objSite.BaseUrl}})
+            Try
+                Assert.True(objRun.WaitForExit(30000) AndAlso objRun.ExitCode = 0, "EPIPHINY's Run TalneLio did not end")
+                Assert.True(WaitFor(Function() IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")) = strSiteNews, 40),
+                            "TalneLio did not fetch the site's news into its folder")
+            Finally
+                StopProgram(objRun)
+                ' TalneLio, started by EPIPHINY: the process whose command line names the folder.
+                For Each objProcess As Process In Process.GetProcesses()
+                    Try
+                        If IO.File.ReadAllText("/proc/" & objProcess.Id & "/cmdline").Contains(strFolder) Then StopProgram(objProcess)
+                    Catch ex As IO.IOException
+                    End Try
+                Next
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>Starts a shell script that stands for a program of the folder (its command line is
     ''' "/bin/sh &lt;folder&gt;/&lt;name&gt;", as "mono &lt;folder&gt;/&lt;name&gt;" for a program of the suite).</summary>
     Private Shared Function StartScript(ByVal strPath As String, ByVal strScript As String) As Process

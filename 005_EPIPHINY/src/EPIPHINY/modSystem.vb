@@ -175,7 +175,8 @@ Module modSystem
 			Next
 
 			'---------- old path change to app path
-			Dim strTalneLio As String = g_strApplPath & "\TalneLio.exe"
+			' Made with the system's separator: under Mono a program started as <folder>\x.exe takes the folder above for its own.
+			Dim strTalneLio As String = System.IO.Path.Combine(g_strApplPath, "TalneLio.exe")
 
 			Dim LiveProcess As New System.Diagnostics.Process()
 			If System.IO.File.Exists(strTalneLio) Then
