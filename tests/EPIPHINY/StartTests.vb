@@ -442,6 +442,44 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ProjectOpenInAnotherCopyIsRefusedAndTheLastCopyToCloseEmptiesTheLockList()
+        ' Two copies of the program run from the program folder (here they stop at the licence
+        ' check, on a registry of their own); this test host does what the copies do with a project.
+        Dim strLock As String = Path.Combine(Config().DefaultUserEpiphinyDirectoryRoot, "Projects", "Epiphiny.loc")
+        Dim objOther As clsEpiphinyProject = NewProject("Kettle")
+        Dim objSecond As clsEpiphinyProject = NewProject("Mere")
+        SetG("modSystem", "MyProject", objSecond)
+        Dim strProgram As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "OBVIRO.exe")
+        Dim dicRegistry As New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", NewFolder()}}
+        Dim aCopies() As Process = {StartMono(strProgram, "", dicRegistry), StartMono(strProgram, "", dicRegistry)}
+        Try
+            Threading.Thread.Sleep(1000)
+            ' The first copy opens the project through Project > Open Project (the dialog gives the
+            ' path of a file picked in it with "/").
+            Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
+                objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath.Replace("\", "/"))
+                ClickMenu(frm, "mnuOpenProject")
+            End Using
+            Dim objFirst As clsEpiphinyProject = G("modSystem", "MyProject")
+            Assert.Equal("Kettle", objFirst.ProjectName)
+            Dim strListed As String = File.ReadAllLines(strLock).Last()
+            ' The second copy is refused it.
+            Using objWatcher As New DialogWatcher
+                Assert.False(objSecond.CheckIfProjectIsOpenedAlready(strListed))
+                Assert.Contains(objWatcher.Messages, Function(m) m.Contains(strListed & vbNewLine & "is already opened."))
+            End Using
+            ' The first copy closes while the second runs on; then the second closes alone.
+            objFirst.RemoveEpiFromLockList(objFirst.ProjectTemplatePath)
+            Assert.DoesNotContain(strListed, File.ReadAllLines(strLock))
+            StopProgram(aCopies(1))
+            objSecond.RemoveEpiFromLockList(objSecond.ProjectTemplatePath)
+            Assert.False(File.Exists(strLock))
+        Finally
+            Array.ForEach(aCopies, AddressOf StopProgram)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PrintLogTaskWritesThePrintableLog()
         Dim objProject As clsEpiphinyProject = NewProject("Heath")
         SetG("modSystem", "MyProject", objProject)
@@ -498,6 +536,44 @@ Public Class StartTests
                 Next
             End Try
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatesTaskDownloadsTheNewerFileAndStartsUpdatesOnTheVersionFile()
+        ' A program folder of its own, with the template its version file is made from and a script
+        ' standing for Updates.exe that writes how it was started; the site lists a newer RapidReport.
+        Dim strApplPath As String = G("modSystem", "g_strApplPath")
+        Dim strFolder As String = NewFolder()
+        Directory.CreateDirectory(Path.Combine(strFolder, "System"))
+        Directory.CreateDirectory(Path.Combine(strFolder, "Templates"))
+        File.Copy(Path.Combine(strApplPath, "Templates", "ValidValueListTemplate.xml"), Path.Combine(strFolder, "Templates", "ValidValueListTemplate.xml"))
+        Dim strUpdates As String = Path.Combine(strFolder, "Updates.exe")
+        File.WriteAllText(strUpdates, "#!/bin/sh" & vbLf & "echo ""$0 $1"" > """ & strFolder & "/started.txt""" & vbLf)
+        Process.Start("chmod", "+x """ & strUpdates & """").WaitForExit()
+        Dim strSite As String = NewFolder()
+        Dim fiSite As Reflection.FieldInfo = GetType(EltaTix.clsConstent).Assembly.GetType("EltaTix.modSystem_EltaTix").GetField("g_strWebDownloadUrl", Flags)
+        Dim strSiteKept As String = fiSite.GetValue(Nothing)
+        SetG("modSystem", "g_strApplPath", strFolder)
+        Try
+            Assert.True(M("modVersionOnLine", "CreateEmptyVersionFile"))
+            Dim dsVersion As New DataSet
+            dsVersion.ReadXml(Path.Combine(strFolder, "System", "OBVIRO.version"))
+            dsVersion.Tables(0).Select("FieldName = 'RapidReport'")(0)("FieldDescription") = "99"
+            dsVersion.WriteXml(Path.Combine(strSite, "OBVIRO.version.xml"))
+            File.WriteAllText(Path.Combine(strSite, "RapidReport.dll"), "new")
+            Using objSite As New LocalWebServer(strSite), objWatcher As New DialogWatcher, frm As New frmMain
+                fiSite.SetValue(Nothing, objSite.BaseUrl)
+                Assert.True(frm.SendCommendToTaskPool("Check for Updates"), String.Join(" / ", objWatcher.Messages))
+            End Using
+            Assert.Equal("new", File.ReadAllText(Path.Combine(strFolder, "RapidReport.web")))
+            ' Updates is started as the program of the folder, on the folder's version file.
+            Dim strStarted As String = Path.Combine(strFolder, "started.txt")
+            Assert.True(WaitFor(Function() File.Exists(strStarted) AndAlso File.ReadAllText(strStarted) = strUpdates & " " & Path.Combine(strFolder, "System", "OBVIRO.version") & vbLf, 10),
+                        If(File.Exists(strStarted), File.ReadAllText(strStarted), "Updates was not started"))
+        Finally
+            fiSite.SetValue(Nothing, strSiteKept)
+            SetG("modSystem", "g_strApplPath", strApplPath)
+        End Try
     End Sub
 
     <Fact>
