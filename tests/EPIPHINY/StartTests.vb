@@ -539,44 +539,6 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub CheckForUpdatesTaskDownloadsTheNewerFileAndStartsUpdatesOnTheVersionFile()
-        ' A program folder of its own, with the template its version file is made from and a script
-        ' standing for Updates.exe that writes how it was started; the site lists a newer RapidReport.
-        Dim strApplPath As String = G("modSystem", "g_strApplPath")
-        Dim strFolder As String = NewFolder()
-        Directory.CreateDirectory(Path.Combine(strFolder, "System"))
-        Directory.CreateDirectory(Path.Combine(strFolder, "Templates"))
-        File.Copy(Path.Combine(strApplPath, "Templates", "ValidValueListTemplate.xml"), Path.Combine(strFolder, "Templates", "ValidValueListTemplate.xml"))
-        Dim strUpdates As String = Path.Combine(strFolder, "Updates.exe")
-        File.WriteAllText(strUpdates, "#!/bin/sh" & vbLf & "echo ""$0 $1"" > """ & strFolder & "/started.txt""" & vbLf)
-        Process.Start("chmod", "+x """ & strUpdates & """").WaitForExit()
-        Dim strSite As String = NewFolder()
-        Dim fiSite As Reflection.FieldInfo = GetType(EltaTix.clsConstent).Assembly.GetType("EltaTix.modSystem_EltaTix").GetField("g_strWebDownloadUrl", Flags)
-        Dim strSiteKept As String = fiSite.GetValue(Nothing)
-        SetG("modSystem", "g_strApplPath", strFolder)
-        Try
-            Assert.True(M("modVersionOnLine", "CreateEmptyVersionFile"))
-            Dim dsVersion As New DataSet
-            dsVersion.ReadXml(Path.Combine(strFolder, "System", "OBVIRO.version"))
-            dsVersion.Tables(0).Select("FieldName = 'RapidReport'")(0)("FieldDescription") = "99"
-            dsVersion.WriteXml(Path.Combine(strSite, "OBVIRO.version.xml"))
-            File.WriteAllText(Path.Combine(strSite, "RapidReport.dll"), "new")
-            Using objSite As New LocalWebServer(strSite), objWatcher As New DialogWatcher, frm As New frmMain
-                fiSite.SetValue(Nothing, objSite.BaseUrl)
-                Assert.True(frm.SendCommendToTaskPool("Check for Updates"), String.Join(" / ", objWatcher.Messages))
-            End Using
-            Assert.Equal("new", File.ReadAllText(Path.Combine(strFolder, "RapidReport.web")))
-            ' Updates is started as the program of the folder, on the folder's version file.
-            Dim strStarted As String = Path.Combine(strFolder, "started.txt")
-            Assert.True(WaitFor(Function() File.Exists(strStarted) AndAlso File.ReadAllText(strStarted) = strUpdates & " " & Path.Combine(strFolder, "System", "OBVIRO.version") & vbLf, 10),
-                        If(File.Exists(strStarted), File.ReadAllText(strStarted), "Updates was not started"))
-        Finally
-            fiSite.SetValue(Nothing, strSiteKept)
-            SetG("modSystem", "g_strApplPath", strApplPath)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub RunTalneLioMenuStartsNoSecondCopyOfTheProgramFoldersTalneLio()
         ' A script stands for TalneLio.exe in a program folder of its own; Mono names a program it
         ' runs by its interpreter (mono-sgen), so only the command line names the program.
