@@ -25,21 +25,44 @@ Public Module Driver
                 Return TalneLioSetup()
             Case "TalneLio-Browse", "TalneLio-Link", "TalneLio-W"
                 Return TalneLioMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
-            Case "EPIPHINY-RunTalneLio"
-                Return EpiphinyRunTalneLio()
+            Case "EPIPHINY-RunTalneLio", "EPIPHINY-CheckForUpdates"
+                Return EpiphinyMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
         End Select
         Return 2
     End Function
 
-    Private Function EpiphinyRunTalneLio() As Integer
+    Private Function EpiphinyMain(ByVal strJob As String) As Integer
         ' EPIPHINY's main window, made behind the licence check that stops its start here, with the
-        ' program folder its Sub main sets; then Help > Run TalneLio.
+        ' program folder its Sub main sets; then Help > Run TalneLio, or the Check for Updates task
+        ' against a site (SMALLPROGRAMS_SITE) whose version list has a newer RapidReport.
         Const cFlags As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
         Dim asmApp As Reflection.Assembly = Reflection.Assembly.LoadFrom(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OBVIRO.exe"))
-        asmApp.GetType("EPIPHINY.modSystem").GetField("g_strApplPath", cFlags).SetValue(Nothing, IO.Path.GetDirectoryName(Application.ExecutablePath))
+        Dim strFolder As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
+        asmApp.GetType("EPIPHINY.modSystem").GetField("g_strApplPath", cFlags).SetValue(Nothing, strFolder)
         Dim frmEpiphiny As Object = Activator.CreateInstance(asmApp.GetType("EPIPHINY.frmMain"))
-        CType(frmEpiphiny.GetType().GetProperty("cmnuRunTalneLio", cFlags).GetValue(frmEpiphiny), MenuItem).PerformClick()
-        Return 0
+        If strJob = "RunTalneLio" Then
+            CType(frmEpiphiny.GetType().GetProperty("cmnuRunTalneLio", cFlags).GetValue(frmEpiphiny), MenuItem).PerformClick()
+            Return 0
+        End If
+        asmApp.GetType("EPIPHINY.modVersionOnLine").GetMethod("CreateEmptyVersionFile", cFlags).Invoke(Nothing, Nothing)
+        Dim dsVersion As New Data.DataSet
+        dsVersion.ReadXml(IO.Path.Combine(strFolder, "System", "OBVIRO.version"))
+        dsVersion.Tables(0).Select("FieldName = 'RapidReport'")(0)("FieldDescription") = "99"
+        dsVersion.WriteXml(IO.Path.Combine(Environment.GetEnvironmentVariable("SMALLPROGRAMS_SITE"), "OBVIRO.version.xml"))
+        ' The user takes the default trial in EltaTix's licence-file window and closes the rest.
+        Dim objTimer As New Timer With {.Interval = 200}
+        AddHandler objTimer.Tick, Sub()
+                                      For Each objForm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                                          If TypeOf objForm Is EltaTix.frmOpenELF Then
+                                              CType(objForm.Controls.Find("optUseDefault", True)(0), RadioButton).Checked = True
+                                              CType(objForm.Controls.Find("btnOK", True)(0), Button).PerformClick()
+                                          Else
+                                              objForm.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        objTimer.Start()
+        Return If(frmEpiphiny.SendCommendToTaskPool("Check for Updates"), 0, 1)
     End Function
 
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>

@@ -196,6 +196,39 @@ Public Class SmallProgramsTests
     End Sub
 
     <Fact>
+    Public Sub EpiphinyCheckForUpdatesDownloadsTheNewerFileAndStartsUpdatesOnTheVersionFile()
+        ' EPIPHINY's Check for Updates task in the driver, from a program folder of its own with the
+        ' template its version file is made from and a script standing for Updates.exe that writes
+        ' how it was started; the site lists a newer RapidReport.
+        Dim strSite As String = IO.Path.Combine(IO.Path.GetTempPath(), "site-" & Guid.NewGuid().ToString("N").Substring(0, 10))
+        IO.Directory.CreateDirectory(strSite)
+        IO.File.WriteAllText(IO.Path.Combine(strSite, "RapidReport.dll"), "new")
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "SmallPrograms.Tests.exe.config", "OBVIRO.exe", "EltaTix.dll", "RapidReport.dll", "ValiTest.dll",
+                                                   "SensorDataFastLane.dll", "System.Resources.Extensions.dll", "System.Memory.dll", "System.Runtime.CompilerServices.Unsafe.dll")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "Templates"))
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ChildProgram).Assembly.Location), "Templates", "ValidValueListTemplate.xml"), IO.Path.Combine(strFolder, "Templates", "ValidValueListTemplate.xml"))
+        Dim strUpdates As String = IO.Path.Combine(strFolder, "Updates.exe")
+        IO.File.WriteAllText(strUpdates, "#!/bin/sh" & vbLf & "echo ""$0 $1"" > """ & strFolder & "/started.txt""" & vbLf)
+        Process.Start("chmod", "+x """ & strUpdates & """").WaitForExit()
+        Using objSite As New LocalWebServer(strSite)
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "", New Dictionary(Of String, String) From {
+                {"SMALLPROGRAMS_DRIVER", "EPIPHINY-CheckForUpdates"}, {"SMALLPROGRAMS_SITE", strSite}, {"HOME", HomeWithOptions("OFF")},
+                {"EltaTix_WebDownloadUrl", objSite.BaseUrl}, {"EltaTix_InternetCheckUrl", objSite.BaseUrl}})
+            Try
+                Assert.True(objRun.WaitForExit(60000) AndAlso objRun.ExitCode = 0, "EPIPHINY's Check for Updates did not end")
+            Finally
+                StopProgram(objRun)
+            End Try
+        End Using
+        Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "RapidReport.web")))
+        ' Updates is started as the program of the folder, on the folder's version file.
+        Dim strStarted As String = IO.Path.Combine(strFolder, "started.txt")
+        Assert.True(WaitFor(Function() IO.File.Exists(strStarted) AndAlso IO.File.ReadAllText(strStarted) = strUpdates & " " & IO.Path.Combine(strFolder, "System", "OBVIRO.version") & vbLf, 10),
+                    If(IO.File.Exists(strStarted), IO.File.ReadAllText(strStarted), "Updates was not started"))
+    End Sub
+
+    <Fact>
     Public Sub EpiphinyRunTalneLioStartsTalneLioAsTheProgramOfItsFolder()
         ' EPIPHINY's Help > Run TalneLio in the driver, from a program folder holding EPIPHINY and
         ' TalneLio: TalneLio, started by the user, fetches the site's newer news into its folder.
