@@ -26,27 +26,24 @@ Module modSystemTalneLio
     Public gShowSystemNewsOnly As Boolean = True
     Public g_objEpiphiclassConstent As New EltaTix.clsConstent
 
-    Private Declare Function readlink Lib "libc" (ByVal strPath As String, ByVal bytBuffer() As Byte, ByVal intSize As IntPtr) As IntPtr
     ''' <summary>
     ''' True when the process runs the program strName (no extension) of this program's folder.
     ''' Windows names a process after its program file, in any letter case; Mono names every other
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
-    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option, taken from its working folder. A
-    ''' process that has ended is no match.
+    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option, found by its full path among the
+    ''' files the process maps (/proc/&lt;pid&gt;/maps), whatever its working folder. A process that
+    ''' has ended is no match.
     ''' </summary>
     Public Function IsProgramProcess(ByVal p As System.Diagnostics.Process, ByVal strName As String) As Boolean
         Try
             If p.ProcessName.ToUpper = strName.ToUpper Then Return True
             Dim strProc As String = "/proc/" & p.Id.ToString & "/"
             If Not IO.File.Exists(strProc & "cmdline") Then Return False
-            Dim bytFolder(4095) As Byte
-            Dim intLength As Integer = readlink(strProc & "cwd", bytFolder, New IntPtr(bytFolder.Length)).ToInt32
-            If intLength <= 0 Then Return False
-            Dim strFolder As String = Text.Encoding.UTF8.GetString(bytFolder, 0, intLength)
+            Dim strProgram As String = IO.Path.GetFullPath((IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\" & strName & ".exe").Replace("\", "/")).ToUpper
             For Each strArg As String In IO.File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
                 If Not strArg.StartsWith("-") Then
-                    Return IO.Path.GetFullPath(IO.Path.Combine(strFolder, strArg.Replace("\", "/"))).ToUpper = _
-                        IO.Path.GetFullPath((IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\" & strName & ".exe").Replace("\", "/")).ToUpper
+                    Return IO.Path.GetFileName(strArg.Replace("\", "/")).ToUpper = IO.Path.GetFileName(strProgram) AndAlso _
+                        IO.File.ReadAllLines(strProc & "maps").Any(Function(strLine) strLine.ToUpper.EndsWith(" " & strProgram))
                 End If
             Next
         Catch exEnded As InvalidOperationException

@@ -269,27 +269,24 @@ Partial Public Class frmUpdates
         End Try
     End Sub
 
-    Private Declare Function readlink Lib "libc" (ByVal strPath As String, ByVal bytBuffer() As Byte, ByVal intSize As IntPtr) As IntPtr
     ''' <summary>
     ''' True when the process runs the program strName (no extension) of this program's folder.
     ''' Windows names a process after its program file, in any letter case; Mono names every other
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
-    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option, taken from its working folder. A
-    ''' process that has ended is no match.
+    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option, found by its full path among the
+    ''' files the process maps (/proc/&lt;pid&gt;/maps), whatever its working folder. A process that
+    ''' has ended is no match.
     ''' </summary>
     Private Function IsProgramProcess(ByVal p As Process, ByVal strName As String) As Boolean
         Try
             If UCase(p.ProcessName) = UCase(strName) Then Return True
             Dim strProc As String = "/proc/" & p.Id.ToString & "/"
             If Not File.Exists(strProc & "cmdline") Then Return False
-            Dim bytFolder(4095) As Byte
-            Dim intLength As Integer = readlink(strProc & "cwd", bytFolder, New IntPtr(bytFolder.Length)).ToInt32
-            If intLength <= 0 Then Return False
-            Dim strFolder As String = System.Text.Encoding.UTF8.GetString(bytFolder, 0, intLength)
+            Dim strProgram As String = UCase(Path.GetFullPath((Path.GetDirectoryName(Application.ExecutablePath) + "\" + strName + ".exe").Replace("\", "/")))
             For Each strArg As String In File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
                 If Not strArg.StartsWith("-") Then
-                    Return UCase(Path.GetFullPath(Path.Combine(strFolder, strArg.Replace("\", "/")))) = _
-                        UCase(Path.GetFullPath((Path.GetDirectoryName(Application.ExecutablePath) + "\" + strName + ".exe").Replace("\", "/")))
+                    Return UCase(Path.GetFileName(strArg.Replace("\", "/"))) = Path.GetFileName(strProgram) AndAlso _
+                        File.ReadAllLines(strProc & "maps").Any(Function(strLine) UCase(strLine).EndsWith(" " & strProgram))
                 End If
             Next
         Catch exEnded As InvalidOperationException
