@@ -199,9 +199,9 @@ Module modSystem
 	''' True when the process runs the program strName (no extension) of the program folder. Windows
 	''' names a process after its program file, in any letter case; Mono names every other managed
 	''' program mono-sgen, so there the program file is the first argument of the process's command
-	''' line (/proc/&lt;pid&gt;/cmdline) that is no option, found by its full path among the files the
-	''' process maps (/proc/&lt;pid&gt;/maps), whatever its working folder. A process that has ended
-	''' is no match.
+	''' line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
+	''' (from a working folder the program moves) found among the files the process maps
+	''' (/proc/&lt;pid&gt;/maps). A process that has ended is no match.
 	''' </summary>
 	Public Function IsProgramProcess(ByVal p As System.Diagnostics.Process, ByVal strName As String) As Boolean
 		Try
@@ -211,6 +211,7 @@ Module modSystem
 			Dim strProgram As String = System.IO.Path.GetFullPath((g_strApplPath & "\" & strName & ".exe").Replace("\", "/")).ToUpper
 			For Each strArg As String In System.IO.File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
 				If Not strArg.StartsWith("-") Then
+					If System.IO.Path.IsPathRooted(strArg.Replace("\", "/")) Then Return System.IO.Path.GetFullPath(strArg.Replace("\", "/")).ToUpper = strProgram
 					Return System.IO.Path.GetFileName(strArg.Replace("\", "/")).ToUpper = System.IO.Path.GetFileName(strProgram) AndAlso _
 						System.IO.File.ReadAllLines(strProc & "maps").Any(Function(strLine) strLine.ToUpper.EndsWith(" " & strProgram))
 				End If
