@@ -8,6 +8,9 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Module Driver
     Public Function Main() As Integer
+        ' Copied as a program that Updates ends: runs until it is ended, after opening the file of
+        ' its command line (SMALLPROGRAMS_DRIVER Opened).
+        If Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER") = "Opened" Then Return Opened()
         ' Copied as the new OBVIRO.exe that Updates installs and starts again: marks its own folder.
         If Application.ExecutablePath.EndsWith("OBVIRO.exe") Then
             IO.File.WriteAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "restarted"), "")
@@ -63,6 +66,16 @@ Public Module Driver
                                   End Sub
         objTimer.Start()
         Return If(frmEpiphiny.SendCommendToTaskPool("Check for Updates"), 0, 1)
+    End Function
+
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function Opened() As Integer
+        ' EltaTix, after a file dialog of the program returns the file, makes its folder the working
+        ' folder; the mark is written there.
+        Call New EltaTix.clsAiFolder().ResetCurrentDirectory_AfterFileReturned(Environment.GetCommandLineArgs()(1), False)
+        IO.File.WriteAllText(IO.Path.GetFileName(Application.ExecutablePath) & ".opened", "")
+        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        Return 0
     End Function
 
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>

@@ -261,28 +261,32 @@ Public Class SmallProgramsTests
         End Using
     End Sub
 
-    ''' <summary>Starts a shell script that stands for a program of the folder (its command line is
-    ''' "/bin/sh &lt;folder&gt;/&lt;name&gt;", as "mono &lt;folder&gt;/&lt;name&gt;" for a program of the suite).</summary>
-    Private Shared Function StartScript(ByVal strPath As String, ByVal strScript As String) As Process
-        IO.File.WriteAllText(strPath, "#!/bin/sh" & vbLf & strScript & vbLf)
-        Process.Start("chmod", "+x """ & strPath & """").WaitForExit()
-        Return Process.Start(New ProcessStartInfo("/bin/sh", """" & strPath & """") With {.UseShellExecute = False})
-    End Function
-
     <Fact>
     Public Sub UpdatesOkEndsTalneLioAndObviroInstallsAndRestartsObviro()
-        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe")
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe", "EltaTix.dll")
         IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
-        IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.dll"), "old")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "EltaTix.web"), "new")
         ' The new OBVIRO.exe is a copy of the driver, which started as OBVIRO.exe marks the folder it
         ' takes for its own.
         IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.web"))
-        Dim objObviro As Process = StartScript(IO.Path.Combine(strFolder, "OBVIRO.exe"), "while :; do sleep 1; done")
-        Dim objTalneLio As Process = StartScript(IO.Path.Combine(strFolder, "TalneLio.exe"), "while :; do sleep 1; done")
+        ' The running OBVIRO and TalneLio are copies of the driver (OBVIRO's a byte longer, so that
+        ' the install shows) that have opened a project in a folder of their own. OBVIRO was started
+        ' as README starts it, by a path relative to the folder it was started from.
+        For Each strName As String In {"OBVIRO.exe", "TalneLio.exe"}
+            IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, strName))
+        Next
+        IO.File.AppendAllText(IO.Path.Combine(strFolder, "OBVIRO.exe"), "0")
+        Dim strProjects As String = NewProgramFolder()
+        Dim strProject As String = IO.Path.Combine(strProjects, "Test.epi")
+        IO.File.WriteAllText(strProject, "")
+        Dim objInfo As New ProcessStartInfo("mono", IO.Path.GetFileName(strFolder) & "/OBVIRO.exe " & strProject) With {.UseShellExecute = False, .WorkingDirectory = IO.Path.GetDirectoryName(strFolder)}
+        objInfo.EnvironmentVariables("SMALLPROGRAMS_DRIVER") = "Opened"
+        Dim objObviro As Process = Process.Start(objInfo)
+        Dim objTalneLio As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), strProject, New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Opened"}})
         Try
+            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strProjects, "OBVIRO.exe.opened")) AndAlso IO.File.Exists(IO.Path.Combine(strProjects, "TalneLio.exe.opened")), 30))
             ' As EPIPHINY's About window starts it: <program folder>/System/OBVIRO.version.
             Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "System", "OBVIRO.version"),
                                               New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK"}})
