@@ -32,7 +32,8 @@ Module modSystemTalneLio
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
     ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
     ''' (from a working folder the program moves) found among the files the process maps
-    ''' (/proc/&lt;pid&gt;/maps). A process that has ended is no match.
+    ''' (/proc/&lt;pid&gt;/maps). A process that has ended, or
+    ''' another user's whose maps can't be read, is no match.
     ''' </summary>
     Public Function IsProgramProcess(ByVal p As System.Diagnostics.Process, ByVal strName As String) As Boolean
         Try
@@ -49,6 +50,7 @@ Module modSystemTalneLio
             Next
         Catch exEnded As InvalidOperationException
         Catch exEnded As IO.IOException
+        Catch exOtherUser As UnauthorizedAccessException
         End Try
         Return False
     End Function

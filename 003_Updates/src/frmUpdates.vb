@@ -275,7 +275,8 @@ Partial Public Class frmUpdates
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
     ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
     ''' (from a working folder the program moves) found among the files the process maps
-    ''' (/proc/&lt;pid&gt;/maps). A process that has ended is no match.
+    ''' (/proc/&lt;pid&gt;/maps). A process that has ended, or
+    ''' another user's whose maps can't be read, is no match.
     ''' </summary>
     Private Function IsProgramProcess(ByVal p As Process, ByVal strName As String) As Boolean
         Try
@@ -292,6 +293,7 @@ Partial Public Class frmUpdates
             Next
         Catch exEnded As InvalidOperationException
         Catch exEnded As IOException
+        Catch exOtherUser As UnauthorizedAccessException
         End Try
         Return False
     End Function
