@@ -443,17 +443,22 @@ Public Class StartTests
 
     <Fact>
     Public Sub ProjectOpenInAnotherCopyIsRefusedAndTheLastCopyToCloseEmptiesTheLockList()
-        ' Two copies of the program run from the program folder (here they stop at the licence
-        ' check, on a registry of their own); this test host does what the copies do with a project.
+        ' Two copies of the program folder's program, started from another folder by a relative path
+        ' as the README starts them (here they stop at the licence check, on a registry of their
+        ' own); this test host does what the copies do with a project.
         Dim strLock As String = Path.Combine(Config().DefaultUserEpiphinyDirectoryRoot, "Projects", "Epiphiny.loc")
         Dim objOther As clsEpiphinyProject = NewProject("Kettle")
         Dim objSecond As clsEpiphinyProject = NewProject("Mere")
         SetG("modSystem", "MyProject", objSecond)
         Dim strProgram As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "OBVIRO.exe")
         Dim dicRegistry As New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", NewFolder()}}
-        Dim aCopies() As Process = {StartMono(strProgram, "", dicRegistry), StartMono(strProgram, "", dicRegistry)}
+        Dim strStart As String = NewFolder()
+        Dim aCopies() As Process = {StartMono(strProgram, "", dicRegistry, strStart), StartMono(strProgram, "", dicRegistry, strStart)}
         Try
             Threading.Thread.Sleep(1000)
+            ' A copy that opens a project or a file moves its working folder there; these stop at the
+            ' licence check before that, so the folder they were started from is moved instead.
+            Directory.Move(strStart, Path.Combine(NewFolder(), "Moved"))
             ' The first copy opens the project through Project > Open Project (the dialog gives the
             ' path of a file picked in it with "/").
             Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain

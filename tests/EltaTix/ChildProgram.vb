@@ -16,10 +16,13 @@ Public Module ChildProgram
         Return strFolder
     End Function
 
-    Public Function StartMono(ByVal strExePath As String, ByVal strArguments As String, ByVal dicEnvironment As Dictionary(Of String, String)) As Process
-        Dim objInfo As New ProcessStartInfo("mono", """" & strExePath & """ " & strArguments)
+    ''' <summary>Starts the program from its folder by its full path or, given strStartFolder, from
+    ''' that folder by its path relative to it (as "mono bin/OBVIRO.exe" from the checkout).</summary>
+    Public Function StartMono(ByVal strExePath As String, ByVal strArguments As String, ByVal dicEnvironment As Dictionary(Of String, String), Optional ByVal strStartFolder As String = Nothing) As Process
+        Dim strProgram As String = If(strStartFolder Is Nothing, strExePath, Uri.UnescapeDataString(New Uri(strStartFolder & "/").MakeRelativeUri(New Uri(strExePath)).ToString))
+        Dim objInfo As New ProcessStartInfo("mono", """" & strProgram & """ " & strArguments)
         objInfo.UseShellExecute = False
-        objInfo.WorkingDirectory = IO.Path.GetDirectoryName(strExePath)
+        objInfo.WorkingDirectory = If(strStartFolder, IO.Path.GetDirectoryName(strExePath))
         objInfo.RedirectStandardOutput = True
         objInfo.EnvironmentVariables("MONO_IOMAP") = "all"
         If dicEnvironment IsNot Nothing Then
