@@ -1054,11 +1054,12 @@ Public Class DataTests
         Assert.Contains(strCopy, File.ReadAllText(objProject.MetaDatasetTemplate))
     End Sub
 
-    ''' <summary>A dataset with the wells MW-1 (100/200), MW-2 (150/180) and MW-3 (900/900) in tWell,
-    ''' tSampleLocation and tData, opened as the Data screen opens it (making its "_All" location group).</summary>
+    ''' <summary>A dataset with the wells MW-1 (100/200), MW-15 (no coordinates), MW-2 (150/180) and
+    ''' MW-3 (900/900) in tWell and tSampleLocation (their IDs in the reverse order) and tData, opened as
+    ''' the Data screen opens it (making its "_All" location group).</summary>
     Private Shared Function WellsDataset() As String
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-3", "Benzene", "3"})
-        For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}, New Object() {"MW-3", 900.0, 900.0}}
+        For Each aRow() As Object In {New Object() {"MW-3", 900.0, 900.0}, New Object() {"MW-2", 150.0, 180.0}, New Object() {"MW-15", DBNull.Value, DBNull.Value}, New Object() {"MW-1", 100.0, 200.0}}
             Exec(strDB, "INSERT INTO tWell (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
             Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
         Next
@@ -1066,6 +1067,25 @@ Public Class DataTests
             M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
         End Using
         Return strDB
+    End Function
+
+    ''' <summary>The records of a point shapefile, walked by their content lengths (each checked against
+    ''' the .shx), each with the first field (the site) of the same row of the .dbf: "MW-1 100/200", "MW-15 null".</summary>
+    Private Shared Function ShapefileRecords(ByVal strShape As String) As String()
+        Dim aShp() As Byte = File.ReadAllBytes(strShape), aShx() As Byte = File.ReadAllBytes(Path.ChangeExtension(strShape, ".shx"))
+        Dim aDbf() As Byte = File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF"))
+        Dim BigEndian As Func(Of Byte(), Integer, Integer) = Function(a, i) Net.IPAddress.NetworkToHostOrder(BitConverter.ToInt32(a, i))
+        Dim aRecords As New List(Of String)
+        Dim intAt As Integer = 100
+        While intAt < aShp.Length
+            Dim n As Integer = aRecords.Count
+            ' The .shx holds each record's offset and content length, in words.
+            Assert.Equal({intAt \ 2, BigEndian(aShp, intAt + 4)}, {BigEndian(aShx, 100 + 8 * n), BigEndian(aShx, 104 + 8 * n)})
+            Dim strSite As String = Text.Encoding.ASCII.GetString(aDbf, BitConverter.ToInt16(aDbf, 8) + n * BitConverter.ToInt16(aDbf, 10) + 1, aDbf(48)).Trim()
+            aRecords.Add(strSite & If(BitConverter.ToInt32(aShp, intAt + 8) = 0, " null", " " & BitConverter.ToDouble(aShp, intAt + 12) & "/" & BitConverter.ToDouble(aShp, intAt + 20)))
+            intAt += 8 + 2 * BigEndian(aShp, intAt + 4)
+        End While
+        Return aRecords.ToArray()
     End Function
 
     ''' <summary>The user's steps in the shapefile export's field selector: all the fields, OK.</summary>
@@ -1078,7 +1098,9 @@ Public Class DataTests
 
     ''' <summary>The checker on tWell exports the selected rows, with the fields picked in the field
     ''' selector, as a shapefile whose table holds those rows and whose extent spans their
-    ''' coordinates (taken from the dataset's "_All" location group); and the whole column.</summary>
+    ''' coordinates (taken from the dataset's "_All" location group); and the whole column, a null
+    ''' record for the well without coordinates. Record n of the .shp is row n of the .dbf, in the
+    ''' grid's order (not the table's).</summary>
     <Fact>
     Public Sub DataCheckerExportsSelectedRowsAndWholeColumnAsShapefiles()
         Dim strDB As String = WellsDataset()
@@ -1104,20 +1126,23 @@ Public Class DataTests
                 Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
             End Using
         Next
-        ' The dBase table beside it holds the two selected rows (record count at byte 4), or all three.
+        ' The dBase table beside it holds the two selected rows (record count at byte 4), or all four.
         Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
         Dim aShp() As Byte = File.ReadAllBytes(strShape)
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
-        Assert.Equal(3, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strAll, ".DBF")), 4))
+        Assert.Equal({"MW-1 100/200", "MW-2 150/180"}, ShapefileRecords(strShape))
+        Assert.Equal(4, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strAll, ".DBF")), 4))
+        Assert.Equal({"MW-1 100/200", "MW-15 null", "MW-2 150/180", "MW-3 900/900"}, ShapefileRecords(strAll))
     End Sub
 
     ''' <summary>A right click on a selected cell opens the shortcut menu with the selection kept:
-    ''' either checker exports both selected rows as a shapefile.</summary>
+    ''' either checker exports the selected rows as a shapefile, record n of the .shp with row n of
+    ''' the .dbf (also past the null record of the well without coordinates).</summary>
     <Fact>
     Public Sub DataCheckersExportTheRightClickedSelectionAsShapefile()
         Dim strDB As String = WellsDataset()
         Dim aGroup As New ArrayList
-        For Each strSite As String In {"MW-1", "MW-2", "MW-3"}
+        For Each strSite As String In {"MW-1", "MW-15", "MW-2", "MW-3"}
             aGroup.Add(New EltaTix.clsValidValueList("tWell", "SiteID", strSite))
         Next
         Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
@@ -1130,11 +1155,12 @@ Public Class DataTests
                 frm.Show()
                 Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
                 grd.ClearSelection()
-                grd.Rows(0).Cells("SiteID").Selected = True
-                grd.Rows(2).Cells("SiteID").Selected = True
+                For Each i As Integer In {0, 1, 3}
+                    grd.Rows(i).Cells("SiteID").Selected = True
+                Next
                 ' The user right-clicks the selected MW-3 cell (through the grid's own mouse-down) and
                 ' picks the menu item once the window has handled its messages.
-                Dim rct As Drawing.Rectangle = grd.GetCellDisplayRectangle(grd.Columns("SiteID").Index, 2, False)
+                Dim rct As Drawing.Rectangle = grd.GetCellDisplayRectangle(grd.Columns("SiteID").Index, 3, False)
                 CallForm(grd, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, rct.X + 2, rct.Y + 2, 0))
                 Application.DoEvents()
                 objWatcher.Drive("frmSimpleLogicFieldsSelectorWithRestriction") = AllFieldsOK
@@ -1143,10 +1169,11 @@ Public Class DataTests
                 Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
                 frm.Close()
             End Using
-            ' The dBase table holds the two rows (record count at byte 4); the extent spans both points.
-            Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
+            ' The dBase table holds the three rows (record count at byte 4); the extent spans the points.
+            Assert.Equal(3, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
             Dim aShp() As Byte = File.ReadAllBytes(strShape)
             Assert.Equal(New Double() {100, 200, 900, 900}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+            Assert.Equal({"MW-1 100/200", "MW-15 null", "MW-3 900/900"}, ShapefileRecords(strShape))
         Next
     End Sub
 #End Region

@@ -253,14 +253,17 @@ Partial Public Class frmGenericDataChecker
                 End If
             Next
 
+            ' The rows go in the grid's order (the ORDER BY of the query that filled it, if any), the
+            ' order of the .shp records, so that row n of the .dbf is record n.
+            Dim strGridOrder As String = System.Text.RegularExpressions.Regex.Match(adpCurrentTableNew.SelectCommand.CommandText, " ORDER BY .*").Value
             If Len(QueryCurrent.SQL_Where) = 0 Then
                 ' The literal 'Selected' must match the value written into the grid's systemFlag
                 ' cells, and those cells reach the table through the commit above.
-                strQuerySQL = strQuerySQL + " INTO " + "[" + strMdbFileName + "]" + ".[" + strFormerTableName + "]" + " FROM " + InputDataTableName + " WHERE systemFlag = 'Selected' " + QueryCurrent.SQL_Order
+                strQuerySQL = strQuerySQL + " INTO " + "[" + strMdbFileName + "]" + ".[" + strFormerTableName + "]" + " FROM " + InputDataTableName + " WHERE systemFlag = 'Selected' " + strGridOrder
             Else
                 ' SQL_Where is added straight after the table name with no space, and " AND"
                 ' follows it. So it must begin with a space and its own WHERE keyword.
-                strQuerySQL = strQuerySQL + " INTO " + "[" + strMdbFileName + "]" + ".[" + strFormerTableName + "]" + " FROM " + InputDataTableName + QueryCurrent.SQL_Where + " AND systemFlag = 'Selected' " + QueryCurrent.SQL_Order
+                strQuerySQL = strQuerySQL + " INTO " + "[" + strMdbFileName + "]" + ".[" + strFormerTableName + "]" + " FROM " + InputDataTableName + QueryCurrent.SQL_Where + " AND systemFlag = 'Selected' " + strGridOrder
 
             End If
             '//////////////////////////////

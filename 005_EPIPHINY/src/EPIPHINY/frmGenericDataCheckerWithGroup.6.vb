@@ -510,6 +510,9 @@ Partial Public Class frmGenericDataCheckerWithGroup
             Next
 
 
+            ' The rows go in the grid's order (the ORDER BY of the query that filled it, if any), the
+            ' order of the .shp records, so that row n of the .dbf is record n.
+            Dim strGridOrder As String = System.Text.RegularExpressions.Regex.Match(adpCurrentTableNew.SelectCommand.CommandText, " ORDER BY .*").Value
             ' SQL_Where is appended straight after the table name, so it must carry its own
             ' leading space and WHERE keyword. With no WHERE, the flag test becomes the only
             ' condition.
@@ -518,10 +521,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
                 ' The query runs in the working database and writes into the temporary Result.mdb
                 ' through the [path].[table] form, keeping the export table out of the working
                 ' database.
-                str = istrSQL_First & " INTO [" & str5 & "].[" & str6 & "] FROM " & InputDataTableName & " WHERE systemFlag = 'Selected' " & Me.QueryCurrent.SQL_Order
+                str = istrSQL_First & " INTO [" & str5 & "].[" & str6 & "] FROM " & InputDataTableName & " WHERE systemFlag = 'Selected' " & strGridOrder
 
             Else
-                str = istrSQL_First & " INTO [" & str5 & "].[" & str6 & "] FROM " & InputDataTableName & Me.QueryCurrent.SQL_Where & " AND systemFlag = 'Selected' " & Me.QueryCurrent.SQL_Order
+                str = istrSQL_First & " INTO [" & str5 & "].[" & str6 & "] FROM " & InputDataTableName & Me.QueryCurrent.SQL_Where & " AND systemFlag = 'Selected' " & strGridOrder
 
             End If
 

@@ -400,7 +400,8 @@ Module modShapeFileWriter
                     numberNull = convertEndian(numberNull)
                     intRecordIndex += 1
                     ' A null record is the 8-byte record header plus a 4-byte shape type, 12 bytes
-                    ' or 6 words, which is what the offset advances by.
+                    ' or 6 words, which is what the offset advances by; its content length is the
+                    ' shape type alone, 2 words.
                     Dim contentStartBytesNull As Byte() = System.BitConverter.GetBytes(intContentStartOffset)
                     contentStartBytesNull = convertEndian(contentStartBytesNull)
                     'content record (null)
@@ -412,7 +413,7 @@ Module modShapeFileWriter
 
                     Dim nullType As Integer = 0
                     Dim nullTypeByte As Byte() = System.BitConverter.GetBytes(nullType)
-                    Dim nullLength As Integer = 6
+                    Dim nullLength As Integer = 2
                     Dim nullLengthBytes As Byte() = System.BitConverter.GetBytes(nullLength)
                     nullLengthBytes = convertEndian(nullLengthBytes)
                     'write content length
@@ -724,7 +725,7 @@ Module modShapeFileWriter
 
                         Dim nullType As Integer = 0
                         Dim nullTypeByte As Byte() = System.BitConverter.GetBytes(nullType)
-                        Dim nullLength As Integer = 6
+                        Dim nullLength As Integer = 2
                         Dim nullLengthBytes As Byte() = System.BitConverter.GetBytes(nullLength)
                         nullLengthBytes = convertEndian(nullLengthBytes)
                         'write content length
