@@ -30,10 +30,10 @@ Module modSystemTalneLio
     ''' True when the process runs the program strName (no extension) of this program's folder.
     ''' Windows names a process after its program file, in any letter case; Mono names every other
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
-    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
-    ''' (from a working folder the program moves) found among the files the process maps
-    ''' (/proc/&lt;pid&gt;/maps). A process that has ended, or
-    ''' another user's whose maps can't be read, is no match.
+    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a
+    ''' relative one (from a working folder the program moves) found among the files the process
+    ''' maps (/proc/&lt;pid&gt;/maps). A process that has ended, or another user's whose maps
+    ''' can't be read, is no match.
     ''' </summary>
     Public Function IsProgramProcess(ByVal p As System.Diagnostics.Process, ByVal strName As String) As Boolean
         Try
@@ -43,8 +43,9 @@ Module modSystemTalneLio
             Dim strProgram As String = IO.Path.GetFullPath((IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\" & strName & ".exe").Replace("\", "/")).ToUpper
             For Each strArg As String In IO.File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
                 If Not strArg.StartsWith("-") Then
-                    If IO.Path.IsPathRooted(strArg.Replace("\", "/")) Then Return IO.Path.GetFullPath(strArg.Replace("\", "/")).ToUpper = strProgram
-                    Return IO.Path.GetFileName(strArg.Replace("\", "/")).ToUpper = IO.Path.GetFileName(strProgram) AndAlso _
+                    Dim strFile As String = strArg.Replace("\", "/")
+                    If IO.Path.IsPathRooted(strFile) Then Return IO.Path.GetFullPath(strFile).ToUpper = strProgram
+                    Return IO.Path.GetFileName(strFile).ToUpper = IO.Path.GetFileName(strProgram) AndAlso _
                         IO.File.ReadAllLines(strProc & "maps").Any(Function(strLine) strLine.ToUpper.EndsWith(" " & strProgram))
                 End If
             Next

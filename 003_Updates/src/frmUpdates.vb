@@ -273,10 +273,10 @@ Partial Public Class frmUpdates
     ''' True when the process runs the program strName (no extension) of this program's folder.
     ''' Windows names a process after its program file, in any letter case; Mono names every other
     ''' managed program mono-sgen, so there the program file is the first argument of the process's
-    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
-    ''' (from a working folder the program moves) found among the files the process maps
-    ''' (/proc/&lt;pid&gt;/maps). A process that has ended, or
-    ''' another user's whose maps can't be read, is no match.
+    ''' command line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a
+    ''' relative one (from a working folder the program moves) found among the files the process
+    ''' maps (/proc/&lt;pid&gt;/maps). A process that has ended, or another user's whose maps
+    ''' can't be read, is no match.
     ''' </summary>
     Private Function IsProgramProcess(ByVal p As Process, ByVal strName As String) As Boolean
         Try
@@ -286,8 +286,9 @@ Partial Public Class frmUpdates
             Dim strProgram As String = UCase(Path.GetFullPath((Path.GetDirectoryName(Application.ExecutablePath) + "\" + strName + ".exe").Replace("\", "/")))
             For Each strArg As String In File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
                 If Not strArg.StartsWith("-") Then
-                    If Path.IsPathRooted(strArg.Replace("\", "/")) Then Return UCase(Path.GetFullPath(strArg.Replace("\", "/"))) = strProgram
-                    Return UCase(Path.GetFileName(strArg.Replace("\", "/"))) = Path.GetFileName(strProgram) AndAlso _
+                    Dim strFile As String = strArg.Replace("\", "/")
+                    If Path.IsPathRooted(strFile) Then Return UCase(Path.GetFullPath(strFile)) = strProgram
+                    Return UCase(Path.GetFileName(strFile)) = Path.GetFileName(strProgram) AndAlso _
                         File.ReadAllLines(strProc & "maps").Any(Function(strLine) UCase(strLine).EndsWith(" " & strProgram))
                 End If
             Next

@@ -201,8 +201,8 @@ Module modSystem
 	''' program mono-sgen, so there the program file is the first argument of the process's command
 	''' line (/proc/&lt;pid&gt;/cmdline) that is no option: a full path as it stands, a relative one
 	''' (from a working folder the program moves) found among the files the process maps
-	''' (/proc/&lt;pid&gt;/maps). A process that has ended, or
-	''' another user's whose maps can't be read, is no match.
+	''' (/proc/&lt;pid&gt;/maps). A process that has ended, or another user's whose maps can't be
+	''' read, is no match.
 	''' </summary>
 	Public Function IsProgramProcess(ByVal p As System.Diagnostics.Process, ByVal strName As String) As Boolean
 		Try
@@ -212,8 +212,9 @@ Module modSystem
 			Dim strProgram As String = System.IO.Path.GetFullPath((g_strApplPath & "\" & strName & ".exe").Replace("\", "/")).ToUpper
 			For Each strArg As String In System.IO.File.ReadAllText(strProc & "cmdline").Split(ChrW(0)).Skip(1)
 				If Not strArg.StartsWith("-") Then
-					If System.IO.Path.IsPathRooted(strArg.Replace("\", "/")) Then Return System.IO.Path.GetFullPath(strArg.Replace("\", "/")).ToUpper = strProgram
-					Return System.IO.Path.GetFileName(strArg.Replace("\", "/")).ToUpper = System.IO.Path.GetFileName(strProgram) AndAlso _
+					Dim strFile As String = strArg.Replace("\", "/")
+					If System.IO.Path.IsPathRooted(strFile) Then Return System.IO.Path.GetFullPath(strFile).ToUpper = strProgram
+					Return System.IO.Path.GetFileName(strFile).ToUpper = System.IO.Path.GetFileName(strProgram) AndAlso _
 						System.IO.File.ReadAllLines(strProc & "maps").Any(Function(strLine) strLine.ToUpper.EndsWith(" " & strProgram))
 				End If
 			Next
