@@ -48,7 +48,7 @@ Public Class frmSetup
 				MakeAllSetupsPermenent()
 			End If
 		Catch ex As Exception
-
+			MessageBox.Show("The settings could not be saved: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 
 	End Sub
