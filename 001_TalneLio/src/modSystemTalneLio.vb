@@ -96,6 +96,7 @@ Module modSystemTalneLio
 
             REM STEP 5
             Dim XmlFileTextReader As New XmlTextReader(strGivenPath)
+            Try
             ' With no resolver, DTDs and external entities named in the downloaded XML are not
             ' fetched.
             XmlFileTextReader.XmlResolver = Nothing
@@ -109,7 +110,9 @@ Module modSystemTalneLio
             REM EpiphinyWebNews 
             REM *******************************************************************
             tblEpiphinyWebNews = NewsWebSet.Tables("EpiphinyWebNews")
-            XmlFileTextReader.Close()
+            Finally
+                XmlFileTextReader.Close()
+            End Try
             REM *******************************************************************
             REM Table validation
             REM *******************************************************************
@@ -380,6 +383,9 @@ Module modSystemTalneLio
         ' missing file makes this return False without creating it.
         Try
             Dim objGivenEpiConfig As New EltaTix.clsEpiphinyConfigurations
+            If ReadOrWriteTalneLioConfigurationTemplateFile(objGivenEpiConfig, True) = False Then
+                Return False
+            End If
 
             REM STEP 1: 
             objGivenEpiConfig.RunTalneLioWhenWindowsStarts = gRunItWhenWindowsStarts
@@ -439,8 +445,9 @@ Module modSystemTalneLio
             Dim dt As New DataTable
             Dim rowTemp As DataRow
             REM STEP 5
+            Dim XmlFileTextReader As XmlTextReader = Nothing
             Try
-                Dim XmlFileTextReader As New XmlTextReader(objGivenEpiConfig.DefaultConfigTemplatePath)
+                XmlFileTextReader = New XmlTextReader(objGivenEpiConfig.DefaultConfigTemplatePath)
                 ' DTDs and external entities in the settings file are not resolved.
                 XmlFileTextReader.XmlResolver = Nothing
                 REM STEP 8            
@@ -449,6 +456,7 @@ Module modSystemTalneLio
                 dt = ds.Tables("EpiphinyConfiguration")
                 XmlFileTextReader.Close()
             Catch ex As Exception
+                If XmlFileTextReader IsNot Nothing Then XmlFileTextReader.Close()
                 Windows.Forms.MessageBox.Show( _
                 "EPIPHINY configuration template file XML-handler failed." _
                 , "System error" _
