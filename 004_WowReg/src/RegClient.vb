@@ -45,6 +45,7 @@ Public Class clsReg
             ' A missing value yields "N/A", the same sentinel returned on any error, and
             ' SetWindowsProductIdAsX86 refuses it.
             strGiven = CStr(regKey.GetValue("ProductId", "N/A"))
+            regKey.Close()
             Return strGiven
         Catch ex As Exception
             MsgBox(Err.Description)
@@ -71,6 +72,7 @@ Public Class clsReg
             End If
             'Set the values
             regX86Key.SetValue("ProductId", strGivenText)
+            regX86Key.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
         End Try
