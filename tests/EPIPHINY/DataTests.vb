@@ -669,6 +669,40 @@ Public Class DataTests
             Assert.Equal(frm.GetType().Name, CStr(Scalar(strDB, "SELECT SiteType FROM tSampleLocation WHERE SiteID = 'HB-03'")))
         Next
     End Sub
+    ''' <summary>Either checker's Calculate (right click on a column header) takes the figures of the
+    ''' numeric cells only, of the column and of the selected cells: no zero for an empty cell.</summary>
+    <Fact>
+    Public Sub DataCheckersCalculateTheStatisticsOfTheValuesOnly()
+        Dim strDB As String = WellsDataset()
+        Dim aGroup As New ArrayList
+        For Each strSite As String In {"MW-1", "MW-15", "MW-2", "MW-3"}
+            aGroup.Add(New EltaTix.clsValidValueList("tWell", "SiteID", strSite))
+        Next
+        For Each frm As Object In New Form() {New frmGenericDataChecker, New frmGenericDataCheckerWithGroup With {.UserGroupSelectionAsVVL = aGroup}}
+            Using New DialogWatcher("Yes")
+                frm.CurrentWorkingOnDatabasePath = strDB
+                frm.InputDataTableName = "tWell"
+                frm.FieldAsPrimaryKey = "SiteID"
+                frm.Show()
+                Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
+                grd.ClearSelection()
+                For Each row As DataGridViewRow In grd.Rows
+                    If {"MW-1", "MW-15", "MW-2"}.Contains(CStr(row.Cells("SiteID").Value)) Then row.Cells("EastCoordinate").Selected = True
+                Next
+                CType(Ctl(frm, "ctxCalculation"), ContextMenuStrip).Tag = grd.Columns("EastCoordinate").Index
+                CallForm(frm, "ctxCalculation_Opening", Nothing, New System.ComponentModel.CancelEventArgs)
+                Click(frm, "cmnuCalculate_Click")
+                frm.Close()
+            End Using
+            Dim frmMsg As frmMessage = Application.OpenForms.OfType(Of frmMessage).First()
+            frmMsg.Close()
+            ' East 900, 150, none, 100; selected 100, none, 150.
+            Assert.Contains("Valid Count: 3", frmMsg.UserMessage)
+            Assert.Contains("MIN: 100" & vbTab, frmMsg.UserMessage)
+            Assert.Contains("MIN of Selection: 100" & vbTab, frmMsg.UserMessage)
+            Assert.Contains("MEAN of Selection: 125" & vbCrLf, frmMsg.UserMessage)
+        Next
+    End Sub
 #End Region
 
 #Region "Groups: Access and GEMS, shapefile, partial selection, properties, file lists"

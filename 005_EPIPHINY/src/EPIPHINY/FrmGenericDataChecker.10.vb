@@ -10,8 +10,8 @@ Partial Public Class frmGenericDataChecker
             Dim NextMax, NextMin As Double
             Dim ColumnCount As Integer = DataGridView1.RowCount
             ' ColumnCount holds the grid's row count, and VB array bounds are upper indexes, so
-            ' this array has ColumnCount + 1 elements.
-            Dim ArrayColumn(ColumnCount) As Double
+            ' this array has ColumnCount elements.
+            Dim ArrayColumn(ColumnCount - 1) As Double
             Dim CountValid, CountRow As Integer
             Dim FieldString As String
             Dim StrResult As String
@@ -40,7 +40,7 @@ Partial Public Class frmGenericDataChecker
             ' After the loop CountRow equals ColumnCount, so the array is resized only when some
             ' rows were skipped as empty or non-numeric.
             If CountValid < CountRow Then
-                ReDim Preserve ArrayColumn(CountValid)
+                ReDim Preserve ArrayColumn(CountValid - 1)
             End If
 
             ' Only the standard deviation is rounded to two decimals. The other figures are shown
@@ -72,6 +72,9 @@ Partial Public Class frmGenericDataChecker
                         End If
                     End If
                 Next
+                If CountValid < CountSelection Then
+                    ReDim Preserve ArrayColumnSelection(CountValid - 1)
+                End If
                 StandardDeviation = Math.Round(CalculateStandardDeviation(ArrayColumnSelection, SelectionAverage, SelectionMaxValue, SelectionMinValue, SelectionNextMax, SelectionNextMin, SelectionSum), 2)
 
                 StrResult = StrResult & vbNewLine & vbNewLine & "Selection Count: " & CountSelection & vbNewLine & "Valid Selection Count: " & CountValid & vbNewLine & vbNewLine & "SUM of Selection: " & SelectionSum & vbNewLine & "MAX of Selection: " & SelectionMaxValue & vbTab & "(NEXT: " & SelectionNextMax & ")" & vbNewLine & "MIN of Selection: " & SelectionMinValue & vbTab & "(NEXT: " & SelectionNextMin & ")" & vbNewLine & "MEAN of Selection: " & SelectionAverage & vbNewLine & "Std.Dev of Selection: " & StandardDeviation & vbNewLine
