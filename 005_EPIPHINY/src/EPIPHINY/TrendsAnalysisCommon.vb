@@ -80,7 +80,7 @@ Public Class clsResultStatistics
         Set(ByVal Value As Boolean)
             ' Passing True raises all four refresh flags. Each window then clears only its own
             ' flag through its property. Passing False leaves the refresh flags as they are.
-            m_blnDatabaseChanged = True
+            m_blnDatabaseChanged = Value
             If Value = True Then
                 m_blnQueryWindowShouldRefresh = True
                 m_blnGraphWindowShouldRefresh = True
