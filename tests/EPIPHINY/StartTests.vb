@@ -122,7 +122,27 @@ Public Class StartTests
         Assert.Equal(99, intLevel)
         Assert.Equal("Lake", objOpened.ProjectName)
         Assert.Equal(objNew.MetaUIQueryTemplate, objOpened.MetaUIQueryTemplate)
+        Assert.Equal(objNew.MetaUIReportTemplate, objOpened.MetaUIReportTemplate)
         objOpened.RemoveEpiFromLockList(objNew.ProjectTemplatePath)
+    End Sub
+
+    <Fact>
+    Public Sub MovedProjectKeepsItsServerDatabaseTypeAndReportTemplate()
+        Dim objProject As clsEpiphinyProject = NewProject("Moor")
+        objProject.ProjectCurrentSelectedDB = "Samples@127.0.0.1"
+        objProject.ProjectCurrentSelectedDBTypeIndex = 2
+        Assert.True(objProject.SaveEpiphinyProjectTemplate())
+        Dim strMoved As String = objProject.DirectoryOfProjectCurrent & "-moved"
+        Directory.Move(objProject.DirectoryOfProjectCurrent, strMoved)
+        Dim strEpi As String = Path.Combine(strMoved, Path.GetFileName(objProject.ProjectTemplatePath))
+        Dim objOpened As New clsEpiphinyProject
+        Using objWatcher As New DialogWatcher("Yes")
+            Assert.True(objOpened.ReadFromEpiFile(strEpi, 0), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(2, objOpened.ProjectCurrentSelectedDBTypeIndex)
+        Assert.Contains("Moor-moved", objOpened.MetaUIReportTemplate)
+        Assert.EndsWith("MetaUIReport.xml", objOpened.MetaUIReportTemplate)
+        objOpened.RemoveEpiFromLockList(strEpi)
     End Sub
 
     <Fact>

@@ -758,7 +758,7 @@ Public Class clsEpiphinyProject
 		Dim objXMLRow As DataRow
 
 		Dim objEpiphinyProjectTable As New DataTable
-		Dim myXmlReader As XmlTextReader
+		Dim myXmlReader As XmlTextReader = Nothing
 
 		Try
 			Dim strCurrentPath, strNewPath As String
@@ -848,7 +848,7 @@ Public Class clsEpiphinyProject
 				Me.MetaUIDataTemplate = objXMLRow("MetaUIDataTemplate").ToString
 				Me.MetaUIQueryTemplate = objXMLRow("MetaUIQueryTemplate").ToString
 				Me.MetaUIChartTemplate = objXMLRow("MetaUIChartTemplate").ToString
-				Me.MetaUIExportTemplate = objXMLRow("MetaUIExportTemplate").ToString
+				Me.MetaUIReportTemplate = objXMLRow("MetaUIReportTemplate").ToString
 				Me.MetaUIImportTemplate = objXMLRow("MetaUIImportTemplate").ToString
 				Me.MetaUIExportTemplate = objXMLRow("MetaUIExportTemplate").ToString
 				Me.MetaUIModuleTemplate = objXMLRow("MetaUIModuleTemplate").ToString
@@ -908,6 +908,22 @@ Public Class clsEpiphinyProject
 					' exists even if the copy left some out.
 					If Directory.Exists(Me.DirectoryOfMetaDataset) = False Then
 						Directory.CreateDirectory(Me.DirectoryOfMetaDataset)
+					End If
+
+					Me.ProjectCurrentSelectedSqlDB.InitializeAll()
+					If objEpiphinyProjectTable.Columns.Contains("ProjectCurrentSelectedDBTypeIndex") = True Then
+						Me.ProjectCurrentSelectedDBTypeIndex = CInt(objXMLRow("ProjectCurrentSelectedDBTypeIndex").ToString)
+						Me.ProjectCurrentSelectedSqlDB.ConnectionTypeIndex = Me.ProjectCurrentSelectedDBTypeIndex
+					Else
+						Me.ProjectCurrentSelectedDBTypeIndex = 0
+					End If
+
+					If Me.ProjectCurrentSelectedDBTypeIndex > 0 Then
+						Me.ProjectCurrentSelectedSqlDB.DatabaseName = Mid(Me.ProjectCurrentSelectedDB, 1, InStr(Me.ProjectCurrentSelectedDB, "@") - 1)
+						Me.ProjectCurrentSelectedSqlDB.ServerName = Mid(Me.ProjectCurrentSelectedDB, InStr(Me.ProjectCurrentSelectedDB, "@") + 1)
+
+						Dim objTemplateAction As New EltaTix.clsTemplateActions
+						objTemplateAction.PopulateConnectionByReadTemplate(Me.DirectoryOfMetaDataset, Me.ProjectCurrentSelectedSqlDB)
 					End If
 
 					Me.DirectoryOfMetaParameter = objXMLRow("DirectoryOfMetaParameter").ToString.Replace(strCurrentPath, strNewPath)
@@ -991,8 +1007,8 @@ Public Class clsEpiphinyProject
 					Me.MetaUIChartTemplate = objXMLRow("MetaUIChartTemplate").ToString.Replace(strCurrentPath, strNewPath)
 					objXMLRow.Item("MetaUIChartTemplate") = Me.MetaUIChartTemplate
 
-					Me.MetaUIExportTemplate = objXMLRow("MetaUIExportTemplate").ToString.Replace(strCurrentPath, strNewPath)
-					objXMLRow.Item("MetaUIExportTemplate") = Me.MetaUIExportTemplate
+					Me.MetaUIReportTemplate = objXMLRow("MetaUIReportTemplate").ToString.Replace(strCurrentPath, strNewPath)
+					objXMLRow.Item("MetaUIReportTemplate") = Me.MetaUIReportTemplate
 
 					Me.MetaUIImportTemplate = objXMLRow("MetaUIImportTemplate").ToString.Replace(strCurrentPath, strNewPath)
 					objXMLRow.Item("MetaUIImportTemplate") = Me.MetaUIImportTemplate
@@ -1042,6 +1058,9 @@ Public Class clsEpiphinyProject
             Return False
 
         Finally
+            If myXmlReader IsNot Nothing Then
+                myXmlReader.Close()
+            End If
             If objEpiphinyProjectTable IsNot Nothing Then
                 objEpiphinyProjectTable.Dispose()
             End If
@@ -1064,9 +1083,9 @@ Public Class clsEpiphinyProject
 		Dim objXMLRow As DataRow
 
 		Dim objEpiphinyProjectTable As New DataTable
+        Dim myXmlReader As XmlTextReader = Nothing
 
         Try
-            Dim myXmlReader As XmlTextReader
 
             myXmlReader = New XmlTextReader(Me.ProjectTemplatePath)
             myXmlReader.XmlResolver = Nothing
@@ -1076,6 +1095,9 @@ Public Class clsEpiphinyProject
             myXmlReader.Close()
 
         Catch objException As Exception
+            If myXmlReader IsNot Nothing Then
+                myXmlReader.Close()
+            End If
             MessageBox.Show("Project template file XML-handler failed.", "System error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
 
@@ -1170,8 +1192,8 @@ Public Class clsEpiphinyProject
 			Return False
 		End If
 
+        Dim myXmlReader As XmlTextReader = Nothing
         Try
-            Dim myXmlReader As XmlTextReader
 
             myXmlReader = New XmlTextReader(Me.ProjectTemplatePath)
             myXmlReader.XmlResolver = Nothing
@@ -1181,6 +1203,9 @@ Public Class clsEpiphinyProject
             myXmlReader.Close()
 
         Catch objException As Exception
+            If myXmlReader IsNot Nothing Then
+                myXmlReader.Close()
+            End If
             MessageBox.Show("Project template file XML-handler failed.", "System error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
 
@@ -1235,7 +1260,7 @@ Public Class clsEpiphinyProject
 
 			objEpiphinyProjectTable.Rows.Add(objXMLRow)
 
-			objXMLSet.WriteXml(Me.ProjectTemplatePath)
+			objXMLSet.WriteXml(strGivenPath)
 
 			objEpiphinyProjectTable.Dispose()
 			objXMLSet.Dispose()
