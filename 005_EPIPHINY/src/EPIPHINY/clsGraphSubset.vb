@@ -436,9 +436,9 @@ Public Class clsGraphSubset
         If m_SubsetPointTypes.ToUpper <> objOtherStyle.SubsetPointTypes.ToUpper Then Return False
         If m_SubsetPlotMethod.ToUpper <> objOtherStyle.SubsetPlotMethod.ToUpper Then Return False
         If m_SubsetLabel.ToUpper <> objOtherStyle.SubsetLabel.ToUpper Then Return False
-        ' Compares this subset's stored legend label with the other's display label, which falls
-        ' back to its SubsetLabel when empty.
-        If m_strLegendDisplayLabel.ToUpper <> objOtherStyle.SubsetLegendDisplayLable.ToUpper Then Return False
+        ' Compares the display labels of both subsets, each of which falls back to its
+        ' SubsetLabel when empty.
+        If SubsetLegendDisplayLable.ToUpper <> objOtherStyle.SubsetLegendDisplayLable.ToUpper Then Return False
         Return True
     End Function
 
@@ -575,10 +575,9 @@ Public Class clsGraphSubset
     End Sub
 
     Private Sub SetupLabelWithUnit()
-        ' With an empty parameter name and a unit set, String.Replace throws ArgumentException. It
-        ' is swallowed here and the previous label with unit is kept.
+        ' With an empty parameter name there is nothing to replace, so the label is used as it is.
         Try
-            If Len(m_strUnitName) = 0 Then
+            If Len(m_strUnitName) = 0 OrElse Len(m_strParameterName) = 0 Then
                 m_SubsetLabelWithUnit = m_SubsetLabel
                 Exit Sub
             End If
