@@ -476,8 +476,8 @@ Public Class clsQuerySqlStatement
         strSQLAll = m_strSQL_Select & _
                     m_strSQL_From & _
                     m_strSQL_Where & _
-                    m_strSQL_Order & _
-                    m_strSQL_Having
+                    m_strSQL_Having & _
+                    m_strSQL_Order
 
         If Len(strSQLAll) Then
             m_strSQLStatements = strSQLAll
@@ -522,8 +522,11 @@ Public Class clsQuerySqlStatement
             SQL_From = Mid(strFullSQL, 1, nPos)
             SQL_Where = Mid(strFullSQL, nPos)
         Else
-            ' Without a WHERE, SQL_Where keeps whatever it held before.
+            ' Without a WHERE, the rest goes to SQL_From and the later clauses are emptied.
             SQL_From = strFullSQL
+            SQL_Where = ""
+            SQL_Order = ""
+            SQL_Having = ""
         End If
 
     End Sub
