@@ -135,6 +135,7 @@ Public Class clsSystemPreference
         m_blnHideInstantTip = objTemp.HideInstantHelp
         m_blnAskBeforeQuit = objTemp.AskBeforeExit
         m_blnPrintUponExit = objTemp.PrintLogUponExit
+        m_blnShowTalneLio = objTemp.m_blnShowTalneLio
     End Sub
     ''' <summary>
     ''' Strings are compared without regard to case, so paths that differ only in letter case count
