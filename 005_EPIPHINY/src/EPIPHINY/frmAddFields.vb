@@ -450,6 +450,8 @@ Public Class frmAddFields
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If oleDBConn_SumT IsNot Nothing Then oleDBConn_SumT.Close()
         End Try
     End Function
 
@@ -591,6 +593,8 @@ Public Class frmAddFields
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If oleDBConn_SumT IsNot Nothing Then oleDBConn_SumT.Close()
         End Try
     End Function
 
@@ -715,6 +719,8 @@ Public Class frmAddFields
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If oleDBConn_SumT IsNot Nothing Then oleDBConn_SumT.Close()
         End Try
     End Function
 
@@ -759,7 +765,7 @@ Public Class frmAddFields
                 Dim strHum As String
 
                 strHum = ""
-                For intIndex = 0 To UBound(strAllMsgs) - 1
+                For intIndex = 0 To UBound(strAllMsgs)
                     If Len(strAllMsgs(intIndex)) > 0 Then
                         strHum = strHum + vbNewLine + strAllMsgs(intIndex)
                     End If
