@@ -388,8 +388,12 @@ Public Class frmAddNewField
     End Sub
 
     Private Sub txtNewFieldCalculation_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtNewFieldCalculation.DragEnter
-        ' Every drag is accepted; the drop reads its text form.
-        e.Effect = DragDropEffects.Move
+        ' Only a drag that carries text is accepted; the drop reads its text form.
+        If e.Data.GetDataPresent(DataFormats.Text) Then
+            e.Effect = DragDropEffects.Move
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     Private Sub txtNewFieldCalculation_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtNewFieldCalculation.DragDrop
