@@ -151,6 +151,8 @@ Public Class frmAskForUserTextInput_Advanced2
             End If
 
 
+            ResetOptionAndText()
+
             ' Set only after the fields are filled, so closing with the X or Alt+F4 counts as a
             ' cancel. Only OK clears this flag before closing.
             Me.UserCanceled = True
