@@ -33,7 +33,7 @@ Public Class frmAttributeFilter
     End Property
     Public Property ConditionInSqlFormat() As String
         Get
-            Return m_strDB_Table
+            Return m_strSQL
         End Get
         Set(ByVal value As String)
             m_strSQL = value
@@ -561,7 +561,7 @@ Public Class frmAttributeFilter
 
             intFieldArrayListIndex = 0
             intFieldArrayListIndexHold = 0
-            intFieldSqlConditionIndexHold = 0
+            intFieldSqlConditionIndexHold = -1
             For intFieldArrayListIndex = 0 To aAllFieldsList.Count - 1
                 ' Field names are compared without regard to case. If no name matches, the hold
                 ' index stays 0 and the first field is used.
@@ -581,13 +581,13 @@ Public Class frmAttributeFilter
             For intFieldArrayListIndex = 0 To aAllFieldsList(intFieldArrayListIndexHold).SqlCondition.count - 1 'arrayindexPointer
                 If aScrapAttributeFilter.SimpleSameAs( _
                     aAllFieldsList(intFieldArrayListIndexHold).SqlCondition(intFieldArrayListIndex)) Then
-                    ' If no condition matches, the hold index stays 0 and condition 0 is the one
+                    ' If no condition matches, the hold index stays -1 and no condition is
                     ' removed.
                     intFieldSqlConditionIndexHold = intFieldArrayListIndex
                     Exit For
                 End If
             Next
-            aAllFieldsList(intFieldArrayListIndexHold).RemoveSqlConditionAt(intFieldSqlConditionIndexHold)
+            If intFieldSqlConditionIndexHold <> -1 Then aAllFieldsList(intFieldArrayListIndexHold).RemoveSqlConditionAt(intFieldSqlConditionIndexHold)
             lstValidValueList.Items.Add(lstSelectedValues.Items(lstSelectedValues.SelectedIndex))
             lstSelectedValues.Items.RemoveAt(lstSelectedValues.SelectedIndex)
             PopulateTreeNodeOfFields(aAllFieldsList, intFieldArrayListIndexHold)
