@@ -1402,6 +1402,17 @@ Public Class DataTests
         End Using
         objOpened.RemoveEpiFromLockList(strEpi)
     End Sub
+
+    ''' <summary>Three columns pasted into the advanced valid-value list window without a final
+    ''' line break keep their last row.</summary>
+    <Fact>
+    Public Sub AdvancedValidValueListPasteKeepsTheLastRow()
+        Using frm As New frmClipBoard_VVL_Advanced
+            CallForm(frm, "PasteAllThree", New Object() {New String() {"mg/L" & vbTab & "Y" & vbTab & "milligram", vbLf & "ug/L" & vbTab & "N" & vbTab & "microgram"}})
+            Assert.Equal(New Object() {"mg/L", "ug/L"}, CType(Ctl(frm, "lstPossibleItem"), ListBox).Items.Cast(Of Object).ToArray())
+            Assert.Equal(New Object() {"milligram", "microgram"}, CType(Ctl(frm, "lstPossibleItemDescription"), ListBox).Items.Cast(Of Object).ToArray())
+        End Using
+    End Sub
 #End Region
 
 

@@ -84,9 +84,9 @@ Public Class frmClipBoard_VVL_Advanced
         Dim strVVL As String = ""
         Dim strSplitByTab() As String
         Try
-            ' The loop stops one short of the last element, which for text ending in a line break
-            ' is the lone LF left after the final CR.
-            For intIncr = 0 To strGivenTabedString.Length - 2
+            ' For text ending in a line break, the last element is the lone LF left after the
+            ' final CR, and its blank first cell is skipped below.
+            For intIncr = 0 To strGivenTabedString.Length - 1
                 strSplitByTab = strGivenTabedString(intIncr).Split(vbTab)
                 strVVL = strSplitByTab(0).Trim
                 ' A row whose first cell is blank is skipped as a whole, so the three lists stay
@@ -204,7 +204,7 @@ Public Class frmClipBoard_VVL_Advanced
             ' element is not counted as a row. For example, "Y\r\nN\r\nY\r\n" splits into "Y",
             ' LF+"N", LF+"Y" and LF, which is four parts but three rows.
             strCR = strSplitByCR(strSplitByCR.Length - 1).ToString
-            If Len(strCR) = 1 Then      'indicates the last value is CR
+            If Len(strCR) = 1 AndAlso strSplitByCR.Length > 1 Then      'indicates the last value is CR
                 lngRowCount = lngRowCount - 1
             End If
 
@@ -273,10 +273,11 @@ Public Class frmClipBoard_VVL_Advanced
 
             strValidValue = ""
 
-            ' One part is always subtracted, on the assumption that the text ends with a line
-            ' break, as spreadsheet copies do. For example, "x\r\ny\r\n" splits into three parts
-            ' and counts as two.
-            lngDescriptionCount = strSplitByCR.Length + Me.lstPossibleItemDescription.Items.Count - 1
+            ' One part is subtracted when the last part is whitespace only, as a trailing line
+            ' break leaves, as spreadsheet copies do. For example, "x\r\ny\r\n" splits into three
+            ' parts and counts as two.
+            lngDescriptionCount = strSplitByCR.Length + Me.lstPossibleItemDescription.Items.Count _
+                - CInt(IIf(strSplitByCR(strSplitByCR.Length - 1).Trim.Length = 0, 1, 0))
 
             If ((lstPossibleItem.Items.Count > 0) AndAlso lngDescriptionCount <> Me.lstPossibleItem.Items.Count) Then
                 MessageBox.Show("The Valid Value List count (" _
@@ -434,16 +435,15 @@ Public Class frmClipBoard_VVL_Advanced
                 arlSaving.Add(objValidValueList)
             Next
 
-            ' This result only decides whether the status message is shown, and it does not affect
-            ' blnLastSaveSuccess.
+            ' The group is added to the metadata only when this save succeeds.
             If SaveValidValueListCollection(arlSaving, True, strPath) Then            'Save as managed group XML
                 frmMyDataMain.InsertMessage("Group saved as: " & strPath, False)
-            End If
 
-            ' Only this metadata insert sets the success flag that is passed to
-            ' CleanClipboardWindow.
-            If InsertAndSaveSingleGroupListToMeta("ValidValueListMeta", objCreatedGroupList, MyProject.MetaValidValueListTemplate) Then
-                blnLastSaveSuccess = True
+                ' Only this metadata insert sets the success flag that is passed to
+                ' CleanClipboardWindow.
+                If InsertAndSaveSingleGroupListToMeta("ValidValueListMeta", objCreatedGroupList, MyProject.MetaValidValueListTemplate) Then
+                    blnLastSaveSuccess = True
+                End If
             End If
             frmMyDataMain.CleanClipboardWindow(intClipBoardFormType.FromValueMapping, blnLastSaveSuccess)
         Catch ex As Exception
@@ -721,9 +721,11 @@ Public Class frmClipBoard_VVL_Advanced
             objUserChange.UserPredefinedArrayList = arlCollection
             objUserChange.ShowDialog()
             If objUserChange.UserCanceled = True Then
+                objUserChange.Dispose()
                 Exit Sub
             End If
             strNewValue = objUserChange.UserInputText
+            objUserChange.Dispose()
             ' Empty or unchanged input leaves the item as it was.
             If Len(strNewValue) = 0 OrElse strNewValue = strOriginalValue Then Exit Sub
             ' The value is replaced in place, so the item keeps its index and stays paired with
