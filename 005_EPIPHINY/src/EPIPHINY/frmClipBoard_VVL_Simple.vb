@@ -155,6 +155,9 @@ Public Class frmClipBoard_VVL_Simple
             Next
             If modGroup.SaveValidValueListCollection(l_arrValidValueList, True, l_strSaveFileName) = True Then
                 frmMyDataMain.InsertMessage("Group saved as: " & l_strSaveFileName, False)
+            Else
+                frmMyDataMain.CleanClipboardWindow(2, False)
+                Exit Sub
             End If
             '''' update group
 
@@ -331,10 +334,12 @@ Public Class frmClipBoard_VVL_Simple
             l_NewItemValue.ShowDialog()
 
             If l_NewItemValue.UserCanceled = True Then
+                l_NewItemValue.Dispose()
                 Exit Sub
             End If
 
             l_strNewValue = l_NewItemValue.UserInputText
+            l_NewItemValue.Dispose()
 
             ' An empty or unchanged value leaves the list as it is.
             If Len(l_strNewValue) = 0 OrElse l_strNewValue = l_strOldValue Then
