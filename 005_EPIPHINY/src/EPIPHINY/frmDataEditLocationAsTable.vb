@@ -101,9 +101,9 @@ Public Class frmDataEditLocationAsTable
                 Dim dlgResult As DialogResult = MessageBox.Show("Location info has been changed, do you want to update permenently?", "Warning", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If dlgResult = DialogResult.Yes Then
                     e.Cancel = False
-                    ' This is set before the write, so it is already True if the write throws.
-                    Me.SaveUpdated = True
                     WriteBackLocationProperties("Whatever")
+                    ' This is set after the write, so it is not True if the write throws.
+                    Me.SaveUpdated = True
                 End If
                 If dlgResult = DialogResult.No Then
                     e.Cancel = False
@@ -115,7 +115,9 @@ Public Class frmDataEditLocationAsTable
                 End If
             End If
         Catch ex As Exception
-
+            Me.SaveUpdated = False
+            e.Cancel = True
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
