@@ -1413,6 +1413,23 @@ Public Class DataTests
             Assert.Equal(New Object() {"milligram", "microgram"}, CType(Ctl(frm, "lstPossibleItemDescription"), ListBox).Items.Cast(Of Object).ToArray())
         End Using
     End Sub
+
+    ''' <summary>A parameter group made from the listed query result keeps each name whole and
+    ''' reports success.</summary>
+    <Fact>
+    Public Sub ParameterQueryResultBecomesAGroupWithWholeNames()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Aromatics.xml")
+        Using frm As New frmDataMakeGroupParameterProperties, objWatcher As New DialogWatcher
+            CType(Ctl(frm, "lstResult"), ListBox).Items.AddRange(New Object() {"Benzene", "Toluene"})
+            Assert.True(CBool(CallForm(frm, "MakeNewParameterGroupFromQueryResult", "Aromatics", strGroup)), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim aArgs() As Object = {strGroup, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
+        Assert.Equal(New String() {"Benzene", "Toluene"}, CType(aArgs(1), ArrayList).Cast(Of EltaTix.clsParameter).Select(Function(o) o.ParameterName).ToArray())
+        Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
+    End Sub
+
 #End Region
 
 

@@ -77,7 +77,7 @@ Public Class frmDataMakeGroupParameterProperties
 
         Dim intCount, intFieldCount As Integer
         Dim strSQL As String
-        strSQL = "SELECT * FROM [" & gTPARAMETER_Dynamic & "] ORDER BY [" & gTPARAMETER_Dynamic & ".ParameterName]"
+        strSQL = "SELECT * FROM [" & gTPARAMETER_Dynamic & "] ORDER BY [" & gTPARAMETER_Dynamic & "].[ParameterName]"
         cnnDataAccess.Open()
         daGroup.SelectCommand = New OleDb.OleDbCommand(strSQL, cnnDataAccess)
         dsGroup.Clear()
@@ -474,7 +474,7 @@ Public Class frmDataMakeGroupParameterProperties
             ' silently after a path is chosen and writes nothing.
             If SaveFileDialog_Group.ShowDialog() = DialogResult.Cancel Then Return
 
-            If lstResult.Items.Count = 0 Then Return
+            If lstResult.Items.Count = 0 OrElse (lstResult.Items.Count = 1 AndAlso CStr(lstResult.Items(0)) = "No records returned") Then Return
 
             ' The file name without its extension becomes the group name.
             strGroupPath = System.IO.Path.GetFullPath(SaveFileDialog_Group.FileName)
@@ -510,14 +510,12 @@ Public Class frmDataMakeGroupParameterProperties
             arlNewGroupList.Clear()
             For intCount = 0 To lstResult.Items.Count - 1
                 objGroup = New clsParameter
-                ' Drops the first and last character of each entry: "ABCD" becomes "BC". A
-                ' one-character entry gives a negative length, which Mid rejects; the Catch
-                ' reports it and returns False.
-                strText = Mid(CStr(lstResult.Items(intCount)), 2, Len(lstResult.Items(intCount)) - 2) 'leave sort . and :
-                ' Only the name comes from the list; the other parameter fields are left empty.
+                ' Each entry is taken as the parameter name exactly as listed.
+                strText = CStr(lstResult.Items(intCount))
+                ' Only the name comes from the list; the other parameter fields are left empty (Medium,
+                ' an enumeration, keeps its default).
                 objGroup.ParameterName = strText
                 objGroup.CasNum = ""
-                objGroup.Medium = ""
                 objGroup.Unit = ""
                 arlNewGroupList.Add(objGroup)
             Next
@@ -536,10 +534,11 @@ Public Class frmDataMakeGroupParameterProperties
             End With
 
             'Save to eligible location
-            If SaveParameterGroupSingle(arlNewGroupList, True, strGivenGroupPath, objGeneralGroup, False) Then Return False
+            If Not SaveParameterGroupSingle(arlNewGroupList, True, strGivenGroupPath, objGeneralGroup, False) Then Return False
 
             'Then add to meta. info.
             If Not InsertAndSaveSingleGroupListToMeta("ParameterListMeta", objGeneralGroup, MyProject.MetaParameterTemplate) Then Return False
+            Return True
 
         Catch myException As Exception
             MessageBox.Show("Could not add a new parameter group to the meta file" & vbNewLine & Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -648,8 +647,9 @@ Public Class frmDataMakeGroupParameterProperties
         End If
 
 
+        Dim cnnDataAccess As OleDb.OleDbConnection = Nothing
         Try
-            Dim cnnDataAccess As New OleDb.OleDbConnection(strConnection)
+            cnnDataAccess = New OleDb.OleDbConnection(strConnection)
             Dim daData As New OleDb.OleDbDataAdapter()
             Dim dsData As New DataSet()
             Dim intCount As Integer
@@ -678,6 +678,8 @@ Public Class frmDataMakeGroupParameterProperties
         Catch myException As Exception
             ' Any failure, not just a syntax error, ends up with this message.
             MessageBox.Show("The query statement may have syntax error.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Not cnnDataAccess Is Nothing Then cnnDataAccess.Close()
         End Try
     End Sub
 
