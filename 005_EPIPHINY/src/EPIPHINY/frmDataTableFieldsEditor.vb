@@ -61,13 +61,13 @@ Public Class frmDataTableFieldsEditor
 		Dim botanswer As DialogResult
 		Try
 			' Yes saves and closes, No closes without saving, and Cancel keeps the form open. If
-			' the write fails, the error is shown and the form still closes.
+			' the write fails, the error is shown and the form stays open.
 			If Me.Changed Then
 				botanswer = MessageBox.Show("Parameter info has been changed, do you want to update permenently?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 				If botanswer = DialogResult.Yes Then
 					e.Cancel = False
-					SaveUpdated = True
 					WriteBackFieldsDefAndSel(strDefaultTemplatePath)
+					SaveUpdated = True
 				End If
 				If botanswer = DialogResult.No Then
 					e.Cancel = False
@@ -78,6 +78,7 @@ Public Class frmDataTableFieldsEditor
 				End If
 			End If
 		Catch ex As Exception
+			e.Cancel = True
 			MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 	End Sub
@@ -124,6 +125,10 @@ Public Class frmDataTableFieldsEditor
 		If blnTemplateExist Then 'if default template is not exist, better to display an empty table
 			Me.dtbFieldsDefAndSel.Rows.Clear()
 		End If
+		If dtbFieldsDefAndSel IsNot Nothing Then
+			AddHandler dtbFieldsDefAndSel.RowChanged, AddressOf FieldsDefAndSel_RowChanged
+			AddHandler dtbFieldsDefAndSel.RowDeleted, AddressOf FieldsDefAndSel_RowChanged
+		End If
 
 		grdFieldsDefAndSel.DataSource = dasFieldsDefAndSel
 		grdFieldsDefAndSel.DataMember = dasFieldsDefAndSel.Tables(0).TableName
@@ -153,8 +158,14 @@ Public Class frmDataTableFieldsEditor
 	End Sub
 
 	Private Sub grdFieldsDefAndSel_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles grdFieldsDefAndSel.KeyPress
-		' Only typing in the grid marks the table as changed.
+		' Typing in the grid, or any row change or deletion in the table, marks it as changed.
 		Me.Changed = True
+	End Sub
+
+	Private Sub FieldsDefAndSel_RowChanged(ByVal sender As Object, ByVal e As System.Data.DataRowChangeEventArgs)
+		If e.Action <> System.Data.DataRowAction.Commit Then
+			Me.Changed = True
+		End If
 	End Sub
 
 End Class
