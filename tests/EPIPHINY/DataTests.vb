@@ -1430,6 +1430,32 @@ Public Class DataTests
         Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
     End Sub
 
+    ''' <summary>The valid-value list editor shows a field's stored values; after a save the field
+    ''' shown again lists each value once, and the file holds each once.</summary>
+    <Fact>
+    Public Sub ValidValueListEditorSavesEachValueOnce()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim strList As String = Path.Combine(objProject.DirectoryOfMetaUI, "Units.xml")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Units", "Text", "mg/L", "", False),
+            New EltaTix.clsValidValueList("tData", "Units", "Text", "ug/L", "", False)}, False, strList))
+        Using frm As New frmDataTableFiledValidValueEditor, objWatcher As New DialogWatcher
+            frm.InitilialSelection = New EltaTix.clsVVLTemplateFile(strList)
+            frm.InitilialSelection.SelectedTableName = "tData"
+            frm.InitilialSelection.SelectedFieldName = "Units"
+            Click(frm, "frmDataTableFiledValidValueEditor_Load")
+            Assert.Equal(2, CType(Ctl(frm, "dtbValidValueList"), DataTable).Rows.Count)
+            Assert.True(CBool(CallForm(frm, "WriteBackVVLAsXML", strList)), String.Join(" / ", objWatcher.Messages))
+            CallForm(frm, "PopulateFieldValueDataGrid")
+            Assert.Equal(2, CType(Ctl(frm, "dtbValidValueList"), DataTable).Rows.Count)
+        End Using
+        Dim aRead As New ArrayList
+        Assert.True(objOps.OpenGeneralValidValueListCollection(strList, aRead))
+        Assert.Equal(2, aRead.Count)
+    End Sub
+
 #End Region
 
 

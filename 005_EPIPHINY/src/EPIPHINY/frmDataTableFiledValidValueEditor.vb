@@ -128,13 +128,13 @@ Public Class frmDataTableFiledValidValueEditor
             ' No prompt is shown when nothing has changed.
             If CurrentSelection.ValidValueChanged = False Then Exit Sub
 
-            ' Yes saves to CurrentSelection.TemplatePath and closes, No closes without saving, and
+            ' Yes saves to CurrentSelection.TemplatePath and closes once saved, No closes without saving, and
             ' Cancel keeps the form open.
             Dim result As DialogResult = MessageBox.Show("Field Valid Value List info has been changed, do you want to update permenently?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
 
             If result = DialogResult.Yes Then
                 CurrentSelection.UserRequestSaveUpdatedVVL = True
-                WriteBackVVLAsXML(CurrentSelection.TemplatePath)
+                If Not WriteBackVVLAsXML(CurrentSelection.TemplatePath) Then e.Cancel = True
             End If
             If result = DialogResult.No Then
                 CurrentSelection.UserRequestSaveUpdatedVVL = False
@@ -174,7 +174,11 @@ Public Class frmDataTableFiledValidValueEditor
             ' Rows of the previous template are cleared first so that ReadXml does not merge two
             ' files into one table.
             dasValidValueList.Clear()
-            dasValidValueList.ReadXml(xmlReader)
+            Try
+                dasValidValueList.ReadXml(xmlReader)
+            Finally
+                xmlReader.Close()
+            End Try
 
             dtbValidValueList = dasValidValueList.Tables("FieldsValidValueList")
             xmlReader.Close()
@@ -278,7 +282,11 @@ Public Class frmDataTableFiledValidValueEditor
         xmlReader.XmlResolver = Nothing
         Try
             dasValidValueList.Clear()
-            dasValidValueList.ReadXml(xmlReader)
+            Try
+                dasValidValueList.ReadXml(xmlReader)
+            Finally
+                xmlReader.Close()
+            End Try
 
             dtbValidValueList = dasValidValueList.Tables("FieldsValidValueList")
             xmlReader.Close()
@@ -375,7 +383,11 @@ Public Class frmDataTableFiledValidValueEditor
         xmlReader.XmlResolver = Nothing
         Try
             dasValidValueList.Clear()
-            dasValidValueList.ReadXml(xmlReader)
+            Try
+                dasValidValueList.ReadXml(xmlReader)
+            Finally
+                xmlReader.Close()
+            End Try
 
             dtbValidValueList = dasValidValueList.Tables("FieldsValidValueList")
             xmlReader.Close()
@@ -477,10 +489,8 @@ Public Class frmDataTableFiledValidValueEditor
                 aRestValidValueList.Add(aAllValidValueList(i))
             End If
         Next
-        If aRestValidValueList.Count > 0 Then  'ensure it is not empty field/value pair of valid value list
-            aAllValidValueList.Clear()
-            aAllValidValueList = aRestValidValueList
-        End If
+        aAllValidValueList.Clear()
+        aAllValidValueList.AddRange(aRestValidValueList)
     End Sub
 
     ''' <summary>
@@ -497,10 +507,8 @@ Public Class frmDataTableFiledValidValueEditor
                 aRestValidValueList.Add(aAllValidValueList(i))
             End If
         Next
-        If aRestValidValueList.Count > 0 Then  'ensure it is not empty field/value pair of valid value list
-            aAllValidValueList.Clear()
-            aAllValidValueList = aRestValidValueList
-        End If
+        aAllValidValueList.Clear()
+        aAllValidValueList.AddRange(aRestValidValueList)
     End Sub
 
 
@@ -705,10 +713,10 @@ Public Class frmDataTableFiledValidValueEditor
 
     ''' <summary>
     ''' Saves the grid for the selected table and field into the file at strGivenPath. First the
-    ''' existing entries of that table and field are flagged False, and the grid rows are appended
-    ''' as new entries flagged True. The file is then read only to obtain the FieldsValidValueList
-    ''' columns, its rows are cleared, and every entry still flagged True is written over the whole
-    ''' file. Entries of other tables and fields are written from the list as they stand.
+    ''' existing entries of that table and field are removed from the list, and the grid rows are
+    ''' appended as new entries flagged True. The file is then read only to obtain the
+    ''' FieldsValidValueList columns, its rows are cleared, and every entry flagged True is written
+    ''' over the whole file. Entries of other tables and fields are written from the list as they stand.
     ''' </summary>
     Private Function WriteBackVVLAsXML(ByVal strGivenPath As String) As Boolean
         Try
@@ -738,13 +746,11 @@ Public Class frmDataTableFiledValidValueEditor
             Dim strGivenTableName As String = CurrentSelection.SelectedTableName
             Dim strGivenFieldName As String = CurrentSelection.SelectedFieldName
 
-            For intArrayIndex = 0 To intTotalArrayCount - 1
+            For intArrayIndex = intTotalArrayCount - 1 To 0 Step -1
                 If aAllValidValueList(intArrayIndex).FieldTableName.ToUpper = strGivenTableName.ToUpper And _
                 aAllValidValueList(intArrayIndex).FieldName.ToUpper = strGivenFieldName.ToUpper Then
-                    ' These entries are flagged False rather than removed. They stay in the list
-                    ' and are only skipped when writing, so the list grows by the grid's row count
-                    ' with every save.
-                    aAllValidValueList(intArrayIndex).FieldFlag = False
+                    ' These entries are removed, as the grid rows added below replace them.
+                    aAllValidValueList.RemoveAt(intArrayIndex)
                 End If
             Next
 
@@ -775,7 +781,11 @@ Public Class frmDataTableFiledValidValueEditor
             xmlReader.XmlResolver = Nothing
 
             dasSaveValidValueAs.Clear()
-            dasSaveValidValueAs.ReadXml(xmlReader)
+            Try
+                dasSaveValidValueAs.ReadXml(xmlReader)
+            Finally
+                xmlReader.Close()
+            End Try
 
             dtbSaveValidValueAs = dasSaveValidValueAs.Tables("FieldsValidValueList")
             xmlReader.Close()
@@ -857,10 +867,10 @@ Public Class frmDataTableFiledValidValueEditor
             Dim strTableName As String = strGivenTableName
             Dim strFieldName As String = CurrentSelection.SelectedFieldName
 
-            For intArrayIndex = 0 To aRestValidValueList.Count - 1
+            For intArrayIndex = aRestValidValueList.Count - 1 To 0 Step -1
                 If aRestValidValueList(intArrayIndex).FieldTableName.ToUpper = strGivenTableName.ToUpper And _
                 aRestValidValueList(intArrayIndex).FieldName.ToUpper = strFieldName.ToUpper Then
-                    aRestValidValueList(intArrayIndex).FieldFlag = False
+                    aRestValidValueList.RemoveAt(intArrayIndex)
                 End If
             Next
 
@@ -880,7 +890,7 @@ Public Class frmDataTableFiledValidValueEditor
                 strFieldDescription = dtbValidValueList.Rows(intArrayIndex).Item("FieldDescription").ToString
 
                 objVVL = New clsValidValueList(strSaveTableName, strSaveFieldName, strValidDataFormat, strValidValue, strFieldDescription, True)
-                aAllValidValueList.Add(objVVL)
+                aRestValidValueList.Add(objVVL)
             Next
 
             'save existing info to saveValidValueAs
@@ -890,7 +900,11 @@ Public Class frmDataTableFiledValidValueEditor
             xmlReader.XmlResolver = Nothing
 
             dasSaveValidValueAs.Clear()
-            dasSaveValidValueAs.ReadXml(xmlReader)
+            Try
+                dasSaveValidValueAs.ReadXml(xmlReader)
+            Finally
+                xmlReader.Close()
+            End Try
 
             dtbSaveValidValueAs = dasSaveValidValueAs.Tables("FieldsValidValueList")
             xmlReader.Close()
@@ -898,16 +912,16 @@ Public Class frmDataTableFiledValidValueEditor
             dtbSaveValidValueAs.Rows.Clear()
 
             'eliminate those row flagged False
-            For intArrayIndex = 0 To aAllValidValueList.Count - 1
-                If aAllValidValueList(intArrayIndex).FieldFlag = True Then
+            For intArrayIndex = 0 To aRestValidValueList.Count - 1
+                If aRestValidValueList(intArrayIndex).FieldFlag = True Then
                     drowSaveRowAs = dtbSaveValidValueAs.NewRow()
 
-                    drowSaveRowAs("FieldTableName") = CStr(aAllValidValueList(intArrayIndex).FieldTableName.ToString)
-                    drowSaveRowAs("FieldName") = CStr(aAllValidValueList(intArrayIndex).FieldName.ToString)
-                    drowSaveRowAs("FieldDataFormat") = CStr(aAllValidValueList(intArrayIndex).FieldDataFormat.ToString)
-                    drowSaveRowAs("FieldValidValue") = CStr(aAllValidValueList(intArrayIndex).FieldValidValue.ToString)
-                    drowSaveRowAs("FieldDescription") = CStr(aAllValidValueList(intArrayIndex).FieldDescription.ToString)
-                    drowSaveRowAs("FieldFlag") = CStr(aAllValidValueList(intArrayIndex).FieldFlag)
+                    drowSaveRowAs("FieldTableName") = CStr(aRestValidValueList(intArrayIndex).FieldTableName.ToString)
+                    drowSaveRowAs("FieldName") = CStr(aRestValidValueList(intArrayIndex).FieldName.ToString)
+                    drowSaveRowAs("FieldDataFormat") = CStr(aRestValidValueList(intArrayIndex).FieldDataFormat.ToString)
+                    drowSaveRowAs("FieldValidValue") = CStr(aRestValidValueList(intArrayIndex).FieldValidValue.ToString)
+                    drowSaveRowAs("FieldDescription") = CStr(aRestValidValueList(intArrayIndex).FieldDescription.ToString)
+                    drowSaveRowAs("FieldFlag") = CStr(aRestValidValueList(intArrayIndex).FieldFlag)
 
                     dtbSaveValidValueAs.Rows.Add(drowSaveRowAs)
                 End If
@@ -1120,30 +1134,30 @@ Public Class frmDataTableFiledValidValueEditor
             End If
 
             ' Compares against the names stored by the previous call, since they are overwritten
-            ' just below. An empty selection counts as "".
+            ' below. An empty selection counts as "".
             If strTableName.ToUpper = CurrentSelection.SelectedTableName.ToUpper And strFieldName.ToUpper = CurrentSelection.SelectedFieldName.ToUpper Then
                 UserChangedTableOrField = False
             Else
                 UserChangedTableOrField = True
             End If
 
+            If CurrentSelection.ValidValueChanged = True Then
+                ' Only Yes and No are offered, so the selection change itself cannot be cancelled
+                ' here.
+                Dim result As DialogResult = MessageBox.Show("Field Valid Value List info has been changed, do you want to save the change permenently?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+
+                If result = DialogResult.Yes Then
+                    CurrentSelection.UserRequestSaveUpdatedVVL = True
+                    WriteBackVVLAsXML(CurrentSelection.TemplatePath)
+                End If
+
+                If result = DialogResult.No Then
+                    CurrentSelection.UserRequestSaveUpdatedVVL = False
+                End If
+            End If
+
             CurrentSelection.SelectedTableName = strTableName
             CurrentSelection.SelectedFieldName = strFieldName
-
-            If CurrentSelection.ValidValueChanged = False Then Exit Sub
-
-            ' Only Yes and No are offered, so the selection change itself cannot be cancelled
-            ' here.
-            Dim result As DialogResult = MessageBox.Show("Field Valid Value List info has been changed, do you want to save the change permenently?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-
-            If result = DialogResult.Yes Then
-                CurrentSelection.UserRequestSaveUpdatedVVL = True
-                WriteBackVVLAsXML(CurrentSelection.TemplatePath)
-            End If
-
-            If result = DialogResult.No Then
-                CurrentSelection.UserRequestSaveUpdatedVVL = False
-            End If
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
