@@ -117,8 +117,8 @@ Public Class frmEditGroupProperties
                 If diaResponse = System.Windows.Forms.DialogResult.Yes Then
                     If SaveGroupProperties() = False Then
                         MessageBox.Show("Save group file properties change failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' A failed save still lets the form close, and the unsaved edits are lost.
-                        e.Cancel = False
+                        ' A failed save keeps the form open so the unsaved edits are not lost.
+                        e.Cancel = True
                     End If
                 End If
 
@@ -127,7 +127,7 @@ Public Class frmEditGroupProperties
                 End If
 
                 If diaResponse = System.Windows.Forms.DialogResult.Cancel Then
-                    ' Only Cancel keeps the dialog open.
+                    ' Cancel keeps the dialog open.
                     e.Cancel = True
                     Exit Sub
                 End If
@@ -504,7 +504,7 @@ Public Class frmEditGroupProperties
     Private Sub lnkQuickAll_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkQuickAll.LinkClicked
 
         Try
-            Dim frmQuickAll As New frmEditAllGroupProperties
+            Using frmQuickAll As New frmEditAllGroupProperties
 
             frmQuickAll.GroupMetaArrayList() = GroupMetaArrayList()
             frmQuickAll.ShowDialog()
@@ -512,6 +512,7 @@ Public Class frmEditGroupProperties
             If frmQuickAll.UserCanceled Then
                 Exit Sub
             End If
+            End Using
             ' Reloads the controls from the selected item, replacing unsaved edits. It then marks
             ' the group changed so that closing or switching asks to save.
             objSelectedTargetGroup = CType(cboTargetGroup.SelectedItem, clsGeneralGroup)
