@@ -164,12 +164,12 @@ Public Class frmEditLimitsFileProperties
             End If
 
 
-            ' These comparisons ignore case, so renaming "Water" to "WATER" is not written back.
-            If Me.txtLimitsName.Text.ToUpper <> SelectedLimitsFile.LimitsFileName.ToUpper Then
+            ' These comparisons respect case, so renaming "Water" to "WATER" is written back.
+            If Me.txtLimitsName.Text <> SelectedLimitsFile.LimitsFileName Then
                 SelectedLimitsFile.LimitsFileName = Me.txtLimitsName.Text
             End If
 
-            If Me.txtMedium.Text.ToUpper <> SelectedLimitsFile.MajorMedium.ToUpper Then
+            If Me.txtMedium.Text <> SelectedLimitsFile.MajorMedium Then
                 SelectedLimitsFile.MajorMedium = Me.txtMedium.Text
             End If
 
@@ -184,24 +184,24 @@ Public Class frmEditLimitsFileProperties
                 Next
             End If
 
-            If Me.rtfComments.Text.ToUpper <> SelectedLimitsFile.Comments.ToUpper Then
+            If Me.rtfComments.Text <> SelectedLimitsFile.Comments Then
                 SelectedLimitsFile.Comments = Me.rtfComments.Text
             End If
 
-            If Me.txtIssuedOn.Text.ToUpper <> SelectedLimitsFile.IssuedDate.ToUpper Then
+            If Me.txtIssuedOn.Text <> SelectedLimitsFile.IssuedDate Then
                 SelectedLimitsFile.IssuedDate = Me.txtIssuedOn.Text
             End If
 
-            If Me.txtIssuedBy.Text.ToUpper <> SelectedLimitsFile.IssuedBy.ToUpper Then
+            If Me.txtIssuedBy.Text <> SelectedLimitsFile.IssuedBy Then
                 SelectedLimitsFile.IssuedBy = Me.txtIssuedBy.Text
             End If
 
 
-            If SelectedLimitsFile.CreatedBy.ToUpper <> Me.txtCreatedBy.Text.ToUpper Then
+            If SelectedLimitsFile.CreatedBy <> Me.txtCreatedBy.Text Then
                 SelectedLimitsFile.CreatedBy = Me.txtCreatedBy.Text
             End If
 
-            If SelectedLimitsFile.LastModifiedBy.ToUpper <> Me.txtLastModifiedBy.Text.ToUpper Then
+            If SelectedLimitsFile.LastModifiedBy <> Me.txtLastModifiedBy.Text Then
                 SelectedLimitsFile.LastModifiedBy = Me.txtLastModifiedBy.Text
             End If
 
