@@ -871,6 +871,8 @@ Public Class frmEditLocationItem
         Dim strMsg As String
         Dim strToSearch As String
         Dim i As Integer
+        Dim strSavedConnPath As String = Nothing
+        Dim blnConnPathSaved As Boolean = False
 
         Try
             If UserPreSelectedDatasetsCollection.Count = 0 OrElse chklstAllDatabase.Items.Count = 0 Then
@@ -884,9 +886,11 @@ Public Class frmEditLocationItem
             strMsg = ""
             Me.Cursor = Cursors.WaitCursor
 
+            strSavedConnPath = g_objConnString.ConnectionFilePath
+            blnConnPathSaved = True
             For i = 0 To UserPreSelectedDatasetsCollection.Count - 1
                 ' The global connection path is switched to each dataset before it is searched,
-                ' and it is not put back here.
+                ' and it is put back once the search ends.
                 g_objConnString.ConnectionFilePath = UserPreSelectedDatasetsCollection(i).DatasetPath
                 strExisting = ""
                 ' Datasets are searched for the original record, not the edited values.
@@ -921,6 +925,9 @@ Public Class frmEditLocationItem
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If blnConnPathSaved Then
+                g_objConnString.ConnectionFilePath = strSavedConnPath
+            End If
             Me.Cursor = Cursors.Default
         End Try
     End Sub
