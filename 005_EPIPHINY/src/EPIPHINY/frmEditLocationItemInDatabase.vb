@@ -193,7 +193,9 @@ Public Class frmEditLocationItemInDatabase
             aUserModifiedLocationsArraylist.Clear()
 
         Catch ex As Exception
-
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            'Close this form to avoid any further damage to the database.
+            Me.Close()
         End Try
     End Sub
 
@@ -513,14 +515,17 @@ Public Class frmEditLocationItemInDatabase
 
                 For intFieldIndex = 0 To aFieldList.Count - 1
                     strFieldInTable = aFieldList(intFieldIndex).FieldName.ToString
-                    If Len(strFieldInTable) <= 0 OrElse aFieldList(intFieldIndex).FieldSelected = False OrElse dtbResult.Columns.Contains(strFieldInTable) = False Then
+                    If aFieldList(intFieldIndex).FieldSelected = False Then
                         Continue For
                     End If
 
                     ' Column 0 holds the field name, so record n goes to column n + 1. The row
-                    ' index counts only fields already written for this record, so row k must be
-                    ' the k-th selected field added above.
-                    dtDGListFieldAndCruiseRecords.Rows(intDataGridViewIndex)(intRecordIndex + 1) = drowOld(strFieldInTable)
+                    ' index counts the selected fields seen so far for this record, so row k is
+                    ' the k-th selected field added above. A field absent from the result keeps
+                    ' its row empty.
+                    If Len(strFieldInTable) > 0 AndAlso dtbResult.Columns.Contains(strFieldInTable) Then
+                        dtDGListFieldAndCruiseRecords.Rows(intDataGridViewIndex)(intRecordIndex + 1) = drowOld(strFieldInTable)
+                    End If
                     intDataGridViewIndex += 1
                 Next
             Next
@@ -536,14 +541,14 @@ Public Class frmEditLocationItemInDatabase
         Try
             Dim intRecordIndex, intFieldIndex As Integer
             Dim drowMain As DataRow
-            For intRecordIndex = 0 To dtbResult.Rows.Count - 1
-                drowMain = dtbResult.Rows(intRecordIndex)
+            For intRecordIndex = 0 To DataGridView1.Rows.Count - 1
+                If DataGridView1.Rows(intRecordIndex).IsNewRow Then Continue For
+                drowMain = CType(DataGridView1.Rows(intRecordIndex).DataBoundItem, DataRowView).Row
                 For intFieldIndex = 0 To aFieldList.Count - 1
-                    If aFieldList(intFieldIndex).FieldSelected Then
-                        ' The cell is picked by the field's position in aFieldList. Column i of
-                        ' DataGridView1 must therefore be the column of aFieldList entry i, which
-                        ' holds while aFieldList follows the column order of dtbResult.
-                        drowMain.Item(aFieldList(intFieldIndex).FieldName) = DataGridView1.Rows(intRecordIndex).Cells(intFieldIndex).Value
+                    If aFieldList(intFieldIndex).FieldSelected AndAlso dtbResult.Columns.Contains(aFieldList(intFieldIndex).FieldName.ToString) Then
+                        ' The record comes from the grid row itself and the cell is picked by the
+                        ' field's name, so grid sorting and column order do not matter.
+                        drowMain.Item(aFieldList(intFieldIndex).FieldName) = DataGridView1.Rows(intRecordIndex).Cells(aFieldList(intFieldIndex).FieldName.ToString).Value
                     End If
                 Next
             Next
@@ -564,7 +569,9 @@ Public Class frmEditLocationItemInDatabase
                         ' intDataGridViewIndex counts the selected fields seen so far in this
                         ' record, which is the row PopulateDataGridView2 gave this field. The
                         ' record itself sits in column intRecordIndex + 1, after Field_Name.
-                        drowMain.Item(aFieldList(intFieldIndex).FieldName) = DataGridView2.Rows(intDataGridViewIndex).Cells(intRecordIndex + 1).Value
+                        If dtbResult.Columns.Contains(aFieldList(intFieldIndex).FieldName.ToString) Then
+                            drowMain.Item(aFieldList(intFieldIndex).FieldName) = DataGridView2.Rows(intDataGridViewIndex).Cells(intRecordIndex + 1).Value
+                        End If
                         intDataGridViewIndex += 1
                     End If
                 Next
@@ -698,6 +705,7 @@ Public Class frmEditLocationItemInDatabase
                     pnlLabel.Controls.Add(lblAddtional)
                 Next
             End If
+            SetUpReadonlyField()
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -765,15 +773,15 @@ Public Class frmEditLocationItemInDatabase
             Dim intIndex As Integer
             Dim ctrTextBox As TextBox
             For intIndex = 0 To pnlLabel.Controls.Count - 1
+                ctrTextBox = pnlText.Controls(intIndex)
+                ctrTextBox.ReadOnly = False
                 If Len(pnlLabel.Controls(intIndex).Text) <= 0 Then Continue For
                 If pnlLabel.Controls(intIndex).Text.ToLower = UserSelectedFieldName.ToLower Then
                     pnlLabel.Controls(intIndex).ForeColor = Color.Red
-                    Exit For
+                    ctrTextBox.ForeColor = Color.Red
+                    ctrTextBox.ReadOnly = True
                 End If
             Next
-            ctrTextBox = pnlText.Controls(intIndex)
-            ctrTextBox.ForeColor = Color.Red
-            ctrTextBox.ReadOnly = True
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1019,6 +1027,11 @@ Public Class frmEditLocationItemInDatabase
                 End If
             Next
 
+            If drowMain.RowState = DataRowState.Detached Then
+                ' A new record takes the looked-up location as its key, whose box is read only.
+                drowMain.Item(UserSelectedFieldName) = aQueryParameterValues(0)
+                dtbResult.Rows.Add(drowMain)
+            End If
             ' Sends every changed row of CurrentQueryResult to the database, not only the row on
             ' screen.
             adpCurrentQueryResult.Update(dstShowResult, "CurrentQueryResult")
@@ -1268,6 +1281,7 @@ Public Class frmEditLocationItemInDatabase
             End If
             Dim objLocationItem As New clsLocation
             objLocationItem = cboAllItems.Items(cboAllItems.SelectedIndex)
+            If AskIfUserWantToSaveTheChangesIfAny() = False Then Exit Sub
             ' Reloads the records for the chosen value and its alternate names.
             RefreshEverything(objLocationItem)
 
