@@ -632,7 +632,7 @@ Public Class frmEditParameterItem
 
             ' Slots are joined in index order, not in the order they were written, and empty slots
             ' are skipped.
-            For intJ = 0 To UBound(strAllMsgs) - 1
+            For intJ = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(intJ)) > 0 Then
                     strAll = strAll & vbNewLine & strAllMsgs(intJ)
                 End If
