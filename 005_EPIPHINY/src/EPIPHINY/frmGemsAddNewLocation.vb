@@ -200,7 +200,7 @@ Public Class frmGemsAddNewLocation
             Dim strSqlCommand As String = "SELECT DISTINCT " & strGivenFieldName & " FROM " & strGivenTableName & " ORDER BY " & strGivenFieldName
 
             'open the connection to the database
-            Dim mobjConnection As New OleDbConnection(strConnection)
+            Using mobjConnection As New OleDbConnection(strConnection)
             mobjConnection.Open()
 
             'fill out data
@@ -225,6 +225,7 @@ Public Class frmGemsAddNewLocation
 
             'close the connection
             mobjConnection.Close()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
