@@ -262,7 +262,7 @@ Public Class frmGemsGeologyResetTemplates
                 ' By this point the combo and list box are already empty and the category list has
                 ' been replaced, so a template with no legal values leaves the category blank.
                 If aAllLeagalVVL.Count = 0 Then
-                    InsertMessage("Selected VVL template file " & OpenFileDialog1.FileName & " has no values", True)
+                    InsertMessage("Selected VVL template file " & strTemplateFilePath & " has no values", True)
                     Exit Sub
                 End If
                 For i = 0 To aAllLeagalVVL.Count - 1
@@ -371,7 +371,7 @@ Public Class frmGemsGeologyResetTemplates
             Dim strInputMsg As String
 
             strInputMsg = ""
-            For x = 0 To UBound(strAllMsgs, 1) - 1
+            For x = 0 To UBound(strAllMsgs, 1)
                 ' Unset slots are Nothing and have Len 0, so they are skipped. Each kept message
                 ' is prefixed with a line break.
                 If Len(strAllMsgs(x)) > 0 Then strInputMsg = strInputMsg + vbCrLf + strAllMsgs(x)
@@ -606,13 +606,13 @@ Public Class frmGemsGeologyResetTemplates
                     ' succeeds.
                     If InsertAndSaveMetaGeneralUICollection(objAnMTemplate, Me.UserSetMetaTemplatePath) = True Then
                         cboGeologyTemplate.Items.Add(objAnMTemplate)
-                    End If
 
-                    Dim objLog As clsLogItem
-                    objLog = New clsLogItem
-                    objLog.LogType = "User Interface"
-                    objLog.LogEvent = "Geology Template was added: " & strNewMPath
-                    InsertLogItem(objLog)
+                        Dim objLog As clsLogItem
+                        objLog = New clsLogItem
+                        objLog.LogType = "User Interface"
+                        objLog.LogEvent = "Geology Template was added: " & strNewMPath
+                        InsertLogItem(objLog)
+                    End If
                 End If
             End If
         Catch ex As Exception
