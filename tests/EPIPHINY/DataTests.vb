@@ -414,7 +414,11 @@ Public Class DataTests
             cboMajor.SelectedIndex = cboMajor.Items.IndexOf("SAND")
             CallForm(frm, "RefreshRequest")
             Assert.Equal(2, CType(grd.DataSource, DataView).Count)
+            ' A site group of B-1 keeps both its layers visible and hides B-2.
+            CType(Ctl(frm, "astrUserGroupSites"), ArrayList).Add("B-1")
+            Assert.True(CBool(CallForm(frm, "ResetTableBoringLogWithUserSiteGroup", "tBoringLog", "SiteID")))
         End Using
+        Assert.Equal(2L, CLng(Scalar(strDB, "SELECT Count(*) FROM tBoringLog WHERE QAFlag = ''")))
     End Sub
 #End Region
 

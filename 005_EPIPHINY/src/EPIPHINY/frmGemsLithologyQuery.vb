@@ -426,7 +426,6 @@ Public Class frmGemsLithologyQuery
                     strTempBoringLogSiteID = dtbResultTable.Rows(intBoringLogRowIndex)(1).ToString.ToLower
                     If strTempGroupSiteID = strTempBoringLogSiteID Then
                         dtbResultTable.Rows(intBoringLogRowIndex)("QAFlag") = ""
-                        Exit For
                     End If
                 Next intBoringLogRowIndex
             Next intUserSiteGroupIndex
@@ -531,12 +530,12 @@ Public Class frmGemsLithologyQuery
     End Sub
 
     Private Sub RefreshDataGridWithFilters(ByVal strGienFilterSQL As String)
+        Dim cnConnection As OleDbConnection = Nothing
         Try
             ' The filter text is wrapped in its own parentheses. An OR inside it, such as a
             ' multiple selection or the empty-or-NULL clause, then cannot bypass the QAFlag
             ' restriction that hides rows outside the site group.
             Dim strSQL As String = "SELECT * FROM tBoringLog  WHERE (tBoringLog.QAFlag = '' or tBoringLog.QAFlag is NULL) AND (" & strGienFilterSQL & ")  ORDER BY tBoringLog.SiteID, tBoringLog.Type, tBoringLog.LayerTop, tBoringLog.LayerBottom"
-            Dim cnConnection As OleDbConnection
             cnConnection = New OleDbConnection(strConnection)
             cnConnection.Open()
             adpCurrentQueryResult.SelectCommand = New OleDbCommand(strSQL, cnConnection)
@@ -560,6 +559,7 @@ Public Class frmGemsLithologyQuery
             Exit Try
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cnConnection IsNot Nothing Then cnConnection.Close()
         End Try
     End Sub
 
@@ -982,7 +982,7 @@ Public Class frmGemsLithologyQuery
                 ' A double click copies the stored messages to the clipboard, one per line.
                 If e.Clicks = 2 Then
                     strTempMsg = ""
-                    For intTemp = 0 To UBound(strAllMsgs) - 1
+                    For intTemp = 0 To UBound(strAllMsgs)
                         If Len(strAllMsgs(intTemp)) > 0 Then
                             strTempMsg = strTempMsg & vbCrLf & strAllMsgs(intTemp)
                         End If
@@ -1607,7 +1607,7 @@ Public Class frmGemsLithologyQuery
     ''' </summary>
     Private Sub cmnuRefreshOn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuRefreshOn.Click, cmnuRefreshOff.Click
         Try
-            If (cmnuRefreshOn.Checked = True) Then
+            If (sender Is cmnuRefreshOff) Then
                 cmnuRefreshOn.Checked = False
                 cmnuRefreshOff.Checked = True
             Else
