@@ -273,7 +273,12 @@ Partial Public Class frmGenericDataChecker
                         e.Cancel = True
                     ElseIf (msgResp = DialogResult.Yes) Then
                         'save the changes
-                        adpCurrentTableNew.Update(dstShowResultNew.Tables("NewSelection"))
+                        Try
+                            adpCurrentTableNew.Update(dstShowResultNew.Tables("NewSelection"))
+                        Catch exUpdate As Exception
+                            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            e.Cancel = True
+                        End Try
 
                     End If
                 Else
