@@ -105,6 +105,7 @@ Partial Public Class frmGenericDataChecker
 
             Return True
         Catch ex As Exception
+            datareader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -127,9 +128,13 @@ Partial Public Class frmGenericDataChecker
             intNumTotal = aFieldValueVVLFromDB.Count
 
             lstAllValuesFromDB.Items.Clear()
-            ' An empty list returns before the labels are updated, so they keep their previous
-            ' counts.
-            If intNumTotal = 0 Then Exit Sub
+            ' An empty list sets the labels to zero counts and returns.
+            If intNumTotal = 0 Then
+                optShowAll_DB.Text = " All (0)"
+                optShowM_DB.Text = " Matched (0)"
+                optShowUM_DB.Text = " Unmatched (0)"
+                Exit Sub
+            End If
 
             j = 0
             For i = 0 To intNumTotal - 1
@@ -174,9 +179,13 @@ Partial Public Class frmGenericDataChecker
             intNumTotal = aFieldValueVVLFromLib.Count
 
             lstFieldValueFromVVLLib.Items.Clear()
-            ' An empty list returns before the labels are updated, so they keep their previous
-            ' counts.
-            If intNumTotal = 0 Then Exit Sub
+            ' An empty list sets the labels to zero counts and returns.
+            If intNumTotal = 0 Then
+                optShowAll_VVL.Text = " All (0)"
+                optShowM_VVL.Text = " Matched (0)"
+                optShowUM_VVL.Text = " Unmatched (0)"
+                Exit Sub
+            End If
 
             j = 0
             For i = 0 To intNumTotal - 1
@@ -367,6 +376,8 @@ Partial Public Class frmGenericDataChecker
 
                     'Refresh data query tab
                     Call RefreshDataGridBasedOnUserSetups()
+                    'Set TimeStamp to show data query tab
+                    tabQuery.Tag = CStr(datTimeStampWhenDataFromDBChanged)
                 End If
 
             Else
