@@ -176,7 +176,7 @@ Partial Public Class frmGenericDataChecker
                                                                                              SelectedDataset.ConnectionTypeIndex) Then Exit Sub
             End If
 
-            strDBTableName = InputDataTableName
+            strDBTableName = "[" & InputDataTableName & "]"
             If blnAssignWithoutFilters Then
                 strSQL = "Update " & strDBTableName & " SET " & strSQLValueExp
                 strUndoMessage = " Field [" & strAssignWhat & "] value changed:  assigned to " & strFieldConditions2
@@ -538,7 +538,7 @@ Partial Public Class frmGenericDataChecker
 
                 ' The selection is restored by position, not by value, after the list is
                 ' refreshed.
-                lstAllValuesFromDB.SelectedIndex = intRow
+                If intRow < lstAllValuesFromDB.Items.Count Then lstAllValuesFromDB.SelectedIndex = intRow
             End If
 
         Catch excep As Exception
