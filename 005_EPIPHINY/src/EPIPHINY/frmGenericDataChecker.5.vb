@@ -128,8 +128,10 @@ Partial Public Class frmGenericDataChecker
             ' saved changes.
             objFieldNamesFromFilterForDeletion.DataIsReadOnly = False
             objFieldNamesFromFilterForDeletion.ShowDialog()
+            Dim blnUpdatedChanges As Boolean = objFieldNamesFromFilterForDeletion.UpdatedChanges
+            objFieldNamesFromFilterForDeletion.Dispose()
 
-            If objFieldNamesFromFilterForDeletion.UpdatedChanges Then
+            If blnUpdatedChanges Then
 
                 Me.datTimeStampWhenDataFromDBChanged = Now()
                 Me.blnUserMadeChanges = True
@@ -160,8 +162,10 @@ Partial Public Class frmGenericDataChecker
             frmConfirmDeleteObj.PreSetAsk = True
             frmConfirmDeleteObj.PreSetAsQA = True
             frmConfirmDeleteObj.ShowDialog()
+            Dim blnConfirmedDelete As Boolean = frmConfirmDeleteObj.ConfirmedDelete
+            frmConfirmDeleteObj.Dispose()
 
-            If Not frmConfirmDeleteObj.ConfirmedDelete Then
+            If Not blnConfirmedDelete Then
                 Exit Sub
             End If
 
@@ -262,6 +266,7 @@ Partial Public Class frmGenericDataChecker
                 objOpenSQLAndSelectTable.NeedPickTableWhenLeave = False
                 objOpenSQLAndSelectTable.ConnectionTypeIndex = Me.SelectedDataset.ConnectionTypeIndex
                 objOpenSQLAndSelectTable.ShowDialog()
+                objOpenSQLAndSelectTable.Dispose()
 
             End If
         Catch objException As Exception
@@ -598,7 +603,13 @@ Partial Public Class frmGenericDataChecker
             Dim mycboSourceCombobox As Windows.Forms.ComboBox
             ' SourceControl is the control that opened the menu. Its Tag is kept on the menu so
             ' later menu handlers know which field combo to act on.
-            mycboSourceCombobox = sender.sourcecontrol
+            mycboSourceCombobox = TryCast(sender.sourcecontrol, Windows.Forms.ComboBox)
+            If mycboSourceCombobox Is Nothing Then
+                Me.ctxSelectFFField.Tag = ""
+                Me.cmnuSetConditions.Text = "Set Condition"
+                Me.cmnuSetConditions.Enabled = False
+                Exit Sub
+            End If
             Me.ctxSelectFFField.Tag = mycboSourceCombobox.Tag.ToString
             If mycboSourceCombobox.SelectedIndex = -1 Then
                 Me.cmnuSetConditions.Text = "Set Condition"
