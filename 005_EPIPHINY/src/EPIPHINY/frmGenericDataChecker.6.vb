@@ -12,13 +12,13 @@ Partial Public Class frmGenericDataChecker
         'Purpose:   Enable user select more than one value from valid values list.
         'Input:     Filters' index
         'Output:    Nothing
+        Dim FlagFilterItem As frmQueryAdvancedFilterFlag = Nothing
         Try
             Dim ComboFieldFilterValue As ComboBox
             Dim ComboFieldFilterName As ComboBox
             Dim CheckboxFilterItem As CheckBox
             Dim chkCheckFlag As CheckBox
             Dim chkCheckNull As CheckBox
-            Dim FlagFilterItem As frmQueryAdvancedFilterFlag
 
             Dim intStatic As Integer
             Dim intNoOfItems As Integer
@@ -168,6 +168,9 @@ Partial Public Class frmGenericDataChecker
             Exit Sub
         Finally
             Me.Cursor = Cursors.Default
+            If FlagFilterItem IsNot Nothing Then
+                FlagFilterItem.Dispose()
+            End If
         End Try
 
     End Sub
@@ -472,19 +475,21 @@ Partial Public Class frmGenericDataChecker
         If blnStartReact = False Then Exit Sub
         Try
             'Reset
-            ErrorProvider1.SetError(Me.chkNullField1, "")
-
             intFilterItemPosition = sender.Tag.ToString
 
             Select Case intFilterItemPosition
                 Case 1
                     CheckboxFilterItem = chkFilterField1
+                    ErrorProvider1.SetError(Me.chkNullField1, "")
                 Case 2
                     CheckboxFilterItem = chkFilterField2
+                    ErrorProvider1.SetError(Me.chkNullField2, "")
                 Case 3
                     CheckboxFilterItem = chkFilterField3
+                    ErrorProvider1.SetError(Me.chkNullField3, "")
                 Case Else
                     CheckboxFilterItem = chkFilterField4
+                    ErrorProvider1.SetError(Me.chkNullField4, "")
             End Select
 
             ' This mirrors chkExcludeField_CheckedChanged. Because Checked only raises
