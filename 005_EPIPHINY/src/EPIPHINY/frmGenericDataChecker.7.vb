@@ -493,6 +493,8 @@ Partial Public Class frmGenericDataChecker
             CommitUserChangesToDBBasedOnUserSetSelectons(True)
 
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            InsertMessage(Err.Description, True)
         End Try
     End Sub
 
