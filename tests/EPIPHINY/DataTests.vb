@@ -1185,7 +1185,9 @@ Public Class DataTests
         Next
         Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
         For Each frm As Object In New Form() {New frmGenericDataChecker, New frmGenericDataCheckerWithGroup With {.UserGroupSelectionAsVVL = aGroup}}
-            Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, If(TypeOf frm Is frmGenericDataChecker, "rows.shp", "group.shp"))
+            Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, If(TypeOf frm Is frmGenericDataChecker, "rightclickrows.shp", "rightclickgroup.shp"))
+            ' A name over 8 characters, with the .DBF of an earlier export to it still there.
+            File.WriteAllBytes(Path.ChangeExtension(strShape, ".DBF"), New Byte(31) {})
             Using objWatcher As New DialogWatcher("Yes")
                 frm.CurrentWorkingOnDatabasePath = strDB
                 frm.InputDataTableName = "tWell"

@@ -346,6 +346,9 @@ Partial Public Class frmGenericDataChecker
 
                 MessageBox.Show("The selected location group was exported successfully." + vbNewLine + strFullPath, "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 If blnNameTransalted Then
+                    If (File.Exists(strDbfPreviousWithLongFileName) = True) Then
+                        File.Delete(strDbfPreviousWithLongFileName)
+                    End If
                     File.Move(strDbfWithShortFileNameWithPath, strDbfPreviousWithLongFileName)
                 End If
                 frmMyDataMain.InsertMessage("The selected location group was exported as a shapefile successfully.   " + strFullPath, False)
