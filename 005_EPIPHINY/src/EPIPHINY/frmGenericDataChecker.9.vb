@@ -285,12 +285,12 @@ Partial Public Class frmGenericDataChecker
    Private Sub OpenFileAndRefreshUI_VVL(ByVal strGivenFilePath As String)
       Try
          ' By selecting field from library combo box, VVL from library list will be generated.
-         If objValiTestActions.ValiTest_PreScanTemplateAsVVLorTFD(OpenFileDialog1.FileName, Me.blnOpenVVLTemplateAsMetaTemplate, aFieldValueVVLFromLib, Me.cboFieldNameFromLib) = False Then
+         If objValiTestActions.ValiTest_PreScanTemplateAsVVLorTFD(strGivenFilePath, Me.blnOpenVVLTemplateAsMetaTemplate, aFieldValueVVLFromLib, Me.cboFieldNameFromLib) = False Then
             Exit Sub
          End If
          ' VVL not found
          If Me.cboFieldNameFromLib.Items.Count = 0 Then
-            InsertMessage("Selected VVL template file " + OpenFileDialog1.FileName + " has no values", True)
+            InsertMessage("Selected VVL template file " + strGivenFilePath + " has no values", True)
             Me.lstFieldValueFromVVLLib.Items.Clear()
             Exit Sub
          End If
@@ -319,7 +319,7 @@ Partial Public Class frmGenericDataChecker
          If Me.blnOpenVVLTemplateAsMetaTemplate Then
            strFiledValueTFD = Me.cboFieldNameFromLib.Items(0).FieldValue.ToString
         Else
-           strFiledValueTFD = Me.OpenFileDialog1.FileName
+           strFiledValueTFD = strGivenFilePath
         End If
 
       ' On failure the library list is emptied so values from an earlier template are not shown.
