@@ -344,6 +344,7 @@ Namespace EPIPHINY
 
       Catch ex As Exception
         MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        myReader.Close()
         PopulateVVLArrayListFromLib = False
       End Try
 
@@ -369,8 +370,13 @@ Namespace EPIPHINY
         LstAllValuesFromDB.Items.Clear()
 
 
-        ' The option captions are rewritten only when there is at least one value.
-        If DBTotalCount = 0 Then Exit Sub
+        ' With no values the option captions are reset to zero counts.
+        If DBTotalCount = 0 Then
+          optShowAll_DB.Text = " All (0)"
+          optShowM_DB.Text = " Matched (0)"
+          optShowUM_DB.Text = " Unmatched (0)"
+          Exit Sub
+        End If
         DBMatchedCount = 0
 
         ' Counts cover every value, whatever filter is shown. For example, 10 values with 7
@@ -483,8 +489,13 @@ Namespace EPIPHINY
       Dim DBValueClass As EltaTix.clsValidValueList
       Dim LibValueClass As EltaTix.clsValidValueList
 
-      ' When either side is empty, flags are left as they are and no progress bar or message is
-      ' shown.
+      ' When either side is empty, no progress bar or message is shown. With no database values,
+      ' the library flags are cleared first.
+      If aFieldValueVVLFromDB.Count = 0 Then
+        For LibIndex = 0 To aFieldValueVVLFromLib.Count - 1
+          aFieldValueVVLFromLib(LibIndex).FieldFlag = False
+        Next
+      End If
       If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then Exit Sub
 
       Dim nDBLastIndex As Integer = aFieldValueVVLFromDB.Count - 1
