@@ -41,7 +41,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
     ''' <summary>
     ''' Builds the WHERE clause into strReturnWherePhase, with each filter in parentheses and joined
     ''' by AND. For example, stored filters "A=1" and "B=2" give "(A=1) AND (B=2)". Returns False
-    ''' only when a condition cannot be built or an error occurs.
+    ''' when the stored filter list is empty, when a condition cannot be built, or on an error.
     ''' </summary>
     Private Function CheckFieldFilters(ByRef strReturnWherePhase As String) As Boolean
         Try
@@ -66,6 +66,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
                         strWherePhase = strWherePhase & " AND (" & aFieldValueFilters.Item(intCounter).FieldDescription.ToString & ")"
                     End If
                 Next
+                If Len(strWherePhase) = 0 Then CheckFieldFilters = False : Exit Function
             Else
                 'current filters
                 If cboSelectedFieldFromDB.SelectedIndex <> -1 And lstAllValuesFromDB.SelectedIndex <> -1 Then
@@ -296,7 +297,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
             Dim strSelectedValueFromTableName As String
             Dim strActions As String
 
-            strSelectedValueFromTableName = InputDataTableName
+            strSelectedValueFromTableName = "[" & InputDataTableName & "]"
             If blnAssigntoAll = True Then
                 ' With no WHERE clause, this update changes every row in the table.
                 strSQL = "Update " & strSelectedValueFromTableName & " SET " & strStringToReplaceFieldValue
@@ -388,8 +389,8 @@ Partial Public Class frmGenericDataCheckerWithGroup
     End Sub
 
     Private Sub cmunShowRecordsVVL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmunShowRecordsVVL.Click
-        If cboSelectedFieldFromDB.SelectedIndex = -1 Then
-            InsertMessage("please select a valid Field", True)
+        If cboSelectedFieldFromDB.SelectedIndex = -1 OrElse lstAllValuesFromDB.SelectedIndex = -1 Then
+            InsertMessage("please select a valid Field and its value", True)
             Exit Sub
         End If
         Try
