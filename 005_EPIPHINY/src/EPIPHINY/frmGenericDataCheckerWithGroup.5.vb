@@ -57,23 +57,28 @@ Partial Public Class frmGenericDataCheckerWithGroup
     ''' </summary>
     Private Sub chkIncludeItems_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFlagField1.CheckedChanged, chkFlagField2.CheckedChanged, chkFlagField3.CheckedChanged, chkFlagField4.CheckedChanged
         Dim chkClickInclude As CheckBox
+        Dim chkNullRow As CheckBox
         Dim intTagI As Integer
 
         If Not blnStartReact Then Exit Sub
 
         Try
-            ErrorProvider1.SetError(chkNullField1, "")
             intTagI = sender.Tag.ToString
             Select Case intTagI
                 Case 1
                     chkClickInclude = chkFilterField1
+                    chkNullRow = chkNullField1
                 Case 2
                     chkClickInclude = chkFilterField2
+                    chkNullRow = chkNullField2
                 Case 3
                     chkClickInclude = chkFilterField3
+                    chkNullRow = chkNullField3
                 Case Else
                     chkClickInclude = chkFilterField4
+                    chkNullRow = chkNullField4
             End Select
+            ErrorProvider1.SetError(chkNullRow, "")
 
             If sender.Checked = False Then
                 chkClickInclude.Checked = True
@@ -562,6 +567,10 @@ Exit_for:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             PopulateGeneralInfoTab = False
+        Finally
+            If Not cnn Is Nothing Then
+                cnn.Dispose()
+            End If
         End Try
     End Function
 #End Region
