@@ -369,11 +369,11 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
     Private Sub OpenFileAndRefreshUI_VVL(ByVal strGivenFilePath As String)
         Try
-            If objValiTestActions.ValiTest_PreScanTemplateAsVVLorTFD(OpenFileDialog1.FileName, blnOpenVVLTemplateAsMetaTemplate, aFieldValueVVLFromLib, cboFieldNameFromLib) = False Then Exit Sub
+            If objValiTestActions.ValiTest_PreScanTemplateAsVVLorTFD(strGivenFilePath, blnOpenVVLTemplateAsMetaTemplate, aFieldValueVVLFromLib, cboFieldNameFromLib) = False Then Exit Sub
             ' A template with no fields clears the list and exits before the path label is
             ' updated, so the label keeps the earlier path.
             If cboFieldNameFromLib.Items.Count = 0 Then
-                InsertMessage("Selected VVL template file " & OpenFileDialog1.FileName & " has no values", True)
+                InsertMessage("Selected VVL template file " & strGivenFilePath & " has no values", True)
                 lstFieldValueFromVVLLib.Items.Clear()
                 Exit Sub
             Else
@@ -392,7 +392,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
                     If blnOpenVVLTemplateAsMetaTemplate = True Then
                         strVVLFieldValue = cboFieldNameFromLib.Items(0).FieldValue.ToString
                     Else
-                        strVVLFieldValue = OpenFileDialog1.FileName
+                        strVVLFieldValue = strGivenFilePath
                     End If
 
                     ' On failure the library values are emptied, so no values from an earlier
