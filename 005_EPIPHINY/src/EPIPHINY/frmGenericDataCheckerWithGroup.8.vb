@@ -39,9 +39,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
             If optShowAll_DB.Checked = True Then strMsg = "Save all items as a new Valid Value List File"
             If optShowUM_DB.Checked = True Then strMsg = "Save unmatched items as a new Valid Value List File"
 
-            ' Any exception from saving is swallowed without a message.
+            ' Any exception from saving is reported to the user.
             Call SaveListItemAsGroup_VVL(lstAllValuesFromDB, strMsg)
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -134,7 +135,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
             Dim dblSum As Double
 
             Dim dblField() As Double
-            ReDim dblField(intCount)
+            ReDim dblField(intCount - 1)
             Dim tmpValue As String = ""
             Dim tmpFIELD As String = ""
 
@@ -158,7 +159,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
             ' After the loop i equals intCount, so this is true only when some rows were skipped.
             If j < i Then
-                ReDim Preserve dblField(j)
+                ReDim Preserve dblField(j - 1)
             End If
 
             Dim tmpSTD As Double = modGeneralDatabase.CalculateStandardDeviation(dblField, sngMean, sngMaxIndex, sngMinIndex, sngMaxNextIndex, sngMinNextIndex, dblSum)
@@ -203,6 +204,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
                         End If
                     End If
                 Next
+
+                If j < SelectionCount Then
+                    ReDim Preserve dblSelection(j - 1)
+                End If
 
                 Dim tmpSTD2 As Double = modGeneralDatabase.CalculateStandardDeviation(dblSelection, sngMean2, sngMaxIndex2, sngMinIndex2, sngMaxNextIndex2, sngMinNextIndex2, dblSum2)
                 Dim varSTD2 As Double = Math.Round(tmpSTD2, 2)
@@ -530,9 +535,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
             If optShowAll_DB1.Checked = True Then strMsg = "Save all items as a new Valid Value List File"
             If optShowUM_DB1.Checked = True Then strMsg = "Save unmatched items as a new Valid Value List File"
 
-            ' Exceptions are swallowed here as well, so a failed save gives no feedback.
+            ' Exceptions are reported here as well, so a failed save gives feedback.
             Call SaveListItemAsGroup_VVL(lstTableRecords, strMsg)
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
