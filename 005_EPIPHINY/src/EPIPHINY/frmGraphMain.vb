@@ -319,7 +319,7 @@ Public Class frmGraphMain
     End Sub
 
     Private Sub cboLengendLocation_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLengendLocation.SelectedIndexChanged
-        ErrorProvider_Chart.SetError(cboChartTemplate, "")
+        ErrorProvider_Chart.SetError(cboLengendLocation, "")
         Exit Sub
     End Sub
 
@@ -712,7 +712,7 @@ Public Class frmGraphMain
         Dim objDR As DataRow
         Dim objDT As DataTable
         Dim i As Integer
-        Dim objXmlTxtReader As System.Xml.XmlTextReader
+        Dim objXmlTxtReader As System.Xml.XmlTextReader = Nothing
         Dim objValidValueList As clsValidValueList
 
         Try
@@ -780,6 +780,8 @@ Public Class frmGraphMain
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If objXmlTxtReader IsNot Nothing Then objXmlTxtReader.Close()
         End Try
     End Function
 
@@ -874,6 +876,7 @@ Public Class frmGraphMain
                 If aUICollection(i).FieldFlag = True AndAlso aUICollection(i).FieldName.ToString.ToUpper = "txtMainTitle".ToUpper Then
                     aUICollection(i).FieldFlag = False
                     txtMainTitle.Text = aUICollection(i).FieldValidValue
+                    txtMainTitle.Tag = aUICollection(i).FieldValidValue
                     Exit For
                 End If
             Next
@@ -882,6 +885,7 @@ Public Class frmGraphMain
                 If aUICollection(i).FieldFlag = True AndAlso aUICollection(i).FieldName.ToString.ToUpper = "txtSubTitle".ToUpper Then
                     aUICollection(i).FieldFlag = False
                     txtSubTitle.Text = aUICollection(i).FieldValidValue
+                    txtSubTitle.Tag = aUICollection(i).FieldValidValue
                     Exit For
                 End If
             Next
@@ -890,6 +894,7 @@ Public Class frmGraphMain
                 If aUICollection(i).FieldFlag = True AndAlso aUICollection(i).FieldName.ToString.ToUpper = "txtXAxis".ToUpper Then
                     aUICollection(i).FieldFlag = False
                     txtXAxis.Text = aUICollection(i).FieldValidValue
+                    txtXAxis.Tag = aUICollection(i).FieldValidValue
                     Exit For
                 End If
             Next
@@ -898,6 +903,7 @@ Public Class frmGraphMain
                 If aUICollection(i).FieldFlag = True AndAlso aUICollection(i).FieldName.ToString.ToUpper = "txtYAxis".ToUpper Then
                     aUICollection(i).FieldFlag = False
                     txtYAxis.Text = aUICollection(i).FieldValidValue
+                    txtYAxis.Tag = aUICollection(i).FieldValidValue
                     Exit For
                 End If
             Next
@@ -1071,7 +1077,7 @@ Public Class frmGraphMain
         Dim objDR As DataRow
         Dim objDT As DataTable
         Dim i As Integer
-        Dim objXmlTxtReader As System.Xml.XmlTextReader
+        Dim objXmlTxtReader As System.Xml.XmlTextReader = Nothing
         Dim objMetaUITemplate As clsMetaChartUITemplate
 
         Try
@@ -1146,6 +1152,8 @@ Public Class frmGraphMain
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If objXmlTxtReader IsNot Nothing Then objXmlTxtReader.Close()
         End Try
     End Function
 
