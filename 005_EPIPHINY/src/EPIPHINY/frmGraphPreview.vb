@@ -244,6 +244,7 @@ Public Class frmGraphPreview
             InsertMessage("Graph has " & GraphSubchartCollection.Count() & " subcharts", False)
 
         Catch ex As Exception
+            btnOK.Enabled = False
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
