@@ -64,7 +64,7 @@ Public Class frmGraphTest
 
             Pesgo1.PeGrid.OverlapMultiAxes(0) = 1
             Pesgo1.PeGrid.OverlapMultiAxes(1) = 3
-            Pesgo1.PeGrid.OverlapMultiAxes(2) = 4
+            Pesgo1.PeGrid.OverlapMultiAxes(2) = 2
 
             ' One proportion per overlap entry, and they total 1.0 (0.3 + 0.3 + 0.4).
             Pesgo1.PeGrid.MultiAxesProportions(0) = 0.3
@@ -87,6 +87,7 @@ Public Class frmGraphTest
 
             Pesgo1.Refresh()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
