@@ -93,14 +93,17 @@ Public Class frmGraphView_Distribution
 
         FileName = System.AppDomain.CurrentDomain.BaseDirectory + "\terrain.bin"
         str = New FileStream(FileName, FileMode.Open)
-        br = New BinaryReader(str)
+        Try
+            br = New BinaryReader(str)
 
-        ' The file must hold at least 202500 Int32 values (810000 bytes), stored row by row; a
-        ' shorter file makes ReadInt32 throw.
-        For i = 0 To 202499
-            rawData(i) = br.ReadInt32()
-        Next i
-        str.Close()
+            ' The file must hold at least 202500 Int32 values (810000 bytes), stored row by row; a
+            ' shorter file makes ReadInt32 throw.
+            For i = 0 To 202499
+                rawData(i) = br.ReadInt32()
+            Next i
+        Finally
+            str.Close()
+        End Try
         ReDim xData(Maxpts), yData(Maxpts), zData(Maxpts)
 
         Dim sub_ As Integer
