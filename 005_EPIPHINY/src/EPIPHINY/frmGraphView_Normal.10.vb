@@ -16,7 +16,7 @@ Partial Public Class frmGraphView_Normal
     ''' </summary>
     Private Function OpenPGFileAndRefillTheSubsets(ByVal strGivenPGFilePath As String) As Boolean
         Try
-            Dim frmPreview As New frmGraphPreview
+            Using frmPreview As New frmGraphPreview
             frmPreview.GraphPGFilePath = strGivenPGFilePath
             frmPreview.ShowDialog()
 
@@ -30,6 +30,7 @@ Partial Public Class frmGraphView_Normal
             aCurrentSetups = frmPreview.GraphStyleCollection
             aCurrentSubchartsReadFromPG = frmPreview.GraphSubchartCollection
             objCurrentTextSetups = frmPreview.GraphTextSetups
+            End Using
             Call Me.ApplyTextSetups()
 
             ' intMaxPoints is read after the load so it reflects the file's point count.
@@ -45,9 +46,9 @@ Partial Public Class frmGraphView_Normal
             Dim strParameterLocationFile As String
 
             ' The xml file must sit beside the pg file with the same name, for example
-            ' "C:\charts\trend.pg" becomes "C:\charts\trend.xml". Replace acts on every ".pg" in
-            ' the path and is case-sensitive.
-            strParameterLocationFile = strGivenPGFilePath.Replace(".pg", ".xml")
+            ' "C:\charts\trend.pg" becomes "C:\charts\trend.xml". Only the file extension is
+            ' changed.
+            strParameterLocationFile = Path.ChangeExtension(strGivenPGFilePath, ".xml")
 
             Dim aGeneralStatsFields As New ArrayList
 
@@ -410,7 +411,7 @@ Partial Public Class frmGraphView_Normal
             FindListBoxBasedOnIndex(intSubChartIndex, lstCurrentListBox)
             MakeSelectedSubsetCollection(lstCurrentListBox)
 
-            Dim frmSelectSubchartOptions As New frmSubchartOptions()
+            Using frmSelectSubchartOptions As New frmSubchartOptions()
 
             frmSelectSubchartOptions.SelectedLisBoxItemIndex = intPreSelectedIndex
             ' The dialog expects 0-based subchart numbers while the menu Tag is 1-based.
@@ -428,6 +429,7 @@ Partial Public Class frmGraphView_Normal
 
             ' Lines are taken back only when the dialog was not canceled.
             aTempLinesCollection = frmSelectSubchartOptions.SelectedLinesCollection
+            End Using
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
