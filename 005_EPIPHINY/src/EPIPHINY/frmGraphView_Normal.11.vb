@@ -101,6 +101,10 @@ Partial Public Class frmGraphView_Normal
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Not frmSQLSelect Is Nothing Then frmSQLSelect.Dispose()
+            If Not objConnDB Is Nothing Then objConnDB.Dispose()
         End Try
     End Sub
 
@@ -117,7 +121,7 @@ Partial Public Class frmGraphView_Normal
             ' Nothing and empty slots are skipped, since Len of Nothing is 0. Each kept message is
             ' preceded by a line break, so the copied text starts with one. The copy follows slot
             ' order, so after the ring wraps the oldest text is no longer first.
-            For i = 0 To UBound(strAllMsgs) - 1
+            For i = 0 To UBound(strAllMsgs)
                 If (Len(strAllMsgs(i)) > 0) Then
                     strContents = strContents & ControlChars.NewLine & strAllMsgs(i)
                 End If
