@@ -42,6 +42,7 @@ Partial Public Class frmGraphView_Normal
             ' Display 0 subchart
             If intSubcharts = 0 Then
                 Pesgo1.Refresh()
+                BasedOnCurrentSetupRefreshTheGraph = True
                 Exit Function
             End If
 
@@ -397,9 +398,9 @@ Partial Public Class frmGraphView_Normal
                 End If
                 If blnHasNonNumericalValue = True Then
                     If Len(strReturnTextInside) <> 0 Then
-                        strReturnTextInside = strRecordsReturn & "  " & ret2 & " records returned invalid numeric values showing as -1 in the graph."
+                        strReturnTextInside = strReturnTextInside & vbNewLine & "  " & ret2 & " records returned invalid numeric values showing as -1 in the graph."
                     Else
-                        strReturnTextInside = strRecordsReturn & "  " & strReturnTextInside & vbNewLine & ret2 & " records returned invalid numeric values showing as -1 in the graph"
+                        strReturnTextInside = strRecordsReturn & "  " & ret2 & " records returned invalid numeric values showing as -1 in the graph."
                     End If
                 End If
                 ' Each subset's warning is separated from the previous one by a blank line.
@@ -410,6 +411,8 @@ Partial Public Class frmGraphView_Normal
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            adblX = Nothing : adblY = Nothing : intReturnRealPointsNumber = 0
         End Try
 
     End Sub
