@@ -118,10 +118,10 @@ Partial Public Class frmGraphView_Normal
                     strSubsetMessage = strMessage & "  " & intDate & " records returned without sample date not showing in the graph."
                 End If
                 If blnMissingSampleValue = True Then
-                    If Len(strSubsetMessage) <> 0 Then
+                    If Len(strSubsetMessage) = 0 Then
                         strSubsetMessage = strMessage & "  " & intNumber & " records returned invalid numeric values showing as -1 in the graph."
                     Else
-                        strSubsetMessage = strMessage & "  " & strSubsetMessage & vbCrLf & intNumber & " records returned invalid numeric values showing as -1 in the graph"
+                        strSubsetMessage = strSubsetMessage & vbCrLf & "  " & intNumber & " records returned invalid numeric values showing as -1 in the graph."
                     End If
                 End If
 
@@ -137,7 +137,10 @@ Partial Public Class frmGraphView_Normal
 
             currentConnection.Close()
         Catch ex As Exception
-
+            intReturnTotal = 0
+            adblX = Nothing
+            adblY = Nothing
+            MessageBox.Show(ex.Message, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 #End Region
@@ -227,7 +230,7 @@ Partial Public Class frmGraphView_Normal
 
             ' The removed count is the input length minus the merged length. Mid drops the
             ' trailing comma left by the date list.
-            strGivenSubsetMessage = "Subset(" & intGivenStep & "): " & strGivenSubSetLabelWithUnit & " has " & (adblX.Length - adblDX.Length) & " points removed due to multiple values on same sampleDate at" & Mid(strTemp, 1, Len(strTemp) - 1)
+            strGivenSubsetMessage = "Subset(" & intGivenStep & "): " & strGivenSubSetLabelWithUnit & " has " & (adblX.Length - adblDX.Length) & " points removed due to multiple values on same sampleDate at" & Mid(strTemp, 1, Math.Max(Len(strTemp) - 1, 0))
             If Len(strAllReturnText) = 0 Then
                 strAllReturnText = strGivenSubsetMessage
             Else
