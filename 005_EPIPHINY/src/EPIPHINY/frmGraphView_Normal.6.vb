@@ -274,7 +274,7 @@ Partial Public Class frmGraphView_Normal
                 intReturnLeft(1) = intLeft1 : intReturnAxisAsExtra(1) = intAxis1
                 ' blnReturnSpecialAxis is only ever set True here, so the caller must pass it in
                 ' as False.
-                If intLeft1 = 1 Then blnReturnSpecialAxis = True
+                If intLeft1 = 1 OrElse intAxis1 <> 1 Then blnReturnSpecialAxis = True
             End If
 
             If intGivenTotalNumberOfAxis >= 2 Then
