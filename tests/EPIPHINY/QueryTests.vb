@@ -619,6 +619,20 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>A graph saved as "CHART.PG" keeps the chart; its subset list goes beside it as CHART.xml.</summary>
+    <Fact>
+    Public Sub Graph_SavedWithUpperCaseExtensionKeepsTheChart()
+        Dim strFile As String = NewFile("CHART.PG")
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(MakeDataset("GraphPgCase"))
+            frmGraph.DisplayAsAiStackCharts = False
+            CallForm(frmGraph, "GraphWindowLoadup")
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmGraph, "btnSaveToFile_Click")
+            Assert.True(File.Exists(Path.ChangeExtension(strFile, ".xml")), String.Join(" / ", objWatcher.Messages))
+            Assert.False(File.ReadAllText(strFile).StartsWith("<"))
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Export writes the chart's points to the chosen file; Print only asks for a printer (the
     ''' dialog is closed here, so nothing is printed).

@@ -237,6 +237,7 @@ Partial Public Class frmGraphView_Normal
                 strLocationName = Mid(strLocationName, Len(strFieldNameY) + 5)
                 strLocationName = Mid(strLocationName, 1, Len(strLocationName) - 1)
             Else
+                lblDataPoint.Text = ""
                 InsertMessage("Could not find Parameter and Location value.", True)
                 ShowDataHotPoint = False
                 Exit Function
@@ -349,7 +350,7 @@ Partial Public Class frmGraphView_Normal
 
             ' The companion list sits beside the chart file, for example "chart.pg" gives
             ' "chart.xml".
-            Dim strVVLFile As String = strGraphPGFile.Replace(".pg", ".xml")
+            Dim strVVLFile As String = System.IO.Path.ChangeExtension(strGraphPGFile, ".xml")
             Call SaveValidValueListCollection(aGraphFieldSetup, True, strVVLFile)
 
             InsertMessage("Graph is saved as " & strGraphPGFile, False)
@@ -379,6 +380,7 @@ Partial Public Class frmGraphView_Normal
             frmGraphPreview.ShowDialog()
             ' Cancelling the preview leaves the current chart and setups untouched.
             If frmGraphPreview.UserCanceled = True Then
+                frmGraphPreview.Dispose()
                 Exit Sub
             End If
 
@@ -416,6 +418,7 @@ Partial Public Class frmGraphView_Normal
                 Pesgo1.PePlot.Method = aCurrentSubchartsReadFromPG(i).SubchartPlotMethod
                 Pesgo1.PeGrid.WorkingAxis = 0 ' go back to the default 
             Next
+            frmGraphPreview.Dispose()
 
             If BasedOnCurrentSetupRefreshTheGraph() = True Then
                 chkStyleSticky.Checked = bChkWasChecked
