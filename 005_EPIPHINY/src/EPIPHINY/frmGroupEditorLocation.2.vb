@@ -507,12 +507,16 @@ Partial Public Class frmGroupEditorLocation
 
                                     dlgResult = InsertSelector.UserConfirmedAction
                                     blnAskAgain = InsertSelector.AskAgain
+                                    InsertSelector.Dispose()
 
                                 End If
                                 If dlgResult = System.Windows.Forms.DialogResult.Cancel Then
                                     ' Cancel leaves right away. Items already inserted stay in
-                                    ' aLocationWorkingOn, but the lists are not refreshed here.
+                                    ' aLocationWorkingOn, and the lists are refreshed to show them.
                                     ' The Finally block still restores layout and cursor.
+                                    If j > 0 Then
+                                        WhenWorkingOnGroupChanged()
+                                    End If
                                     Exit Sub
                                 ElseIf dlgResult = System.Windows.Forms.DialogResult.Yes Then
                                     ' The merge goes into the source item, and the old target
