@@ -521,6 +521,7 @@ Partial Public Class frmGroupEditorLocation
                 WhenWorkingOnGroupChanged()
                 WorkingOnGroupHasBeenChanged = True
             End If
+            frmTemp.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
