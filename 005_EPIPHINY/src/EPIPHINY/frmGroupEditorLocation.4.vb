@@ -402,12 +402,12 @@ Partial Public Class frmGroupEditorLocation
                     StrTemp1 = Mid(StrTemp1, 2)
                 End While
 
-                While Mid(StrTemp1, Len(StrTemp1)) = " "
+                While Len(StrTemp1) > 0 AndAlso Mid(StrTemp1, Len(StrTemp1)) = " "
                     StrTemp1 = Mid(StrTemp1, 1, Len(StrTemp1) - 1)
                 End While
                 For SourceItem_current_ind = SourceItem_start_ind To lstSource.Items.Count - 1
                     SourceItem = lstSource.Items(SourceItem_current_ind).LocationName.ToString.ToUpper
-                    If InStr(SourceItem, StrTemp1, CompareMethod.Text) > 0 Then
+                    If Len(StrTemp1) > 0 AndAlso InStr(SourceItem, StrTemp1, CompareMethod.Text) > 0 Then
                         lstSource.SelectedItems.Clear()
                         lstSource.SelectedIndex = SourceItem_current_ind
                         InsertMessage("Found partially possible matching item [" & WorkingOnItem & "] : [" & lstSource.Items(SourceItem_current_ind).LocationName.ToString & "]", False)
