@@ -58,7 +58,7 @@ Partial Public Class frmGroupEditorLocation
             ' the chosen view mode is added after it.
             strDescriptionLocal = "Based on [" & Me.cboWorkingOnLocationGroup.SelectedItem.GroupListName & "], "
             Dim strCompare As String = ""
-            If Me.cboWorkingOnLocationGroup.SelectedIndex <> -1 Then strCompare = "compared with [" & Me.cboWorkingOnLocationGroup.SelectedItem.GroupListName & "], "
+            If Me.cboOtherSourceGroup.SelectedIndex <> -1 Then strCompare = "compared with [" & Me.cboOtherSourceGroup.SelectedItem.GroupListName & "], "
             If Me.optShowML_DB.Checked Then
                 strMsg = "Save matched Location as a new Location Group"
                 strDescriptionLocal = strDescriptionLocal & strCompare & "save matched Location as a new Location Group"
@@ -113,6 +113,8 @@ Partial Public Class frmGroupEditorLocation
 
             If SaveLocationGroupSingle(arraylistSave, True, strSavePath, objGroupMeta, False) Then
                 InsertMessage("Location Group saved as :" & strSavePath, False)
+            Else
+                Exit Sub
             End If
 
             'Save a new GroupMeta in the memory and in the physical drive
