@@ -1260,6 +1260,38 @@ Public Class DataTests
         Assert.Contains("Heavy metals", File.ReadAllText(strGroup))
         Assert.Equal(1L, CLng(Scalar(strLibrary, "SELECT Count(*) FROM tblParameter WHERE ParameterName = 'Lead'")))
     End Sub
+    ''' <summary>In the group editor a source item merged with an entry above the selected row goes in
+    ''' at that row.</summary>
+    <Fact>
+    Public Sub MergedParameterGoesInAtTheSelectedRow()
+        NewDataset({"MW-1", "Lead", "4"}, {"MW-1", "Zinc", "5"})
+        Dim strGroup As String = Path.Combine(CType(G("modSystem", "MyProject"), clsEpiphinyProject).DirectoryOfMetaParameter, "Metals.xml")
+        Using frm As New frmPanelParameter, objWatcher As New DialogWatcher("Yes")
+            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            Click(frm, "frmPanelParameter_Load")
+            objWatcher.Files.Enqueue(strGroup)
+            Click(frm, "cmnuCreateNewGroup_Click")
+            objWatcher.Drive("frmGroupEditorParameter") =
+                Sub(f)
+                    Dim cbo As ComboBox = CType(Ctl(f, "cboOtherSourceGroup"), ComboBox)
+                    cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.GroupListName).StartsWith("_All"))
+                    Dim lst As ListBox = CType(Ctl(f, "lstSource"), ListBox), lstOn As ListBox = CType(Ctl(f, "lstWorkingOn"), ListBox)
+                    For Each strName As String In {"Zinc", "Lead", "Lead"}
+                        lstOn.ClearSelected()
+                        If lstOn.Items.Count = 2 Then lstOn.SelectedIndex = lstOn.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString().Contains("Zinc"))
+                        lst.ClearSelected()
+                        lst.SelectedIndex = lst.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString().Contains(strName))
+                        Press(f, "btnAdd")
+                    Next
+                    Press(f, "btnSaveGroupWorkingOn")
+                    f.Close()
+                End Sub
+            Click(frm, "cmnuEdit_Click")
+        End Using
+        Dim aRead() As Object = {strGroup, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.Equal(New String() {"Lead", "Zinc"}, CType(aRead(1), ArrayList).Cast(Of Object).Select(Function(p) CStr(p.ParameterName)).ToArray())
+    End Sub
     ''' <summary>A location group made with "New" is filled in the group editor from the dataset's
     ''' "_All" group; its shapefile spans the wells.</summary>
     <Fact>

@@ -458,6 +458,7 @@ Partial Public Class frmGroupEditorParameter
                                     objConfirmBox.ShowDialog()
                                     intResponse = objConfirmBox.UserConfirmedAction
                                     blnAskAgain = objConfirmBox.AskAgain
+                                    objConfirmBox.Dispose()
                                 End If
 
                                 ' Cancel leaves only the inner Try. Items already inserted stay,
@@ -465,11 +466,14 @@ Partial Public Class frmGroupEditorParameter
                                 If intResponse = DialogResult.Cancel Then
                                     Exit Try
                                 End If
-                                ' The existing target is folded into the source object. The target
+                                ' The existing target is folded into a copy of the source object. The target
                                 ' is removed and the merged item goes in at the insert index, so
                                 ' it moves from its old position.
                                 If intResponse = DialogResult.Yes Then
-                                    objTempSource.MergeAnotherParameter(objTempTarget)
+                                    Dim objMerged As New EltaTix.clsParameter
+                                    objMerged.CopyParameterPropertiesFrom(objTempSource)
+                                    objMerged.MergeAnotherParameter(objTempTarget)
+                                    objTempSource = objMerged
                                     iOrigLastIndex = j
                                     Exit For
                                 End If
@@ -483,8 +487,11 @@ Partial Public Class frmGroupEditorParameter
                     If blnCopy = True Then
                         If iOrigLastIndex <> -1 Then
                             aParameterWorkingOn.RemoveAt(iOrigLastIndex)
+                            If iOrigLastIndex < iOrginalInsertIndex Then
+                                iOrginalInsertIndex -= 1
+                            End If
                         End If
-                        ' The object taken from lstSource is inserted as it is, so the working
+                        ' An object taken from lstSource without a merge is inserted as it is, so the working
                         ' group and the source list then hold the same instance.
                         aParameterWorkingOn.Insert(iOrginalInsertIndex, objTempSource)
                         WorkingOnGroupHasBeenChanged = True
