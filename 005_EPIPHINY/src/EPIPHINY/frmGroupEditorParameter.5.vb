@@ -717,6 +717,8 @@ Partial Public Class frmGroupEditorParameter
 
             End If
 
+            frmEdit.Dispose()
+
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
