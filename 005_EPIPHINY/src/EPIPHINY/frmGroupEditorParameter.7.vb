@@ -62,10 +62,10 @@ Partial Public Class frmGroupEditorParameter
                 Me.lstSource.SelectedIndex = intRowNum
             End If
 
-            ' The question is asked only when the selection is strictly inside the list. For
-            ' example, with 10 items a selection at 3 asks, while 0, 9 or none starts from the top
+            ' The question is asked only when the selection is before the last row. For
+            ' example, with 10 items a selection at 0 or 3 asks, while 9 or none starts from the top
             ' without asking.
-            If Me.lstSource.SelectedIndex > 0 And _
+            If Me.lstSource.SelectedIndex >= 0 And _
                 Me.lstSource.SelectedIndex < (Me.lstSource.Items.Count - 1) Then
 
                 strMessage = MessageBox.Show("Start from top?", "Searching", _
@@ -143,6 +143,7 @@ Partial Public Class frmGroupEditorParameter
                 While Mid(strTemp, 1, 1) = " "
                     strTemp = Mid(strTemp, 2)
                 End While
+                If Len(strTemp) = 0 Then Exit Sub
                 While Mid(strTemp, Len(strTemp)) = " "
                     strTemp = Mid(strTemp, 1, Len(strTemp) - 1)
                 End While
@@ -181,8 +182,8 @@ Partial Public Class frmGroupEditorParameter
             objfrmDelete.ConfirmedDelete = True
             objfrmDelete.WorkingOn = "Delete parameter group: " & Me.WorkingOnGroupPath
             objfrmDelete.Source = " from list: " & MyProject.MetaParameterTemplate
+            objfrmDelete.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group = True Then
-                objfrmDelete.DeleteAsFile = blnDeleteAsFile
                 objfrmDelete.ShowDialog()
             End If
             ' The dialog's choices are kept for later deletes in this form, so unticking AskAgain
@@ -194,14 +195,6 @@ Partial Public Class frmGroupEditorParameter
                 Exit Sub
             End If
 
-            ' The file is removed before the meta list is updated. If RemoveGroupFromMetaList then
-            ' fails, the file is still gone.
-            If blnDeleteAsFile = True Then
-                If File.Exists(Me.WorkingOnGroupPath) Then
-                    File.Delete(Me.WorkingOnGroupPath)
-                End If
-            End If
-
             ' Selections are captured before RemoveAt, because removing an item shifts the indices
             ' of the items after it.
             Dim intRemovedIndex As Integer = -1
@@ -209,6 +202,12 @@ Partial Public Class frmGroupEditorParameter
             Dim intOtherSource As Integer = Me.cboOtherSourceGroup.SelectedIndex
 
             If RemoveGroupFromMetaList("ParameterListMeta", Me.WorkingOnGroupPath, Me.aParameterGroupMeta, MyProject.MetaParameterTemplate, intRemovedIndex) = True AndAlso intRemovedIndex <> -1 Then
+                ' The file is removed only after the meta list has been updated.
+                If blnDeleteAsFile = True Then
+                    If File.Exists(Me.WorkingOnGroupPath) Then
+                        File.Delete(Me.WorkingOnGroupPath)
+                    End If
+                End If
                 Me.WorkingOnGroupHasBeenChanged = False
                 Me.WorkingOnItemChangedByUserInput = False
 
@@ -360,9 +359,12 @@ Partial Public Class frmGroupEditorParameter
             'Save the group as file. If file alreay exists, overwrite it.
             If SaveParameterGroupSingle(aParameterToBeStored, True, strFullPath, objNewGroup, False) Then
                 InsertMessage("Parameter Group saved as :" & strFullPath, False)
+            Else
+                InsertMessage("Failed to save Parameter Group :" & strFullPath, True)
+                Exit Sub
             End If
 
-            ' The meta entry is appended whatever SaveParameterGroupSingle returned.
+            ' The meta entry is appended only after SaveParameterGroupSingle succeeded.
             Me.aParameterGroupMeta.Add(objNewGroup)
             If SaveGeneralGroupMeta("ParameterListMeta", Me.aParameterGroupMeta, MyProject.MetaParameterTemplate) = True Then
                 SendSignal_WhenParameterChanges()
