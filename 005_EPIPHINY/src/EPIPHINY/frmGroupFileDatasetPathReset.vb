@@ -74,7 +74,7 @@ Public Class frmGroupFileDatasetPathReset
                                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
                     e.Cancel = True
-
+                    Exit Sub
                 End If
             End If
 
