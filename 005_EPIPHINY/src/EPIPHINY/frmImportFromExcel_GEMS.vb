@@ -220,9 +220,9 @@ Public Class frmImportFromExcel_GEMS
                     Dim aIndex As Integer
                     Dim aMsg As String
                     aMsg = ""
-                    ' Joins slots 0 to 48 in slot order, not arrival order. After a wrap the
+                    ' Joins slots 0 to 49 in slot order, not arrival order. After a wrap the
                     ' newest lines can come first.
-                    For aIndex = 0 To UBound(strAllMsgs) - 1
+                    For aIndex = 0 To UBound(strAllMsgs)
                         If Len(strAllMsgs(aIndex)) > 0 Then
                             aMsg = aMsg & vbCrLf & strAllMsgs(aIndex)
                         End If
@@ -233,7 +233,7 @@ Public Class frmImportFromExcel_GEMS
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
