@@ -207,7 +207,7 @@ Public Class frmImportMain
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -392,10 +392,9 @@ ResumeStep:
                                     newMetaUI.UISystemFlag = False
 
                                     If InsertAndSaveMetaImportUICollection(newMetaUI, MyProject.MetaUIImportTemplate) Then
-                                        ' The entry is added to the combo only, not to lstUser.
-                                        ' RefreshComboBoxBasedOnListBox rebuilds the combo from
-                                        ' lstUser, so after any removal this entry drops out of
-                                        ' the combo until the meta file is reloaded.
+                                        ' The entry is added to lstUser and the combo, so later
+                                        ' list saves and combo rebuilds keep it.
+                                        Me.lstUser.Items.Add(newMetaUI)
                                         Me.cboImportTemplate.Items.Add(newMetaUI)
                                     End If
 
@@ -486,6 +485,7 @@ ResumeStep:
                             newMetaUI.UISystemFlag = False
 
                             If InsertAndSaveMetaImportUICollection(newMetaUI, MyProject.MetaUIImportTemplate) Then
+                                Me.lstUser.Items.Add(newMetaUI)
                                 Me.cboImportTemplate.Items.Add(newMetaUI)
                             End If
                         End If
@@ -656,13 +656,16 @@ ResumeStep:
             Dim myDataSet As New DataSet
             Dim myImportUITemplate As New DataTable
             Dim myXmlTextReader As New XmlTextReader(strGivenTemplatePath)
-            ' With no resolver, the reader does not fetch external DTDs or entities referenced by
-            ' the file.
-            myXmlTextReader.XmlResolver = Nothing
-            myDataSet.Clear()
-            myDataSet.ReadXml(myXmlTextReader)
-            myImportUITemplate = myDataSet.Tables.Item("FieldsValidValueList")
-            myXmlTextReader.Close()
+            Try
+                ' With no resolver, the reader does not fetch external DTDs or entities referenced by
+                ' the file.
+                myXmlTextReader.XmlResolver = Nothing
+                myDataSet.Clear()
+                myDataSet.ReadXml(myXmlTextReader)
+                myImportUITemplate = myDataSet.Tables.Item("FieldsValidValueList")
+            Finally
+                myXmlTextReader.Close()
+            End Try
 
             If myImportUITemplate Is Nothing Then
                 MessageBox.Show("Format error." & vbCrLf & strGivenTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -730,6 +733,8 @@ ResumeStep:
                 End If
             Next i
 
+            Return True
+
         Catch myex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
@@ -757,11 +762,14 @@ ResumeStep:
             Dim myDataSet As New DataSet
             Dim myImportUITemplate As New DataTable
             Dim myXmlTextReader As New XmlTextReader(strGivenMetaTemplatePath)
-            myXmlTextReader.XmlResolver = Nothing
-            myDataSet.Clear()
-            myDataSet.ReadXml(myXmlTextReader)
-            myImportUITemplate = myDataSet.Tables.Item("ImportUITemplateList")
-            myXmlTextReader.Close()
+            Try
+                myXmlTextReader.XmlResolver = Nothing
+                myDataSet.Clear()
+                myDataSet.ReadXml(myXmlTextReader)
+                myImportUITemplate = myDataSet.Tables.Item("ImportUITemplateList")
+            Finally
+                myXmlTextReader.Close()
+            End Try
 
             If myImportUITemplate Is Nothing Then
                 MessageBox.Show("Format error." & vbCrLf & strGivenMetaTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
