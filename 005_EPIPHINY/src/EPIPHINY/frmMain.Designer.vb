@@ -139,7 +139,7 @@ Partial Class frmMain
         'mnuExit
         '
         Me.mnuExit.Index = 8
-        Me.mnuExit.Shortcut = System.Windows.Forms.Shortcut.CtrlX
+        Me.mnuExit.Shortcut = System.Windows.Forms.Shortcut.None
         Me.mnuExit.Text = "E&xit"
         '
         'mnuHelp
