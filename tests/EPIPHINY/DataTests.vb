@@ -482,12 +482,15 @@ Public Class DataTests
             Assert.Equal(1, CType(Ctl(frmStep, "chklstParameterGroup"), CheckedListBox).CheckedItems.Count)
             ' The limits step lists the regulations of tLimits.
             Assert.True(CType(Ctl(frmStep, "chklstLimits"), CheckedListBox).Items.Count = 1, String.Join(" / ", objWatcher.Messages))
+            ' The preset prefix is the user name, empty on a fresh install: it adds nothing.
+            CType(Ctl(frmStep, "chkUsePrefix"), CheckBox).Checked = True
+            CType(Ctl(frmStep, "optUserName"), RadioButton).Text = ""
             Click(frmStep, "btnNext_Click")
             Assert.True(frmStep.CloseParent, String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(objProject.DirectoryOfMetaDataset & "\Gems.mdb", objProject.ProjectCurrentSelectedDB)
         Assert.True(File.Exists(objProject.ProjectCurrentSelectedDB))
-        Assert.Contains("VOC", File.ReadAllText(objProject.MetaParameterTemplate))
+        Assert.Contains("<GroupListName>VOC<", File.ReadAllText(objProject.MetaParameterTemplate))
     End Sub
 
     ''' <summary>The Excel screen checks a workbook has the GEMS sheets.</summary>

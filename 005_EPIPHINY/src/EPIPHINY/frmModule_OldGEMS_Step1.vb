@@ -222,6 +222,7 @@ Public Class frmModule_OldGEMS_Step1
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If Not cnnGemsDb Is Nothing Then cnnGemsDb.Close()
             Cursor = (Windows.Forms.Cursors.Default)
         End Try
 
@@ -357,10 +358,10 @@ Public Class frmModule_OldGEMS_Step1
                     Me.Prefix = optUserName.Text
                 End If
 
-                ' Makes the prefix end in exactly one underscore. For example, "Site1" becomes
-                ' "Site1_", while "Site1_" is left as it is. The group loops below then join it
-                ' straight onto the group name.
-                If Mid(Me.Prefix, Len(Me.Prefix), 1) <> "_" Then
+                ' Makes a non-empty prefix end in exactly one underscore. For example, "Site1"
+                ' becomes "Site1_", while "Site1_" is left as it is. An empty prefix stays empty.
+                ' The group loops below then join it straight onto the group name.
+                If Len(Me.Prefix) > 0 AndAlso Mid(Me.Prefix, Len(Me.Prefix), 1) <> "_" Then
                     Me.Prefix = Me.Prefix & "_"
                 End If
 
@@ -601,6 +602,7 @@ Public Class frmModule_OldGEMS_Step1
             frm.lblStatus.Text = "Database: " & SelectedDatasetPath
 
             frm.ShowDialog()
+            frm.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
