@@ -116,6 +116,7 @@ Public Class frmOpenTableSelectFields
             FillOutDatagrid = True
         Catch ex As Exception
             MessageBox.Show(Err.Description & vbCrLf & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
             FillOutDatagrid = False
         End Try
 
@@ -152,6 +153,7 @@ Public Class frmOpenTableSelectFields
             If FormAddNewField.AddFieldSuccess = True Then
                 FillOutDatagrid()
             End If
+            FormAddNewField.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
