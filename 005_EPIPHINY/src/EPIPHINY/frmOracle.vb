@@ -322,7 +322,11 @@ Public Class frmOracle
 
                 If objTempAction.SaveCurrentAsTemplate_Connection(FinalSqlCollection, False, strTemplatePath) Then
                     PopulateComboBox()
-                    cboQuickLink_Oracle.SelectedIndex = intSaveCurrentSelected - 1
+                    If intSaveCurrentSelected = -1 Then
+                        CleanAllTextBoxForSQLServer()
+                    Else
+                        cboQuickLink_Oracle.SelectedIndex = intSaveCurrentSelected - 1
+                    End If
                 End If
             End If
 
