@@ -269,6 +269,10 @@ Public Class DataTests
             Assert.Equal("Spring", tre.Nodes(0).Nodes(0).Text)
             Assert.Equal("Year 2020", tre.Nodes(1).Nodes(0).Text)
             Assert.Equal(2, frm.aSampleDateGroupList.Count)
+            ' Renaming the group (first of its branch, second in the list) renames that group only.
+            CallForm(frm, "treShowAll_AfterLabelEdit", tre, New NodeLabelEditEventArgs(tre.Nodes(1).Nodes(0), "Year 2021"))
+            Assert.Equal("Spring", tre.Nodes(0).Nodes(0).Text)
+            Assert.Equal("Year 2021", tre.Nodes(1).Nodes(0).Text)
 
             tre.SelectedNode = tre.Nodes(0).Nodes(0)
             CallForm(frm, "DeleteDate")

@@ -37,6 +37,7 @@ Public Class frmPanelDate
         Dim strNewEventName As String
         Dim strOriginalEventName As String
         Dim strEventID As String
+        Dim i As Integer
         Try
 
             ' Label is Nothing when the edit is cancelled, and in that case nothing is saved.
@@ -54,7 +55,13 @@ Public Class frmPanelDate
                     strOriginalEventName = e.Node.Text
                     strEventID = e.Node.Tag.ToString
                     strNewEventName = e.Label
-                    intPosition = e.Node.Index
+                    intPosition = -1
+                    For i = 0 To aSampleDateGroupList.Count - 1
+                        If CStr(aSampleDateGroupList.Item(i).EventID) = strEventID And aSampleDateGroupList.Item(i).EventName = strOriginalEventName Then
+                            intPosition = i
+                            Exit For
+                        End If
+                    Next i
                     aSampleDateGroupList.Item(intPosition).EventName = strNewEventName
                     ' A rename saves the whole list and then reloads the tree from the file.
                     modGroup.SaveSampleDateMeta(aSampleDateGroupList, True, modSystem.MyProject.MetaSampleDateTemplate)
@@ -317,6 +324,7 @@ Public Class frmPanelDate
             Return True
 
         Catch
+            MetaDataReader.Close()
             MessageBox.Show("SampleDate Meta XML reader failed." & vbCrLf & Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -431,6 +439,8 @@ Public Class frmPanelDate
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            frmEditDate.Dispose()
         End Try
 
 
@@ -517,7 +527,7 @@ Public Class frmPanelDate
             objSampleDateGroup.Comments = "New added, please update."
             aSampleDateGroupList.Add(objSampleDateGroup)
 
-            Dim frmEditDate As New frmEditDateItem
+            Using frmEditDate As New frmEditDateItem
             frmEditDate.MyEventList = aSampleDateGroupList
             frmEditDate.objSelectedEvent.CopyAnEventFrom(objSampleDateGroup)
             frmEditDate.PositionInList = aSampleDateGroupList.Count - 1
@@ -530,6 +540,7 @@ Public Class frmPanelDate
                 aSampleDateGroupList.RemoveAt(intMax - 1)
                 Exit Sub
             End If
+            End Using
 
 
             SaveSampleDateMeta(aSampleDateGroupList, True, modSystem.MyProject.MetaSampleDateTemplate)
