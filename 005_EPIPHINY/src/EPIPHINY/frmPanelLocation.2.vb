@@ -566,6 +566,8 @@ Partial Public Class frmPanelLocation
                         Y = e.Y
                         Me.ctxLocation.Show(btnOptions, New Point(X + 1, Y + 1))
                     Case Else
+                        X = e.X
+                        Y = e.Y
                         Me.ctxSingleItem.Show(btnOptions, New Point(X + 1, Y + 1))
                         Exit Sub
                 End Select
