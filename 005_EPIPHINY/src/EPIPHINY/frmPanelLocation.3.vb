@@ -138,9 +138,11 @@ Partial Public Class frmPanelLocation
                 If _blnSaveGroup Then
                     frmMyDataMain.InsertMessage("Create group from Access: " & _strSelectedAccessPath, False)
                     frmMyDataMain.InsertMessage("Group saved as: " & _strGroupListPath, False)
+                Else
+                    Exit Sub
                 End If
-                ' The group is added to the meta list here, whatever the result of the
-                ' single-group save.
+                ' The group is added to the meta list here, only after the
+                ' single-group save succeeds.
                 aGroupListMeta.Add(_objNewGroup)
                 If SaveGeneralGroupMeta("LocationListMeta", aGroupListMeta, MyProject.MetaLocationTemplate) Then
                     RefreshLocationTreeNode(False, True)
@@ -199,7 +201,10 @@ Partial Public Class frmPanelLocation
 
             Dim _blnSaveAssociatedInfo As Boolean = SetAssociatedInfoToAnySingleGroupFile(_strPath, MyProject.ProjectCurrentSelectedDB, objGroup)
 
-            If Not _blnSaveAssociatedInfo Then Exit Sub
+            If Not _blnSaveAssociatedInfo Then
+                aGroupListMeta.Remove(objGroup)
+                Exit Sub
+            End If
 
             ' The meta file is saved only after both the template copy and the associated info
             ' write succeed.
@@ -325,8 +330,9 @@ Partial Public Class frmPanelLocation
 
     Private Sub cmnuMoveGroupDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuMoveGroupDown.Click
         Try
-            ' If the selected entry is not found, j stays 0.
+            ' If the selected entry is not found, j stays -1.
             Dim i, j, k As Integer
+            j = -1
             Dim _strNodeName As String = treShowAll.SelectedNode.Text
             Dim _strGroupListPath As String = treShowAll.SelectedNode.Tag.ToString
 
@@ -339,7 +345,7 @@ Partial Public Class frmPanelLocation
             Next
 
             'We don't need to move the bottom item any lower.
-            If j = (aGroupListMeta.Count - 1) Then Exit Sub
+            If j = -1 OrElse j = (aGroupListMeta.Count - 1) Then Exit Sub
 
             Dim _objGroupMeta As New clsGeneralGroup
             Dim _aCurrentTevents As New ArrayList
