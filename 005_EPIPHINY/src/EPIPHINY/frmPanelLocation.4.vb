@@ -57,16 +57,18 @@ Partial Public Class frmPanelLocation
             Dim mnuFolder As MenuItem
             ' The path submenu is rebuilt on every popup, so the old items are cleared first and
             ' fresh handlers are attached to the new ones.
-            strPath = treShowAll.SelectedNode.Tag.ToString
-            strFolder = System.IO.Path.GetDirectoryName(strPath)
-            mnuFullPath = New MenuItem(strPath)
-            mnuFolder = New MenuItem(strFolder)
-            cmnuShowPath.Text = CStr(treShowAll.SelectedNode.Text & " Path")
-            cmnuShowPath.MenuItems.Clear()
-            cmnuShowPath.MenuItems.Add(mnuFullPath)
-            cmnuShowPath.MenuItems.Add(mnuFolder)
-            AddHandler mnuFullPath.Click, AddressOf cmnuFullPath_Click
-            AddHandler mnuFolder.Click, AddressOf cmnuFolder_Click
+            If treShowAll.SelectedNode IsNot Nothing AndAlso treShowAll.SelectedNode.Tag IsNot Nothing Then
+                strPath = treShowAll.SelectedNode.Tag.ToString
+                strFolder = System.IO.Path.GetDirectoryName(strPath)
+                mnuFullPath = New MenuItem(strPath)
+                mnuFolder = New MenuItem(strFolder)
+                cmnuShowPath.Text = CStr(treShowAll.SelectedNode.Text & " Path")
+                cmnuShowPath.MenuItems.Clear()
+                cmnuShowPath.MenuItems.Add(mnuFullPath)
+                cmnuShowPath.MenuItems.Add(mnuFolder)
+                AddHandler mnuFullPath.Click, AddressOf cmnuFullPath_Click
+                AddHandler mnuFolder.Click, AddressOf cmnuFolder_Click
+            End If
 
             ' Reset is offered only while delete confirmation is off; choosing it turns
             ' confirmation back on and disables Reset again.
@@ -255,13 +257,12 @@ Partial Public Class frmPanelLocation
 
                     If blnLocationUpdated = True Then
                         strLog = strLog & Mid(strLocations, 2)
-                        ' Added before the save, so the summary lists this group even when the
-                        ' save below fails.
-                        aLocationUpdateList.Add(strLog)
-                        blnLocationUpdated_Entire = True
+                        ' The summary lists this group only when the save below succeeds.
 
                         ' A log item is written only when the group file is saved successfully.
                         If SaveLocationGroupSingle(aAllLocationGroupList(i), False, aGroupListMeta(i).GroupListPath, aGroupListMeta(i), False) = True Then
+                            aLocationUpdateList.Add(strLog)
+                            blnLocationUpdated_Entire = True
                             'Construct log
                             Dim objLog As New clsLogItem
                             objLog.LogType = "Location Group Management"
