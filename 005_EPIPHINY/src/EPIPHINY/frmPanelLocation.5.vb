@@ -251,7 +251,7 @@ Partial Public Class frmPanelLocation
         'this module is called to show what is happening and to deal with local version
         'attempt to update form to list with node only
         Try
-            Dim FrmGroupEditor As New frmGroupEditorLocation
+            Using FrmGroupEditor As New frmGroupEditorLocation
             FrmGroupEditor.WorkingOnGroupName = treShowAll.SelectedNode.text
             FrmGroupEditor.WorkingOnGroupPath = treShowAll.SelectedNode.Tag.ToString
             FrmGroupEditor.ShowDialog()
@@ -260,6 +260,7 @@ Partial Public Class frmPanelLocation
                 'also send a signal to other windows
                 SendSignalToQueryWindowAsLocationGroupChanged()
             End If
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -272,7 +273,7 @@ Partial Public Class frmPanelLocation
         'this module is called to show what is happening and to deal with local version
         'attempt to update form to list with node only
         Try
-            Dim FrmGroupEditProperties As New frmEditGroupProperties
+            Using FrmGroupEditProperties As New frmEditGroupProperties
             FrmGroupEditProperties.GroupMetaArrayList = aGroupListMeta
             ' The node's position among its siblings is passed as the meta index, so group nodes
             ' must stay in the same order as aGroupListMeta.
@@ -285,6 +286,7 @@ Partial Public Class frmPanelLocation
                 'also send a signal to other windows
                 SendSignalToQueryWindowAsLocationGroupChanged()
             End If
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -306,7 +308,7 @@ Partial Public Class frmPanelLocation
         'to update for each property popup after group delete, and that actual item count is less important and can be obtain
         'by clicking on a listtype
         Try
-            Dim FrmDelConfirm As New frmConfirmDelete
+            Using FrmDelConfirm As New frmConfirmDelete
             Dim strGroupListPath, strGroupListScan As String
             Dim intSelectedGroupListMetaPos, intGroup As Integer
             Dim oLogItem As clsLogItem
@@ -319,8 +321,8 @@ Partial Public Class frmPanelLocation
             FrmDelConfirm.Source = " from list: " & treShowAll.SelectedNode.parent.text
             ' When group confirmation is off, the dialog is not shown and the previous choices are
             ' kept.
+            FrmDelConfirm.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group = True Then
-                FrmDelConfirm.DeleteAsFile = blnDeleteAsFile
                 FrmDelConfirm.ShowDialog()
             End If
             If FrmDelConfirm.ConfirmedDelete = True Then
@@ -342,6 +344,8 @@ Partial Public Class frmPanelLocation
                 End If
             Next
             If intSelectedGroupListMetaPos <> -1 Then
+                Dim oRemovedMeta As Object = aGroupListMeta(intSelectedGroupListMetaPos)
+                Dim oRemovedGroupList As Object = aAllLocationGroupList(intSelectedGroupListMetaPos)
                 'remove the group info from the meta list
                 aGroupListMeta.RemoveAt(intSelectedGroupListMetaPos)
                 aAllLocationGroupList.RemoveAt(intSelectedGroupListMetaPos)
@@ -349,9 +353,14 @@ Partial Public Class frmPanelLocation
                 If SaveGeneralGroupMeta("LocationListMeta", aGroupListMeta, MyProject.MetaLocationTemplate) Then
                     'also send a signal to other windows that an item is been removed
                     SendSignalToQueryWindowAsLocationGroupChanged()
-                    ' The node is only removed if saving the meta succeeds; the log entry below is
-                    ' written either way.
+                    ' The node is only removed, and the log entry below only written, if saving the
+                    ' meta succeeds.
                     treShowAll.SelectedNode.Remove()
+                Else
+                    'put the group back so the lists stay in step with the tree
+                    aGroupListMeta.Insert(intSelectedGroupListMetaPos, oRemovedMeta)
+                    aAllLocationGroupList.Insert(intSelectedGroupListMetaPos, oRemovedGroupList)
+                    Exit Sub
                 End If
                 oLogItem = New clsLogItem
                 oLogItem.LogType = "Location Group Management"
@@ -379,6 +388,7 @@ Partial Public Class frmPanelLocation
             End If
 
             FrmDelConfirm.Dispose()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
