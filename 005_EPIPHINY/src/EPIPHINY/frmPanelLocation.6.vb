@@ -76,7 +76,7 @@ Partial Public Class frmPanelLocation
                         treShowAll.SelectedNode.Text = aAllLocationGroupList(intGroupIndex)(intLocationIndex).ToString
                         Dim myLogItem3 As New clsLogItem
                         myLogItem3.LogType = "Location Group Management"
-                        myLogItem3.LogEvent = "Location (" & strLocationName & ") is removed from Location Group (" & strGroupName & ")."
+                        myLogItem3.LogEvent = "Location (" & strLocationName & ") is updated in Location Group (" & strGroupName & ")."
                         myLogItem3.LogLink = strGroupPathTag
                         Call InsertLogItem(myLogItem3)
                     End If
@@ -159,6 +159,7 @@ Partial Public Class frmPanelLocation
                     Call RefreshLocationTreeNode(False, True) 'expand and select
                 End If
             End If 'end save updated
+            myEditOrAddLocationFrm.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -276,7 +277,7 @@ Partial Public Class frmPanelLocation
                 frmConfirmDeleteFrm.DeleteDatasets = blnDeleteFromDataset
                 frmConfirmDeleteFrm.ShowDialog() 'Show Dialog
             End If
-            If frmConfirmDeleteFrm.ConfirmedDelete = False Then Exit Sub 'if cancel, abor
+            If frmConfirmDeleteFrm.ConfirmedDelete = False Then frmConfirmDeleteFrm.Dispose() : Exit Sub 'if cancel, abor
             If blnAskBeforeDelete_Item = True Then
                 ' Once the user turns off asking, later deletes reuse the stored one-list and
                 ' dataset choices without showing the dialog.
