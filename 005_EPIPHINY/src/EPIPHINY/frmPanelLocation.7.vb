@@ -209,6 +209,7 @@ Partial Public Class frmPanelLocation
                                                 blnNeedToUpdateDatasetPathIntoMeta = True
 
                                             End If
+                                            MyResetPathForm.Dispose()
 
                                         Else
                                             ' Only the group file is rewritten in this branch;
@@ -236,6 +237,10 @@ Partial Public Class frmPanelLocation
                     ' Added even when the read failed or the group is unavailable, so that group
                     ' shows up with no children.
                     aAllLocationGroupList.Add(MyTempChemContainer)
+
+                Else
+                    ' keep aAllLocationGroupList aligned with aGroupListMeta by index
+                    aAllLocationGroupList.Add(New ArrayList)
 
                 End If
             Next
