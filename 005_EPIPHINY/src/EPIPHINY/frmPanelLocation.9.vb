@@ -107,11 +107,19 @@ Partial Public Class frmPanelLocation
             strEntireGroupName = ""
             strEntireGroupPath = ""
 
-            Dim iSelectedItemIndex As Integer
-            ' The node's position among its siblings is used directly as the index into both
-            ' aGroupListMeta and aAllLocationGroupList, so the tree's node order must match the
-            ' order of those lists.
-            iSelectedItemIndex = Me.treShowAll.SelectedNode.Index
+            Dim iSelectedItemIndex As Integer, i As Integer
+            ' The group is matched on both name and path, ignoring case. The index found is used
+            ' for both aGroupListMeta and aAllLocationGroupList, so those lists must stay in the
+            ' same order.
+            iSelectedItemIndex = -1
+            For i = 0 To Me.aGroupListMeta.Count - 1
+                If Me.aGroupListMeta.Item(i).GroupListName.ToLower = Me.treShowAll.SelectedNode.Text.ToLower AndAlso _
+                    Me.aGroupListMeta.Item(i).GroupListPath.ToLower = Me.treShowAll.SelectedNode.Tag.ToString.ToLower Then
+                    iSelectedItemIndex = i
+                    Exit For
+                End If
+            Next
+            If iSelectedItemIndex = -1 Then Exit Sub
 
             strDataSetPath = Me.aGroupListMeta.Item(iSelectedItemIndex).DataSetPath.ToString
             strEntireGroupName = Me.treShowAll.SelectedNode.Text
@@ -142,7 +150,7 @@ Partial Public Class frmPanelLocation
                     ' This choice is only offered when the group's Access source differs from the
                     ' current working database. If they are the same, the source is opened
                     ' directly.
-                    Dim frmOption As New frmAskForUserOptions
+                    Using frmOption As New frmAskForUserOptions
                     With frmOption
                         .UserShowCheckBox = False
                         .UserTotalOptions = 2
@@ -169,11 +177,13 @@ Partial Public Class frmPanelLocation
                             bCurrentWorkingOnDatabase = False
                         End If
                     End If
+                    End Using
 
                 End If
             Else
                 'this database doesn't exist anymore
                 strDataSetPath = modSystem.MyProject.ProjectCurrentSelectedDB.ToString
+                bCurrentWorkingOnDatabase = (modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0)
             End If
 
             'Generating the list of field name as ValidValueList object
@@ -215,6 +225,7 @@ Partial Public Class frmPanelLocation
 
             Dim bCurrentTreeNeedToBeUpdated As Boolean
             bCurrentTreeNeedToBeUpdated = frmLocationGroup.UserMadeChanges
+            frmLocationGroup.Dispose()
             Exit Sub
 
         Catch ex As Exception
@@ -240,6 +251,7 @@ Partial Public Class frmPanelLocation
 
             Dim bCurrentTreeNeedToBeUpdated As Boolean
             bCurrentTreeNeedToBeUpdated = frmLocationGroup.UserMadeChanges
+            frmLocationGroup.Dispose()
             Exit Sub
 
         Catch ex As Exception
