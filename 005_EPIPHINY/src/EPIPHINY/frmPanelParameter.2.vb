@@ -477,7 +477,8 @@ Partial Public Class frmPanelParameter
                             ctxParameter.Show(btnOptions, New Point(x + 1, y + 1))
 
                         Case Else
-
+                            x = e.X
+                            y = e.Y
                             ctxSingleItem.Show(btnOptions, New Point(x + 1, y + 1))
                             Exit Sub
                     End Select
