@@ -306,6 +306,8 @@ Partial Public Class frmPanelParameter
                 If SaveParameterGroupSingle(objParameterGroupSingle, True, sSingleTemplatePath, objGroupPropertyMeta, False) Then
                     frmMyDataMain.InsertMessage("Create group from Access: " & sOldDBPath, False)
                     frmMyDataMain.InsertMessage("Group saved as: " & sSingleTemplatePath, False)
+                Else
+                    Exit Sub
                 End If
 
                 aGroupListMeta.Add(objGroupPropertyMeta)
@@ -366,10 +368,10 @@ Partial Public Class frmPanelParameter
 
             ' Creating a new group file, copy a standard template to new location
             If Not MakeCopyFromTemplate_ParameterGroupSingle(sActualPath) Then Return
+            If Not SetAssociatedInfoToAnySingleGroupFile(sActualPath, MyProject.ProjectCurrentSelectedDB, objNewGroup) Then Return
+
             ' Successfully open
             aGroupListMeta.Add(objNewGroup)
-
-            If Not SetAssociatedInfoToAnySingleGroupFile(sActualPath, MyProject.ProjectCurrentSelectedDB, objNewGroup) Then Return
 
             ' update meta
             If SaveGeneralGroupMeta("ParameterListMeta", aGroupListMeta, MyProject.MetaParameterTemplate) Then
@@ -431,6 +433,7 @@ Partial Public Class frmPanelParameter
                 SendSignalToQueryWindowAsParameterGroupChanged()
                 RefreshParameterTreeNode(False, True)
             End If
+            objParameterSetUp.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
