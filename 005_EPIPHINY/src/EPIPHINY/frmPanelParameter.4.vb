@@ -45,6 +45,7 @@ Partial Public Class frmPanelParameter
                 'If cancel
                 MyProject.MetaParameterTemplate = strOrigin
                 RefreshParameterTreeNode(False, True)
+                Return
             End If
 
 
@@ -53,7 +54,7 @@ Partial Public Class frmPanelParameter
             objGroupLibraryDictionary.LogType = "Parameter Group Management"
             objGroupLibraryDictionary.LogEvent = _
                 "Parameter Groups were switched to another set: " & _
-                MyProject.MetaLocationTemplate
+                MyProject.MetaParameterTemplate
             objGroupLibraryDictionary.LogLink = "Original set: " & strOrigin
             InsertLogItem(objGroupLibraryDictionary)
 
@@ -236,6 +237,7 @@ Partial Public Class frmPanelParameter
     End Sub
     Private Sub cmnuExportToGEMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuExportToGEMS.Click
 
+        Dim cnADO As OleDb.OleDbConnection = Nothing
         Try
             Dim strGName As String = treShowAll.SelectedNode.Text
 
@@ -316,7 +318,7 @@ Partial Public Class frmPanelParameter
             g_objConnString.ConnectionFilePath = strDBPath
 
             'Create Connection
-            Dim cnADO As OleDb.OleDbConnection = New OleDb.OleDbConnection(g_objConnString.ConnectionString)
+            cnADO = New OleDb.OleDbConnection(g_objConnString.ConnectionString)
             cnADO.Open()
 
             ' This runs after the delete with the same filter, so Fill returns an empty table that
@@ -423,6 +425,9 @@ Partial Public Class frmPanelParameter
             ' Finally also runs on the early Return after a failed delete, so the wait cursor
             ' never stays on.
             Me.Cursor = Cursors.Default
+            If cnADO IsNot Nothing Then
+                cnADO.Dispose()
+            End If
         End Try
 
     End Sub
@@ -518,9 +523,10 @@ Partial Public Class frmPanelParameter
     End Sub
     Private Sub cmnuViewFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuViewFile.Click
         Try
-            ' Any error while viewing is discarded with no message.
+            ' Any error while viewing is shown in a message.
             ViewParameterGroup()
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
