@@ -260,7 +260,7 @@ Partial Public Class frmPanelParameter
 
     Private Sub cmnuSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSearch.Click
         Try
-            Dim strURL As String = "http://www.google.com/search?hl=en&q=" & treShowAll.SelectedNode.Text
+            Dim strURL As String = "http://www.google.com/search?hl=en&q=" & Uri.EscapeDataString(treShowAll.SelectedNode.Text)
             System.Diagnostics.Process.Start(strURL)
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -279,6 +279,7 @@ Partial Public Class frmPanelParameter
                 SendSignalToQueryWindowAsParameterGroupChanged()
 
             End If
+            frmEditGroup.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -299,6 +300,7 @@ Partial Public Class frmPanelParameter
                 RefreshParameterTreeNode(False, False)
                 SendSignalToQueryWindowAsParameterGroupChanged()
             End If
+            frmGProp.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -322,6 +324,7 @@ Partial Public Class frmPanelParameter
                 blnAskBeforeDelete_Group = frmDelete.AskAgain
                 blnDeleteAsFile = frmDelete.DeleteAsFile
             Else
+                frmDelete.Dispose()
                 Exit Sub
             End If
 
@@ -344,6 +347,8 @@ Partial Public Class frmPanelParameter
             If iGroup <> -1 Then
 
                 ' Both lists lose the same index so they stay parallel.
+                Dim oRemovedMeta As Object = aGroupListMeta.Item(iGroup)
+                Dim oRemovedList As Object = aAllParameterGroupList.Item(iGroup)
                 aGroupListMeta.RemoveAt(iGroup)
                 aAllParameterGroupList.RemoveAt(iGroup)
 
@@ -352,14 +357,19 @@ Partial Public Class frmPanelParameter
                 If SaveGeneralGroupMeta("ParameterListMeta", aGroupListMeta, MyProject.MetaParameterTemplate) Then
                     SendSignalToQueryWindowAsParameterGroupChanged()
                     treShowAll.SelectedNode.Remove()
-                End If
 
-                Dim oLogItem As New clsLogItem
-                'log
-                oLogItem.LogType = "Parameter Group Management"
-                oLogItem.LogEvent = "Parameter Group (" & strGroupName & ") is removed from project."
-                oLogItem.LogLink = strGroupPath
-                InsertLogItem(oLogItem)
+                    Dim oLogItem As New clsLogItem
+                    'log
+                    oLogItem.LogType = "Parameter Group Management"
+                    oLogItem.LogEvent = "Parameter Group (" & strGroupName & ") is removed from project."
+                    oLogItem.LogLink = strGroupPath
+                    InsertLogItem(oLogItem)
+                Else
+                    aGroupListMeta.Insert(iGroup, oRemovedMeta)
+                    aAllParameterGroupList.Insert(iGroup, oRemovedList)
+                    frmDelete.Dispose()
+                    Exit Sub
+                End If
 
             End If
 
