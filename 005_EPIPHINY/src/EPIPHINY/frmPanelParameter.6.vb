@@ -162,6 +162,7 @@ Partial Public Class frmPanelParameter
                 End If
 
             End If
+            frmEditItem.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -259,7 +260,10 @@ Partial Public Class frmPanelParameter
                 frmConfirmDelete.DeleteDatasets = blnDeleteFromDataset
                 frmConfirmDelete.ShowDialog()
             End If
-            If Not frmConfirmDelete.ConfirmedDelete Then Exit Sub
+            If Not frmConfirmDelete.ConfirmedDelete Then
+                frmConfirmDelete.Dispose()
+                Exit Sub
+            End If
 
             'continue: remember user choice, and not to ask for project session duration
             If blnAskBeforeDelete_Item Then 'update conifg only if asked before
