@@ -42,9 +42,8 @@ Partial Public Class frmPanelParameter
 
             For i = 0 To aGroupListMeta.Count - 1
 
-                ' Meta entries with both an empty path and an empty name get no entry in
-                ' aAllParameterGroupList. Unavailable groups still get an empty list, which keeps
-                ' their slot.
+                ' Meta entries with both an empty path and an empty name, like unavailable groups,
+                ' get an empty list in aAllParameterGroupList, which keeps their slot.
                 If Len(aGroupListMeta.Item(i).GroupListPath) <> 0 OrElse Len(aGroupListMeta.Item(i).GroupListName) <> 0 Then
 
                     Dim aSingleParameterGroup As New ArrayList
@@ -87,9 +86,11 @@ Partial Public Class frmPanelParameter
                                         ' The in-memory meta entry and the group file on disk both
                                         ' get the new path.
                                         aGroupListMeta.Item(i).DataSetPath = strNewDatasetPath
+                                        blnHaveNewDataSetPathReset = True
                                         SetAssociatedInfoToAnySingleGroupFile(aGroupListMeta.Item(i).GroupListPath, strNewDatasetPath, cGeneralGroup)
 
                                     End If
+                                    frmChangeDataSetPath.Dispose()
                                 Else
 
                                     ' Reached only after prompting has stopped. If that happened
@@ -111,6 +112,8 @@ Partial Public Class frmPanelParameter
                     ' Add into All Parameter Array List
                     aAllParameterGroupList.Add(aSingleParameterGroup)
 
+                Else
+                    aAllParameterGroupList.Add(New ArrayList)
                 End If
             Next
 
