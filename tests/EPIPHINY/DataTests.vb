@@ -1041,6 +1041,33 @@ Public Class DataTests
         Assert.Equal(1, aRead.Count)
     End Sub
 
+    ''' <summary>A valid-value list group removed in the panel takes its values with it: the group left
+    ''' shows its own values when the tree is rebuilt.</summary>
+    <Fact>
+    Public Sub ValidValueListGroupDeletedLeavesTheOthersValues()
+        Dim objProject As clsEpiphinyProject = NewProject()
+        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+        For Each strName As String In {"Units", "Flags"}
+            Dim strList As String = Path.Combine(objProject.DirectoryOfProjectCurrent, strName & ".xml")
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+            Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {New EltaTix.clsValidValueList("tData", strName, "Text", strName & "-1", "", False)}, False, strList))
+            Dim objGroup As New EltaTix.clsGeneralGroup
+            objGroup.GroupListName = strName
+            objGroup.GroupListPath = strList
+            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
+        Next
+        Using frm As New frmPanelValidValueList, objWatcher As New DialogWatcher
+            Click(frm, "frmPanelValidValueList_Load")
+            Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
+            tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Units")
+            objWatcher.Drive("frmConfirmDelete") = Sub(f) Press(f, "btnOK")
+            Click(frm, "cmnuDelete_Click")
+            CallForm(frm, "RefreshValidValueListTreeNode", False)
+            Dim nodFlags As TreeNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).Single()
+            Assert.Equal(New String() {"Flags-1"}, nodFlags.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+        End Using
+    End Sub
+
     ''' <summary>The checker on tWell (as the Data screen opens it) hands the selected rows' sites to
     ''' the clipboard window, which saves them as a location group listed in the project.</summary>
     <Fact>

@@ -141,6 +141,8 @@ Public Class frmPanelValidValueList
                         Ay = e.Y
                         ctxValidValueList.Show(btnOptions, New System.Drawing.Point(Ax + 1, Ay + 1))
                     Case Else
+                        Ax = e.X
+                        Ay = e.Y
                         ctxSingleItem.Show(btnOptions, New System.Drawing.Point(Ax + 1, Ay + 1))
                         Exit Sub
                 End Select
@@ -1025,8 +1027,9 @@ Public Class frmPanelValidValueList
     End Sub
 
     Private Sub DeleteValidValueListGroup()
+        Dim dlg As frmConfirmDelete = Nothing
         Try
-            Dim dlg As New frmConfirmDelete
+            dlg = New frmConfirmDelete
             Dim i, j As Integer
             Dim TempString As String
             Dim TempPath As String
@@ -1076,6 +1079,7 @@ Public Class frmPanelValidValueList
             ' The tree node is removed only after the shortened meta list has been saved.
             If j <> -1 Then
                 aGroupListMeta.RemoveAt(j)
+                aAllValidValueListGroupList.RemoveAt(j)
                 If SaveGeneralGroupMeta("ValidValueListMeta", aGroupListMeta, Epiphiny.MyProject.MetaValidValueListTemplate) Then
                     treShowAll.SelectedNode.Remove()
                 End If
@@ -1084,6 +1088,10 @@ Public Class frmPanelValidValueList
 
         Catch ex As System.Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If dlg IsNot Nothing Then
+                dlg.Dispose()
+            End If
         End Try
     End Sub
 
@@ -1158,6 +1166,7 @@ Public Class frmPanelValidValueList
             If objValidValueListDlg.UserUpdatedInfoAndNeedRefresh Then
                 RefreshValidValueListTreeNode(True)
             End If
+            objValidValueListDlg.Dispose()
         Catch ex As System.Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
