@@ -75,7 +75,7 @@ Public Class frmPanelViewTable
     Private Sub LoadAllTablesName(ByVal strGivenConnection As String)
 
         Try
-            Dim CN As New OleDbConnection(strGivenConnection)
+            Using CN As New OleDbConnection(strGivenConnection)
 
             Dim dtabTables As DataTable
             Dim intTcnt As Integer
@@ -95,6 +95,7 @@ Public Class frmPanelViewTable
             Next
             '
             CN.Close()
+            End Using
 
             '
             '   REFRESH DATABOX
