@@ -788,7 +788,7 @@ Public Class frmPreference
     Private Sub btnApplyNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApplyNow.Click
         Try
             ' Dispatch is by tab name. The General tab has no Apply case, and errors here are
-            ' dropped silently.
+            ' reported in a message box.
             Select Case TabControl1.SelectedTab.Name
                 Case tabPath.Name
                     ApplyChangesOnDirectory1()
@@ -800,6 +800,7 @@ Public Class frmPreference
                     ApplyNow()
             End Select
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
