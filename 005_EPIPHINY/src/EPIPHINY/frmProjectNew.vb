@@ -44,7 +44,7 @@ Public Class frmProjectNew
                     Me.Close()
                     Exit Sub
                 ElseIf answer = DialogResult.Yes Then
-                    MessageBox.Show("Project " & MyProject.ProjectName & " is saved.")
+                    If MyProject.SaveEpiphinyProjectTemplate() Then MessageBox.Show("Project " & MyProject.ProjectName & " is saved.")
                 End If
             End If
 
