@@ -217,6 +217,7 @@ Public Class frmProjectNewStep2
                 If blnCopyDatasetMeta = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.MetaDatasetTemplate, TemporaryProject.MetaDatasetTemplate)
+                    objUserProject.MetaDatasetTemplate = TemporaryProject.MetaDatasetTemplate
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.MetaDatasetTemplate = objUserProject.MetaDatasetTemplate
@@ -236,6 +237,7 @@ Public Class frmProjectNewStep2
                 If blnCopyDatabase = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.ProjectCurrentSelectedDB, TemporaryProject.ProjectCurrentSelectedDB)
+                    objUserProject.ProjectCurrentSelectedDB = TemporaryProject.ProjectCurrentSelectedDB
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.ProjectCurrentSelectedDB = objUserProject.ProjectCurrentSelectedDB
@@ -267,6 +269,7 @@ Public Class frmProjectNewStep2
                 If blnCopyParameter = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.MetaParameterTemplate, TemporaryProject.MetaParameterTemplate)
+                    objUserProject.MetaParameterTemplate = TemporaryProject.MetaParameterTemplate
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.MetaParameterTemplate = objUserProject.MetaParameterTemplate
@@ -284,6 +287,7 @@ Public Class frmProjectNewStep2
                 If blnCopyLocation = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.MetaLocationTemplate, TemporaryProject.MetaLocationTemplate)
+                    objUserProject.MetaLocationTemplate = TemporaryProject.MetaLocationTemplate
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.MetaLocationTemplate = objUserProject.MetaLocationTemplate
@@ -299,6 +303,7 @@ Public Class frmProjectNewStep2
                 If blnCopySampleDate = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.MetaSampleDateTemplate, TemporaryProject.MetaSampleDateTemplate)
+                    objUserProject.MetaSampleDateTemplate = TemporaryProject.MetaSampleDateTemplate
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.MetaSampleDateTemplate = objUserProject.MetaSampleDateTemplate
@@ -315,6 +320,7 @@ Public Class frmProjectNewStep2
                 If blnCopyLimits = True Then
                     'The user opt to create a template based on another
                     IO.File.Copy(objUserProject.MetaLimitsTemplate, TemporaryProject.MetaLimitsTemplate)
+                    objUserProject.MetaLimitsTemplate = TemporaryProject.MetaLimitsTemplate
                 Else
                     'The user opt to link automatically to another template
                     TemporaryProject.MetaLimitsTemplate = objUserProject.MetaLimitsTemplate
@@ -326,6 +332,18 @@ Public Class frmProjectNewStep2
 
             End If
 
+
+            'user interface (query window) template
+            If objUserProject.MetaUIQueryTemplate <> TemporaryProject.MetaUIQueryTemplate AndAlso blnCopyUIQuery = True Then
+                IO.File.Copy(objUserProject.MetaUIQueryTemplate, TemporaryProject.MetaUIQueryTemplate)
+                objUserProject.MetaUIQueryTemplate = TemporaryProject.MetaUIQueryTemplate
+            End If
+
+            'user interface (chart window) template
+            If objUserProject.MetaUIChartTemplate <> TemporaryProject.MetaUIChartTemplate AndAlso blnCopyUIChart = True Then
+                IO.File.Copy(objUserProject.MetaUIChartTemplate, TemporaryProject.MetaUIChartTemplate)
+                objUserProject.MetaUIChartTemplate = TemporaryProject.MetaUIChartTemplate
+            End If
 
             'fields selector
             MakeCopyFromTemplate_FieldsSelector(TemporaryProject.MetaUIFieldsSelectorTemplate)
