@@ -268,6 +268,8 @@ Public Class frmProjectPanelContacts
                 "ERROR", MessageBoxButtons.OK, _
                 MessageBoxIcon.Error)
             Return False
+        Finally
+            xml_stream.Close()
         End Try
     End Function
     ''' <summary>
