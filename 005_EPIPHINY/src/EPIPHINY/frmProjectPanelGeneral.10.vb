@@ -79,6 +79,7 @@ Partial Public Class frmProjectPanelGeneral
             clsTempDataset.CopyDataSetPropertiesFrom(aExistingDatasetMeta(intDatasetIndex))
             If Not clsTempDataset.DatasetFlag Then
                 Me.CheckAndSetCurrentAccessDatasetConfig(strSelectedDbPath, clsTempDataset)
+            End If
 
                 ' A template's full path and folder texts are written only when the file exists.
                 ' Path.GetDirectoryName is called only on a non-empty path here.
@@ -104,7 +105,6 @@ Partial Public Class frmProjectPanelGeneral
                     cmnuTfdFolder_VVL.Text = Path.GetDirectoryName(clsTempDataset.VVLConfigurationTemplate)
                 End If
 
-            End If
             ' Enabling happens for every dataset, whether or not DatasetFlag is set. File.Exists
             ' returns False for an empty or Nothing path, so those entries end up disabled.
             If Not File.Exists(clsTempDataset.DataConfigurationTemplate) Then
@@ -175,7 +175,7 @@ Partial Public Class frmProjectPanelGeneral
         End Try
     End Sub
 
-    Private Sub cmnuTfdFolder_Data_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTfdFolder_loc.Click, cmnuTfdFolder_Data.Click, cmnuTfdFileFullPath_layer.Click, cmnuTfdFileFullPath_Limits.Click, cmnuTfdFileFullPath_VVL.Click
+    Private Sub cmnuTfdFolder_Data_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuTfdFolder_loc.Click, cmnuTfdFolder_Data.Click, cmnuTfdFolder_layer.Click, cmnuTfdFolder_Limits.Click, cmnuTfdFolder_VVL.Click
         Try
             ' For the folder items, Text holds the directory that Popup took from the template
             ' path, so the folder opens in the shell.
