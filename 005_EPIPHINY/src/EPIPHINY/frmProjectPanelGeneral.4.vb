@@ -81,12 +81,12 @@ Partial Public Class frmProjectPanelGeneral
     Private Sub PopulateTreeNodeWithAccessCollection()
         Dim i As Integer
         Try
-            If aExistingDatasetMeta.Count = 0 Then Exit Sub
-
             ' Node indices are fixed by the tree layout: root 0, then under it 0 Access, 1 SQL
             ' Server, 2 MySQL, 3 Oracle. Reordering the designer nodes breaks every populate
             ' routine.
             treShowAll.Nodes.Item(0).Nodes.Item(0).Nodes.Clear()
+
+            If aExistingDatasetMeta.Count = 0 Then Exit Sub
 
             For i = 0 To aExistingDatasetMeta.Count - 1
                 ' Items are late bound through ArrayList, so a missing DatasetPath or
@@ -112,8 +112,8 @@ Partial Public Class frmProjectPanelGeneral
     Private Sub PopulateTreeNodeWithSqlServerCollection()
         Dim i As Integer
         Try
-            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
             treShowAll.Nodes.Item(0).Nodes.Item(1).Nodes.Clear()
+            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
 
             For i = 0 To aExistingSqlConnectionMeta.Count - 1
                 ' Matches only entries with ConnectionTypeIndex 1 and SystemFlag set; MySQL uses 2
@@ -143,8 +143,8 @@ Partial Public Class frmProjectPanelGeneral
     Private Sub PopulateTreeNodeWithMySQLCollection()
         Dim i As Integer
         Try
-            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
             treShowAll.Nodes.Item(0).Nodes.Item(2).Nodes.Clear()
+            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
 
             For i = 0 To aExistingSqlConnectionMeta.Count - 1
                 If Not (aExistingSqlConnectionMeta.Item(i).ConnectionTypeIndex <> 2 OrElse _
@@ -175,8 +175,8 @@ Partial Public Class frmProjectPanelGeneral
     Private Sub PopulateTreeNodeWithOracleCollection()
         Dim i As Integer
         Try
-            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
             treShowAll.Nodes.Item(0).Nodes.Item(3).Nodes.Clear()
+            If aExistingSqlConnectionMeta.Count = 0 Then Exit Sub
 
             For i = 0 To aExistingSqlConnectionMeta.Count - 1
                 If Not (aExistingSqlConnectionMeta.Item(i).ConnectionTypeIndex <> 3 OrElse _
