@@ -71,11 +71,13 @@ Partial Public Class frmProjectPanelGeneral
                     If nMatchedIndex <> -1 Then
                         strTestConnection = aExistingSqlConnectionMeta(i).ConnectionString
                         ocn = New OleDbConnection(strTestConnection)
-                        ocn.Open()
-                        ' The restriction array holds catalog, schema, table name and table type.
-                        ' "TABLE" limits the result to tables, so views and system tables are left
-                        ' out. If no tables come back, no dialog is shown.
-                        oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        Using ocn
+                            ocn.Open()
+                            ' The restriction array holds catalog, schema, table name and table type.
+                            ' "TABLE" limits the result to tables, so views and system tables are left
+                            ' out. If no tables come back, no dialog is shown.
+                            oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        End Using
                         If oDt Is Nothing Then Exit Sub
                         If oDt.Rows.Count = 0 Then Exit Sub
 
@@ -110,8 +112,10 @@ Partial Public Class frmProjectPanelGeneral
                     If nMatchedIndex <> -1 Then
                         strTestConnection = aExistingSqlConnectionMeta(i).ConnectionString
                         ocn = New OleDbConnection(strTestConnection)
-                        ocn.Open()
-                        oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        Using ocn
+                            ocn.Open()
+                            oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        End Using
                         If oDt Is Nothing Then Exit Sub
                         If oDt.Rows.Count = 0 Then Exit Sub
 
@@ -145,8 +149,10 @@ Partial Public Class frmProjectPanelGeneral
                     If nMatchedIndex <> -1 Then
                         strTestConnection = aExistingSqlConnectionMeta(i).ConnectionString
                         ocn = New OleDbConnection(strTestConnection)
-                        ocn.Open()
-                        oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        Using ocn
+                            ocn.Open()
+                            oDt = ocn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                        End Using
                         If oDt Is Nothing Then Exit Sub
                         If oDt.Rows.Count = 0 Then Exit Sub
 
