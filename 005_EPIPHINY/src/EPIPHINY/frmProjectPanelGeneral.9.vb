@@ -64,10 +64,9 @@ Partial Public Class frmProjectPanelGeneral
             'Find this new selected project meta
             'And set every other project to false
             For iLoop = 0 To aExistingSqlConnectionMeta.Count - 1
-                ' Every entry loses UseAsCurrent, whatever its type. A match needs systemFlag
-                ' True, type index 2 and a name equal to the node text, case-sensitive. If several
-                ' match, all are marked and the last index is used.
-                aExistingSqlConnectionMeta(iLoop).UseAsCurrent = False
+                ' A match needs systemFlag True, type index 2 and a name equal to the node text,
+                ' case-sensitive. If several match, the last index is used. The flags are set
+                ' only after a match is found.
                 'Note: If systemFlag is true, then it's a user created SQL connection
                 'so we are doing a double check to make sure we select the right one
                 If aExistingSqlConnectionMeta(iLoop).systemFlag = False OrElse _
@@ -75,7 +74,6 @@ Partial Public Class frmProjectPanelGeneral
                 aExistingSqlConnectionMeta(iLoop).ConnectionName <> strMatch Then
                     'Don't care
                 Else
-                    aExistingSqlConnectionMeta(iLoop).UseAsCurrent = True
                     'Put them to our int variable
                     intMatchIndex = iLoop
                 End If
@@ -88,10 +86,14 @@ Partial Public Class frmProjectPanelGeneral
                 MessageBox.Show( _
                 "Selected SQL database is invalid, please remove it from the project list and try to link it back again.", _
                 g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                ' The flags were already cleared in memory, but nothing has been saved yet, so the
-                ' templates on disk still name the previous current entry.
+                ' Nothing has been changed or saved yet, so the previous current entry keeps its
+                ' flag.
                 Exit Sub
             End If
+
+            For iLoop = 0 To aExistingSqlConnectionMeta.Count - 1
+                aExistingSqlConnectionMeta(iLoop).UseAsCurrent = (iLoop = intMatchIndex)
+            Next iLoop
 
 
             'New selected database is valid
@@ -302,7 +304,7 @@ Partial Public Class frmProjectPanelGeneral
             ' Only a grown list moves the selection; an edit without an addition keeps the
             ' selection unchanged.
             If intCount < aExistingSqlConnectionMeta.Count Then
-                treShowAll.SelectedNode = treShowAll.Nodes(0).Nodes(2).LastNode
+                treShowAll.SelectedNode = treShowAll.Nodes(0).Nodes(3).LastNode
             End If
 
             Dim logitem As New clsLogItem
@@ -371,7 +373,7 @@ Partial Public Class frmProjectPanelGeneral
             aExistingSqlConnectionMeta = frmOracle.FinalSqlCollection
 
             'Clear SQL nodes
-            treShowAll.Nodes(0).Nodes(2).Nodes.Clear()
+            treShowAll.Nodes(0).Nodes(3).Nodes.Clear()
 
             'Re-populate the SQL database
             PopulateTreeNodeWithOracleCollection()
@@ -528,7 +530,6 @@ Partial Public Class frmProjectPanelGeneral
             'And set every other project to false
             For iLoop = 0 To aExistingSqlConnectionMeta.Count - 1
                 ' Same rule as the MySQL handler, but with type index 3.
-                aExistingSqlConnectionMeta(iLoop).UseAsCurrent = False
                 'Note: If systemFlag is true, then it's a user created SQL connection
                 'so we are doing a double check to make sure we select the right one
                 If aExistingSqlConnectionMeta(iLoop).systemFlag = False OrElse _
@@ -536,7 +537,6 @@ Partial Public Class frmProjectPanelGeneral
                 aExistingSqlConnectionMeta(iLoop).ConnectionName <> strMatch Then
                     'Don't care
                 Else
-                    aExistingSqlConnectionMeta(iLoop).UseAsCurrent = True
                     'Put them to our int variable
                     intMatchIndex = iLoop
                 End If
@@ -551,6 +551,10 @@ Partial Public Class frmProjectPanelGeneral
                 g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
+
+            For iLoop = 0 To aExistingSqlConnectionMeta.Count - 1
+                aExistingSqlConnectionMeta(iLoop).UseAsCurrent = (iLoop = intMatchIndex)
+            Next iLoop
 
 
             'New selected database is valid
