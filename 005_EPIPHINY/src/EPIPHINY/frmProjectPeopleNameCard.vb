@@ -447,7 +447,6 @@ Partial Public Class frmProjectPeopleNameCard
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         If MyStatus = WindowsState.Editing Then
             MyStatus = WindowsState.Done
-            Changed = False
             CurrentEditingItem = EditingItem.None
         End If
     End Sub
@@ -552,7 +551,9 @@ Partial Public Class frmProjectPeopleNameCard
             If strFormat = ".JPG" Or strFormat = ".BMP" Or strFormat = ".GIF" Then
 
                 ' Image.FromFile holds the file open for as long as the image is alive.
+                Dim oldImage As System.Drawing.Image = PictureBox1.Image
                 PictureBox1.Image = System.Drawing.Image.FromFile(strName)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 nWidth = Me.PictureBox1.Width
                 nHeight = Me.PictureBox1.Height
 
@@ -590,7 +591,7 @@ Partial Public Class frmProjectPeopleNameCard
             Dim StrTmp As String = SelectedPerson.CompanyWebSite
             ' An empty value or the placeholder text exits without opening anything.
             If Len(StrTmp) = 0 Or StrTmp = "Web site: " Then Exit Sub
-            If Not StrTmp.StartsWith("http:") Then
+            If Not StrTmp.StartsWith("http:") AndAlso Not StrTmp.StartsWith("https:") Then
                 If Not StrTmp.StartsWith("www") Then
                     StrTmp = "www" + "." + StrTmp
                 End If
