@@ -189,9 +189,14 @@ Public Class frmProjectWebMg
                 End If
             Catch ex As Exception
                 MsgBox("The process (Create local directory) failed.")
+                Return
             End Try
             rtfStatus.Text = rtfStatus.Text & "Created new sub " & strNewDirInput & "." & vbCrLf
         Else
+            If objMyFTP Is Nothing Then
+                MsgBox("Get connected first.")
+                Exit Sub
+            End If
             If objMyFTP.CreateDirectory(strNewDirInput) Then
                 rtfStatus.Text = rtfStatus.Text & "Created new sub " & strNewDirInput & "." & vbCrLf
             Else
