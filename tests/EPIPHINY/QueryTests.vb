@@ -367,6 +367,38 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>A customised query renamed in its list is not lost: closing the window asks to save the change.</summary>
+    <Fact>
+    Public Sub CustomizedQuery_RenameAsksToSaveOnClose()
+        MakeDataset("CustomRename")
+        Using objWatcher As New DialogWatcher, frmCustom As New EPIPHINY.frmQueryCustomized
+            frmCustom.Show()
+            Ctl(frmCustom, "txtQueryName").Text = "Wells"
+            Click(frmCustom, "btnResetName_Click")
+            frmCustom.Close()
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("has been changed"))
+        End Using
+    End Sub
+
+    ''' <summary>A Save As that fails (the chosen file is no saved-query list) keeps the rename unsaved: closing still asks.</summary>
+    <Fact>
+    Public Sub CustomizedQuery_FailedSaveAsStillAsksOnClose()
+        MakeDataset("CustomSaveAs")
+        Dim strFile As String = NewFile("notes.xml")
+        File.WriteAllText(strFile, "<notes><note>x</note></notes>")
+        Using objWatcher As New DialogWatcher, frmCustom As New EPIPHINY.frmQueryCustomized
+            frmCustom.Show()
+            Ctl(frmCustom, "txtQueryName").Text = "Wells"
+            Click(frmCustom, "btnResetName_Click")
+            ' The user answers Yes to "replace it?".
+            CType(frmCustom.GetType().GetProperty("SaveFileDialog1", Flags).GetValue(frmCustom), SaveFileDialog).OverwritePrompt = False
+            objWatcher.Files.Enqueue(strFile)
+            Click(frmCustom, "btnSave_Click")
+            frmCustom.Close()
+            Assert.Contains(objWatcher.Messages, Function(m) m.Contains("has been changed"))
+        End Using
+    End Sub
+
     ''' <summary>A query saved as a template and opened again gives back the criteria cleared in between.</summary>
     <Fact>
     Public Sub QueryTemplate_SavedAndOpenedGivesBackTheCriteria()

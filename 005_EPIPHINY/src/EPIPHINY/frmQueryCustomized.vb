@@ -108,6 +108,7 @@ Public Class frmQueryCustomized
     End Sub
 
     Private Function LoadQueryList(ByVal strGivenTemplatePath As String) As Boolean
+        Dim xmlReader_QueryRoot As XmlTextReader = Nothing
         Try
             Dim blnAsPhase As Boolean
             ' Both lists are cleared before the file is read. On any failure after this point they
@@ -123,7 +124,7 @@ Public Class frmQueryCustomized
             lstSavedQuery.Items.Add(SelectedQuery)
             aSavedQueryList.Add(SelectedQuery)
 
-            Dim xmlReader_QueryRoot As New XmlTextReader(strGivenTemplatePath)
+            xmlReader_QueryRoot = New XmlTextReader(strGivenTemplatePath)
             ' With no resolver, external resources that the file refers to are not fetched while
             ' reading.
             xmlReader_QueryRoot.XmlResolver = Nothing
@@ -189,6 +190,8 @@ Public Class frmQueryCustomized
         Catch ex As Exception
             MessageBox.Show("Read saved query file failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If xmlReader_QueryRoot IsNot Nothing Then xmlReader_QueryRoot.Close()
         End Try
     End Function
 
@@ -265,14 +268,13 @@ Public Class frmQueryCustomized
             '*****************************************************************
             ResetCurrentDirectory_AfterFileReturned(SaveFileDialog1.FileName, False)
 
-            SaveCustomerizedQuery(aSavedQueryList, False, strFilePath)
+            ' Save As does not change DefaultCustomizedTemplatePath. Clearing Changed means closing
+            ' will not ask to update the template; a failed save keeps it.
+            If SaveCustomerizedQuery(aSavedQueryList, False, strFilePath) Then Changed = False
 
         Catch ex As Exception
             MsgBox("Can't save the customized query list file." & vbCrLf & Err.Description)
         End Try
-        ' Save As does not change DefaultCustomizedTemplatePath. Clearing Changed means closing
-        ' will not ask to update the template.
-        Changed = False
 
     End Sub
 
@@ -312,6 +314,7 @@ Public Class frmQueryCustomized
         ' aSavedQueryList and lstSavedQuery.Items must hold the same objects in the same order.
         ' The list index is used here to address the array.
         aSavedQueryList.Item(lstSavedQuery.SelectedIndex).SQL_Name = txtQueryName.Text
+        Changed = True
         ' The list is rebuilt so that the new name is shown. The ListBox does not repaint an item
         ' when its object changes.
         RefreshList(lstSavedQuery.SelectedIndex)
