@@ -286,7 +286,7 @@ NextOne:
             ' that fails, the load fails.
             If aFieldList.Count = 0 Then
                 If InitializeFieldsSelector(strGivenTemnplatePath, aFieldList) Then
-                    aOriginalFieldList = aFieldList
+                    aOriginalFieldList = New ArrayList(aFieldList)
                     SelectionChanged = False
                 Else
                     Return False
@@ -304,6 +304,7 @@ NextOne:
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            xr.Close()
             Return False
         End Try
     End Function
