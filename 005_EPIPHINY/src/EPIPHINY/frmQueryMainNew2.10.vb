@@ -13,10 +13,12 @@ Partial Public Class frmQueryMainNew2
     ''' </summary>
     Private Function FillParameterDynamicTableWithLimitsInSQL(ByVal dblGivenWeight As Double) As Boolean
 
+        Dim xmlReader As XmlTextReader = Nothing
+        Dim myConnection As OleDbConnection = Nothing
         Try
 
             '//Open xml file that keeps parameters and their limits
-            Dim xmlReader As New XmlTextReader(cboLimitsName.SelectedItem.LimitsFilePath.ToString)
+            xmlReader = New XmlTextReader(cboLimitsName.SelectedItem.LimitsFilePath.ToString)
             '//Dataset for updating limits in the TPARAMETER_DYNAMIC table
             Dim dstLimitsParameters As New DataSet
             '//Datase for parameters limits list
@@ -35,7 +37,7 @@ Partial Public Class frmQueryMainNew2
             ' The command builder is tied to this adapter and its select command. The update
             ' command is set explicitly below.
             Dim olecb As New OleDbCommandBuilder(myDataAdapter1)
-            Dim myConnection As New OleDbConnection(MyProject.ProjectCurrentSelectedSqlDB.ConnectionString) '//Db Connection String
+            myConnection = New OleDbConnection(MyProject.ProjectCurrentSelectedSqlDB.ConnectionString) '//Db Connection String
             Dim bThisParameterUpdated As Boolean
             Dim intIndex As Integer
 
@@ -120,7 +122,8 @@ Partial Public Class frmQueryMainNew2
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
-
+            If xmlReader IsNot Nothing Then xmlReader.Close()
+            If myConnection IsNot Nothing Then myConnection.Dispose()
         End Try
 
     End Function
@@ -450,27 +453,27 @@ Partial Public Class frmQueryMainNew2
                     If dblDepthBegin <> 0 And dblDepthEnd <> c_MaxValue Then
                         ' Whole option: the entire sample interval must lie inside the range. Its
                         ' begin depth is at least the top and its end depth is at most the bottom.
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] >=" & CStr(dblDepthBegin) & " AND [" & gTDATA & _
-                                "].[SampEndDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND [" & gTDATA & _
+                                "].[SampEndDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
 
                     If dblDepthBegin = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
 
                     If dblDepthEnd = c_MaxValue Then
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] >=" & CStr(dblDepthBegin) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                 Else
                     If dblDepthBegin <> 0 And dblDepthEnd <> c_MaxValue Then
 
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] >=" & CStr(dblDepthBegin) & " AND [" & gTDATA & "].[SampEndDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND [" & gTDATA & "].[SampEndDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthBegin = 0 Then
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthEnd = c_MaxValue Then
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] >=" & CStr(dblDepthBegin) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                 End If
 
@@ -480,23 +483,23 @@ Partial Public Class frmQueryMainNew2
                         ' Partial option: the sample only has to overlap the range. It ends at or
                         ' below the top and begins at or above the bottom. With a range of 2 to 5,
                         ' a sample from 4 to 8 is kept here but dropped by the whole-section test.
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] >=" & CStr(dblDepthBegin) & " AND [" & gTDATA & "].[SampBegDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND [" & gTDATA & "].[SampBegDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthBegin = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampBegDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthEnd = c_MaxValue Then
-                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] >=" & CStr(dblDepthBegin) & ")"
+                        QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[SampEndDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                 Else
                     If dblDepthBegin <> 0 And dblDepthEnd <> c_MaxValue Then
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] >=" & CStr(dblDepthBegin) & " AND [" & gTDATA & "].[SampBegDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND [" & gTDATA & "].[SampBegDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthBegin = 0 Then
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] <=" & CStr(dblDepthEnd) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampBegDepth] <=" & dblDepthEnd.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     If dblDepthEnd = c_MaxValue Then
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] >=" & CStr(dblDepthBegin) & ")"
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[SampEndDepth] >=" & dblDepthBegin.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                 End If
             End If
