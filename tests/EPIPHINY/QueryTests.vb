@@ -510,6 +510,24 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>A numeric maximum typed as the user's culture writes it (German "2,5") keeps the results up to 2.5.</summary>
+    <Fact>
+    Public Sub QueryWindow_NumericMaxInTheUsersCulture()
+        MakeDataset("NumMax")
+        Dim objCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Ctl(frmQuery, "txtSetNumMax").Text = "2,5"
+                Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
+                Assert.Equal(2, CType(Ctl(ResultWindows().Single(), "DataGridView1"), DataGridView).Rows.Count)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = objCulture
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Several values picked in the field's value list (double click on its name) become a
     ''' "Multiple Selection"; flagging it keeps only the results with one of those values.

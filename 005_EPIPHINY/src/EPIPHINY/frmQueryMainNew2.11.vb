@@ -46,9 +46,9 @@ Partial Public Class frmQueryMainNew2
                 Try
                     pDbl_Max = CDbl(txtSetNumMax.Text)
                     If Len(QueryCurrent.SQL_Where) = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] <=" & pDbl_Max
+                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] <=" & pDbl_Max.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Else
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] <=" & pDbl_Max
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] <=" & pDbl_Max.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Catch eee As Exception
                     ErrorProvider1.SetError(txtSetNumMax, "Please input a valid number.")
@@ -59,9 +59,9 @@ Partial Public Class frmQueryMainNew2
                 Try
                     pDbl_Min = CDbl(txtSetNumMin.Text)
                     If Len(QueryCurrent.SQL_Where) = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & pDbl_Min
+                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & pDbl_Min.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Else
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & pDbl_Min
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & pDbl_Min.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Catch eee As Exception
                     ErrorProvider1.SetError(txtSetNumMin, "Please input a valid number.")
@@ -82,9 +82,9 @@ Partial Public Class frmQueryMainNew2
                 Try
                     pDbl_Max = CDbl(txtSetGrapMax.Text)
                     If Len(QueryCurrent.SQL_Where) = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] <=" & pDbl_Max
+                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] <=" & pDbl_Max.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Else
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] <=" & pDbl_Max
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] <=" & pDbl_Max.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Catch eee As Exception
                     ErrorProvider1.SetError(txtSetGrapMax, "Please input a valid number.")
@@ -95,9 +95,9 @@ Partial Public Class frmQueryMainNew2
                 Try
                     pDbl_Min = CDbl(txtSetGrapMin.Text)
                     If Len(QueryCurrent.SQL_Where) = 0 Then
-                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & pDbl_Min
+                        QueryCurrent.SQL_Where = " WHERE [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & pDbl_Min.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     Else
-                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & pDbl_Min
+                        QueryCurrent.SQL_Where = QueryCurrent.SQL_Where & " AND [" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & pDbl_Min.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     End If
                 Catch eee As Exception
                     ErrorProvider1.SetError(txtSetGrapMin, "Please input a valid number.")
@@ -391,7 +391,7 @@ Partial Public Class frmQueryMainNew2
 
             Exit Sub
         Finally
-
+            pOleDbConn.Dispose()
         End Try
 
     End Sub
@@ -461,7 +461,7 @@ Partial Public Class frmQueryMainNew2
 
             Exit Sub
         Finally
-
+            pOleDbConn.Dispose()
         End Try
 
     End Sub
@@ -533,7 +533,7 @@ Partial Public Class frmQueryMainNew2
 
             Exit Sub
         Finally
-
+            pOleDbConn.Dispose()
         End Try
 
     End Sub
