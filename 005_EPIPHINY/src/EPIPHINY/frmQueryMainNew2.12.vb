@@ -60,6 +60,7 @@ Partial Public Class frmQueryMainNew2
             MessageBox.Show(strMessage, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         Finally
+            objConn.Close()
         End Try
 
     End Sub
@@ -83,8 +84,11 @@ Partial Public Class frmQueryMainNew2
             ' message box. Once the table is dropped, it is not restored if the refill statement
             ' below fails.
             objCmd.CommandText = "DROP TABLE " + gTRESULT_Dynamic
-            objCmd.ExecuteNonQuery()
-            objConn.Close()
+            Try
+                objCmd.ExecuteNonQuery()
+            Finally
+                objConn.Close()
+            End Try
         End If
 
         objConn = New OleDbConnection
@@ -104,6 +108,7 @@ Partial Public Class frmQueryMainNew2
             Return False
 
         Finally
+            objConn.Close()
         End Try
 
     End Function
@@ -200,6 +205,7 @@ Partial Public Class frmQueryMainNew2
             Return True
 
         Catch myException As System.Exception
+            If objConn IsNot Nothing Then objConn.Dispose()
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
 
@@ -263,6 +269,8 @@ Partial Public Class frmQueryMainNew2
                 cboLocation.Items.Clear()
                 cboLocation.SelectedIndex = -1
                 cboLocation.Refresh()
+                objConn.Close()
+                objConn.Dispose()
                 Return False
             End If
 
@@ -292,6 +300,7 @@ Partial Public Class frmQueryMainNew2
             Return True
 
         Catch myException As System.Exception
+            If objConn IsNot Nothing Then objConn.Dispose()
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
 
