@@ -100,13 +100,14 @@ Partial Public Class frmQueryMainNew2
     Private Sub PopulateValidValueListComboxBasedWithInstantQuery(ByRef objGivenCombox As ComboBox, _
                                                               ByVal strGivenFieldName As String, _
                                                               Optional ByVal bonGivenAsMedium As Boolean = False)
+        Dim sqlSelectConn As OleDbConnection = Nothing
+        Dim sqlDataReader As OleDbDataReader = Nothing
         Try
             'Combo box as input
             'Field name as input
             'Output distinct value list into combox, and save in XML file. 
             Dim objDataAdapterSet As New OleDbDataAdapter
             Dim sqlSelectCmd As OleDbCommand
-            Dim sqlSelectConn As OleDbConnection
 
             Dim strConnString As String = GetConnectionString(MyProject)
             sqlSelectConn = New OleDbConnection(strConnString)
@@ -122,7 +123,7 @@ Partial Public Class frmQueryMainNew2
 
             sqlSelectConn.Open()
 
-            Dim sqlDataReader As OleDbDataReader = sqlSelectCmd.ExecuteReader()
+            sqlDataReader = sqlSelectCmd.ExecuteReader()
 
             If bonGivenAsMedium Then
                 ComboxPreHandling2(objGivenCombox)
@@ -184,6 +185,8 @@ Partial Public Class frmQueryMainNew2
         Catch ex As Exception
             MessageBox.Show("Field: " & strGivenFieldName & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
+            If sqlDataReader IsNot Nothing Then sqlDataReader.Close()
+            If sqlSelectConn IsNot Nothing Then sqlSelectConn.Close()
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
     End Sub
