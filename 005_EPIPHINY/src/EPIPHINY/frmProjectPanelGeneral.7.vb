@@ -494,27 +494,27 @@ Partial Public Class frmProjectPanelGeneral
             strSQLTitle = Me.treShowAll.SelectedNode.Text
             intFound = -1
 
-            ' Every entry loses UseAsCurrent. An entry is re-flagged only if systemFlag is set,
-            ' its type index is 1, and its name matches the node text exactly (case-sensitive). If
-            ' several entries match, all of them are flagged and the last one is used.
+            ' A match needs systemFlag set, type index 1 and a name equal to the node text,
+            ' case-sensitive. If several match, the last one is used. The flags are set only after
+            ' a match is found.
             For intTemp = 0 To aExistingSqlConnectionMeta.Count - 1
                 'Clear up the old and found new 
-                aExistingSqlConnectionMeta.Item(intTemp).UseAsCurrent = False
-
                 If Not aExistingSqlConnectionMeta.Item(intTemp).systemFlag OrElse _
                     aExistingSqlConnectionMeta.Item(intTemp).ConnectionTypeIndex <> 1 OrElse _
                     aExistingSqlConnectionMeta.Item(intTemp).ConnectionName <> strSQLTitle Then
                 Else
-                    aExistingSqlConnectionMeta.Item(intTemp).UseAsCurrent = True
                     intFound = intTemp
                 End If
             Next
 
-            ' On this exit the cleared flags stay in memory only. Nothing has been saved yet.
+            ' Nothing has been changed or saved yet, so the previous current entry keeps its flag.
             If intFound = -1 Then
                 MessageBox.Show("Selected SQL database is invalid, please remove it from the project list and try to link it back again.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
+            For intTemp = 0 To aExistingSqlConnectionMeta.Count - 1
+                aExistingSqlConnectionMeta.Item(intTemp).UseAsCurrent = (intTemp = intFound)
+            Next
 
             ' Once a SQL Server database is current, no Access dataset remains marked as default.
             For intTemp = 0 To aExistingDatasetMeta.Count - 1
