@@ -292,6 +292,26 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub PreferencesSavedOnCloseKeepTheTalneLioStartOption()
+        SetG("modSystem", "MyProject", NewProject("Heath"))
+        Config().DefaultWorkingOnFolder = NewFolder()
+        Config().DefaultWorklogFolder = NewFolder()
+        Config().DefaultTempFolder = NewFolder()
+        Config().PrintLogWhenExit = False
+        Config().RunTalneLioWhenEpiphinyStarts = True
+        Using objWatcher As New DialogWatcher("Yes"), frm As New frmPreference
+            frm.Show()
+            CType(Ctl(frm, "chkPrintLog"), CheckBox).Checked = True
+            frm.Close()
+        End Using
+        Config().RunTalneLioWhenEpiphinyStarts = False
+        Assert.True(M("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
+        Assert.True(Config().PrintLogWhenExit)
+        Assert.True(Config().RunTalneLioWhenEpiphinyStarts)
+        Config().PrintLogWhenExit = False
+    End Sub
+
+    <Fact>
     Public Sub ValidValueListGroupIsRecordedInTheShippedMeta()
         ' A project's valid value list meta starts as a copy of the shipped template (frmInitial's
         ' temporary project), and the valid value list panel records its groups in it.

@@ -107,6 +107,8 @@ Public Class frmPreference
             Dim bOld_Setup_Is_Same_As_New_Setup As Boolean
             Dim bMsg As DialogResult
             ClsOldPreference.ReadAllFromSystemDefault()
+            ' Keeps what the form does not show (the TalneLio start option); the rest is set below.
+            clsMyPreference.CopyFrom(ClsOldPreference)
             clsMyPreference.UserName = txtUserName.Text
             clsMyPreference.PathOfWorkingProject = txtWorkingPath.Text
             clsMyPreference.PathOfWorkLog = txtWorkLogFolder.Text
