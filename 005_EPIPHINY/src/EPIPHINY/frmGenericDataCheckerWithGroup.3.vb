@@ -678,6 +678,7 @@ Namespace EPIPHINY
             ' The current SQL is cleared so the grid is rebuilt from the user's setup selections.
             QueryCurrent.SQL_Clear()
             RefreshDataGridBasedOnUserSetups()
+            Me.tabQuery.Tag = CStr(datTimeStampWhenDataFromDBChanged)
           End If
 
         Else
