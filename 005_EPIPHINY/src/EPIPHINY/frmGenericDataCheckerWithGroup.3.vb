@@ -435,7 +435,12 @@ Namespace EPIPHINY
         LibTotalCount = aFieldValueVVLFromLib.Count
         LstFieldValueFromVVLLib.Items.Clear()
 
-        If LibTotalCount = 0 Then Exit Sub
+        If LibTotalCount = 0 Then
+          optShowAll_VVL.Text = " All (0)"
+          optShowM_VVL.Text = " Matched (0)"
+          optShowUM_VVL.Text = " Unmatched (0)"
+          Exit Sub
+        End If
         LibMatchedCount = 0
 
         For nIndex = 0 To LibTotalCount - 1
