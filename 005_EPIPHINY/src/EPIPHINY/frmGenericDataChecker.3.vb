@@ -223,7 +223,12 @@ Partial Public Class frmGenericDataChecker
         Dim objValiTestValue, objValiTestValue_Found As clsValidValueList
         Dim strValue, strValueFromLib As String
 
-        '**If either array list has no members, do nothing
+        '**If either array list has no members, do nothing (with no DB values the lib flags are cleared first)
+        If aFieldValueVVLFromDB.Count = 0 Then
+            For j = 0 To aFieldValueVVLFromLib.Count - 1
+                aFieldValueVVLFromLib(j).FieldFlag = False
+            Next
+        End If
         If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then Exit Sub
         intNumTotal1 = aFieldValueVVLFromDB.Count - 1
         intNumTotal2 = aFieldValueVVLFromLib.Count - 1
