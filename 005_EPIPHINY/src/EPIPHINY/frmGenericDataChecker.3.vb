@@ -448,7 +448,7 @@ Partial Public Class frmGenericDataChecker
             strWherePhase = ""
 
             ' Index 1 joins every stored filter with AND. For example, descriptions "X=1" and
-            ' "Y=2" give "(X=1) AND (Y=2)". An empty filter list gives an empty string.
+            ' "Y=2" give "(X=1) AND (Y=2)". An empty filter list returns False.
             If cboFilters.SelectedIndex = 1 Then   'More than one field filters
 
                 For lngTemp = 0 To aFieldValueFilters.Count - 1
@@ -458,6 +458,7 @@ Partial Public Class frmGenericDataChecker
                         strWherePhase = strWherePhase & " AND (" & aFieldValueFilters.Item(lngTemp).FieldDescription.ToString & ")"
                     End If
                 Next lngTemp
+                If Len(strWherePhase) = 0 Then Return False
 
             Else   'No field filters selected
 
