@@ -282,10 +282,9 @@ Partial Public Class frmGenericDataChecker
         Dim strDBTableName As String, strFieldName As String, strFieldValue As String
         Dim strConditionExp As String
 
-        ' Only the field selection is checked. With no value selected, the access below throws and
-        ' the Catch logs the error.
-        If cboSelectedFieldFromDB.SelectedIndex = -1 Then
-            InsertMessage("please select a valid Field", True)
+        ' Both a field and one of its values must be selected.
+        If cboSelectedFieldFromDB.SelectedIndex = -1 OrElse lstAllValuesFromDB.SelectedIndex = -1 Then
+            InsertMessage("please select a valid Field and its value", True)
             Exit Sub
         End If
 
