@@ -638,6 +638,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
                 ' .DBF name stays as written.
                 If bln8CharLimit Then
 
+                    If System.IO.File.Exists(str8) Then System.IO.File.Delete(str8)
                     System.IO.File.Move(strDestination_Tbale, str8)
 
                 End If
