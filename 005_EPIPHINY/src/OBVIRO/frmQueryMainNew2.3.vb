@@ -173,9 +173,9 @@ Partial Public Class frmQueryMainNew2
                     ' as a literal. For example, a limit of 0.5 with weight 2 gives ">=1".
                     dblFinalValue = dblValue * dblFactor
                     If Len(Me.QueryCurrent.SQL_Where) = 0 Then
-                        Me.QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & CStr(dblFinalValue) & ") "
+                        Me.QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & dblFinalValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & ") "
                     Else
-                        Me.QueryCurrent.SQL_Where = Me.QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & CStr(dblFinalValue) & ")"
+                        Me.QueryCurrent.SQL_Where = Me.QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(9) & "] >=" & dblFinalValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     CheckQueryParameterMediumWithLimits = "PASS"
                     Exit Function
@@ -204,9 +204,9 @@ Partial Public Class frmQueryMainNew2
                 Else
                     dblFinalValue = dblValue * dblFactor
                     If Len(Me.QueryCurrent.SQL_Where) = 0 Then
-                        Me.QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & CStr(dblFinalValue) & ") "
+                        Me.QueryCurrent.SQL_Where = " WHERE ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & dblFinalValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & ") "
                     Else
-                        Me.QueryCurrent.SQL_Where = Me.QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & CStr(dblFinalValue) & ")"
+                        Me.QueryCurrent.SQL_Where = Me.QueryCurrent.SQL_Where & " AND ([" & gTDATA & "].[" & astrReservedFieldTranslated_tData(10) & "] >=" & dblFinalValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
                     End If
                     CheckQueryParameterMediumWithLimits = "PASS"
                     Exit Function
