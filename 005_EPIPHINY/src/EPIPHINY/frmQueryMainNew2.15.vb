@@ -516,7 +516,7 @@ Partial Public Class frmQueryMainNew2
             ' Non-empty slots are joined in slot order, which is not insertion order once the
             ' buffer has wrapped. Each message is preceded by CRLF, so the copied text begins with
             ' a line break.
-            For intCount = 0 To UBound(strAllMsgs) - 1
+            For intCount = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(intCount)) > 0 Then
                     strTemp = strTemp + vbCrLf + strAllMsgs(intCount)
                 End If

@@ -127,7 +127,7 @@ Partial Public Class frmQueryResult
             strTodo = ""
             ' Non-empty messages are joined, each after a line break, so the copied text begins
             ' with a blank line.
-            For i = 0 To UBound(strAllMsgs) - 1
+            For i = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(i)) > 0 Then
                     strTodo = strTodo & vbCrLf & strAllMsgs(i)
                 End If
@@ -196,7 +196,7 @@ Partial Public Class frmQueryResult
             If e.StatusBarPanel Is stpMessage Then
                 If e.Clicks = 2 Then
                     strTodo = ""
-                    For i = 0 To UBound(strAllMsgs) - 1
+                    For i = 0 To UBound(strAllMsgs)
                         If Len(strAllMsgs(i)) > 0 Then
                             strTodo = strTodo & vbCrLf & strAllMsgs(i)
                         End If
