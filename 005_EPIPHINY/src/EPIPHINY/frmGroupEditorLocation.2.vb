@@ -539,10 +539,10 @@ Partial Public Class frmGroupEditorLocation
                             ' need to remove the previously added item from working on list, to sustain the original order
                             ' otherwise, when adding an earlier inserted item, it'll follow the request but will confuse the user.
                             aLocationWorkingOn.RemoveAt(iOriginalPosition)
+                            If iOriginalPosition < iInsertPlace Then iInsertPlace -= 1
                         End If
-                        ' Removing the old entry first shifts every later index down by one. When
-                        ' the old entry sits before iInsertPlace, the merged item lands one row
-                        ' lower than the selection.
+                        ' Removing the old entry first shifts every later index down by one, so
+                        ' iInsertPlace moves up with it when the old entry sits before it.
                         aLocationWorkingOn.Insert(iInsertPlace, objCurrentLocation)
                         WorkingOnGroupHasBeenChanged = True
                         j = j + 1 'how many items added
