@@ -338,10 +338,9 @@ Partial Public Class frmGroupEditorLocation
             End If
 
 
-            ' The prompt is only shown when the selection is strictly between the first and last
-            ' library items. With the first or last item selected, or none, the search starts at
-            ' 0.
-            If lstSource.SelectedIndex > 0 And lstSource.SelectedIndex < lstSource.Items.Count - 1 Then
+            ' The prompt is only shown when the selection is before the last library item. With
+            ' the last item selected, or none, the search starts at 0.
+            If lstSource.SelectedIndex >= 0 And lstSource.SelectedIndex < lstSource.Items.Count - 1 Then
                 Dim Dr As DialogResult
                 Dr = MessageBox.Show("Start from top?", "Searching", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If Dr = Windows.Forms.DialogResult.No Then
@@ -438,8 +437,8 @@ Partial Public Class frmGroupEditorLocation
             ODBCdlg.WorkingOn = "Delete Location group: " & WorkingOnGroupPath
             ODBCdlg.Source = " from list: " & modSystem.MyProject.MetaLocationTemplate
 
+            ODBCdlg.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group Then
-                ODBCdlg.DeleteAsFile = blnDeleteAsFile
                 ODBCdlg.ShowDialog()
             End If
             If ODBCdlg.ConfirmedDelete Then
@@ -447,13 +446,6 @@ Partial Public Class frmGroupEditorLocation
                 blnDeleteAsFile = ODBCdlg.DeleteAsFile
             Else
                 Exit Sub
-            End If
-            ' The file is deleted before the group is taken out of the meta list, so if
-            ' RemoveGroupFromMetaList fails, the file is already gone.
-            If blnDeleteAsFile Then
-                If File.Exists(WorkingOnGroupPath) Then
-                    File.Delete(WorkingOnGroupPath)
-                End If
             End If
             ' -1 means no group index has been returned yet. The combo boxes are only changed when
             ' RemoveGroupFromMetaList sets a real index.
@@ -465,7 +457,12 @@ Partial Public Class frmGroupEditorLocation
             If RemoveGroupFromMetaList("LocationListMeta", WorkingOnGroupPath, aLocationGroupMeta, modSystem.MyProject.MetaLocationTemplate, WorkingOnItem_Out) Then
 
                 If WorkingOnItem_Out <> -1 Then
-
+                    ' The file is removed only after the meta list has been updated.
+                    If blnDeleteAsFile Then
+                        If File.Exists(WorkingOnGroupPath) Then
+                            File.Delete(WorkingOnGroupPath)
+                        End If
+                    End If
                     WorkingOnGroupHasBeenChanged = False
                     WorkingOnItemChangedByUserInput = False
 
