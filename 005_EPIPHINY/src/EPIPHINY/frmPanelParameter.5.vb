@@ -315,8 +315,8 @@ Partial Public Class frmPanelParameter
             frmDelete.ConfirmedDelete = True
             frmDelete.WorkingOn = "Delete parameter group: " & treShowAll.SelectedNode.Text
             frmDelete.Source = " from list: " & treShowAll.SelectedNode.Parent.Text
+            frmDelete.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group = True Then
-                frmDelete.DeleteAsFile = blnDeleteAsFile
                 frmDelete.ShowDialog()
             End If
 
