@@ -1040,8 +1040,8 @@ Public Class frmPanelValidValueList
             dlg.WorkingOn = "Delete ValidValueList group: " & treShowAll.SelectedNode.Text
             dlg.Source = " from list: " & treShowAll.SelectedNode.Parent.Text
 
+            dlg.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group = True Then
-                dlg.DeleteAsFile = blnDeleteAsFile
                 dlg.ShowDialog()
             End If
 
