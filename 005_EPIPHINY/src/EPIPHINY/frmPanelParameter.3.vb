@@ -526,6 +526,7 @@ Partial Public Class frmPanelParameter
         Try
             sGroupListName = treShowAll.SelectedNode.Text  ' GroupListName
             sGroupListPath = treShowAll.SelectedNode.Tag.ToString  ' GroupListPath
+            iSelectedItem = -1
 
             ' get the list number of groupList meta
             For iIndexGroupList = 0 To aGroupListMeta.Count - 1 Step 1
@@ -536,7 +537,7 @@ Partial Public Class frmPanelParameter
             Next
 
             ' If the group is already at the bottom
-            If iSelectedItem = aGroupListMeta.Count - 1 Then
+            If iSelectedItem = -1 OrElse iSelectedItem = aGroupListMeta.Count - 1 Then
                 Exit Sub
             End If
 

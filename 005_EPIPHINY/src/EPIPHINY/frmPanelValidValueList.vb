@@ -530,6 +530,7 @@ Public Class frmPanelValidValueList
             Dim GroupPath As String
             Dim aValidValueGroup As ArrayList
 
+            j = -1
             GroupListName = treShowAll.SelectedNode.Text
             GroupPath = treShowAll.SelectedNode.Tag.ToString
             For i = 0 To aGroupListMeta.Count - 1
@@ -539,7 +540,7 @@ Public Class frmPanelValidValueList
                     Exit For
                 End If
             Next
-            If j = aGroupListMeta.Count - 1 Then
+            If j = -1 OrElse j = aGroupListMeta.Count - 1 Then
                 Exit Sub
             End If
             objGrpList = New EltaTix.clsGeneralGroup
