@@ -83,7 +83,7 @@ Partial Public Class frmPanelParameter
                         treShowAll.SelectedNode.Text = aAllParameterGroupList.Item(intAttributeGroupIndex).Item(intAttributeIndex).ToString
                         Dim objlogItem As New clsLogItem
                         objlogItem.LogType = "Parameter Group Management"
-                        objlogItem.LogEvent = "Parameter (" + strSourceName + ") is removed from Parameter Group (" + strGourpName + ")."
+                        objlogItem.LogEvent = "Parameter (" + strSourceName + ") is updated in Parameter Group (" + strGourpName + ")."
                         objlogItem.LogLink = strGroupIDName
                         InsertLogItem(objlogItem)
                     End If
