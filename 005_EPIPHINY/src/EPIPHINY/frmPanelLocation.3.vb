@@ -434,10 +434,10 @@ Partial Public Class frmPanelLocation
             Else
                 MyProject.MetaLocationTemplate = _strMeta
                 RefreshLocationTreeNode(False, True)
+                Exit Sub
             End If
 
-            ' The log is written on both branches. After a failed load, the first path shown is
-            ' the restored one.
+            ' The log is written only after the new set loads.
             Dim _objLog As New clsLogItem
             _objLog.LogType = "Location Group Management"
             _objLog.LogEvent = "Location Groups were switched to another set: " & MyProject.MetaLocationTemplate
