@@ -194,11 +194,10 @@ Public Class frmClipBoard
 
                     If SaveParameterGroupSingle(arrayList, True, strGroupPath, objGroup, False) Then
                         Call frmMyDataMain.InsertMessage("Group saved as: " & strGroupPath, False)
-                    End If
 
-                    ' blnLastGroupSaved follows only the result of adding the group to the group
-                    ' list, not whether the file itself was written.
-                    If InsertAndSaveSingleGroupListToMeta("ParameterListMeta", objGroup, MyProject.MetaParameterTemplate) = True Then blnLastGroupSaved = True
+                        ' The group is added to the group list only when its file was written.
+                        If InsertAndSaveSingleGroupListToMeta("ParameterListMeta", objGroup, MyProject.MetaParameterTemplate) = True Then blnLastGroupSaved = True
+                    End If
                 Case 1
 
                     For intListBoxIndex = 0 To lstPossibleItem.Items.Count - 1
@@ -209,9 +208,8 @@ Public Class frmClipBoard
 
                     If SaveLocationGroupSingle(arrayList, True, strGroupPath, objGroup, False) Then
                         Call frmMyDataMain.InsertMessage("Group saved as: " & strGroupPath, False)
+                        If InsertAndSaveSingleGroupListToMeta("LocationListMeta", objGroup, MyProject.MetaLocationTemplate) = True Then blnLastGroupSaved = True
                     End If
-
-                    If InsertAndSaveSingleGroupListToMeta("LocationListMeta", objGroup, MyProject.MetaLocationTemplate) = True Then blnLastGroupSaved = True
             End Select
 
             ' A window opened as a dialog leaves follow-up to its opener; otherwise the main form
