@@ -762,6 +762,8 @@ Public Class frmEditParameterItem
     End Sub
 
     Private Sub lnkDatabase_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDatabase.LinkClicked
+        Dim strSavedConnPath As String = Nothing
+        Dim blnConnPathSaved As Boolean = False
         Try
             Dim intJ As Integer
             Dim strMessage As String
@@ -769,6 +771,8 @@ Public Class frmEditParameterItem
             Dim strFullMsg As String
 
             If UserPreSelectedDatasetsCollection.Count = 0 OrElse chklstAllDatabase.Items.Count = 0 Then Exit Sub
+            strSavedConnPath = g_objConnString.ConnectionFilePath
+            blnConnPathSaved = True
             chklstAllDatabase.Items.Clear()
             strPath = ""
             strFullMsg = ""
@@ -777,7 +781,7 @@ Public Class frmEditParameterItem
             Me.Cursor = Cursors.WaitCursor
             For intJ = 0 To UserPreSelectedDatasetsCollection.Count - 1
                 ' The global connection path must point at each dataset before
-                ' DatasetContainsParameter runs. After the loop it is left on the last dataset.
+                ' DatasetContainsParameter runs. It is put back once the search ends.
                 g_objConnString.ConnectionFilePath = UserPreSelectedDatasetsCollection.Item(intJ).DatasetPath
                 strPath = ""
                 strMessage = "Searching " & UserPreSelectedParameter.ParameterName.ToString & " at dataset " & UserPreSelectedDatasetsCollection.Item(intJ).DatasetName.ToString
@@ -809,6 +813,9 @@ Public Class frmEditParameterItem
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If blnConnPathSaved Then
+                g_objConnString.ConnectionFilePath = strSavedConnPath
+            End If
             Me.Cursor = Cursors.Default
         End Try
     End Sub
