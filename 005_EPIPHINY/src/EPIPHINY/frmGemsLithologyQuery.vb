@@ -233,9 +233,9 @@ Public Class frmGemsLithologyQuery
     ''' names may be passed. NULL values are excluded, but empty strings are kept as items.
     ''' </summary>
     Private Sub PopulateComboBoxFromTable(ByVal strGivenTableName As String, ByVal strGivenFieldName As String, ByRef objGivenComboBox As System.Windows.Forms.ComboBox, Optional ByRef objAnotherGivenComboBox As System.Windows.Forms.ComboBox = Nothing)
+        Dim cnConnection As OleDbConnection = Nothing
         Try
             Dim strSQL As String = "SELECT DISTINCT " & strGivenFieldName & " FROM " & strGivenTableName & " WHERE (QAFlag = '' or QAFlag is NULL) AND " & strGivenFieldName & " IS NOT NULL  ORDER BY " & strGivenFieldName
-            Dim cnConnection As OleDbConnection
             cnConnection = New OleDbConnection(strConnection)
             cnConnection.Open()
             ' The drop-down queries borrow the shared adapter that also backs the grid, so this
@@ -291,6 +291,7 @@ Public Class frmGemsLithologyQuery
             cnConnection.Close()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cnConnection IsNot Nothing Then cnConnection.Close()
         End Try
 
     End Sub
@@ -373,10 +374,10 @@ Public Class frmGemsLithologyQuery
     ''' caller then reports an invalid site group.
     ''' </summary>
     Private Function ResetTableBoringLogWithUserSiteGroup(ByVal strGivenTableName As String, ByVal strGivenFieldName As String) As Boolean
+        Dim cnConnection As OleDbConnection = Nothing
         Try
             Dim strSQL As String = "SELECT ID, " & strGivenFieldName & ", QAFlag FROM " & strGivenTableName & " ORDER BY " & strGivenFieldName
             Dim adpResultTable As New OleDb.OleDbDataAdapter
-            Dim cnConnection As OleDbConnection
             cnConnection = New OleDbConnection(strConnection)
             cnConnection.Open()
             adpResultTable.SelectCommand = New OleDbCommand(strSQL, cnConnection)
@@ -440,6 +441,7 @@ Public Class frmGemsLithologyQuery
             Exit Try
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cnConnection IsNot Nothing Then cnConnection.Close()
             ResetTableBoringLogWithUserSiteGroup = False
         End Try
     End Function
@@ -493,9 +495,9 @@ Public Class frmGemsLithologyQuery
     ''' Shows every row visible under the current site group, ordered by site, type and depth.
     ''' </summary>
     Private Sub RefreshDataGridWithNoFilters()
+        Dim cnConnection As OleDbConnection = Nothing
         Try
             Dim strSQL As String = "SELECT * FROM tBoringLog  WHERE tBoringLog.QAFlag = '' or tBoringLog.QAFlag is NULL  ORDER BY tBoringLog.SiteID, tBoringLog.Type, tBoringLog.LayerTop, tBoringLog.LayerBottom"
-            Dim cnConnection As OleDbConnection
             cnConnection = New OleDbConnection(strConnection)
             cnConnection.Open()
             adpCurrentQueryResult.SelectCommand = New OleDbCommand(strSQL, cnConnection)
@@ -526,6 +528,7 @@ Public Class frmGemsLithologyQuery
             Exit Try
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If cnConnection IsNot Nothing Then cnConnection.Close()
         End Try
     End Sub
 
