@@ -1421,7 +1421,7 @@ Public Class frmGemsGeology
 
             ' Joins stored messages in slot order and skips empty slots. After wrapping, slot
             ' order is not time order.
-            For intCounter = 0 To UBound(strAllMsgs) - 1
+            For intCounter = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(intCounter)) > 0 Then
                     strClipBoardText = strClipBoardText & vbCrLf & strAllMsgs(intCounter)
                 End If
