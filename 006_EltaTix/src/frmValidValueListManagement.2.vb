@@ -382,7 +382,7 @@ Partial Public Class frmValidValueListManagement
             ' Messages are joined in slot order, so after the buffer wraps the text is not in the
             ' order they were added. Empty slots are skipped, and each message is preceded by CR
             ' LF, so the copied text starts with a line break.
-            For i = 0 To UBound(Me.strAllMsgs) - 1
+            For i = 0 To UBound(Me.strAllMsgs)
                 If Len(Me.strAllMsgs(i)) > 0 Then
                     strMsg = strMsg + ChrW(13) + ChrW(10) + Me.strAllMsgs(i)
                 End If

@@ -363,7 +363,7 @@ Partial Public Class frmFieldMatching
             strMsg = ""
             ' Empty slots are skipped. Each message is prefixed with a newline, so the copied text
             ' starts with one.
-            For intI = 0 To UBound(strAllMsgs) - 1
+            For intI = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(intI)) > 0 Then
                     strMsg = strMsg & vbNewLine & strAllMsgs(intI)
                 End If

@@ -494,10 +494,8 @@ Partial Public Class frmReport_General
         Dim i As Integer, strAll As String
         Try
             strAll = ""
-            ' The loop stops at UBound - 1, so the last array element is never copied. With UBound
-            ' 5, only indices 0 to 4 are read. Empty messages are skipped, and the text begins
-            ' with a line break.
-            For i = 0 To UBound(strAllMsgs) - 1
+            ' Empty messages are skipped, and the text begins with a line break.
+            For i = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(i)) > 0 Then
                     strAll = strAll & vbNewLine & strAllMsgs(i)
                 End If

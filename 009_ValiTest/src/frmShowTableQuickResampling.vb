@@ -562,7 +562,7 @@ Private Sub StatusBar1_PanelClick(ByVal sender As Object, _
         ' with empty slots skipped.
         If e.Clicks = 2 Then
             Dim strAllMessages As String = ""
-            For Iloopindex As Integer = 0 To UBound(strAllMsgs) - 1 Step 1
+            For Iloopindex As Integer = 0 To UBound(strAllMsgs) Step 1
                 If Len(strAllMsgs(Iloopindex)) > 0 Then strAllMessages = strAllMessages & vbNewLine & strAllMsgs(Iloopindex)
             Next
             Clipboard.SetDataObject(strAllMessages)

@@ -505,7 +505,7 @@ Partial Public Class frmGroupEditorLocation
 
             ' Each non-empty message is preceded by CR LF, so the copied text starts with a line
             ' break, and empty slots are skipped.
-            For X = 0 To UBound(strAllMsgs) - 1
+            For X = 0 To UBound(strAllMsgs)
                 If VB.Len(strAllMsgs(X)) > 0 Then
                     strMsg = strMsg & ControlChars.CrLf & strAllMsgs(X)
                 End If

@@ -175,7 +175,7 @@ Public Class frmQueryCalculation
             ' A double-click on the message panel copies the stored history to the clipboard.
             If e.Clicks = 2 Then
                 strConsolidatedMsg = ""
-                For intIndex = 0 To UBound(strAllMsgs) - 1
+                For intIndex = 0 To UBound(strAllMsgs)
                     If Len(strAllMsgs(intIndex)) > 0 Then
                         ' Every message, including the first, is preceded by a line break, so the
                         ' copied text starts with one.

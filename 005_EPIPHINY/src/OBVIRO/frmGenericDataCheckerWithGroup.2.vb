@@ -551,7 +551,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
         Try
             strText = ""
-            For intLoop = 0 To UBound(strAllMsgs) - 1
+            For intLoop = 0 To UBound(strAllMsgs)
                 ' Empty entries are skipped, and each message is preceded by a newline, so the
                 ' copied text starts with a line break.
                 If Len(strAllMsgs(intLoop)) > 0 Then strText = strText & ControlChars.NewLine & strAllMsgs(intLoop)

@@ -614,7 +614,7 @@ Public Class frmTrendsAnalysis_Temp
         Try
             Dim i As Integer
             Dim strAllStatusMessage As String = ""
-            For i = 0 To UBound(strAllMsgs) - 1
+            For i = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(i)) > 0 Then
                     strAllStatusMessage = strAllStatusMessage & vbNewLine & strAllMsgs(i) ' all message always starts at the first line
                 End If
