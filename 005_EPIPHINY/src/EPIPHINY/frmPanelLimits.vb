@@ -941,8 +941,8 @@ Public Class frmPanelLimits
             aDeleteGroupTest.WorkingOn = "Delete regulation (Limits): " & treShowAll.SelectedNode.Text
             aDeleteGroupTest.Source = " from regulation base."
 
+            aDeleteGroupTest.DeleteAsFile = blnDeleteAsFile
             If Me.blnAskBeforeDelete = True Then
-                aDeleteGroupTest.DeleteAsFile = blnDeleteAsFile
                 aDeleteGroupTest.ShowDialog()
             End If
 

@@ -130,8 +130,8 @@ Partial Public Class frmQueryMainNew2
             fDelete.WorkingOn = "Delete Location group (" & strGroupName & "): " & strGroupPath
             fDelete.Source = " from list: " & MyProject.MetaLocationTemplate
 
+            fDelete.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group = True Then
-                fDelete.DeleteAsFile = blnDeleteAsFile
                 fDelete.ShowDialog()
             End If
 
