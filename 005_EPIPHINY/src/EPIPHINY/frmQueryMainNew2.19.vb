@@ -302,16 +302,16 @@ Partial Public Class frmQueryMainNew2
                         aTemplate.UITemplateAsDefault = False
                         aTemplate.UISystemFlag = False
 
-                        ' The entry is shown in the combo only if it was saved to the list file.
-                        ' The log entry below is written either way.
+                        ' The entry is shown in the combo and logged only if it was saved to the
+                        ' list file.
                         If InsertAndSaveMetaQueryUICollection(aTemplate, MyProject.MetaUIQueryTemplate) Then
                             cboQueryTemplate.Items.Add(aTemplate)
-                        End If
 
-                        Dim aLogItem As New clsLogItem
-                        aLogItem.LogType = "User Interface"
-                        aLogItem.LogEvent = "Query Template was added: " & strFilePath
-                        InsertLogItem(aLogItem)
+                            Dim aLogItem As New clsLogItem
+                            aLogItem.LogType = "User Interface"
+                            aLogItem.LogEvent = "Query Template was added: " & strFilePath
+                            InsertLogItem(aLogItem)
+                        End If
                     Catch ex As Exception
 
                     End Try
@@ -447,11 +447,11 @@ Partial Public Class frmQueryMainNew2
                     aForm2.UISystemFlag = False
                     If InsertAndSaveMetaQueryUICollection(aForm2, MyProject.MetaUIQueryTemplate) Then
                         cboQueryTemplate.Items.Add(aForm2)
+                        Dim aLogItem2 As New clsLogItem
+                        aLogItem2.LogType = "User Interface"
+                        aLogItem2.LogEvent = "Query Template was added: " & strFilePath
+                        InsertLogItem(aLogItem2)
                     End If
-                    Dim aLogItem2 As New clsLogItem
-                    aLogItem2.LogType = "User Interface"
-                    aLogItem2.LogEvent = "Query Template was added: " & strFilePath
-                    InsertLogItem(aLogItem2)
                 End If
             End If
         Catch ex As Exception
