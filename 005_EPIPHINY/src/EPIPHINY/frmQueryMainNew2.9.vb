@@ -143,13 +143,6 @@ Partial Public Class frmQueryMainNew2
                 Exit Sub
             End If
 
-            'delete group xml
-            If blnDeleteAsFile = True Then
-                If System.IO.File.Exists(strGroupPath) = True Then
-                    System.IO.File.Delete(strGroupPath)
-                End If
-            End If
-
             intRet = -1
             ' The index is captured before the meta list is changed, and it is used to remove the
             ' matching combo item.
@@ -157,6 +150,12 @@ Partial Public Class frmQueryMainNew2
 
             'remove the group from the location meta list
             If RemoveGroupFromMetaList("LocationListMeta", strGroupPath, aLocationGroupList, MyProject.MetaLocationTemplate, intRet) = True Then
+                'delete group xml, only after the meta list has been updated
+                If blnDeleteAsFile = True Then
+                    If System.IO.File.Exists(strGroupPath) = True Then
+                        System.IO.File.Delete(strGroupPath)
+                    End If
+                End If
                 ' intRet stays -1 when the group was not removed from the meta list. The combo and
                 ' queries are then left unchanged.
                 If intRet <> -1 Then
