@@ -1058,17 +1058,6 @@ Public Class frmPanelValidValueList
             TempString = treShowAll.SelectedNode.Text
             TempPath = treShowAll.SelectedNode.Tag.ToString
             j = -1
-            If blnDeleteAsFile = True Then
-                ' Deleting the file has its own handler, so a file that cannot be removed still
-                ' leaves the group to be taken out of the meta list.
-                Try
-                    If System.IO.File.Exists(TempPath) Then
-                        System.IO.File.Delete(TempPath)
-                    End If
-                Catch ex As System.Exception
-                    MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End Try
-            End If
             For i = 0 To aGroupListMeta.Count - 1
                 If aGroupListMeta.Item(i).GroupListName = TempString _
                 And aGroupListMeta.Item(i).GroupListPath.ToString = TempPath Then
@@ -1079,11 +1068,28 @@ Public Class frmPanelValidValueList
 
             ' The tree node is removed only after the shortened meta list has been saved.
             If j <> -1 Then
+                Dim oRemovedMeta As Object = aGroupListMeta.Item(j)
+                Dim oRemovedList As Object = aAllValidValueListGroupList.Item(j)
                 aGroupListMeta.RemoveAt(j)
                 aAllValidValueListGroupList.RemoveAt(j)
                 If SaveGeneralGroupMeta("ValidValueListMeta", aGroupListMeta, Epiphiny.MyProject.MetaValidValueListTemplate) Then
                     treShowAll.SelectedNode.Remove()
+                Else
+                    aGroupListMeta.Insert(j, oRemovedMeta)
+                    aAllValidValueListGroupList.Insert(j, oRemovedList)
+                    Exit Sub
                 End If
+            End If
+            If blnDeleteAsFile = True Then
+                ' The file goes only after the meta list is saved. Deleting it has its own
+                ' handler, so a file that cannot be removed is only reported.
+                Try
+                    If System.IO.File.Exists(TempPath) Then
+                        System.IO.File.Delete(TempPath)
+                    End If
+                Catch ex As System.Exception
+                    MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
             End If
             dlg.Dispose()
 
