@@ -336,7 +336,11 @@ Public Class frmSQLServer
                 If objTempAction.SaveCurrentAsTemplate_Connection(Me.FinalSqlCollection, False, strTemplatePath) Then
                     Call PopulateComboBox()
 
-                    Me.cboQuickLink_SQL.SelectedIndex = objCurrentIndex - 1
+                    If objCurrentIndex = -1 Then
+                        CleanAllTextBoxForSQLServer()
+                    Else
+                        Me.cboQuickLink_SQL.SelectedIndex = objCurrentIndex - 1
+                    End If
 
                 End If
             End If

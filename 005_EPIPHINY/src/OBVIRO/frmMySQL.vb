@@ -336,7 +336,11 @@ Public Class frmMySQL
                     PopulateComboBox()
                     ' This selects the entry above the removed one. Removing the first entry gives
                     ' -1, which leaves nothing selected.
-                    cboQuickLink_MySQL.SelectedIndex = intComboBoxIndex - 1
+                    If intComboBoxIndex = -1 Then
+                        CleanAllTextBoxForSQLServer()
+                    Else
+                        cboQuickLink_MySQL.SelectedIndex = intComboBoxIndex - 1
+                    End If
                 End If
             End If
 
