@@ -30,6 +30,17 @@ Public Class DataTests
         Return objProject
     End Function
 
+    ''' <summary>A valid-value list file made from the shipped template, holding the given values
+    ''' of tData's field, as SaveValidValueListCollection writes them.</summary>
+    Private Shared Sub NewValidValueList(ByVal strList As String, ByVal strField As String, ByVal ParamArray aValues() As String)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+        Dim aList As New ArrayList
+        For Each strValue As String In aValues
+            aList.Add(New EltaTix.clsValidValueList("tData", strField, "Text", strValue, "", False))
+        Next
+        Assert.True(New EltaTix.clsGeneralTemplateFileOperation().SaveValidValueListCollection(aList, False, strList))
+    End Sub
+
     ''' <summary>The project's new Access dataset made from Demo.mdb and normalised, with the given
     ''' (location, parameter, result) rows.</summary>
     Private Shared Function NewDataset(ByVal ParamArray aRows()() As String) As String
@@ -997,11 +1008,8 @@ Public Class DataTests
     Public Sub ValidValueListPanelEditsAGroupInTheEditor()
         Dim objProject As clsEpiphinyProject = NewProject()
         Dim strList As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Units.xml")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+        NewValidValueList(strList, "Units", "mg/L", "ug/L")
         Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
-        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
-            New EltaTix.clsValidValueList("tData", "Units", "Text", "mg/L", "", False),
-            New EltaTix.clsValidValueList("tData", "Units", "Text", "ug/L", "", False)}, False, strList))
         Dim objGroup As New EltaTix.clsGeneralGroup
         objGroup.GroupListName = "Units"
         objGroup.GroupListPath = strList
@@ -1046,11 +1054,9 @@ Public Class DataTests
     <Fact>
     Public Sub ValidValueListGroupDeletedLeavesTheOthersValues()
         Dim objProject As clsEpiphinyProject = NewProject()
-        Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
         For Each strName As String In {"Units", "Flags"}
             Dim strList As String = Path.Combine(objProject.DirectoryOfProjectCurrent, strName & ".xml")
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
-            Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {New EltaTix.clsValidValueList("tData", strName, "Text", strName & "-1", "", False)}, False, strList))
+            NewValidValueList(strList, strName, strName & "-1")
             Dim objGroup As New EltaTix.clsGeneralGroup
             objGroup.GroupListName = strName
             objGroup.GroupListPath = strList
@@ -1508,11 +1514,8 @@ Public Class DataTests
     Public Sub ValidValueListEditorSavesEachValueOnce()
         Dim objProject As clsEpiphinyProject = NewProject()
         Dim strList As String = Path.Combine(objProject.DirectoryOfMetaUI, "Units.xml")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates", "ValidValueListTemplate.xml"), strList)
+        NewValidValueList(strList, "Units", "mg/L", "ug/L")
         Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
-        Assert.True(objOps.SaveValidValueListCollection(New ArrayList From {
-            New EltaTix.clsValidValueList("tData", "Units", "Text", "mg/L", "", False),
-            New EltaTix.clsValidValueList("tData", "Units", "Text", "ug/L", "", False)}, False, strList))
         Using frm As New frmDataTableFiledValidValueEditor, objWatcher As New DialogWatcher
             frm.InitilialSelection = New EltaTix.clsVVLTemplateFile(strList)
             frm.InitilialSelection.SelectedTableName = "tData"

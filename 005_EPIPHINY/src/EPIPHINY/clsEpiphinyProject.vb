@@ -739,6 +739,37 @@ Public Class clsEpiphinyProject
 
 	End Sub
 
+	''' <summary>
+	''' Reads the selected database's type from the project row, and for a server type its
+	''' database, server and connection template; used when a project is opened and when it has moved.
+	''' </summary>
+	Private Sub ReadSelectedDatabaseType(ByVal objGivenTable As DataTable, ByVal objGivenRow As DataRow)
+		Me.ProjectCurrentSelectedSqlDB.InitializeAll()
+		' Files saved without this column load as type 0, the Access layout. A non-numeric
+		' value makes CInt throw, which gives error level 3. An out-of-range number is
+		' stored as -1 by the property setter.
+		If objGivenTable.Columns.Contains("ProjectCurrentSelectedDBTypeIndex") = True Then
+			Me.ProjectCurrentSelectedDBTypeIndex = CInt(objGivenRow("ProjectCurrentSelectedDBTypeIndex").ToString)
+			Me.ProjectCurrentSelectedSqlDB.ConnectionTypeIndex = Me.ProjectCurrentSelectedDBTypeIndex
+		Else
+			Me.ProjectCurrentSelectedDBTypeIndex = 0
+		End If
+
+		' Only types 1 to 3 carry server details. Index 0 (Access) and -1 (out of range)
+		' skip the split and the template read.
+		If Me.ProjectCurrentSelectedDBTypeIndex > 0 Then
+			' For server types the stored DB value is read as "database@server" and split
+			' at the first "@". "Samples@HOST1" gives DatabaseName "Samples" and
+			' ServerName "HOST1". A value with no "@" gives Mid a length of -1, which
+			' throws and ends in the caller's Catch with error level 3.
+			Me.ProjectCurrentSelectedSqlDB.DatabaseName = Mid(Me.ProjectCurrentSelectedDB, 1, InStr(Me.ProjectCurrentSelectedDB, "@") - 1)
+			Me.ProjectCurrentSelectedSqlDB.ServerName = Mid(Me.ProjectCurrentSelectedDB, InStr(Me.ProjectCurrentSelectedDB, "@") + 1)
+
+			Dim objTemplateAction As New EltaTix.clsTemplateActions
+			objTemplateAction.PopulateConnectionByReadTemplate(Me.DirectoryOfMetaDataset, Me.ProjectCurrentSelectedSqlDB)
+		End If
+	End Sub
+
 	Public Function ReadFromEpiFile(ByVal strGivenEpiPath As String, ByRef intReturnErrorLevel As Integer) As Boolean
 
 		If Not File.Exists(strGivenEpiPath) Then
@@ -812,30 +843,7 @@ Public Class clsEpiphinyProject
 				Me.ProjectTemplatePath = objXMLRow("ProjectTemplatePath").ToString
 
 				Me.ProjectCurrentSelectedDB = objXMLRow("ProjectCurrentSelectedDB").ToString
-				Me.ProjectCurrentSelectedSqlDB.InitializeAll()
-				' Files saved without this column load as type 0, the Access layout. A non-numeric
-				' value makes CInt throw, which gives error level 3. An out-of-range number is
-				' stored as -1 by the property setter.
-				If objEpiphinyProjectTable.Columns.Contains("ProjectCurrentSelectedDBTypeIndex") = True Then
-					Me.ProjectCurrentSelectedDBTypeIndex = CInt(objXMLRow("ProjectCurrentSelectedDBTypeIndex").ToString)
-					Me.ProjectCurrentSelectedSqlDB.ConnectionTypeIndex = Me.ProjectCurrentSelectedDBTypeIndex
-				Else
-					Me.ProjectCurrentSelectedDBTypeIndex = 0
-				End If
-
-				' Only types 1 to 3 carry server details. Index 0 (Access) and -1 (out of range)
-				' skip the split and the template read.
-				If Me.ProjectCurrentSelectedDBTypeIndex > 0 Then
-					' For server types the stored DB value is read as "database@server" and split
-					' at the first "@". "Samples@HOST1" gives DatabaseName "Samples" and
-					' ServerName "HOST1". A value with no "@" gives Mid a length of -1, which
-					' throws and ends in the outer Catch with error level 3.
-					Me.ProjectCurrentSelectedSqlDB.DatabaseName = Mid(Me.ProjectCurrentSelectedDB, 1, InStr(Me.ProjectCurrentSelectedDB, "@") - 1)
-					Me.ProjectCurrentSelectedSqlDB.ServerName = Mid(Me.ProjectCurrentSelectedDB, InStr(Me.ProjectCurrentSelectedDB, "@") + 1)
-
-					Dim objTemplateAction As New EltaTix.clsTemplateActions
-					objTemplateAction.PopulateConnectionByReadTemplate(Me.DirectoryOfMetaDataset, Me.ProjectCurrentSelectedSqlDB)
-				End If
+				ReadSelectedDatabaseType(objEpiphinyProjectTable, objXMLRow)
 
 				Me.MetaDatasetTemplate = objXMLRow("MetaDatasetTemplate").ToString
 				Me.MetaParameterTemplate = objXMLRow("MetaParameterTemplate").ToString
@@ -910,21 +918,7 @@ Public Class clsEpiphinyProject
 						Directory.CreateDirectory(Me.DirectoryOfMetaDataset)
 					End If
 
-					Me.ProjectCurrentSelectedSqlDB.InitializeAll()
-					If objEpiphinyProjectTable.Columns.Contains("ProjectCurrentSelectedDBTypeIndex") = True Then
-						Me.ProjectCurrentSelectedDBTypeIndex = CInt(objXMLRow("ProjectCurrentSelectedDBTypeIndex").ToString)
-						Me.ProjectCurrentSelectedSqlDB.ConnectionTypeIndex = Me.ProjectCurrentSelectedDBTypeIndex
-					Else
-						Me.ProjectCurrentSelectedDBTypeIndex = 0
-					End If
-
-					If Me.ProjectCurrentSelectedDBTypeIndex > 0 Then
-						Me.ProjectCurrentSelectedSqlDB.DatabaseName = Mid(Me.ProjectCurrentSelectedDB, 1, InStr(Me.ProjectCurrentSelectedDB, "@") - 1)
-						Me.ProjectCurrentSelectedSqlDB.ServerName = Mid(Me.ProjectCurrentSelectedDB, InStr(Me.ProjectCurrentSelectedDB, "@") + 1)
-
-						Dim objTemplateAction As New EltaTix.clsTemplateActions
-						objTemplateAction.PopulateConnectionByReadTemplate(Me.DirectoryOfMetaDataset, Me.ProjectCurrentSelectedSqlDB)
-					End If
+					ReadSelectedDatabaseType(objEpiphinyProjectTable, objXMLRow)
 
 					Me.DirectoryOfMetaParameter = objXMLRow("DirectoryOfMetaParameter").ToString.Replace(strCurrentPath, strNewPath)
 					objXMLRow.Item("DirectoryOfMetaParameter") = Me.DirectoryOfMetaParameter

@@ -128,13 +128,6 @@ Partial Public Class frmGenericDataChecker
             intNumTotal = aFieldValueVVLFromDB.Count
 
             lstAllValuesFromDB.Items.Clear()
-            ' An empty list sets the labels to zero counts and returns.
-            If intNumTotal = 0 Then
-                optShowAll_DB.Text = " All (0)"
-                optShowM_DB.Text = " Matched (0)"
-                optShowUM_DB.Text = " Unmatched (0)"
-                Exit Sub
-            End If
 
             j = 0
             For i = 0 To intNumTotal - 1
@@ -179,13 +172,6 @@ Partial Public Class frmGenericDataChecker
             intNumTotal = aFieldValueVVLFromLib.Count
 
             lstFieldValueFromVVLLib.Items.Clear()
-            ' An empty list sets the labels to zero counts and returns.
-            If intNumTotal = 0 Then
-                optShowAll_VVL.Text = " All (0)"
-                optShowM_VVL.Text = " Matched (0)"
-                optShowUM_VVL.Text = " Unmatched (0)"
-                Exit Sub
-            End If
 
             j = 0
             For i = 0 To intNumTotal - 1

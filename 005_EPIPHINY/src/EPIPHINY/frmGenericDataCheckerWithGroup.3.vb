@@ -370,13 +370,6 @@ Namespace EPIPHINY
         LstAllValuesFromDB.Items.Clear()
 
 
-        ' With no values the option captions are reset to zero counts.
-        If DBTotalCount = 0 Then
-          optShowAll_DB.Text = " All (0)"
-          optShowM_DB.Text = " Matched (0)"
-          optShowUM_DB.Text = " Unmatched (0)"
-          Exit Sub
-        End If
         DBMatchedCount = 0
 
         ' Counts cover every value, whatever filter is shown. For example, 10 values with 7
@@ -435,12 +428,6 @@ Namespace EPIPHINY
         LibTotalCount = aFieldValueVVLFromLib.Count
         LstFieldValueFromVVLLib.Items.Clear()
 
-        If LibTotalCount = 0 Then
-          optShowAll_VVL.Text = " All (0)"
-          optShowM_VVL.Text = " Matched (0)"
-          optShowUM_VVL.Text = " Unmatched (0)"
-          Exit Sub
-        End If
         LibMatchedCount = 0
 
         For nIndex = 0 To LibTotalCount - 1
