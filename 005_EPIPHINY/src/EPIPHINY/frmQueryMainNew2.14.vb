@@ -53,7 +53,11 @@ Partial Public Class frmQueryMainNew2
 
             Alt = Nothing
             tmpDataSet.Clear()
-            tmpDataSet.ReadXml(tmpXmlReader)
+            Try
+                tmpDataSet.ReadXml(tmpXmlReader)
+            Finally
+                tmpXmlReader.Close()
+            End Try
             ' ReadXml infers tables from element names. A file without Location elements gives
             ' Nothing and takes the error branch.
             tmpDataTable = tmpDataSet.Tables.Item("Location")
@@ -78,6 +82,7 @@ Partial Public Class frmQueryMainNew2
                 intReturnMaxLength = 0
                 For i = 0 To (tmpDataTable.Rows.Count - 1)
                     tmpDataRow = tmpDataTable.Rows(i)
+                    Alt = Nothing
 
                     ' Rows without a LocationName are skipped and do not count towards the width.
                     If (Not tmpDataRow.Item("LocationName") Is DBNull.Value) Then
@@ -354,7 +359,9 @@ Partial Public Class frmQueryMainNew2
                                     Else
                                         ' Writes the last chosen dataset path into this group file
                                         ' without prompting.
+                                        aParameterGroupList(j).DataSetPath = tmpSelectedDatasetPath
                                         SetAssociatedInfoToAnySingleGroupFile(aParameterGroupList(j).GroupListPath, tmpSelectedDatasetPath, tmpclsGeneralGroup)
+                                        tmpIsChanged = True
                                     End If
 
                                 End If
@@ -530,7 +537,11 @@ Partial Public Class frmQueryMainNew2
             ' The caller's list is emptied before parsing, so a failed parse leaves it empty or
             ' partly filled.
             aReturnParameterArrayList.Clear()
-            tmpDataSet.ReadXml(tmpXmlReader)
+            Try
+                tmpDataSet.ReadXml(tmpXmlReader)
+            Finally
+                tmpXmlReader.Close()
+            End Try
             ' ReadXml infers tables from element names. Without Parameter elements the table is
             ' Nothing and the load fails.
             tmpDataTable = tmpDataSet.Tables.Item("Parameter")
@@ -542,6 +553,8 @@ Partial Public Class frmQueryMainNew2
                 intReturnMaxLength = 0
                 For i = 0 To (tmpDataTable.Rows.Count - 1)
                     tmpDataRow = tmpDataTable.Rows(i)
+                    Alt = Nothing
+                    AltCasNums = Nothing
                     If (Not tmpDataRow.Item("ParameterName") Is DBNull.Value) Then
 
                         tmpName = tmpDataRow.Item("ParameterName").ToString
@@ -560,7 +573,7 @@ Partial Public Class frmQueryMainNew2
                             ToTalAlt = CInt(tmpDataRow.Item("AltNamesTotal").ToString)
 
                             ' A total of 0 means no alternates. An empty total field leaves Alt
-                            ' unchanged.
+                            ' as Nothing.
                             If (ToTalAlt = 0) Then
                                 Alt = Nothing
                             Else
