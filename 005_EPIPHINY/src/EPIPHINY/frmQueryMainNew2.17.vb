@@ -34,10 +34,13 @@ Partial Public Class frmQueryMainNew2
             Dim aXMLTextReader As New XmlTextReader(strGivenTemplatePath)
             ' External DTDs and entities referenced by the file are not fetched.
             aXMLTextReader.XmlResolver = Nothing
-            aDS.Clear()
-            aDS.ReadXml(aXMLTextReader)
-            aDT = aDS.Tables("FieldsValidValueList")
-            aXMLTextReader.Close()
+            Try
+                aDS.Clear()
+                aDS.ReadXml(aXMLTextReader)
+                aDT = aDS.Tables("FieldsValidValueList")
+            Finally
+                aXMLTextReader.Close()
+            End Try
 
             Dim aDR As DataRow
             Dim ii As Integer
@@ -53,7 +56,7 @@ Partial Public Class frmQueryMainNew2
 
             ' The list is cleared only after the checks pass, so a missing or empty template
             ' leaves the previous entries intact.
-            aUICollection.Clear()
+            Dim aNewItems As New System.Collections.Generic.List(Of clsValidValueList)
             For ii = 0 To aDT.Rows.Count - 1
                 Dim aValidValueListItem As New clsValidValueList
                 aDR = aDT.Rows(ii)
@@ -63,12 +66,17 @@ Partial Public Class frmQueryMainNew2
                 aValidValueListItem.FieldDataFormat = aDR.Item("FieldDataFormat").ToString
                 aValidValueListItem.FieldValidValue = aDR.Item("FieldValidValue").ToString
                 ' Unlike ToString, CStr and CBool throw on a null value; the Catch then returns
-                ' False with the list holding only the rows read so far.
+                ' False with the previous entries intact.
                 aValidValueListItem.FieldDescription = CStr(aDR.Item("FieldDescription"))
                 aValidValueListItem.FieldFlag = CBool(aDR.Item("FieldFlag"))
 
-                aUICollection.Add(aValidValueListItem)
+                aNewItems.Add(aValidValueListItem)
             Next ii
+
+            aUICollection.Clear()
+            For Each aNewItem As clsValidValueList In aNewItems
+                aUICollection.Add(aNewItem)
+            Next
 
             aDT.Dispose()
             aDS.Dispose()
