@@ -138,15 +138,18 @@ Partial Public Class frmQueryMainNew2
 
 
             xmlText = New XmlTextReader(strGivenMetaTemplatePath)
-            ' With no resolver, the reader does not fetch external resources that the XML file
-            ' refers to.
-            xmlText.XmlResolver = Nothing
-            myDS.Clear()
-            myDS.ReadXml(xmlText)
-            ' Only the UITemplateList table is used. A file without it is reported as a format
-            ' error.
-            myDT = myDS.Tables("UITemplateList")
-            xmlText.Close()
+            Try
+                ' With no resolver, the reader does not fetch external resources that the XML file
+                ' refers to.
+                xmlText.XmlResolver = Nothing
+                myDS.Clear()
+                myDS.ReadXml(xmlText)
+                ' Only the UITemplateList table is used. A file without it is reported as a format
+                ' error.
+                myDT = myDS.Tables("UITemplateList")
+            Finally
+                xmlText.Close()
+            End Try
 
             If myDT Is Nothing Then
                 MessageBox.Show("Format error." & vbCrLf & strGivenMetaTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -295,7 +298,7 @@ Partial Public Class frmQueryMainNew2
 
                         ' The custom sample date flag is set only when the first date option is
                         ' selected and its text is "User Defined Duration".
-                        If cboDateSelect.SelectedIndex = 0 And cboDateSelect.SelectedItem.ToString = "User Defined Duration" Then
+                        If cboDateSelect.SelectedIndex = 0 AndAlso cboDateSelect.SelectedItem.ToString = "User Defined Duration" Then
                             aTemplate.UIUsingCustomerSampleDate = True
                         End If
 
@@ -440,7 +443,7 @@ Partial Public Class frmQueryMainNew2
                     aForm2.UIUsingCustomerSampleDate = False
                     ' The same rule as when opening a template: the custom date flag is set only
                     ' for the first option, "User Defined Duration".
-                    If cboDateSelect.SelectedIndex = 0 And cboDateSelect.SelectedItem.ToString = "User Defined Duration" Then
+                    If cboDateSelect.SelectedIndex = 0 AndAlso cboDateSelect.SelectedItem.ToString = "User Defined Duration" Then
                         aForm2.UIUsingCustomerSampleDate = True
                     End If
                     aForm2.UITemplateAsDefault = False
