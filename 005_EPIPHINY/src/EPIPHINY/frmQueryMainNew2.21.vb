@@ -42,6 +42,8 @@ Partial Public Class frmQueryMainNew2
       Catch ex As Exception
          InsertMessage(Err.Description, True)
          MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+      Finally
+         If frmFieldSelector IsNot Nothing Then frmFieldSelector.Dispose()
       End Try
 
    End Sub
