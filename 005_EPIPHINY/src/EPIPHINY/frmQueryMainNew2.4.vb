@@ -142,7 +142,7 @@ Partial Public Class frmQueryMainNew2
 #Region " Window Open/Close/Load "
     ''' <summary>
     ''' blnAllControlStartReactNow stays False for all of ReloadAll and turns True only after it
-    ''' returns. If ReloadAll throws, the empty Catch leaves it False and the form still opens.
+    ''' returns. If ReloadAll throws, the error is shown, it stays False and the form still opens.
     ''' </summary>
     Private Sub frmQueryCriteria_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -187,6 +187,7 @@ Partial Public Class frmQueryMainNew2
             btnRefresh.Tag = strConnectionString
 
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.ResumeLayout()
         End Try
@@ -466,7 +467,7 @@ Partial Public Class frmQueryMainNew2
             Me.Cursor = Cursors.WaitCursor
 
             If Not CriteriaCheck() Then Return
-            GenerateAndExamSQL()
+            If Not GenerateAndExamSQL() Then Return
             SQL_PassCurrentToGraphPrevious()
 
             Dim formMyGraph As New frmGraphView_Normal
@@ -565,8 +566,8 @@ Partial Public Class frmQueryMainNew2
                 Me.Cursor = Cursors.Default
                 Return
             End If
-            GenerateAndExamSQL()
-            PassCurrentQueryToPreviousQuery()
+            If Not GenerateAndExamSQL() Then Return
+            If Not PassCurrentQueryToPreviousQuery() Then Return
 
             ' Cleared before the copy, the same order used for QueryPrevious.
             frmMyQuerySqlView.QueryReview.SQL_Clear()
