@@ -339,6 +339,7 @@ Partial Public Class frmQueryMainNew2
             ErrorProvider1.SetError(dtpEnd, "")
             ErrorProvider1.SetError(dtpStart, "")
         Catch ex As Exception
+            blnDateTimePickerReactNow = True
             MessageBox.Show("Invalid Date " & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
