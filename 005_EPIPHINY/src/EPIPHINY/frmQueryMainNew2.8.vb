@@ -258,6 +258,7 @@ Partial Public Class frmQueryMainNew2
                     Me.optParameterGroup.Text = " Parameter Group (*) "
                 Else
                     Me.optParameterGroup.Text = " Parameter Group"
+                    Me.UsingPartialParameterGroup = False
                     ' Without instant changes the marker is dropped, and lists are reloaded only
                     ' if the partial pick was saved to the group.
                     If frmSelectPartiallyFromAGroup_Parameter.SaveUpdated Then 'true saved
@@ -436,8 +437,10 @@ Partial Public Class frmQueryMainNew2
             End If
 
             If confirmDeleteBehavior.ConfirmedDelete Then
-                Me.blnAskBeforeDelete_Group = confirmDeleteBehavior.AskAgain
-                Me.blnDeleteAsFile = confirmDeleteBehavior.DeleteAsFile
+                If Me.blnAskBeforeDelete_Group Then
+                    Me.blnAskBeforeDelete_Group = confirmDeleteBehavior.AskAgain
+                    Me.blnDeleteAsFile = confirmDeleteBehavior.DeleteAsFile
+                End If
 
             Else
                 Exit Sub
@@ -554,6 +557,7 @@ Partial Public Class frmQueryMainNew2
                     Me.QueryChanged = True
                 Else
                     Me.optLocationGroup.Text = " Location Group"
+                    UsingPartialLocationGroup = False
                     ' Lists are reloaded only if the partial pick was saved to the group.
                     If frmSelectPartiallyFromAGroup_Location.SaveUpdated Then
                         'need to relaod public lists
