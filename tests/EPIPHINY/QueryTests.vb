@@ -521,6 +521,8 @@ Public Class QueryTests
                 Ctl(frmQuery, "txtSetNumMax").Text = "2,5"
                 Assert.True(frmQuery.SeeQueryResult(False), String.Join(" / ", objWatcher.Messages))
                 Assert.Equal(2, CType(Ctl(ResultWindows().Single(), "DataGridView1"), DataGridView).Rows.Count)
+                ' The end date at midnight (24-hour culture) takes in the whole end day.
+                Assert.Contains("[tData].[SampleDate] <= #2020-02-15 23:59:59#", frmQuery.QueryCurrent.SQL_Statement)
             Finally
                 Threading.Thread.CurrentThread.CurrentCulture = objCulture
                 CloseResultWindows()

@@ -310,7 +310,7 @@ Partial Public Class frmQueryMainNew2
 
 
             'Fix 1: endtime with 00:00 AM
-            If dateEnd.ToShortTimeString = "12:00 AM" Then
+            If dateEnd.TimeOfDay = TimeSpan.Zero Then
                 ' An end time of midnight is widened to 23:59:59 of that same day, so the whole
                 ' end day falls inside the range.
                 dateEnd = dateEnd.AddDays(1).AddSeconds(-1)
