@@ -262,9 +262,10 @@ Namespace EPIPHINY
                 If FeatureAvailAbleToSqlChecking() = False Then Exit Sub
 
                 Dim dteDefault As Date
-                ' The default date is read before FillOutSampleDateTab runs below, so the list
-                ' must already hold dates here. With an empty list, Items(0) throws and the Catch
-                ' reports it. The item string is converted to Date implicitly.
+                ' The dates are loaded first so the default can be read from the list. If the
+                ' query returns no dates, Items(0) throws and the Catch reports it. The item
+                ' string is converted to Date implicitly.
+                FillOutSampleDateTab()
                 If chklstSampleDate.SelectedIndex = -1 Then
                     dteDefault = chklstSampleDate.Items(0)
                 Else
