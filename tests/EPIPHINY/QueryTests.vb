@@ -780,6 +780,21 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>"Apply all filters" keeps the checked location whose name holds an apostrophe.</summary>
+    <Fact>
+    Public Sub Result_AllFiltersKeepALocationWithAnApostrophe()
+        Exec(MakeDataset("FilterQuote"), "UPDATE tData SET SampleLocation = 'Smith''s Farm' WHERE SampleLocation = 'MW-2'")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
+            Click(frmResult, "cmnuShowLocations_Click")
+            Dim chklstLocation As CheckedListBox = Ctl(frmResult, "chklstLocation")
+            chklstLocation.SetItemChecked(chklstLocation.Items.IndexOf("MW-1"), False)
+            Ctl(frmResult, "chkFilterL").Checked = True
+            CallForm(frmResult, "lnkApplyAllFilters_LinkClicked", Nothing, Nothing)
+            Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+            Assert.Equal(2, CType(Ctl(frmResult, "DataGridView1"), DataGridView).Rows.Count)
+        End Using
+    End Sub
+
     ''' <summary>The statistics of a numeric column (right click on its header, Calculate).</summary>
     <Fact>
     Public Sub Result_CalculatesStatisticsOfAColumn()

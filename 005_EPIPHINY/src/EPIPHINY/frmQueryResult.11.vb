@@ -23,6 +23,7 @@ Partial Public Class frmQueryResult
         ' be built, or on any exception. In those cases both ByRef outputs are left unchanged. On
         ' success they hold the new table name and the number of rows copied. Finally resets the
         ' cursor on every exit path.
+        Dim connection As OleDb.OleDbConnection = Nothing
         Try
 
             Dim intSelectedIndex As Integer = -1
@@ -52,7 +53,7 @@ Partial Public Class frmQueryResult
 
             Dim strSQL As String = "SELECT * FROM " & strNewTableName
 
-            Dim connection As New OleDb.OleDbConnection(strConnection_localPublic)
+            connection = New OleDb.OleDbConnection(strConnection_localPublic)
             connection.Open()
 
             Dim daInputData As New OleDb.OleDbDataAdapter
@@ -106,6 +107,7 @@ Partial Public Class frmQueryResult
             InsertMessage(Err.Description, True)
             Return False
         Finally
+            If connection IsNot Nothing Then connection.Close()
             Me.Cursor = System.Windows.Forms.Cursors.Default
 
         End Try
@@ -116,6 +118,7 @@ Partial Public Class frmQueryResult
     ''' </summary>
     Private Function MakeNewTableByUserSelectionInSQL(ByRef strReturnTableName As String, ByRef intReturnTotalRec As Integer) As Boolean
 
+        Dim connection As OleDb.OleDbConnection = Nothing
         Try
 
             Dim intSelectedIndex As Integer = -1
@@ -140,7 +143,7 @@ Partial Public Class frmQueryResult
 
             Dim strSQL As String = "SELECT * FROM " & strNewTableName
 
-            Dim connection As New OleDb.OleDbConnection(strConnection_localPublic)
+            connection = New OleDb.OleDbConnection(strConnection_localPublic)
             connection.Open()
 
             Dim daInputData As New OleDb.OleDbDataAdapter
@@ -157,7 +160,7 @@ Partial Public Class frmQueryResult
             For intCount = 0 To DataGridView1.DataSource.Count - 1
                 If DataGridView1.Rows(intCount).Selected Then
 
-                    DataRowSource = dtbResult.Rows(DataGridView1.Rows(intCount).Index)
+                    DataRowSource = CType(DataGridView1.Rows(intCount).DataBoundItem, DataRowView).Row
 
                     DataRowNew = dtInputData.NewRow
                     DataRowNew.ItemArray = DataRowSource.ItemArray
@@ -183,6 +186,7 @@ Partial Public Class frmQueryResult
             InsertMessage(Err.Description, True)
             Return False
         Finally
+            If connection IsNot Nothing Then connection.Close()
             Me.Cursor = System.Windows.Forms.Cursors.Default
 
         End Try
@@ -359,6 +363,7 @@ Partial Public Class frmQueryResult
 
     Private Sub ApplyAllFiltersWithActionOptions(intGivenActionIndex As Integer)
 
+        Dim connection As OleDb.OleDbConnection = Nothing
         Try
             Dim strFilter1AddTo2 As String
             Dim strFilter1AddTo3 As String
@@ -433,9 +438,9 @@ Partial Public Class frmQueryResult
             For inti = 0 To chklstParameter.Items.Count - 1
                 If chklstParameter.GetItemChecked(inti) Then
                     If Len(strFilter1AddTo2) = 0 Then
-                        strFilter1AddTo2 = "[" & strFilterSourceFieldMarkApplied & "] = '" & chklstParameter.Items(inti).ToString & "'"
+                        strFilter1AddTo2 = "[" & strFilterSourceFieldMarkApplied & "] = '" & Replace(chklstParameter.Items(inti).ToString, "'", "''") & "'"
                     Else
-                        strFilter1AddTo2 = strFilter1AddTo2 & " OR [" & strFilterSourceFieldMarkApplied & "] = '" & chklstParameter.Items(inti).ToString & "'"
+                        strFilter1AddTo2 = strFilter1AddTo2 & " OR [" & strFilterSourceFieldMarkApplied & "] = '" & Replace(chklstParameter.Items(inti).ToString, "'", "''") & "'"
                     End If
                 End If
             Next
@@ -443,7 +448,7 @@ Partial Public Class frmQueryResult
 
             'LOCATION
             strFilterSourceFieldMarkApplied = astrReservedFieldTranslated_tData(2)
-            strMarkNotApplied = chklstFields.Items.Item(inti).TableName.ToString & "." & astrReservedFieldTranslated_tData(2)
+            strMarkNotApplied = chklstFields.Items.Item(0).TableName.ToString & "." & astrReservedFieldTranslated_tData(2)
             strTableFieldNameAttached = QueryCurrent.SQL_SingleFromSource & "." & astrReservedFieldTranslated_tData(2)
 
             If DataGridView1.Columns.Contains(strFilterSourceFieldMarkApplied) = True Then
@@ -457,16 +462,16 @@ Partial Public Class frmQueryResult
             For inti = 0 To chklstLocation.Items.Count - 1
                 If chklstLocation.GetItemChecked(inti) Then
                     If Len(strFilter1AddTo3) = 0 Then
-                        strFilter1AddTo3 = "[" & strFilterSourceFieldMarkApplied & "] = '" & chklstLocation.Items(inti).ToString & "'"
+                        strFilter1AddTo3 = "[" & strFilterSourceFieldMarkApplied & "] = '" & Replace(chklstLocation.Items(inti).ToString, "'", "''") & "'"
                     Else
-                        strFilter1AddTo3 = strFilter1AddTo3 & " OR [" & strFilterSourceFieldMarkApplied & "] = '" & chklstLocation.Items(inti).ToString & "'"
+                        strFilter1AddTo3 = strFilter1AddTo3 & " OR [" & strFilterSourceFieldMarkApplied & "] = '" & Replace(chklstLocation.Items(inti).ToString, "'", "''") & "'"
                     End If
                 End If
             Next
 
             'SAMPLE DATE
             strFilterSourceFieldMarkApplied = astrReservedFieldTranslated_tData(1)
-            strMarkNotApplied = chklstFields.Items.Item(inti).TableName.ToString & "." & astrReservedFieldTranslated_tData(1)
+            strMarkNotApplied = chklstFields.Items.Item(0).TableName.ToString & "." & astrReservedFieldTranslated_tData(1)
             strTableFieldNameAttached = QueryCurrent.SQL_SingleFromSource & "." & astrReservedFieldTranslated_tData(1)
 
             If DataGridView1.Columns.Contains(strFilterSourceFieldMarkApplied) = True Then
@@ -484,7 +489,7 @@ Partial Public Class frmQueryResult
                         ' expressions.
                         strFilter2AddTo3 = "[" & strFilterSourceFieldMarkApplied & "] = #" & chklstSampleDate.Items(inti).ToString & "#"
                     Else
-                        strFilter2AddTo3 = strFilter2AddTo3 & " OR [" & strFilterSourceFieldMarkApplied & "] = '" & chklstSampleDate.Items(inti).ToString & "'"
+                        strFilter2AddTo3 = strFilter2AddTo3 & " OR [" & strFilterSourceFieldMarkApplied & "] = #" & chklstSampleDate.Items(inti).ToString & "#"
                     End If
                 End If
             Next
@@ -573,7 +578,7 @@ Partial Public Class frmQueryResult
 
             Dim strSQL As String = "SELECT * FROM " & strNewTableName
 
-            Dim connection As New OleDb.OleDbConnection(strConnection_localPublic)
+            connection = New OleDb.OleDbConnection(strConnection_localPublic)
             connection.Open()
 
             Dim daInputData As New OleDb.OleDbDataAdapter
@@ -634,6 +639,7 @@ Partial Public Class frmQueryResult
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             InsertMessage(Err.Description, True)
         Finally
+            If connection IsNot Nothing Then connection.Close()
             Me.DataGridView1.ResumeLayout()
             Me.Cursor = Cursors.Default
         End Try
