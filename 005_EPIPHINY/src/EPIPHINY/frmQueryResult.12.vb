@@ -17,10 +17,10 @@ Partial Public Class frmQueryResult
     ''' the table already exists or the copy is done, and False after a failed step or exception.
     ''' </summary>
     Private Function ExportMemoryTableFromAccessToPhicialTable(ByVal strGivenDbPath As String) As Boolean
+        Dim sCnAccess As OleDbConnection = Nothing
         Try
             Dim sda As OleDbDataAdapter
             Dim scb As OleDbCommandBuilder
-            Dim sCnAccess As OleDbConnection
             Dim DsMdb As DataSet
             Dim dtMdb As DataTable
             Dim dtDatagrid As DataTable
@@ -119,6 +119,7 @@ Partial Public Class frmQueryResult
 
             Return False
         Finally
+            If sCnAccess IsNot Nothing Then sCnAccess.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Function
@@ -127,10 +128,10 @@ Partial Public Class frmQueryResult
     ''' Same copy as the Access export, but returns False when the target file is missing.
     ''' </summary>
     Private Function ExportMemoryTableFromSQLToPhicialTable(ByVal strGivenDbPath As String) As Boolean
+        Dim sCnAccess As OleDbConnection = Nothing
         Try
             Dim sda As OleDbDataAdapter
             Dim scb As OleDbCommandBuilder
-            Dim sCnAccess As OleDbConnection
             Dim DsMdb As DataSet
             Dim dtMdb As DataTable
             Dim dtDatagrid As DataTable
@@ -222,6 +223,7 @@ Partial Public Class frmQueryResult
 
             Return False
         Finally
+            If sCnAccess IsNot Nothing Then sCnAccess.Close()
             Me.Cursor = Cursors.Default
         End Try
     End Function
@@ -528,7 +530,7 @@ Partial Public Class frmQueryResult
                     If Len(strLocalFilter) = 0 Then
                         strLocalFilter = "[" & strName & "] = #" & chklstSampleDate.Items(intLocal).ToString & "#"
                     Else
-                        strLocalFilter = strLocalFilter & " OR [" & strName & "] = '" & chklstSampleDate.Items(intLocal).ToString & "'"
+                        strLocalFilter = strLocalFilter & " OR [" & strName & "] = #" & chklstSampleDate.Items(intLocal).ToString & "#"
                     End If
 
                 End If
