@@ -59,7 +59,7 @@ Partial Public Class frmQueryResult
                 ' After the loop, i equals intTotalDataCount, so this is true only when some rows
                 ' held no valid date.
                 If intValidDataCounter < i Then
-                    ReDim Preserve strArrayValues(intValidDataCounter)
+                    ReDim Preserve strArrayValues(intValidDataCounter - 1)
                 End If
 
                 ' Step 2: Calculate stat. figures on whole column.
@@ -108,6 +108,10 @@ Partial Public Class frmQueryResult
                             End If
                         End If
                     Next
+
+                    If intValidDataCounter < intSelectedData Then
+                        ReDim Preserve strArrayValues(intValidDataCounter - 1)
+                    End If
 
                     ' Step 6: Calculate statistics.
                     dblStdDevInSelection = Math.Round(modGeneralDatabase.CalculateStandardDeviation(strArrayValues, dblMeanValueInSelection, dblMaxValueInSelection, dblMinValueInSelection, dblNextMaxValueInSelection, dblNextMinValueInSelection, dblAuxValueInSelection), 2)
