@@ -179,10 +179,10 @@ Partial Public Class frmQueryResult
     Private Sub cmnuRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuRefresh.Click
         Try
             ' Exceptions that escape ShowCurrentQueryResult, such as a failed connection open, are
-            ' discarded here without a message.
+            ' shown here in a message.
             ShowCurrentQueryResult()
         Catch exp As Exception
-
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
