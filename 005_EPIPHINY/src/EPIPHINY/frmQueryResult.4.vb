@@ -76,7 +76,7 @@ Partial Public Class frmQueryResult
             Me.Cursor = Cursors.WaitCursor
 
             ' Errors inside this call are reported there and do not reach the Catch below.
-            RefreshTheTableStylesBasedOnColumnsSelection()
+            If RefreshTheTableStylesBasedOnColumnsSelection() = False Then Exit Sub
             InsertMessage("Query result is refreshed. ", False)
         Catch ex As Exception
             InsertMessage(Err.Description, True)
@@ -180,10 +180,6 @@ Partial Public Class frmQueryResult
             Dim frmGraph As frmGraphView_Normal
             frmGraph = New frmGraphView_Normal
             frmGraph.QueryCurrent.Advanced_Copy(Me.QueryCurrent)
-            ' The graph form is registered and the id consumed before the axis checks below run.
-            frmGraph.Tag = g_intGraphId
-            g_aFrmGraph.Add(frmGraph)
-            g_intGraphId = g_intGraphId + 1
 
             If cmnuSampleDate.Checked Then
                 frmGraph.GraphingFieldNameX = astrReservedFieldTranslated_tData(1)
@@ -227,8 +223,14 @@ Partial Public Class frmQueryResult
             ' Exit Sub inside Try still runs Finally, so the cursor is restored on this path.
             If frmGraph.GraphingFieldNameX = frmGraph.GraphingFieldNameY Then
                 MessageBox.Show("Field " & frmGraph.GraphingFieldNameY & " was selected as X and Y axis for graphing.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                frmGraph.Dispose()
                 Exit Sub
             End If
+
+            ' The graph form is registered and the id consumed only after the axis checks pass.
+            frmGraph.Tag = g_intGraphId
+            g_aFrmGraph.Add(frmGraph)
+            g_intGraphId = g_intGraphId + 1
 
             ' When this option is unchecked, the graph keeps its own default data point option.
             If cmnuDPMin.Checked Then
@@ -290,6 +292,7 @@ Partial Public Class frmQueryResult
             ' The report tool opens modally, so this handler waits until it closes before the
             ' cursor is reset.
             frmTemp.ShowDialog()
+            frmTemp.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -346,8 +349,8 @@ Partial Public Class frmQueryResult
     End Sub
 
     Private Sub cmnuExportJoinedFields_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuExportJoinedFields.Click
+        Dim frmOptions As frmQuickJoinOptions = Nothing
         Try
-            Dim frmOptions As frmQuickJoinOptions
             frmOptions = New frmQuickJoinOptions
             frmOptions.ShowDialog()
             If frmOptions.UserCancel Then Exit Sub
@@ -376,6 +379,8 @@ Partial Public Class frmQueryResult
         Catch ex As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frmOptions IsNot Nothing Then frmOptions.Dispose()
         End Try
     End Sub
 
@@ -468,6 +473,9 @@ Partial Public Class frmQueryResult
 
             If RunQueryInAccess(strSQL, SelectedDataset.EpiDatasetPath) Then
                 Me.InsertMessage("Query result is saved as table [" & strSavedTableName & "].", False)
+            Else
+                frmNewWindow.Dispose()
+                Return False
             End If
 
             ' The join phrase from the setup dialog still names the original source. Rewriting
@@ -523,6 +531,8 @@ Partial Public Class frmQueryResult
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If frmTemp IsNot Nothing Then frmTemp.Dispose()
         End Try
     End Function
 
