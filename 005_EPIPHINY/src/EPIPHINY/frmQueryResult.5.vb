@@ -306,6 +306,8 @@ Partial Public Class frmQueryResult
             'Actual running of the query
             If RunQueryInAccess(strGeneratedSql, SelectedDataset.EpiDatasetPath) = True Then
                 InsertMessage("Query result is saved as table [" & strNewTableTF & "].", False)
+            Else
+                Return False
             End If
 
             strTempAllFieldSelected = strTempAllFieldSelected.Replace(strSingleFromTable & ".", strNewTableTF & ".")
