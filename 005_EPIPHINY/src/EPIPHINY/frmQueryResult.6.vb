@@ -30,7 +30,7 @@ Partial Public Class frmQueryResult
 
             ' Example: C:\out\result.xml gives schema C:\out\result.xsd. The data then goes to
             ' C:\out\result_QueryResult.xml, since Mid drops the last four characters ".xsd".
-            XmlSchemaFilePath = XmlSchemaFilePath.Replace(".xml", ".xsd")
+            XmlSchemaFilePath = IO.Path.ChangeExtension(XmlSchemaFilePath, ".xsd")
             dstShowResult.WriteXmlSchema(XmlSchemaFilePath)
 
             XmlResultFilePath = Mid(XmlSchemaFilePath, 1, Len(XmlSchemaFilePath) - 4) & "_QueryResult.xml"
@@ -118,7 +118,7 @@ Partial Public Class frmQueryResult
                 ' C:\out\r.xls becomes C:\out\r.xlsx. Other versions keep the name as chosen.
                 If Excel.Version = 12 Then
                     If IO.Path.GetExtension(ExcelFilePath).ToLower = ".xls".ToLower Then
-                        ExcelFilePath = ExcelFilePath.Replace(".xls", ".xlsx")
+                        ExcelFilePath = IO.Path.ChangeExtension(ExcelFilePath, ".xlsx")
                     End If
                 End If
 
@@ -159,6 +159,7 @@ Partial Public Class frmQueryResult
                 Querytable.Refresh(False)
                 Worksheet.SaveAs(ExcelFilePath)
 
+                Querytable = Nothing
                 Worksheet = Nothing
                 Workbook = Nothing
                 ' The workbook is already saved, so quitting here discards nothing.
@@ -174,6 +175,17 @@ Partial Public Class frmQueryResult
                 Else
                     MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     InsertMessage(Err.Description, True)
+                End If
+                If Excel IsNot Nothing Then
+                    Try
+                        Querytable = Nothing
+                        Worksheet = Nothing
+                        Workbook = Nothing
+                        Excel.DisplayAlerts = False
+                        Excel.Quit()
+                    Catch
+                    End Try
+                    Excel = Nothing
                 End If
             End Try
 
@@ -353,6 +365,7 @@ Partial Public Class frmQueryResult
     End Sub
 
     Private Sub ExportToCSV()
+        Dim objResultReader As System.IO.StreamWriter = Nothing
         Try
             Dim frmText As frmQueryTextExportor = New frmQueryTextExportor
             Dim blnSelectedHeader As Boolean
@@ -366,7 +379,6 @@ Partial Public Class frmQueryResult
             Dim strResultRow As String
             Dim strTmp As String
             Dim strTmpFinal As String
-            Dim objResultReader As System.IO.StreamWriter
             Dim TextFilePath As String
 
             frmText.ShowDialog()
@@ -468,6 +480,9 @@ Partial Public Class frmQueryResult
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             InsertMessage(Err.Description, True)
+            If objResultReader IsNot Nothing Then
+                objResultReader.Close()
+            End If
         End Try
 
     End Sub
