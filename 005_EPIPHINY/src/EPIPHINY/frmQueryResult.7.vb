@@ -22,6 +22,7 @@ Partial Public Class frmQueryResult
         'This routine is created to export the displayed DatagridView into a formated text file
         'It based on selection of columns, not followed the definition of table
         '*-Last Modified Date: 31 AUG 2005
+        Dim objTextFileWriter As StreamWriter = Nothing
         Try
             Dim dlgTextExport As New frmQueryTextExportor
             Dim lngRowIndex As Integer
@@ -38,7 +39,6 @@ Partial Public Class frmQueryResult
             Dim strTextQualifier As String
 
             Dim drSingleRow As DataRow
-            Dim objTextFileWriter As StreamWriter
             Dim blnUsingHeaderForExport As Boolean
             Dim blnIncludingTextNull As Boolean
 
@@ -210,6 +210,9 @@ Partial Public Class frmQueryResult
             System.Diagnostics.Process.Start(strFullFileName)
 
         Catch ex As Exception
+            If objTextFileWriter IsNot Nothing Then
+                objTextFileWriter.Close()
+            End If
             ' Err.Description and Err.Number describe the exception caught here. After this the
             ' export ends and nothing is opened.
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
