@@ -119,11 +119,11 @@ Partial Public Class frmQueryResult
 				End With
 				intLocalDistinctReportDateTimeCount = CInt(objLocalCommand.ExecuteScalar)
 				With objLocalCommand
-					.CommandText = "SELECT TOP 1 " & astrReservedFieldTranslated_tData(1) & " FROM " & strLocalQueryStepOneTable & " ORDER by " & astrReservedFieldTranslated_tData(1)
+					.CommandText = "SELECT TOP 1 " & astrReservedFieldTranslated_tData(1) & " FROM " & strLocalQueryStepOneTable & " WHERE " & astrReservedFieldTranslated_tData(1) & " Is Not Null ORDER by " & astrReservedFieldTranslated_tData(1)
 				End With
-				' A null first value comes back as an empty string, and the checks below treat
-				' that as a missing date.
-				LocalReportDate = objLocalCommand.ExecuteScalar.ToString
+				' Nulls are left out, so a column without any date gives no row. Convert.ToString
+				' turns that into an empty string, which the checks below treat as a missing date.
+				LocalReportDate = Convert.ToString(objLocalCommand.ExecuteScalar)
 				With objLocalCommand
 					.CommandText = "SELECT TOP 1 " & astrReservedFieldTranslated_tData(19) & " FROM " & strLocalQueryStepOneTable & " ORDER by " & astrReservedFieldTranslated_tData(19)
 				End With
@@ -133,6 +133,8 @@ Partial Public Class frmQueryResult
 				' A scan failure is only logged. The counts stay 0, which routes the decision
 				' below to asking the user.
 				InsertMessage("Scan table error: " & Err.Description, True)
+			Finally
+				objLocalConnection.Close()
 			End Try
 			
 			'Decide which date field to use and whether the user must assign a date
