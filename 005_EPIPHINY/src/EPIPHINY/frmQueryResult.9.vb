@@ -83,9 +83,6 @@ Partial Public Class frmQueryResult
             stpShape = directoryPart + "\" + namePart1 + ".DBF"
 
             stpDBF = stpShape
-            ' namePart2 is taken from stpDBF before the 8-character truncation below, so it holds
-            ' the full file name that the dBase SELECT INTO later writes to.
-            namePart2 = System.IO.Path.GetFileName(stpDBF)
             ' A name of 8 characters or fewer is used unchanged.
             If Len(namePart1) > 8 Then
                 'the ESRI Shape which accepts DBF file only accepts DBF file name with no more than 8 characters...
@@ -95,6 +92,9 @@ Partial Public Class frmQueryResult
                 bTooLongName = False
                 stpDBF = stpShape
             End If
+            ' namePart2 is taken from stpDBF after the 8-character truncation above, so it holds
+            ' the file name that the dBase SELECT INTO later writes to.
+            namePart2 = System.IO.Path.GetFileName(stpDBF)
 
             ' The form's Tag starts with TEMPQUERYNAME; the rest of it names the temp table, e.g.
             ' a Tag of TEMPQUERYNAME + "Wells" gives "Wells".
@@ -465,6 +465,7 @@ Partial Public Class frmQueryResult
             ' SELECT INTO fails when the target file already exists, so any previous DBF is
             ' removed first.
             If System.IO.File.Exists(stpDBF) Then System.IO.File.Delete(stpDBF)
+            If System.IO.File.Exists(stpShape) Then System.IO.File.Delete(stpShape)
 
             'As we round building of temp table, we can simply select all filds into table
             Dim querySelect As String = "SELECT * INTO [dBase IV; DATABASE=" + directoryPart + "].[" + namePart2 + "]" + _
