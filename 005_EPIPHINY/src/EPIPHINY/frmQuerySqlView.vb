@@ -76,10 +76,10 @@ Public Class frmQuerySqlView
         Me.rtfSQLselect.Text = Me.QueryReview.SQL_Select
         Me.rtfSQLfrom.Text = Me.QueryReview.SQL_From
         Me.rtfSQLwhere.Text = Me.QueryReview.SQL_Where
-        ' ORDER and HAVING share one box, so their texts are joined with nothing between them. For
-        ' example, "ORDER BY a" and "HAVING x" become "ORDER BY aHAVING x" unless the stored parts
-        ' carry their own spacing.
-        Me.rtfSQLhaving.Text = Me.QueryReview.SQL_Order + Me.QueryReview.SQL_Having
+        ' ORDER and HAVING share one box, so HAVING is shown first. As in SQL_GenerateSQLFromPahse,
+        ' each part carries its own spacing: " HAVING x" and " ORDER BY a" become
+        ' " HAVING x ORDER BY a".
+        Me.rtfSQLhaving.Text = Me.QueryReview.SQL_Having + Me.QueryReview.SQL_Order
 
         ' I am not quite sure about this.  
         Me.Location = New Point(150, 100)
@@ -415,10 +415,11 @@ Public Class frmQuerySqlView
     Private Sub btnCustomerizedSQL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCustomerizedSQL.Click
         Try
 
-            Dim mySQLManagerForm As New frmQueryCustomized
-            mySQLManagerForm.SelectedQuery = Me.QueryReview
-            ' Modal: this handler returns only after the customized-query dialog closes.
-            mySQLManagerForm.ShowDialog()
+            Using mySQLManagerForm As New frmQueryCustomized
+                mySQLManagerForm.SelectedQuery = Me.QueryReview
+                ' Modal: this handler returns only after the customized-query dialog closes.
+                mySQLManagerForm.ShowDialog()
+            End Using
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
