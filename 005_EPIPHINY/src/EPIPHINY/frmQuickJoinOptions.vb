@@ -94,6 +94,7 @@ Public Class frmQuickJoinOptions
             ' choice.
             Me.UserCancel = False
             Me.UserJoinTypeIndex = -1
+            m_strUserSelectedTableName = ""
             cboLocationTable.Items.Clear()
             cboLocationTable.Items.Add(gTLOCATION)
             cboLocationTable.Items.Add("tWell")
