@@ -45,8 +45,8 @@ Public Class frmReportMain
                 modSystem.frmMyQueryCriteria.CollectStatInfoFromQueryResultTable()
 
             End If
-            Me.cboReportTemplate.SelectedIndex = 0
             Call LoadupReportUITemplate()
+            If Me.cboReportTemplate.Items.Count > 0 Then Me.cboReportTemplate.SelectedIndex = 0
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand)
@@ -224,6 +224,7 @@ Public Class frmReportMain
                                 Me.cboReportTemplate.Items.Add(metaUI)
                             End If
                         Catch ex As Exception
+                            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand)
 
                         End Try
 
@@ -370,9 +371,12 @@ Public Class frmReportMain
 
             aDS.Clear()
 
-            aDS.ReadXml(reader)
-            aDT = aDS.Tables("FieldsValidValueList")
-            reader.Close()
+            Try
+                aDS.ReadXml(reader)
+                aDT = aDS.Tables("FieldsValidValueList")
+            Finally
+                reader.Close()
+            End Try
 
             If aDT Is Nothing Then
                 MessageBox.Show("Format error." + vbCrLf + strGivenTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -427,6 +431,7 @@ Public Class frmReportMain
                     Me.aUICollection(FldCnt).FieldFlag = False
                 End If
             Next
+            Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Return False
@@ -457,9 +462,12 @@ Public Class frmReportMain
             reader.XmlResolver = Nothing
 
             aDS.Clear()
-            aDS.ReadXml(reader)
-            aDT = aDS.Tables("ReportUITemplateList")
-            reader.Close()
+            Try
+                aDS.ReadXml(reader)
+                aDT = aDS.Tables("ReportUITemplateList")
+            Finally
+                reader.Close()
+            End Try
 
             If aDT Is Nothing Then
                 MessageBox.Show("Format error." + vbCrLf + strGivenMetaTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
