@@ -297,7 +297,7 @@ Public Class frmResultTableControl
             strForDrop = e.Data.GetData(DataFormats.Text).ToString()
             Me.lblQ2_Adv.Text = strForDrop
             If lstForms.SelectedIndex > -1 Then
-                Call InsertMessage(strForDrop & ": " & g_aFrmResult.Item(lstForms.SelectedIndex).SelectedDataset)
+                Call InsertMessage(strForDrop & ": " & g_aFrmResult.Item(lstForms.SelectedIndex).SelectedDataset.ConnectionType & " : " & g_aFrmResult.Item(lstForms.SelectedIndex).SelectedDataset.EpiDatasetPath)
                 Call InsertMessage("Total records: " & g_aFrmResult.Item(lstForms.SelectedIndex).intTotalFinalRecordsReturned)
             End If
 
@@ -486,13 +486,13 @@ Public Class frmResultTableControl
                     strOverAllDescription = "Query result = all the overlapped records in [" & QName1 & "] and [" & QName2 & "]"
                     blnIsThisAJoinedDataset = False
                 Case 3 '"v"
-                    '1. update   --- update the result tables make sure all the "QAFlag" are "Null"
-                    strSQLZipupOverLapped = "UPDATE [" & QName1 & "] SET [" & QName1 & "].QAFlag = Null "
+                    '1. update   --- update the result tables make sure all the "System Flag" are "Null"
+                    strSQLZipupOverLapped = "UPDATE [" & QName1 & "] SET [" & QName1 & "].systemFlag = Null "
                     If RunQuerySilentlyGeneral(strSQLZipupOverLapped, strNewConnectionString_InQueryResultDB, 0) = False Then
                         Call InsertMessage("Operation failed", True)
                         Exit Sub
                     End If
-                    strSQLZipupOverLapped = "UPDATE [" & QName2 & "] SET [" & QName2 & "].QAFlag = Null "
+                    strSQLZipupOverLapped = "UPDATE [" & QName2 & "] SET [" & QName2 & "].systemFlag = Null "
                     If RunQuerySilentlyGeneral(strSQLZipupOverLapped, strNewConnectionString_InQueryResultDB, 0) = False Then
                         Call InsertMessage("Operation failed", True)
                         Exit Sub
@@ -919,6 +919,7 @@ Public Class frmResultTableControl
             If objCalculation.UserCancel = False Then
                 Me.txtFormulor.Text = objCalculation.FinalSql
             End If
+            objCalculation.Dispose()
         Catch Excep As Exception
 
         End Try
