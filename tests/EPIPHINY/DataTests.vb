@@ -379,10 +379,17 @@ Public Class DataTests
             CType(Ctl(frm, "txtInput3"), TextBox).Text = "Results"
             CType(Ctl(frm, "cboQuickLink_SQL"), ComboBox).Text = "Lab results"
             Click(frm, "btnSaveQuickLinkAs_SQL_Click")
+            ' Cancel after editing the picked link leaves the saved link as it was.
+            Dim cboLink As ComboBox = CType(Ctl(frm, "cboQuickLink_SQL"), ComboBox)
+            cboLink.SelectedIndex = cboLink.FindStringExact("Lab results")
+            CType(Ctl(frm, "txtInput3"), TextBox).Text = "Scratch"
+            frm.UserCancel = True
+            CallForm(frm, "frmSQLServer_FormClosing", frm, New FormClosingEventArgs(CloseReason.UserClosing, False))
         End Using
         Dim strList As String = File.ReadAllText(objProject.DirectoryOfMetaDataset & "\Connection.xml")
         Assert.Contains("Lab results", strList)
         Assert.Contains("LabHost", strList)
+        Assert.DoesNotContain("Scratch", strList)
     End Sub
 
     ''' <summary>A SQL Server dataset taken as the current one counts its sample dates (through the

@@ -82,6 +82,8 @@ Public Class frmSQLServer
                     e.Cancel = True
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
 
             ' InitializeAll runs before the fields are refilled from the text boxes. Under Windows
@@ -171,8 +173,7 @@ Public Class frmSQLServer
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' This is set before Close so FormClosing skips validation when no quick link is selected
-        ' or a preselection was given.
+        ' This is set before Close so FormClosing skips validation and saving.
         UserCancel = True
         Me.Close()
     End Sub
@@ -472,6 +473,7 @@ Public Class frmSQLServer
                 frmOpenSQLAndSelectTableTemp.NeedPickTableWhenLeave = False
                 frmOpenSQLAndSelectTableTemp.ConnectionTypeIndex = 1
                 frmOpenSQLAndSelectTableTemp.ShowDialog()
+                frmOpenSQLAndSelectTableTemp.Dispose()
                 ' The preview dialog's result is not checked, so a preview that opened always
                 ' returns True.
                 Return True
