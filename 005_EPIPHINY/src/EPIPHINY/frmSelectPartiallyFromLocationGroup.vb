@@ -139,7 +139,7 @@ Public Class frmSelectPartiallyFromLocationGroup
                     Me.SaveUpdated = True
                 Else
                     e.Cancel = True
-                    Me.SaveUpdated = True
+                    Me.SaveUpdated = False
                 End If
             ElseIf Me.optSaveTemp.Checked Then
                 Me.UsingInstantChanges = True
@@ -273,10 +273,13 @@ Public Class frmSelectPartiallyFromLocationGroup
             If SaveLocationGroupSingle(ListOfSelectedItem, True, objNewIndivisualGroup.GroupListPath, objNewIndivisualGroup, False) = False Then
                 Return False
             End If
-            ' The file is already written at this point. Clearing the flag makes a later close
-            ' attempt skip saving, even if the metadata insert below fails and cancels this close.
+            ' The file is already written at this point. The flag is cleared only once the
+            ' metadata insert below succeeds, so a failed insert leaves the changes pending.
+            If InsertAndSaveSingleGroupListToMeta("LocationListMeta", objNewIndivisualGroup, MyProject.MetaLocationTemplate) = False Then
+                Return False
+            End If
             Me.GroupChanged = False
-            Return InsertAndSaveSingleGroupListToMeta("LocationListMeta", objNewIndivisualGroup, MyProject.MetaLocationTemplate)
+            Return True
 
 
         Catch ex As Exception
