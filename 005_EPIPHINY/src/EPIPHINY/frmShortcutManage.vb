@@ -204,7 +204,7 @@ Public Class frmShortcutManage
                     strDisplayName = strName
                 End If
 
-                If nR("ModuleSelected") Is Nothing Then
+                If Not dt.Columns.Contains("ModuleSelected") OrElse nR("ModuleSelected") Is Nothing Then
                     blnModuleSelected = False
                 ElseIf Len(nR("ModuleSelected")) = 0 Then
                     blnModuleSelected = False
@@ -214,7 +214,7 @@ Public Class frmShortcutManage
                     blnModuleSelected = CType(nR("ModuleSelected").ToString(), Boolean)
                 End If
 
-                If nR("ModuleDescription") Is Nothing Then
+                If Not dt.Columns.Contains("ModuleDescription") OrElse nR("ModuleDescription") Is Nothing Then
                     strDescription = ""
                 Else
                     strDescription = CType(nR("ModuleDescription").ToString(), String)
@@ -232,6 +232,7 @@ Skip:
 
             Return True
         Catch
+            xmlR.Close()
             MessageBox.Show("Valid Value List XML template reader failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Return False
@@ -288,7 +289,7 @@ Skip:
                 ' Existing entries for this session are flagged False, and the rows now in the
                 ' list are appended with the flag True. Both sets stay in aModuleArray when it is
                 ' passed to SaveModuleShortCut.
-                If aModuleArray.Item(intC).ModuleSessionName = SelectedModuleSessionName Then
+                If aModuleArray.Item(intC).ModuleSessionName.ToString.ToUpper = SelectedModuleSessionName.ToUpper Then
                     aModuleArray.Item(intC).ModuleFlag = False
                 End If
             Next
