@@ -95,6 +95,7 @@ Public Class frmSimpleNumericFieldsSelector
 
             If Not Me.LoadFieldsSelectorTemplate() Then
                 ' no fields listed; close form
+                UserCanceled = True
                 Me.Close()
             End If
         Catch ex As Exception
