@@ -546,6 +546,7 @@ Public Class frmSubchartOptions
                     blnInEditSession = False
                     btnSetAxis.Text = "Change"
                     cboSubsetPlotMethod.Enabled = False
+                    btnOK.Enabled = blnUserMadeChanges
                 End If
 
             End If
