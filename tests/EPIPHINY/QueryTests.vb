@@ -854,6 +854,25 @@ Public Class QueryTests
         Assert.Equal({"MW-1|2", "MW-1|1", "MW-2|1"}, aCounts.ToArray())
     End Sub
 
+    ''' <summary>Closing the parameter summary with the close box, not OK, adds no records.</summary>
+    <Fact>
+    Public Sub Result_SummaryByParameterClosedWithoutOkAddsNothing()
+        Dim strPath As String = MakeDataset("SummaryClose")
+        Dim blnOkEnabled As Boolean
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
+            frmResult.QueryCurrent.SQL_Where = " WHERE Parameter = 'Lead'"
+            objWatcher.Answers.Add("frmSummaryParameter",
+                Sub(frmSummary)
+                    blnOkEnabled = Ctl(frmSummary, "btnOK").Enabled
+                    Ctl(frmSummary, "txtParameterName").Text = "LeadSum"
+                    frmSummary.Close()
+                End Sub)
+            Click(frmResult, "cmnuSummarize_P_Click")
+            Assert.True(blnOkEnabled, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(0L, CLng(Scalar(strPath, "SELECT COUNT(*) FROM tData WHERE Parameter = 'LeadSum'")))
+    End Sub
+
     ''' <summary>
     ''' The summaries by sample date (dates per location and parameter) and by location (locations
     ''' per parameter and date).

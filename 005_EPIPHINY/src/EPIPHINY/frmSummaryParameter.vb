@@ -22,7 +22,7 @@ Public Class frmSummaryParameter
     Private m_objAdditionalGroupByFields As New ArrayList
     Private m_intSelectedParameterGroupItemCount As Integer = 0
     ' Captures the user setting upon unloading
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
     Private m_CurrentQuery As New clsQuerySqlStatement
     Private m_datSetSampleDate As Date
     Private m_strMediumName As String = ""
@@ -238,6 +238,7 @@ Public Class frmSummaryParameter
                     Exit Sub
                 Else
                     e.Cancel = True
+                    UserCancel = True
                     Exit Sub
                 End If
             End If
@@ -470,7 +471,11 @@ Public Class frmSummaryParameter
             cnn.Open()
             ada.SelectCommand = New System.Data.OleDb.OleDbCommand(strSQL2, cnn)
 
-            ada.Fill(ds, "SummaryTable")
+            Try
+                ada.Fill(ds, "SummaryTable")
+            Finally
+                cnn.Dispose()
+            End Try
 
             If ds.Tables("SummaryTable") Is Nothing Then
 
@@ -668,7 +673,11 @@ Public Class frmSummaryParameter
             cnn.Open()
             ada.SelectCommand = New System.Data.OleDb.OleDbCommand(strSQL, cnn)
 
-            ada.Fill(ds, "NewSummaryParameter")
+            Try
+                ada.Fill(ds, "NewSummaryParameter")
+            Finally
+                cnn.Dispose()
+            End Try
 
             If ds.Tables("NewSummaryParameter") Is Nothing Then
                 If blnGivenShowMsg Then
@@ -873,7 +882,11 @@ Public Class frmSummaryParameter
             cnn.Open()
             ada.SelectCommand = New System.Data.OleDb.OleDbCommand(strSQL, cnn)
 
-            ada.Fill(ds, "NewSummaryParameter")
+            Try
+                ada.Fill(ds, "NewSummaryParameter")
+            Finally
+                cnn.Dispose()
+            End Try
 
             If ds.Tables("NewSummaryParameter") Is Nothing Then
                 If blnGivenShowMsg Then
