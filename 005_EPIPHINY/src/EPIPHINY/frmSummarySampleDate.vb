@@ -350,7 +350,7 @@ Public Class frmSummarySampleDate
     End Sub
     Private Function PopulateSummaryTableGrid(ByVal strGivenAdditionalFieldsSQL As String) As Boolean
         Dim objDataAdapter_location As System.Data.OleDb.OleDbDataAdapter
-        Dim objConn_location As System.Data.OleDb.OleDbConnection
+        Dim objConn_location As System.Data.OleDb.OleDbConnection = Nothing
         Dim myData As System.Data.DataSet
         Dim myTable As System.Data.DataTable
         Dim objRow As DataRow
@@ -372,7 +372,7 @@ Public Class frmSummarySampleDate
             g_intSQLID = g_intSQLID + 1
 
             If SelectedDataset.ConnectionTypeIndex = 2 Then
-                strQuery = "CREATE TABLE " & strTargetTable & " SELECT FROM (" & QueryCurrent.SQL_Statement & ")"
+                strQuery = "CREATE TABLE " & strTargetTable & " SELECT * FROM (" & QueryCurrent.SQL_Statement & ") AS tmpSource"
             Else
                 strQuery = "SELECT * INTO [" & strTargetTable & "] FROM (" & QueryCurrent.SQL_Statement & ")"
             End If
@@ -485,6 +485,8 @@ Public Class frmSummarySampleDate
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             PopulateSummaryTableGrid = False
+        Finally
+            If objConn_location IsNot Nothing Then objConn_location.Dispose()
         End Try
     End Function
     Private Sub lnkValidateP_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkValidateP.LinkClicked
@@ -506,7 +508,7 @@ Public Class frmSummarySampleDate
 
     Private Function ValidateParameterName(ByVal blnGivenTakeAction As Boolean, ByVal blnGivenShowMsg As Boolean) As Boolean
         Dim objDataAdapter_location As System.Data.OleDb.OleDbDataAdapter
-        Dim objConn_location As System.Data.OleDb.OleDbConnection
+        Dim objConn_location As System.Data.OleDb.OleDbConnection = Nothing
         Dim myData As System.Data.DataSet
         Dim myTable As System.Data.DataTable
         Dim M0 As Integer
@@ -671,6 +673,8 @@ Public Class frmSummarySampleDate
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If objConn_location IsNot Nothing Then objConn_location.Dispose()
         End Try
     End Function
 
@@ -743,7 +747,7 @@ Public Class frmSummarySampleDate
             End If
 
             If SelectedDataset.ConnectionTypeIndex = 2 Then
-                strQuery = "CREATE TABLE " & strTargetTable3 & "SELECT [" & astrReservedFieldTranslated_tData(2) _
+                strQuery = "CREATE TABLE " & strTargetTable3 & " SELECT [" & astrReservedFieldTranslated_tData(2) _
                 & "], [" & astrReservedFieldTranslated_tData(3) _
                 & "], [" & astrReservedFieldTranslated_tData(3) & "] As Original_Parameter, " _
                 & " Min([" & astrReservedFieldTranslated_tData(1) & "]) AS Min_Of_SampleDate, Max([" _
