@@ -553,9 +553,13 @@ Public Class frmSummarySampleLocation
             dtChild = New DataTable
             dtParent = New DataTable
 
-            cnADO.Open()
-            dar.SelectCommand = New OleDbCommand(strSQL, cnADO)
-            dar.Fill(ds, "SummaryTable")
+            Try
+                cnADO.Open()
+                dar.SelectCommand = New OleDbCommand(strSQL, cnADO)
+                dar.Fill(ds, "SummaryTable")
+            Finally
+                cnADO.Dispose()
+            End Try
 
 
             If ds.Tables("SummaryTable") Is Nothing OrElse ds.Tables("SummaryTable").Rows.Count = 0 Then
@@ -822,9 +826,13 @@ Public Class frmSummarySampleLocation
             dtChild = New DataTable
             dtParent = New DataTable
 
-            cnADO.Open()
-            dar.SelectCommand = New OleDbCommand(strCurrentQuery, cnADO)
-            dar.Fill(ds, "NewSummaryParameter")
+            Try
+                cnADO.Open()
+                dar.SelectCommand = New OleDbCommand(strCurrentQuery, cnADO)
+                dar.Fill(ds, "NewSummaryParameter")
+            Finally
+                cnADO.Dispose()
+            End Try
 
             If ds.Tables("NewSummaryParameter") Is Nothing Then
                 If blnShowMsg Then
@@ -1152,8 +1160,6 @@ Public Class frmSummarySampleLocation
 
     Private Sub lnkAddMoreColumns_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAddMoreColumns.LinkClicked
         Try
-            Me.AdditionalGroupByFields.Clear()
-
             Dim TestForm As New frmAddFields
             TestForm.SummaryIndex = 3
             TestForm.QueryResultTableName = strQueryResultTableName
@@ -1168,6 +1174,7 @@ Public Class frmSummarySampleLocation
             End If
 
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Exit Sub
         End Try
