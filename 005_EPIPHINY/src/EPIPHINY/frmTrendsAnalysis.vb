@@ -59,12 +59,13 @@ Public Class frmTrendsAnalysis
     ''' </summary>
     Private Sub frmTrendsAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'SETTINGS
+        Dim cnnDb As OleDb.OleDbConnection = Nothing
         Try
-            If Me.UserLocationCollection Is Nothing Or Me.UserLocationCollection.Count < 1 Then
+            If Me.UserLocationCollection Is Nothing OrElse Me.UserLocationCollection.Count < 1 Then
                 Me.Close()
+                Exit Sub
             End If
 
-            Dim cnnDb As OleDb.OleDbConnection
             Dim i As Integer
             Dim strSqlString As String = ""
             Dim strCurrentLocationName As String = ""
@@ -213,6 +214,10 @@ Public Class frmTrendsAnalysis
             Me.InitializeSampleDateArrayList()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If cnnDb IsNot Nothing Then
+                cnnDb.Dispose()
+            End If
         End Try
 
 
@@ -764,7 +769,7 @@ Public Class frmTrendsAnalysis
     Private Sub cmnuCopyAllMsgToClipBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuCopyAllMsgToClipBoard.Click
         Try
             Dim i As Integer, strYourWant As String = ""
-            For i = 0 To UBound(Me.strAllMsgs) - 1
+            For i = 0 To UBound(Me.strAllMsgs)
                 If Len(Me.strAllMsgs(i)) > 0 Then
                     strYourWant = strYourWant & ControlChars.NewLine & Me.strAllMsgs(i)
                 End If
