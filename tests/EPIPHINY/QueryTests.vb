@@ -1180,10 +1180,18 @@ Public Class QueryTests
                         Ctl(frmGroups, "btnOK").PerformClick()
                     End Sub)
                 Click(frmTrends, "SetTrendsAnalysisGroupToolStripMenuItem_Click")
+                ' Reset, then Cancel, keeps the groups just set.
+                objWatcher.Answers("frmTrendsAnalysisSetDateGroup") =
+                    Sub(frmGroups)
+                        Click(frmGroups, "cmnuReset_Click")
+                        Ctl(frmGroups, "ctnCancel").PerformClick()
+                    End Sub
+                Click(frmTrends, "SetTrendsAnalysisGroupToolStripMenuItem_Click")
                 Dim aSums As New List(Of String)
                 For i As Integer = 0 To 2
                     objWatcher.Messages.Clear()
                     CallForm(frmTrends, "LinkLabel_LinkClicked", CType(Ctl(frmTrends, "aLinkLabelsCollection"), ArrayList)(i), Nothing)
+                    Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("default sample date group"))
                     Dim strRanks As String = objWatcher.Messages.First(Function(m) m.Contains("RANK as"))
                     aSums.Add(String.Join(",", Text.RegularExpressions.Regex.Matches(strRanks, "RANK as (\S+) ").Cast(Of Text.RegularExpressions.Match).Take(8).Select(Function(m) m.Groups(1).Value)))
                     Dim dtb As DataTable = CType(CType(Ctl(frmTrends, "aDatagridViewCollection"), ArrayList)(i), DataGridView).DataSource

@@ -60,7 +60,7 @@ Public Class frmTrendsAnalysisSetDateGroup
     ''' <summary>
     ''' Writes the list placement back into the collection only when the dialog is not canceled.
     ''' Moves between lists change only the listed copies, so Cancel leaves those moves unsaved.
-    ''' Reset and Default Set write the collection directly, and Cancel does not undo them.
+    ''' Reset and Default Set also change only the listed copies, so Cancel leaves them unsaved.
     ''' </summary>
     Private Sub frmTrendsAnalysisSetDateGroup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -139,7 +139,7 @@ Public Class frmTrendsAnalysisSetDateGroup
 
     ''' <summary>
     ''' Returns True only if both groups are non-empty, the larger group holds 3 to 10 items, and
-    ''' neither end of Group 1 falls inside Group 2's range. Any exception counts as a failure.
+    ''' the two groups' ranges do not overlap. Any exception counts as a failure.
     ''' </summary>
     Private Function GroupValidatoin() As Boolean
         Dim intMin1, intMax1, intMin2, intMax2 As Integer
@@ -187,6 +187,12 @@ Public Class frmTrendsAnalysisSetDateGroup
                 Return False
             End If
 
+            ' Group 2 lying wholly inside Group 1's range is rejected as well.
+            If intMin2 >= intMin1 AndAlso intMin2 <= intMax1 Then
+                MessageBox.Show("The two groups are overlapped.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
+
             Return True
 
         Catch ex As Exception
@@ -201,6 +207,7 @@ Public Class frmTrendsAnalysisSetDateGroup
     ''' </summary>
     Private Sub cmnuDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuDefault.Click
         Dim i, intMidle As Integer
+        Dim objItem As clsValidValueList
         Try
             lstGroup1.Items.Clear()
             lstGroup2.Items.Clear()
@@ -211,15 +218,19 @@ Public Class frmTrendsAnalysisSetDateGroup
             intMidle = CInt(UserPredefinedValidValueListCollection.Count / 2)
 
             For i = 0 To intMidle - 1
-                UserPredefinedValidValueListCollection(i).FieldFlag = True
-                UserPredefinedValidValueListCollection(i).FieldCategory = "1"
-                lstGroup1.Items.Add(UserPredefinedValidValueListCollection(i))
+                objItem = New clsValidValueList
+                objItem.CopyFrom(UserPredefinedValidValueListCollection(i))
+                objItem.FieldFlag = True
+                objItem.FieldCategory = "1"
+                lstGroup1.Items.Add(objItem)
             Next i
 
             For i = intMidle To UserPredefinedValidValueListCollection.Count - 1
-                UserPredefinedValidValueListCollection(i).FieldFlag = True
-                UserPredefinedValidValueListCollection(i).FieldCategory = "2"
-                lstGroup2.Items.Add(UserPredefinedValidValueListCollection(i))
+                objItem = New clsValidValueList
+                objItem.CopyFrom(UserPredefinedValidValueListCollection(i))
+                objItem.FieldFlag = True
+                objItem.FieldCategory = "2"
+                lstGroup2.Items.Add(objItem)
             Next i
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -227,10 +238,11 @@ Public Class frmTrendsAnalysisSetDateGroup
     End Sub
 
     ''' <summary>
-    ''' Returns every sample to "All" and clears its flag and category in the collection itself.
+    ''' Returns every sample to "All" as a copy with its flag and category cleared.
     ''' </summary>
     Private Sub cmnuReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuReset.Click
         Dim i As Integer
+        Dim objItem As clsValidValueList
 
         Try
             lstGroup1.Items.Clear()
@@ -238,9 +250,11 @@ Public Class frmTrendsAnalysisSetDateGroup
             lstAll.Items.Clear()
 
             For i = 0 To UserPredefinedValidValueListCollection.Count - 1
-                UserPredefinedValidValueListCollection(i).FieldFlag = False
-                UserPredefinedValidValueListCollection(i).FieldCategory = ""
-                lstAll.Items.Add(UserPredefinedValidValueListCollection(i))
+                objItem = New clsValidValueList
+                objItem.CopyFrom(UserPredefinedValidValueListCollection(i))
+                objItem.FieldFlag = False
+                objItem.FieldCategory = ""
+                lstAll.Items.Add(objItem)
             Next i
 
         Catch ex As Exception
