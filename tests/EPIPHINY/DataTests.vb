@@ -324,6 +324,20 @@ Public Class DataTests
         Assert.True(aList.Count > 0)
         Assert.Equal("Major", CType(aList(0), EltaTix.clsValidValueList).FieldName)
     End Sub
+
+    ''' <summary>The geology window renames an old GEMS boring log's Date column to SampleDate:
+    ''' the values move to the new column and the old one goes.</summary>
+    <Fact>
+    Public Sub OldGemsDateColumnIsRenamedToSampleDate()
+        Dim strDB As String = NewDataset()
+        Exec(strDB, "CREATE TABLE tOldLog (SiteID TEXT, [Date] DATETIME)")
+        Exec(strDB, "INSERT INTO tOldLog (SiteID, [Date]) VALUES ('B-1', '2020-01-01 00:00:00')")
+        Using objWatcher As New DialogWatcher
+            Assert.True(CBool(M("modGeneralDatabase", "RenameTableColumnInAccess", strDB, "tOldLog", "Date", "SampleDate", "DATE")), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tOldLog WHERE SampleDate IS NOT NULL")))
+        Assert.Equal(0L, CLng(Scalar(strDB, "SELECT Count(*) FROM pragma_table_info('tOldLog') WHERE name = 'Date'")))
+    End Sub
 #End Region
 
 #Region "Data checker, connections, GEMS"

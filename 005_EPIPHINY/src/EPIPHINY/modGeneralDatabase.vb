@@ -539,11 +539,10 @@ Module modGeneralDatabase
                     End If
 
 
-                    'Delete index.
+                    'Delete index. A column without an index of its name has none to drop, so a
+                    ' failure here is no reason to stop; a remaining index fails the drop below.
                     strSql = "DROP INDEX [" & strGivenOriginalFieldName & "]" & " ON [" & strGivenTableName & "]"
-                    If RunQuerySilentlyInAccess(strSql, g_objConnString.ConnectionString) = False Then
-                        Return False
-                    End If
+                    RunQuerySilentlyInAccess(strSql, strGivenDBPath)
 
                     'Delete the old field.
                     strSql = "ALTER TABLE [" & strGivenTableName & "]" & " DROP COLUMN " & "[" & strGivenOriginalFieldName & "]"
@@ -1362,9 +1361,11 @@ NextTable:
             Dim strMin As String
             Dim strYear As String
 
+            Dim dtNow As DateTime = Now
+
             'Gather month and date.
-            strMth = Now.Month
-            strDay = Now.Day
+            strMth = dtNow.Month
+            strDay = dtNow.Day
 
             If Len(strMth) = 1 Then
                 strMth = "0" & strMth
@@ -1374,8 +1375,8 @@ NextTable:
             End If
 
             'Gather hour and minute.
-            strHr = Now.Hour
-            strMin = Now.Minute
+            strHr = dtNow.Hour
+            strMin = dtNow.Minute
 
             ' Hour is on the 24-hour clock, 0 to 23, and is padded like minutes: 9 hours 5 minutes
             ' gives "0905".
@@ -1386,7 +1387,7 @@ NextTable:
                 strMin = "0" & strMin
             End If
 
-            strYear = Now.Year
+            strYear = dtNow.Year
             Return strYear & strMth & strDay & "_" & strHr & strMin
 
         Catch ex As Exception
@@ -1682,7 +1683,7 @@ NextTable:
             Return False
         End If
 
-        If TableExistsGeneral(strGivenDbConnection, strGivenTableName) = False Then
+        If TableExistsGeneral(strGivenDbConnection, strGivenTableName, intGivenDBTypeIndex) = False Then
             Return False
         End If
         '''--- EOF OF INITIAL CHECKING
@@ -1868,6 +1869,8 @@ NextTable:
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            conn.Close()
         End Try
 
     End Function
@@ -2035,12 +2038,12 @@ NextTable:
             Return False
         End If
 
+        Dim conn As OleDbConnection = Nothing
+        Dim objReader As OleDbDataReader = Nothing
         Try
 
             Dim ad As OleDbDataAdapter = New OleDbDataAdapter
-            Dim conn As OleDbConnection
             Dim objComm As OleDbCommand
-            Dim objReader As OleDbDataReader
             Dim strSQL As String
             Dim intCount As Integer = 0
 
@@ -2101,6 +2104,13 @@ NextTable:
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, _
                                        MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If objReader IsNot Nothing Then
+                objReader.Close()
+            End If
+            If conn IsNot Nothing Then
+                conn.Close()
+            End If
         End Try
 
     End Function
@@ -2152,7 +2162,7 @@ NextTable:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return True
+            Return False
         End Try
 
     End Function
@@ -2182,8 +2192,10 @@ NextTable:
 
                 fmActionEffectedWarning.ShowDialog()
                 If fmActionEffectedWarning.UserCancel Then
+                    fmActionEffectedWarning.Dispose()
                     Return False
                 End If
+                fmActionEffectedWarning.Dispose()
 
                 Dim ofdFindExeInsteadOfAddon As New OpenFileDialog()
 
@@ -2197,7 +2209,9 @@ NextTable:
                 If ofdFindExeInsteadOfAddon.ShowDialog() = DialogResult.OK Then
                     strReturnExePath = ofdFindExeInsteadOfAddon.FileName
                     ResetCurrentDirectory_AfterFileReturned(ofdFindExeInsteadOfAddon.FileName, False)
+                    ofdFindExeInsteadOfAddon.Dispose()
                 Else
+                    ofdFindExeInsteadOfAddon.Dispose()
                     Return False
                 End If
             Else
