@@ -367,7 +367,7 @@ skip2:
                             For Counter = 0 To tblSample.Rows.Count - 1
                                 S_Modifier = New clsValidValueList
                                 S_Modifier.FieldTableName = gTDATA
-                                S_Modifier.FieldName = "Modifier"
+                                S_Modifier.FieldName = astrReservedFieldTranslated_tData(14)
                                 S_Modifier.FieldValidValue = tblSample.Rows(Counter).Item(0).ToString
                                 aValidValueList_CurrentUI_Query.Add(S_Modifier)
                             Next
@@ -385,7 +385,7 @@ skip2:
                             For Counter = 0 To tblSample.Rows.Count - 1
                                 S_Qualifier = New clsValidValueList
                                 S_Qualifier.FieldTableName = gTDATA
-                                S_Qualifier.FieldName = "Qualifier"
+                                S_Qualifier.FieldName = astrReservedFieldTranslated_tData(8)
                                 S_Qualifier.FieldValidValue = tblSample.Rows(Counter).Item(0).ToString
                                 aValidValueList_CurrentUI_Query.Add(S_Qualifier)
                             Next
@@ -403,7 +403,7 @@ skip2:
                             For Counter = 0 To tblSample.Rows.Count - 1
                                 S_Source = New clsValidValueList
                                 S_Source.FieldTableName = gTDATA
-                                S_Source.FieldName = "Source"
+                                S_Source.FieldName = astrReservedFieldTranslated_tData(15)
                                 S_Source.FieldValidValue = tblSample.Rows(Counter).Item(0).ToString
                                 aValidValueList_CurrentUI_Query.Add(S_Source)
                             Next
@@ -421,7 +421,7 @@ skip2:
                             For Counter = 0 To tblSample.Rows.Count - 1
                                 S_CustomFlag = New clsValidValueList
                                 S_CustomFlag.FieldTableName = gTDATA
-                                S_CustomFlag.FieldName = "CustomFlag"
+                                S_CustomFlag.FieldName = astrReservedFieldTranslated_tData(16)
                                 S_CustomFlag.FieldValidValue = tblSample.Rows(Counter).Item(0).ToString
                                 aValidValueList_CurrentUI_Query.Add(S_CustomFlag)
                             Next
