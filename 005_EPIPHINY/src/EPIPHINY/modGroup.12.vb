@@ -20,7 +20,7 @@ Partial Module modGroup
 
         Dim i As Integer
 
-        Dim objXmlTextReader As XmlTextReader
+        Dim objXmlTextReader As XmlTextReader = Nothing
         Dim objDataRow As DataRow
         Dim objDataSet As DataSet = New DataSet
         Dim objDataTable As DataTable = New DataTable
@@ -125,7 +125,7 @@ Partial Module modGroup
             MessageBox.Show("Error @ [FUNCTION_SaveDatasetStatistics]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
-
+            If objXmlTextReader IsNot Nothing Then objXmlTextReader.Close()
         End Try
     End Function
 
@@ -178,9 +178,12 @@ Partial Module modGroup
             Dim objDataRow As DataRow
 
             objDataSet.Clear()
-            objDataSet.ReadXml(objXmlTextReader)
-            objDataTable = objDataSet.Tables("FieldsValidValueList")
-            objXmlTextReader.Close()
+            Try
+                objDataSet.ReadXml(objXmlTextReader)
+                objDataTable = objDataSet.Tables("FieldsValidValueList")
+            Finally
+                objXmlTextReader.Close()
+            End Try
 
             If objDataTable Is Nothing Then
                 MessageBox.Show("Wrong XML file format (Function_ReadAllDatasetStatistics)." & vbCrLf & strGivenTemplateFilePath, "System error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
