@@ -19,7 +19,7 @@ Partial Module modGroup
         Dim objLimitsMetaDataTable As DataTable
         Dim objRow As DataRow
         Dim objDs As DataSet
-        Dim objReader As XmlTextReader
+        Dim objReader As XmlTextReader = Nothing
         Dim m_strGroupListFilePath As String
         Dim m_strDataSetFilePath As String
 
@@ -93,6 +93,7 @@ Partial Module modGroup
             MessageBox.Show("Error @ [FUNCTION_MetaGeneralGroupTemplateDirectoryChangeCheck]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
     End Function
 
@@ -104,7 +105,7 @@ Partial Module modGroup
         Dim objMetaDataTable As DataTable
         Dim objRow As DataRow
         Dim objDs As DataSet
-        Dim objReader As XmlTextReader
+        Dim objReader As XmlTextReader = Nothing
         Dim m_strLimitsFileName As String
         Dim m_strLimitsFilePath As String
 
@@ -159,6 +160,7 @@ Partial Module modGroup
             MessageBox.Show("Error @ [FUNCTION_MetaLimitsTemplateDirectoryChangeCheck]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
     End Function
 
