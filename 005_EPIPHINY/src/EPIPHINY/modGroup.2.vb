@@ -39,7 +39,7 @@ Partial Module modGroup
         Try
 
             '1. Initiate XmlTextReader Class  
-            Dim myXmlReader As New XmlTextReader(strGivenTemplatePath)
+            Using myXmlReader As New XmlTextReader(strGivenTemplatePath)
             ' External DTDs and entities referenced by the file are not resolved.
             myXmlReader.XmlResolver = Nothing
 
@@ -54,7 +54,7 @@ Partial Module modGroup
             ' checked below.
             mydtblReadFromGivenMeta = mydsReadFromGivenMeta.Tables.Item(strGivenMetaType)
 
-            myXmlReader.Close()
+            End Using
 
             If (mydtblReadFromGivenMeta Is Nothing) Then
                 ' blnGivenEmptyIsAcceptable only hides the message; the result is still False.
@@ -88,6 +88,7 @@ Partial Module modGroup
                 ' A row without a non-empty GroupListPath produces no group at all.
                 If mydtblReadFromGivenMeta.Columns.Contains("GroupListPath") AndAlso Not myrowReadFromGivenMeta.Item("GroupListPath") Is DBNull.Value AndAlso Len(myrowReadFromGivenMeta.Item("GroupListPath").ToString) > 0 Then
                     strListPath = myrowReadFromGivenMeta.Item("GroupListPath").ToString
+                    strListName = ""
 
                     If mydtblReadFromGivenMeta.Columns.Contains("GroupListName") Then
                         If myrowReadFromGivenMeta.Item("GroupListName") Is DBNull.Value Then
@@ -317,7 +318,7 @@ NEXTSTEP09:
 
         Try
             '1. Initiate XmlTextReader Class  
-            Dim myXmlReader As New XmlTextReader(strGivenDestinationPath)
+            Using myXmlReader As New XmlTextReader(strGivenDestinationPath)
             myXmlReader.XmlResolver = Nothing
 
             '2. Clear the dataset for dataset providing data blank
@@ -329,7 +330,7 @@ NEXTSTEP09:
             '<---------------------------------------------- Please be paid attention to the meta name!!!
             mydtblSaveToGivenMeta = mydsSaveToGivenMeta.Tables.Item(strGivenMetaType)
 
-            myXmlReader.Close()
+            End Using
 
             If (mydtblSaveToGivenMeta Is Nothing) Then
                 MessageBox.Show("Format error." & vbNewLine & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -455,7 +456,7 @@ ByVal strGivenDestinationPath As String) As Boolean
 
         Try
             '1. Initiate XmlTextReader Class  
-            Dim myXmlReader As New XmlTextReader(strGivenDestinationPath)
+            Using myXmlReader As New XmlTextReader(strGivenDestinationPath)
             myXmlReader.XmlResolver = Nothing
 
             '2. Clear the dataset for dataset providing data blank
@@ -467,7 +468,7 @@ ByVal strGivenDestinationPath As String) As Boolean
             '<---------------------------------------------- Please be paid attention to the meta name!!!
             mydtblSaveToGivenMeta = mydsSaveToGivenMeta.Tables.Item(strGivenMetaType)
 
-            myXmlReader.Close()
+            End Using
 
             If (mydtblSaveToGivenMeta Is Nothing) Then
                 MessageBox.Show("Format error." & vbNewLine & strGivenDestinationPath, "System error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
