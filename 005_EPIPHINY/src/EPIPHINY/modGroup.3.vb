@@ -55,8 +55,9 @@ Partial Module modGroup
         Dim m_NewRow, m_Row As System.Data.DataRow
         Dim m_Table As New System.Data.DataTable
 
+        Dim reader As XmlTextReader = Nothing
         Try
-            Dim reader As XmlTextReader = New XmlTextReader(strGivenDestinationPath)
+            reader = New XmlTextReader(strGivenDestinationPath)
             ' With no resolver, the reader does not fetch external DTDs or entities referenced by
             ' the file.
             reader.XmlResolver = Nothing
@@ -121,6 +122,7 @@ Partial Module modGroup
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             MessageBox.Show("Error @ [Function_InsertAndSaveSingleGroupListToMeta]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -178,11 +180,12 @@ Partial Module modGroup
     Public Function GetDefaultAttributeTemplate(ByVal strGivenMetaType As String, _
                                                  ByVal strGivenMetaTemplatePath As String) As String
         Dim strTemp As String = ""
+        Dim reader As XmlTextReader = Nothing
         Try
             If strGivenMetaTemplatePath Is Nothing OrElse Len(strGivenMetaTemplatePath) = 0 OrElse File.Exists(strGivenMetaTemplatePath) = False Then
                 Return strTemp
             End If
-            Dim reader As XmlTextReader = New XmlTextReader(strGivenMetaTemplatePath)
+            reader = New XmlTextReader(strGivenMetaTemplatePath)
             reader.XmlResolver = Nothing
             Dim m_DataSet As New System.Data.DataSet
             Dim m_Row As System.Data.DataRow
@@ -222,6 +225,7 @@ Partial Module modGroup
 
             Return strTemp
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return strTemp
@@ -238,7 +242,7 @@ Partial Module modGroup
             MessageBox.Show("File does not exist: " & strGivenGroupTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return (False)
         End If
-        If objGivenGroup Is Nothing Or strGivenGroupTemplatePath Is Nothing Or objGivenGroup.DataSetPath Is Nothing Then
+        If objGivenGroup Is Nothing OrElse strGivenGroupTemplatePath Is Nothing OrElse objGivenGroup.DataSetPath Is Nothing Then
             MessageBox.Show("Invalid input (NULL)", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
@@ -252,10 +256,11 @@ Partial Module modGroup
             End If
         End If
 
+        Dim reader As XmlTextReader = Nothing
         Try
 
 
-            Dim reader As XmlTextReader = New XmlTextReader(strGivenGroupTemplatePath)
+            reader = New XmlTextReader(strGivenGroupTemplatePath)
             reader.XmlResolver = Nothing
 
             Dim m_DataSet As New System.Data.DataSet
@@ -295,6 +300,7 @@ Partial Module modGroup
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             MessageBox.Show("Error @ [Function_SetAssociatedInfoToAnySingleGroupFile]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             GC.Collect()
             Return False
@@ -389,6 +395,7 @@ Partial Module modGroup
 
             Return True
         Catch ex As Exception
+            reader.Close()
             MessageBox.Show("Error@[FUNCTION_ReadAssociatedInfoFromAnySingleGroupFile]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             GC.Collect()
             Return False
