@@ -134,6 +134,7 @@ Partial Module modGroup
             ' saved but the associated info was not.
             blnValue = SetAssociatedInfoToAnySingleGroupFile(strGivenDestinationPath, MyProject.ProjectCurrentSelectedDB, objGivenGroup)
         Catch ex As Exception
+            objXMLTextReader.Close()
             MessageBox.Show("Error @ [Function_SaveParameterGroupSingle]" & Chr(13) & Chr(10) & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             GC.Collect()
             Return False
@@ -171,9 +172,10 @@ Partial Module modGroup
         Dim strValueStart As String = ""
         Dim strValueEnd As String = ""
         Dim objParameterLoad As clsParameter
+        Dim objXMLTextReader As XmlTextReader = Nothing
 
         Try
-            Dim objXMLTextReader As New XmlTextReader(strGivenTemplatePath)
+            objXMLTextReader = New XmlTextReader(strGivenTemplatePath)
             objXMLTextReader.XmlResolver = Nothing
             dsParameter.Clear()
             dsParameter.ReadXml(objXMLTextReader)
@@ -273,6 +275,7 @@ Partial Module modGroup
             Next
             Return True
         Catch ex As Exception
+            If objXMLTextReader IsNot Nothing Then objXMLTextReader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -305,7 +308,7 @@ Partial Module modGroup
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
-        Return False
+        Return True
     End Function
     '''<summary>
     '''Get the template of a project parameter group of the current database
@@ -405,10 +408,11 @@ Partial Module modGroup
             strReturnMsg = "Invalid input"
             Return False
         End If
+        Dim objXMLTextReader As XmlTextReader = Nothing
         Try
 
             'STEP 1: READ IN XML DOCUMENT INTO DATASET
-            Dim objXMLTextReader As New XmlTextReader(strGivenPath)
+            objXMLTextReader = New XmlTextReader(strGivenPath)
             objXMLTextReader.XmlResolver = Nothing
             Dim dsParameterGroup As New DataSet()
             Dim drRowParameter As DataRow
@@ -442,7 +446,7 @@ Partial Module modGroup
             ' schema, so a file with no Parameter elements would load with no "Parameter" table
             ' and fail the format check on the next read. The placeholder has an empty name, which
             ' the reader skips, so the group reads back as empty.
-            If bRemoved = True And dtParameterTable.Rows.Count = 0 Then
+            If bRemoved = True And dtParameterTable.Select().Length = 0 Then
                 'Have the default empty group file here
                 MessageBox.Show("Parameter Group is empty." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & strGivenPath, modSystem.g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Dim drRowParameterToReplace As DataRow
@@ -476,6 +480,7 @@ Partial Module modGroup
             End If
 
         Catch ex As Exception
+            If objXMLTextReader IsNot Nothing Then objXMLTextReader.Close()
             MessageBox.Show("Error @ [Function_RemoveParameterFromList]" & Chr(13) & Chr(10) & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -497,10 +502,11 @@ Partial Module modGroup
             strReturnMsg = "Invalid input"
             Return False
         End If
+        Dim objXMLTextReader As XmlTextReader = Nothing
         Try
 
             'STEP 1: READ IN XML DOCUMENT INTO DATASET
-            Dim objXMLTextReader As New XmlTextReader(strGivenPath)
+            objXMLTextReader = New XmlTextReader(strGivenPath)
             objXMLTextReader.XmlResolver = Nothing
             Dim dsParameterGroup As New DataSet()
             Dim drRowParameter As DataRow
@@ -582,6 +588,7 @@ Partial Module modGroup
                 Return False
             End If
         Catch ex As Exception
+            If objXMLTextReader IsNot Nothing Then objXMLTextReader.Close()
             MessageBox.Show("Error @ [Function_UpdateParameterInList]" & Chr(13) & Chr(10) & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
