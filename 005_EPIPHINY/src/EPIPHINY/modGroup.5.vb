@@ -174,12 +174,15 @@ Partial Module modGroup
             ' file refers to; the same setting is used for every template read in this module.
             xmlText.XmlResolver = Nothing
 
-            oXDset.Clear()
-            oXDset.ReadXml(xmlText)
-            oXDtbl = oXDset.Tables("FieldsValidValueList")
-            ' The reader has to be closed before WriteXml further down, because it still holds the
-            ' same file open.
-            xmlText.Close()
+            Try
+                oXDset.Clear()
+                oXDset.ReadXml(xmlText)
+                oXDtbl = oXDset.Tables("FieldsValidValueList")
+            Finally
+                ' The reader has to be closed before WriteXml further down, because it still holds the
+                ' same file open.
+                xmlText.Close()
+            End Try
 
             If oXDtbl Is Nothing Then
                 MessageBox.Show("Format error." + ControlChars.NewLine + _
@@ -262,10 +265,13 @@ Partial Module modGroup
             Dim xmlText As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(strGivenPath)
             xmlText.XmlResolver = Nothing
 
-            oXDset.Clear()
-            oXDset.ReadXml(xmlText)
-            oXDtbl = oXDset.Tables("FieldsValidValueList")
-            xmlText.Close()
+            Try
+                oXDset.Clear()
+                oXDset.ReadXml(xmlText)
+                oXDtbl = oXDset.Tables("FieldsValidValueList")
+            Finally
+                xmlText.Close()
+            End Try
 
             If oXDtbl Is Nothing Then
                 Dim strMsg As String = "The template file is invalid." + ControlChars.NewLine + _
@@ -366,9 +372,9 @@ Partial Module modGroup
         End If
 
 
-        ' An empty collection resets the destination to a bare template copy and counts as
-        ' success, discarding any existing entries.
-        If aGivenVVLCollection.Count = 0 Then
+        ' An empty collection for a new destination resets it to a bare template copy and counts
+        ' as success.
+        If aGivenVVLCollection.Count = 0 AndAlso blnUsingExistingTemplate = False Then
             If MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath) = False Then
                 Return False
             End If
@@ -383,10 +389,13 @@ Partial Module modGroup
             Dim xmlText As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(strGivenDestinationPath)
             xmlText.XmlResolver = Nothing
 
-            oXDset.Clear()
-            oXDset.ReadXml(xmlText)
-            oXDtbl = oXDset.Tables("FieldsValidValueList")
-            xmlText.Close()
+            Try
+                oXDset.Clear()
+                oXDset.ReadXml(xmlText)
+                oXDtbl = oXDset.Tables("FieldsValidValueList")
+            Finally
+                xmlText.Close()
+            End Try
 
             If oXDtbl Is Nothing Then
                 MessageBox.Show("Format error." + ControlChars.NewLine + _
@@ -445,6 +454,10 @@ Partial Module modGroup
             Else
                 ' A new or placeholder-only file contributes no rows, only its schema.
                 oXDtbl.Rows.Clear()
+            End If
+
+            If aGivenVVLCollection.Count = 0 AndAlso oXDtbl.Select().Length = 0 Then
+                Return MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath)
             End If
 
             ' Files without FieldCategory get the column added here, so the assignment in the loop
@@ -515,10 +528,13 @@ Partial Module modGroup
             Dim xmlText As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(strGivenTemplateFilePath)
             xmlText.XmlResolver = Nothing
 
-            oXDset.Clear()
-            oXDset.ReadXml(xmlText)
-            oXDtbl = oXDset.Tables("FieldsValidValueList")
-            xmlText.Close()
+            Try
+                oXDset.Clear()
+                oXDset.ReadXml(xmlText)
+                oXDtbl = oXDset.Tables("FieldsValidValueList")
+            Finally
+                xmlText.Close()
+            End Try
 
             If oXDtbl Is Nothing Then
                 MessageBox.Show("Format error." + ControlChars.NewLine + _
@@ -562,6 +578,10 @@ Partial Module modGroup
                     End If
                 Next
 
+            End If
+
+            If oXDtbl.Select().Length = 0 Then
+                Return MakeCopyFromLatestTemplate_ValiValueList(strGivenTemplateFilePath)
             End If
 
             oXDset.WriteXml(strGivenTemplateFilePath)
@@ -619,12 +639,15 @@ Partial Module modGroup
             Dim xmlText As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(strPath)
             xmlText.XmlResolver = Nothing
 
-            dset.Clear()
-            dset.ReadXml(xmlText)
-            ' The ByRef table is set before the checks below, so the caller can hold a table even
-            ' when False comes back. Only the return value says it is usable.
-            dtbReturnTable = dset.Tables("StatisticsMWUValueList")
-            xmlText.Close()
+            Try
+                dset.Clear()
+                dset.ReadXml(xmlText)
+                ' The ByRef table is set before the checks below, so the caller can hold a table even
+                ' when False comes back. Only the return value says it is usable.
+                dtbReturnTable = dset.Tables("StatisticsMWUValueList")
+            Finally
+                xmlText.Close()
+            End Try
 
 
             If dtbReturnTable Is Nothing Then
