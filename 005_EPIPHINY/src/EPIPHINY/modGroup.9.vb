@@ -467,10 +467,10 @@ Partial Module modGroup
             strStatXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_ResultStat.xml"
             strUiQueryXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_VVL_UIQuery.xml"
 
-            strConfigDataXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
-            strConfigLocationXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
-            strConfigLayerXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
-            strConfigLimitsXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
+            strConfigDataXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
+            strConfigLocationXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
+            strConfigLayerXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
+            strConfigLimitsXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
 
             InitializeReservedFieldsByReadingCFG_tData(strConfigDataXmlFilePathName)
             InitializeReservedFieldsByReadingCFG_tLocation(strConfigLocationXmlFilePathName)
@@ -568,10 +568,10 @@ Partial Module modGroup
             strStatXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_ResultStat.xml"
             strUiQueryXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_VVL_UIQuery.xml"
 
-            strConfigDataXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
-            strConfigLocationXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
-            strConfigLayerXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
-            strConfigLimitsXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
+            strConfigDataXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
+            strConfigLocationXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
+            strConfigLayerXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
+            strConfigLimitsXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
 
             InitializeReservedFieldsByReadingCFG_tData(strConfigDataXmlFilePathName)
             InitializeReservedFieldsByReadingCFG_tLocation(strConfigLocationXmlFilePathName)
@@ -670,10 +670,10 @@ Partial Module modGroup
             strStatXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_ResultStat.xml"
             strUiQueryXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.DatabaseName & "_VVL_UIQuery.xml"
 
-            strConfigDataXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
-            strConfigLocationXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
-            strConfigLayerXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
-            strConfigLimitsXmlFilePathName = strSupportingDir & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
+            strConfigDataXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tDataConfiguration.xml"
+            strConfigLocationXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLocationConfiguration.xml"
+            strConfigLayerXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLayerConfiguration.xml"
+            strConfigLimitsXmlFilePathName = strSupportingDir & "\" & modSystem.MyProject.ProjectCurrentSelectedSqlDB.ConnectionName & "_tLimitsConfiguration.xml"
 
             InitializeReservedFieldsByReadingCFG_tData(strConfigDataXmlFilePathName)
             InitializeReservedFieldsByReadingCFG_tLocation(strConfigLocationXmlFilePathName)
