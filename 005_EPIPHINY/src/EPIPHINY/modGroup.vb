@@ -45,7 +45,7 @@ Partial Module modGroup
             Dim xmlRowTempEpiphinyConfig As System.Data.DataRow
             Dim xmlTableEpiphinyConfig As New DataTable
             Try
-                Dim xmlReader As New XmlTextReader(strFileFullPath)
+                Using xmlReader As New XmlTextReader(strFileFullPath)
                 ' Turning off the resolver keeps the reader from fetching DTDs or entities the
                 ' file refers to.
                 xmlReader.XmlResolver = Nothing
@@ -55,6 +55,7 @@ Partial Module modGroup
                 ' is checked below.
                 xmlTableEpiphinyConfig = objDataSet.Tables("EpiphinyConfiguration")
                 xmlReader.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show("EPIPHINY configuration template file XML-handler failed." & vbCrLf & vbCrLf & _
                     strFileFullPath, _
@@ -147,12 +148,13 @@ Partial Module modGroup
             Dim xmlRowTempEpiphinyConfig As System.Data.DataRow
             Dim xmlTableEpiphinyConfig As New DataTable
             Try
-                Dim xmlReader As New XmlTextReader(strFileFullPath)
+                Using xmlReader As New XmlTextReader(strFileFullPath)
                 xmlReader.XmlResolver = Nothing
                 objDataSet.Clear()
                 objDataSet.ReadXml(xmlReader)
                 xmlTableEpiphinyConfig = objDataSet.Tables("EpiphinyConfiguration")
                 xmlReader.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show("EPIPHINY configuration template file XML-handler failed." & vbCrLf & vbCrLf & _
                     strFileFullPath, _
