@@ -340,7 +340,11 @@ Module modMainUserInterface
             ' the file.
             objXMLReader.XmlResolver = Nothing
             aDataSet.Clear()
-            aDataSet.ReadXml(objXMLReader)
+            Try
+                aDataSet.ReadXml(objXMLReader)
+            Finally
+                objXMLReader.Close()
+            End Try
             ' The file must hold a FieldsValidValueList table with at least one row. Otherwise
             ' False is returned and aReturnArrayList keeps its previous contents, since it is
             ' cleared only in the Else branch.
@@ -375,7 +379,7 @@ Module modMainUserInterface
                             .FieldDataFormat() = dr.Item("FieldDataFormat")
                             .FieldValidValue() = dr.Item("FieldValidValue")
                             .FieldDescription() = dr.Item("FieldDescription")
-                            If Len(dr.Item("FieldTableName")) = 0 Then
+                            If Len(dr.Item("FieldFlag").ToString) = 0 Then
                                 .FieldFlag = False
                             Else
                                 ' ReadXml without a schema loads every value as text, so "True" or
@@ -522,6 +526,7 @@ Module modMainUserInterface
             SaveModuleShortCut = True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            objXMLReader.Close()
             SaveModuleShortCut = False
         End Try
     End Function
@@ -851,6 +856,7 @@ Module modMainUserInterface
 
         Catch ex As Exception
             MessageBox.Show("ModuleShortcut template reader failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            objXMLReader.Close()
             PopulateModuleArrayList = False
         End Try
     End Function
