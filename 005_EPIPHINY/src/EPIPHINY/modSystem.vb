@@ -24,7 +24,7 @@ Module modSystem
 	''' here.
 	''' </summary>
 	Public g_ciCurrentCulture As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture 'current
-	Public g_myFixedCultureAsENUS As New System.Globalization.CultureInfo("EN-US", True) 'for loading css files and viewing css files.
+	Public g_myFixedCultureAsENUS As New System.Globalization.CultureInfo("EN-US", False) 'for loading css files and viewing css files.
 	Public gC_GLOBALDATETIMEFORMAT As String = "yyyy/M/dd HH:mm:ss" 'for display log
 	'~~~~~~ Query/Result
 	Public MyQueryResultTable As New clsResultStatistics
