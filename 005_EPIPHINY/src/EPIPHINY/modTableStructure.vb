@@ -197,6 +197,7 @@ Module modTableStructure
             dtTableTemp = New DataTable
 
             xrReader = New XmlTextReader(strGivenTemplatePath)
+            Try
             ' With no resolver, external DTDs or entities that the template points to are not
             ' fetched while the XML is read.
             xrReader.XmlResolver = Nothing
@@ -206,7 +207,9 @@ Module modTableStructure
             ' with TableName, FieldName and FieldCategory columns. A missing column throws inside
             ' the loop and returns False.
             dtTableTemp = dsTemp.Tables("FieldsDefinationAndSelection")
-            xrReader.Close()
+            Finally
+                xrReader.Close()
+            End Try
 
             If dtTableTemp Is Nothing Then
                 MessageBox.Show("Invalid file format", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -501,11 +504,14 @@ Module modTableStructure
             dtTableTemp = New DataTable
 
             xrReader = New XmlTextReader(strGivenMetaDataSetTemplate)
+            Try
             xrReader.XmlResolver = Nothing
             dsTemp.Clear()
             dsTemp.ReadXml(xrReader)
             dtTableTemp = dsTemp.Tables("DatasetMeta")
-            xrReader.Close()
+            Finally
+                xrReader.Close()
+            End Try
 
             If dtTableTemp Is Nothing Then
                 ' A file without a DatasetMeta table is reported with its path and returns False.
@@ -658,11 +664,14 @@ Module modTableStructure
             dtTableTemp = New DataTable
 
             xrReader = New XmlTextReader(strGivenCfgTemplatePath)
+            Try
             xrReader.XmlResolver = Nothing
             dsTemp.Clear()
             dsTemp.ReadXml(xrReader)
             dtTableTemp = dsTemp.Tables("DatasetMeta")
-            xrReader.Close()
+            Finally
+                xrReader.Close()
+            End Try
 
             If dtTableTemp Is Nothing Then
                 MessageBox.Show("Format error." & vbCrLf & strGivenCfgTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -898,7 +907,7 @@ Module modTableStructure
                 End If
             Next
 
-            Return False
+            Return True
         Catch ex As Exception
             Return False
         End Try
