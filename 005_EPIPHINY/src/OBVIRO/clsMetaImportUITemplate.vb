@@ -21,10 +21,10 @@ Namespace EPIPHINY
 
         Public Sub New(ByVal strGivenType As String, ByVal strGivenName As String, ByVal strGivenPath As String)
             MyBase.New()
+            InitializeAll()
             m_strUIType = strGivenType
             m_strUIName = strGivenName
             m_strUITemplatePath = strGivenPath
-            InitializeAll()
         End Sub
 
         Public Property UIType() As String
@@ -147,7 +147,7 @@ Namespace EPIPHINY
                 Return True
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Return True
+                Return False
             End Try
 
         End Function
