@@ -388,6 +388,7 @@ Public Class frmAbout
                 For Each p As Process In Process.GetProcesses()
                     If IsProgramProcess(p, "TalneLio") Then
                         p.Kill()
+                        p.WaitForExit()
                     End If
                 Next
 
@@ -572,7 +573,7 @@ Public Class frmAbout
             End If
             MessageBox.Show(strOutPut)
             If blnClassUpdateDone = False Then
-                Me.CleanDownloadedTrash(True, True, False)
+                Me.CleanDownloadedTrash(Not strOutPut.Contains("failed to update"), True, False)
                 Return False
             End If
 
