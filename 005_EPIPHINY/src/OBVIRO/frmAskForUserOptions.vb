@@ -137,8 +137,13 @@ Public Class frmAskForUserOptions
 
             ' increase width if strings are too long for Option Box
             ' extra 40%
-            If UserOptionIndex = 0 Then
-                ' Only a caller-set UserOptionIndex of 0 widens the form; the default -1 does not.
+            Dim intMaxTextWidth As Integer = 0
+            For Each strText As String In New String() {UserOptionText1, UserOptionText2, UserOptionText3, UserOptionText4}
+                intMaxTextWidth = Math.Max(intMaxTextWidth, TextRenderer.MeasureText(strText, optUserOption1.Font).Width)
+            Next
+            If optUserOption1.Left * 2 + intMaxTextWidth > Me.ClientSize.Width Then
+                ' The widest caption decides whether the form widens: the buttons span the form,
+                ' from their left margin to the same margin on the right.
                 ' The product is rounded into Width, so 500 becomes 700.
                 Me.Width = Me.Width * 1.4
             End If
@@ -162,6 +167,7 @@ Public Class frmAskForUserOptions
                 RemoveOptions4()
             End If
             If UserTotalOptions = 4 Then
+                optUserOption3.Text = UserOptionText3
                 optUserOption4.Text = UserOptionText4
             End If
 
