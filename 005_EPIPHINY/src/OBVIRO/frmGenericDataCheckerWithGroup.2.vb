@@ -73,7 +73,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
                     intRemovingIndex = 0
                     strAddressValue = strItemValue
-                    Do While Mid(strAddressValue, Len(strAddressValue), 1) = Chr(32)
+                    Do While Len(strAddressValue) > 0 AndAlso Mid(strAddressValue, Len(strAddressValue), 1) = Chr(32)
                         intRemovingIndex = intRemovingIndex + 1
                         If intRemovingIndex > intMaxCharactorRIGHTRemoveCount Then intMaxCharactorRIGHTRemoveCount = intRemovingIndex
                         strAddressValue = Mid(strAddressValue, 1, Len(strAddressValue) - 1)
