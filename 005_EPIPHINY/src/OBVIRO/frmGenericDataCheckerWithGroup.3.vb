@@ -281,11 +281,11 @@ Partial Public Class frmGenericDataCheckerWithGroup
                         strCurrentTag = cboWorkComboBox.Tag.ToString
 
                         If strSenderTag <> strCurrentTag Then
-                            ' Duplicates are judged by SelectedIndex, not by item text. Only pairs
-                            ' that include the sender are rechecked. The error goes on the other
+                            ' Duplicates are judged by SelectedIndex, not by item text. The error
+                            ' goes on the other box, which keeps it while it still matches any
                             ' box, and the sender's own mark is cleared.
                             If sender.SelectedIndex <> cboWorkComboBox.SelectedIndex Then
-                                ErrorProvider1.SetError(cboWorkComboBox, "")
+                                If Not SortFieldHasDuplicate(cboWorkComboBox) Then ErrorProvider1.SetError(cboWorkComboBox, "")
                             Else
                                 ErrorProvider1.SetError(cboWorkComboBox, "Sort field " + strCurrentTag + " is the same as field " + strSenderTag)
                             End If
@@ -297,6 +297,16 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
         End Try
     End Sub
+
+    Private Function SortFieldHasDuplicate(ByVal cboGiven As ComboBox) As Boolean
+        If cboGiven.SelectedIndex = -1 Then Return False
+        For Each ctlOther As Control In TableLayoutPanel1.Controls
+            If TypeOf ctlOther Is ComboBox AndAlso ctlOther IsNot cboGiven Then
+                If CType(ctlOther, ComboBox).SelectedIndex = cboGiven.SelectedIndex Then Return True
+            End If
+        Next
+        Return False
+    End Function
 
 
 
@@ -491,7 +501,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
                 End If
 
-                Dim frmNewFilterForm As New frmQueryAdvancedFilterFlag
+                Using frmNewFilterForm As New frmQueryAdvancedFilterFlag
 
                 frmNewFilterForm.SelectedTableName = InputDataTableName
 
@@ -605,6 +615,8 @@ Partial Public Class frmGenericDataCheckerWithGroup
                     cboFieldValue.SelectedIndex = 1
 
                 End If
+
+                End Using
 
             End If
 
@@ -888,7 +900,8 @@ Partial Public Class frmGenericDataCheckerWithGroup
             If ArrVVL.Count = 0 Then
 
                 ' With no distinct values, only the three fixed items remain. The error mark from
-                ' an earlier field is left in place.
+                ' an earlier field is cleared.
+                ErrorProvider1.SetError(cboFieldName, "")
                 Exit Sub
 
             End If
