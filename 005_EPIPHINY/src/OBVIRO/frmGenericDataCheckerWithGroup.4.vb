@@ -84,6 +84,8 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
             SaveListItemAsGroup_VVL(lstGroupItems, my_str)
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            InsertMessage(Err.Description, True)
         End Try
     End Sub
 
@@ -195,6 +197,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
                 ' Parentheses keep the OR chain grouped when it is combined with other conditions.
                 ' For example, items A and B give "(condA OR condB)".
+                If Len(my_SQL_Where) = 0 Then
+                    MessageBox.Show("No filter condition could be generated from the items in this listbox.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
                 my_SQL_Where = "(" & my_SQL_Where & ")"
 
                 ' "Multiple Selection" is inserted at index 2 only once, so repeated filters do
