@@ -227,7 +227,12 @@ Partial Public Class frmGenericDataCheckerWithGroup
                     End If
 
                     If DiaRes = Windows.Forms.DialogResult.Yes Then
-                        Me.adpCurrentTableNew.Update(Me.dstShowResultNew.Tables("NewSelection"))
+                        Try
+                            Me.adpCurrentTableNew.Update(Me.dstShowResultNew.Tables("NewSelection"))
+                        Catch exUpdate As Exception
+                            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            e.Cancel = True
+                        End Try
                         Exit Sub
                     End If
 
