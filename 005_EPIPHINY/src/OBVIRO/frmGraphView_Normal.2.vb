@@ -480,6 +480,8 @@ Partial Public Class frmGraphView_Normal
         Dim intStoreLastMatchIndex As Integer
         Dim blnStatus, blnHaveMatchLocation As Boolean
 
+        If lstLocation.SelectedItem Is Nothing Then Exit Sub
+
         If SubsetSortedByParameter Then If SortAndFillSubsetListAll(True, False, False) = False Then Exit Sub
 
         strFindLocation = lstLocation.SelectedItem.ToString
