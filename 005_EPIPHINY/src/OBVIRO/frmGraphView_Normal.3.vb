@@ -211,6 +211,7 @@ Partial Public Class frmGraphView_Normal
 
             blnReactNow = True
         Catch objException As Exception
+            blnReactNow = True
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -221,7 +222,7 @@ Partial Public Class frmGraphView_Normal
     ''' </summary>
     Private Sub cmnuLegendName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuLegendName.Click
 
-        Dim objChangeDialog As frmAskForUserTextInput_Advanced
+        Dim objChangeDialog As frmAskForUserTextInput_Advanced = Nothing
 
         Try
             Dim strSubsetName As String = cmnuSubsetName.Tag.ToString
@@ -252,6 +253,8 @@ Partial Public Class frmGraphView_Normal
 
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If objChangeDialog IsNot Nothing Then objChangeDialog.Dispose()
         End Try
     End Sub
 
@@ -261,7 +264,7 @@ Partial Public Class frmGraphView_Normal
     ''' </summary>
     Private Sub Pesgo1_PeSubsetHotSpot(ByVal sender As Object, ByVal e As Gigasoft.ProEssentials.EventArg.SubsetHotSpotEventArgs) Handles Pesgo1.PeSubsetHotSpot
 
-        Dim objChangeDialog As frmAskForUserTextInput_Advanced
+        Dim objChangeDialog As frmAskForUserTextInput_Advanced = Nothing
 
         Try
             Dim iSubsetIndex As Integer = e.SubsetIndex
@@ -297,6 +300,8 @@ Partial Public Class frmGraphView_Normal
 
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If objChangeDialog IsNot Nothing Then objChangeDialog.Dispose()
         End Try
     End Sub
 
