@@ -234,6 +234,7 @@ Partial Public Class frmGraphView_Normal
         End Try
     End Sub
     Private Sub lstSubset2_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSubset2.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.Text) Then Return
         Dim strSource As String = e.Data.GetData(DataFormats.Text).ToString
         ' Sub-chart 2 can be filled only after sub-chart 1 holds a series, so sub-charts fill in
         ' order.
@@ -279,6 +280,7 @@ Partial Public Class frmGraphView_Normal
 
     End Sub
     Private Sub lstSubset3_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSubset3.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.Text) Then Return
         Dim strSource As String = e.Data.GetData(DataFormats.Text).ToString
         ' Sub-chart 3 can be filled only after sub-chart 2 holds a series.
         If lstSubset2.Items.Count = 0 Or intListSourceIndex = 3 Or CanAccept(3) = False Then Return
