@@ -7,7 +7,7 @@ Public Class frmMySQL
     ' pass this string back to the calling form.
     ' It also allows for one connection to be saved with another template name.
 
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
     ''' <summary>
     ''' Filled from the boxes when the form closes through OK and read back by the caller through
     ''' SelectedSQLConnection.
@@ -96,6 +96,7 @@ Public Class frmMySQL
                 ' caught error. e.Cancel keeps the dialog open, and nothing below runs, so nothing
                 ' is saved.
                 If (Not TestConnectionAndPreViewTable(False, False)) Then
+                    UserCancel = True
                     e.Cancel = True
                     Exit Sub
                 End If
