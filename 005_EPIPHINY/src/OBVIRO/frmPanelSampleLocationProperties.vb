@@ -429,9 +429,10 @@ Public Class frmPanelSampleLocationProperties
                 bNodeFound = True
             Else
                 ' Still exist
-                For iNodeCount = 0 To treShowAll.Nodes(0).GetNodeCount(False) - 1
+                For iNodeCount = 0 To Math.Max(treShowAll.Nodes(0).GetNodeCount(False), treShowAll.Nodes(1).GetNodeCount(False)) - 1
                     'Looking for exact match
-                    If strPrePrevious.ToLower = treShowAll.Nodes(0).Nodes(iNodeCount).Tag.ToString.ToLower Then
+                    If iNodeCount < treShowAll.Nodes(0).GetNodeCount(False) AndAlso _
+                        strPrePrevious.ToLower = treShowAll.Nodes(0).Nodes(iNodeCount).Tag.ToString.ToLower Then
                         index_Node = iNodeCount
                         bStaySameAsMineNoAction = True
                         Exit For
@@ -1074,7 +1075,7 @@ Public Class frmPanelSampleLocationProperties
         Dim strPath As String
         Dim iFitIndex As Integer
 
-        Dim strDeleteConfirm As frmConfirmDelete
+        Dim strDeleteConfirm As frmConfirmDelete = Nothing
         Try
             strDeleteConfirm = New frmConfirmDelete
             ' Preset to True so the delete goes ahead without a dialog when confirmation is off.
@@ -1159,9 +1160,10 @@ Public Class frmPanelSampleLocationProperties
 
                 End If
             End If
-            strDeleteConfirm.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Not strDeleteConfirm Is Nothing Then strDeleteConfirm.Dispose()
         End Try
 
     End Sub
@@ -1172,6 +1174,7 @@ Public Class frmPanelSampleLocationProperties
     End Sub
 
     Private Sub cmnuReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuReset.Click
+        blnAskBeforeDelete_Group = True
         blnDeleteAsFile = True
     End Sub
     ''' <summary>
