@@ -266,6 +266,7 @@ Public Class frmProjectMain
                     Dim frmProjectWebMg As New frmProjectWebMg
                     Try
                         frmProjectWebMg.ShowDialog()
+                        frmProjectWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Project Template web exchange window.", _
                         "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -276,6 +277,7 @@ Public Class frmProjectMain
                     Try
                         Dim frmDataWebMg As New frmDataWebMg
                         frmDataWebMg.ShowDialog()
+                        frmDataWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Dataset Template web exchange window.", _
                        "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -284,6 +286,7 @@ Public Class frmProjectMain
                     Dim frmQueryWebMg As New frmQueryWebMg
                     Try
                         frmQueryWebMg.ShowDialog()
+                        frmQueryWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Query Template web exchange window.", _
                         "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -292,6 +295,7 @@ Public Class frmProjectMain
                     Dim frmGraphWebMg As New frmGraphWebMg
                     Try
                         frmGraphWebMg.ShowDialog()
+                        frmGraphWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Graph Template web exchange window.", _
                         "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -300,6 +304,7 @@ Public Class frmProjectMain
                     Dim frmReportWebMg As New frmReportWebMg
                     Try
                         frmReportWebMg.ShowDialog()
+                        frmReportWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Report Template web exchange window.", _
                         "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -308,6 +313,7 @@ Public Class frmProjectMain
                     Dim frmModuleWebMg As New frmModuleWebMg
                     Try
                         frmModuleWebMg.ShowDialog()
+                        frmModuleWebMg.Dispose()
                     Catch exDialog As Exception
                         MessageBox.Show("Can't open Module Template web exchange window.", _
                         "System Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -353,10 +359,10 @@ Public Class frmProjectMain
                     Me.pnlProject.Controls.Add(Me.frmMyContacts)
                     Me.frmMyContacts.ContactListPath = modSystem.MyProject.DirectoryOfMetaUI & "\Contact.xml"
                     Me.frmMyContacts.Show()
-                Case "tabProject.1"
+                Case "tabProject.2"
                     Me.pnlProject.Controls.Clear()
                     Me.pnlProject.Controls.Add(Me.frmMyLog)
-                    Me.frmMyContacts.Show()
+                    Me.frmMyLog.Show()
                 Case Else
                     Me.pnlProject.Controls.Clear()
                     Me.pnlProject.Controls.Add(Me.frmMyEmpty)
