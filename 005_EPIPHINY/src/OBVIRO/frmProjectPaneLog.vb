@@ -123,6 +123,7 @@ Public Class frmProjectPaneLog
 			PopulateProjectUserArrayList()
 			Return True
 		Catch ex As Exception
+			xReader.Close()
 			MessageBox.Show("Contacts Meta XML reader failed." & vbNewLine & Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Return False
 		End Try
@@ -130,8 +131,8 @@ Public Class frmProjectPaneLog
 
 
 	''' <summary>
-	''' Collects distinct user names in order of first appearance. The match is case-sensitive, so
-	''' "Bob" and "BOB" get two nodes, but the tree puts both users' events under the first.
+	''' Collects distinct user names in order of first appearance. The match ignores case, as the
+	''' tree's does, so "Bob" and "BOB" share one node.
 	''' </summary>
 	Private Sub PopulateProjectUserArrayList()
 		Dim bIfAdd As Boolean
@@ -142,7 +143,7 @@ Public Class frmProjectPaneLog
 				bIfAdd = True
 				If astrUserName.Count <> 0 Then
 					For iCount_UserNoDuplicate = 0 To astrUserName.Count - 1
-						If astrUserName(iCount_UserNoDuplicate).ToString = aGlobalLog(iCount_Global).ProjectUserName Then
+						If astrUserName(iCount_UserNoDuplicate).ToString.ToUpper = aGlobalLog(iCount_Global).ProjectUserName.ToString.ToUpper Then
 							bIfAdd = False
 							Exit For
 						End If
