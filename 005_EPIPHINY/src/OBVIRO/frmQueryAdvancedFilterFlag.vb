@@ -211,7 +211,13 @@ Public Class frmQueryAdvancedFilterFlag
 
             ElseIf chklstFieldValue.CheckedItems.Count = 1 Then
                 SelectedSingleFieldValue = chklstFieldValue.CheckedItems.Item(0).ToString
-                If GetSQLPhaseDoneByDateType(SelectedFieldName, SelectedSingleFieldValue, p_strFieldFormat, True, strSQLPhase, strErrMsg) Then
+                strSingleValue = SelectedSingleFieldValue
+                If UserSelectedDatabaseIsOracle = True AndAlso IsDateTimeField(SelectedFieldFormat) = True AndAlso IsDate(strSingleValue) = True Then
+                    g_objConnString.OracleDateTimeValueHandler(MyProject.ProjectCurrentSelectedDBTypeIndex, CDate(strSingleValue), p_strPartialSqlPhase)
+                    strSingleValue = p_strPartialSqlPhase
+                    p_strFieldFormat = "system.DateToString"
+                End If
+                If GetSQLPhaseDoneByDateType(SelectedFieldName, strSingleValue, p_strFieldFormat, True, strSQLPhase, strErrMsg) Then
                     SelectedFieldSQL = strSQLPhase
                 Else
                     SelectedFieldSQL = strErrMsg
@@ -227,7 +233,7 @@ Public Class frmQueryAdvancedFilterFlag
     Private Sub LoadSelectedFieldValidValues()
         Dim strFieldName As String
         Dim strSQL As String
-        Dim OleDbDataReaderResults As OleDb.OleDbDataReader
+        Dim OleDbDataReaderResults As OleDb.OleDbDataReader = Nothing
         Dim OleDbAdapter1 As New OleDb.OleDbDataAdapter
         Dim OleDbSelectCmd As OleDb.OleDbCommand
         Dim OleDbConnectionA As OleDb.OleDbConnection
@@ -263,6 +269,10 @@ Public Class frmQueryAdvancedFilterFlag
             OleDbConnectionA.Close()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+        Finally
+            If OleDbDataReaderResults IsNot Nothing Then OleDbDataReaderResults.Close()
+            OleDbConnectionA.Close()
+            OleDbConnectionA.Dispose()
         End Try
     End Sub
     Private Sub PopulateListBasedOnArrayList()
@@ -346,7 +356,7 @@ Public Class frmQueryAdvancedFilterFlag
         End Try
     End Sub
     Private Sub btnAI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAI.Click
-        Dim objOwner As frmClipBoardAndFileReader
+        Dim objOwner As frmClipBoardAndFileReader = Nothing
         Dim aAllVXT As ArrayList
         Dim enmResponse As DialogResult
         Dim strSelectedFile As String
@@ -403,6 +413,8 @@ Public Class frmQueryAdvancedFilterFlag
             End If
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+        Finally
+            If objOwner IsNot Nothing Then objOwner.Dispose()
         End Try
     End Sub
     ''' <summary>
