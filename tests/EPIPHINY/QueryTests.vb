@@ -249,6 +249,19 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>A start date typed in its box (Enter) sets the day list of its month: the 31st while February's is loaded.</summary>
+    <Fact>
+    Public Sub QueryWindow_TypedStartDateSetsTheDayOfItsMonth()
+        MakeDataset("TypedDate")
+        Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
+            CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 2, 1)
+            Ctl(frmQuery, "txtStartDate").Text = New Date(2020, 1, 31).ToShortDateString
+            CallForm(frmQuery, "txtStartDate_KeyUp", Nothing, New KeyEventArgs(Keys.Return))
+            Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+            Assert.Equal(31, CType(Ctl(frmQuery, "cboDay"), ComboBox).SelectedItem)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' The query window of a project opened on the dataset: a date range gives the SQL, and "See
     ''' results" opens the numeric result window with the rows in that range.

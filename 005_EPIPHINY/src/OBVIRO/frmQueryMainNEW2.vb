@@ -382,6 +382,7 @@ Partial Public Class frmQueryMainNew2
                     cboMonth.SelectedIndex = datValue.Month - 1
 
                     'day
+                    SetDayBasedOnYearAndMonth(datValue.Year, datValue.Month, cboDay)
                     cboDay.SelectedIndex = datValue.Day - 1
 
                     'change cboDateSelect back to custom
@@ -425,6 +426,7 @@ Partial Public Class frmQueryMainNew2
                     cboMonth2.SelectedIndex = datValue.Month - 1
 
                     'day
+                    SetDayBasedOnYearAndMonth(datValue.Year, datValue.Month, cboDay2)
                     cboDay2.SelectedIndex = datValue.Day - 1
 
                     'change cboDateSelect back to custom
