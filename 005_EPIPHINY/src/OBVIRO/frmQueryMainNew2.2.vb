@@ -209,6 +209,7 @@ Partial Public Class frmQueryMainNew2
                                       ByVal intGivenComboxIndex As Integer, _
                                       ByVal strGivenFieldName As String, _
                                       ByVal strGivenFieldFormat As String)
+        Dim ctl_frmQueryAdvancedFilterFlag As frmQueryAdvancedFilterFlag = Nothing
         Try
             ' Set inside the Try so the Finally below always restores the default cursor.
             Me.Cursor = Cursors.WaitCursor
@@ -226,7 +227,7 @@ Partial Public Class frmQueryMainNew2
                 Exit Sub
             End If
 
-            Dim ctl_frmQueryAdvancedFilterFlag As New frmQueryAdvancedFilterFlag
+            ctl_frmQueryAdvancedFilterFlag = New frmQueryAdvancedFilterFlag
 
             ctl_frmQueryAdvancedFilterFlag.SelectedFieldName = strGivenFieldName
             ctl_frmQueryAdvancedFilterFlag.SelectedFieldFormat = strGivenFieldFormat
@@ -335,6 +336,7 @@ Partial Public Class frmQueryMainNew2
             ' Runs on every exit, including the early Exit Sub for an empty list and the error
             ' path, so the wait cursor is always reset.
             Me.Cursor = Cursors.Default
+            If ctl_frmQueryAdvancedFilterFlag IsNot Nothing Then ctl_frmQueryAdvancedFilterFlag.Dispose()
         End Try
     End Sub
 
@@ -361,8 +363,8 @@ Partial Public Class frmQueryMainNew2
     ''' name and an enabled value combo.
     ''' </summary>
     Private Sub SelectMultipleField1()
+        Dim ctl_frmQueryAdvancedFilterFlag As frmQueryAdvancedFilterFlag = Nothing
         Try
-            Dim ctl_frmQueryAdvancedFilterFlag As frmQueryAdvancedFilterFlag
             Dim ii As Integer
             Dim strCurrentSelectedFieldName As String
 
@@ -471,6 +473,7 @@ Partial Public Class frmQueryMainNew2
             Exit Sub
         Finally
             Me.Cursor = Cursors.Default
+            If ctl_frmQueryAdvancedFilterFlag IsNot Nothing Then ctl_frmQueryAdvancedFilterFlag.Dispose()
         End Try
     End Sub
 
@@ -479,8 +482,8 @@ Partial Public Class frmQueryMainNew2
     ''' Same flow as SelectMultipleField1, for flexible field 2.
     ''' </summary>
     Private Sub SelectMultipleField2()
+        Dim ctl_frmQueryAdvancedFilterFlag As frmQueryAdvancedFilterFlag = Nothing
         Try
-            Dim ctl_frmQueryAdvancedFilterFlag As frmQueryAdvancedFilterFlag
             Dim ii As Integer
             Dim strCurrentSelectedFieldName As String
 
@@ -585,6 +588,7 @@ Partial Public Class frmQueryMainNew2
             Exit Sub
         Finally
             Me.Cursor = Cursors.Default
+            If ctl_frmQueryAdvancedFilterFlag IsNot Nothing Then ctl_frmQueryAdvancedFilterFlag.Dispose()
         End Try
     End Sub
 
