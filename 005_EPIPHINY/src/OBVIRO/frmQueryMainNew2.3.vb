@@ -48,12 +48,12 @@ Partial Public Class frmQueryMainNew2
                     CheckQueryParameterMediumWithLimits = "Invalid Parameter Group Path: " & strParameterGroupPath
                     Exit Function
                 End If
-                ' The rebuild is skipped only when the previous query used the same limits file
-                ' and the same group path, and neither query used a partial group. QueryPrevious
+                ' The rebuild is skipped only when the previous query used the same limits file,
+                ' group path and limits factors, and neither used a partial group. QueryPrevious
                 ' and its paths must be non-null here. When skipped, the join below targets
                 ' gTPARAMETER_Dynamic itself, not a per-query copy.
                 If Me.QueryPrevious.Advanced_LimitsPath.ToUpper = strLimitsFilePath.ToUpper Then
-                    If Me.QueryCurrent.Advanced_UsingPartialParameterGroup = False And Me.QueryPrevious.Advanced_UsingPartialParameterGroup = False And strParameterGroupPath.ToUpper = Me.QueryPrevious.Advanced_ParameterGroupPath.ToUpper Then
+                    If Me.QueryCurrent.Advanced_UsingPartialParameterGroup = False And Me.QueryPrevious.Advanced_UsingPartialParameterGroup = False And strParameterGroupPath.ToUpper = Me.QueryPrevious.Advanced_ParameterGroupPath.ToUpper And Me.QueryCurrent.Advanced_LimitsFactors = Me.QueryPrevious.Advanced_LimitsFactors Then
                         blnNeedToRebuildParameterDynamicTable = False
                     End If
                 End If
@@ -278,7 +278,7 @@ Partial Public Class frmQueryMainNew2
 
             Dim strMedium As String
             If Me.cboMedium.SelectedIndex = -1 Then
-                Me.ErrorProvider1.SetError(Me.cboLimitsMedium, "Empty medium restriction.")
+                Me.ErrorProvider1.SetError(Me.cboMedium, "Empty medium restriction.")
                 CheckQueryParameterMediumAndLimits = "Empty medium restriction."
                 Exit Function
             Else
@@ -366,6 +366,7 @@ Partial Public Class frmQueryMainNew2
     ''' decides ties. Returns False with a message when no row matches.
     ''' </summary>
     Private Function FindParameterValueWithLimits(ByRef dblWantedValue As Double, ByRef strReturnErrMsg As String) As Boolean
+        Dim oReader As System.Xml.XmlTextReader = Nothing
         Try
             strReturnErrMsg = ""
             Dim strFileName As String = Me.cboLimitsName.SelectedItem.LimitsFileName.ToString
@@ -375,7 +376,7 @@ Partial Public Class frmQueryMainNew2
             Dim myParameter As clsParameter
             Dim mycboParameter As clsParameter = CType(Me.cboParameter.SelectedItem, clsParameter)
             Dim strXmlFilePath As String = strFilePath
-            Dim oReader As New System.Xml.XmlTextReader(strXmlFilePath)
+            oReader = New System.Xml.XmlTextReader(strXmlFilePath)
 
             myDs.Clear()
             myDs.ReadXml(oReader)
@@ -415,6 +416,7 @@ Partial Public Class frmQueryMainNew2
 
 
         Finally
+            If oReader IsNot Nothing Then oReader.Close()
 
         End Try
     End Function
@@ -437,9 +439,11 @@ Partial Public Class frmQueryMainNew2
     ''' Returns False after showing any error.
     ''' </summary>
     Private Function FillParameterDynamicTableWithLimitsInAccess(ByVal dblGivenWeight As Double) As Boolean
+        Dim myXmlReader As Xml.XmlTextReader = Nothing
+        Dim oConnDes As System.Data.OleDb.OleDbConnection = Nothing
         Try
             Dim strXmlFilePath As String = Me.cboLimitsName.SelectedItem.LimitsFilePath.ToString
-            Dim myXmlReader As New Xml.XmlTextReader(strXmlFilePath)
+            myXmlReader = New Xml.XmlTextReader(strXmlFilePath)
             Dim oDS As New DataSet, oXmlDs As New DataSet
             Dim oDT As New DataTable, oXmlDt As New DataTable
             Dim oDA As New System.Data.OleDb.OleDbDataAdapter
@@ -453,7 +457,7 @@ Partial Public Class frmQueryMainNew2
             Dim strDb As String = MyProject.ProjectCurrentSelectedDB
             g_objConnString.ConnectionFilePath = strDb
             Dim strConnString As String = g_objConnString.ConnectionString
-            Dim oConnDes As New System.Data.OleDb.OleDbConnection(strConnString) 'Destination connection for writing
+            oConnDes = New System.Data.OleDb.OleDbConnection(strConnString) 'Destination connection for writing
             oConnDes.Open()
             oDA.SelectCommand = New OleDb.OleDbCommand("Select * from " & gTPARAMETER_Dynamic, oConnDes)
             oDA.Fill(oDS, "ParameterDynamicOriginal")
@@ -511,6 +515,8 @@ Partial Public Class frmQueryMainNew2
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             FillParameterDynamicTableWithLimitsInAccess = False
         Finally
+            If myXmlReader IsNot Nothing Then myXmlReader.Close()
+            If oConnDes IsNot Nothing Then oConnDes.Dispose()
 
         End Try
     End Function
