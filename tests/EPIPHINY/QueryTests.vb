@@ -808,6 +808,17 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>Highlight exceedances finds the detection limit when it is the first column.</summary>
+    <Fact>
+    Public Sub Result_HighlightsExceedancesWithTheLimitFirst()
+        Exec(MakeDataset("Highlight"), "UPDATE tData SET DetectionLimit = 3")
+        Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT DetectionLimit, GraphicResult, SampleLocation FROM tData")
+            Click(frmResult, "cmnuHighLightExs_Click")
+            Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("is missing"))
+            Assert.Equal(4, CType(Ctl(frmResult, "DataGridView1"), DataGridView).SelectedRows.Count)
+        End Using
+    End Sub
+
     ''' <summary>The statistics of a numeric column (right click on its header, Calculate).</summary>
     <Fact>
     Public Sub Result_CalculatesStatisticsOfAColumn()

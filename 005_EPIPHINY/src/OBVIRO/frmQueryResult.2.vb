@@ -321,8 +321,8 @@ Partial Public Class frmQueryResult
         Dim intFirstNonHiddenRowIndex As Integer = -1
 
         Try
-            Dim intDetectionLimit As Integer = 0
-            Dim intGraphicResult As Integer = 0
+            Dim intDetectionLimit As Integer = -1
+            Dim intGraphicResult As Integer = -1
 
             For intColumnPosition = 0 To intTotalColumns - 1
                 If dtbResult.Columns(intColumnPosition).Caption.ToUpper = astrReservedFieldTranslated_tData(tData.DetectionLimit).ToUpper Then
@@ -332,13 +332,13 @@ Partial Public Class frmQueryResult
                     intGraphicResult = intColumnPosition
                 End If
             Next
-            ' Zero doubles as "not found", so a matching column at index 0 is reported as missing.
+            ' Minus one means "not found".
             ' When several captions match, the last one wins.
-            If intDetectionLimit = 0 Then
+            If intDetectionLimit = -1 Then
                 MessageBox.Show("Column 'DetectionLimit' is missing.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            If intGraphicResult = 0 Then
+            If intGraphicResult = -1 Then
                 MessageBox.Show("Column 'GraphicResult' is missing.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
@@ -420,15 +420,15 @@ Partial Public Class frmQueryResult
     End Sub
 
     Private Sub FillOutParameterTab()
+        Dim ayFromSource As OleDbConnection = Nothing
+        Dim ayDataAdapter As OleDbDataAdapter = Nothing
+        Dim ayDataSet As DataSet = Nothing
         Try
             ' The distinct list is loaded once per form. The flag is set only after a full load
             ' and reset on error, so a failed load can be retried.
             If blnTabVistiedP Then Exit Sub
 
-            Dim ayFromSource As OleDbConnection
-            Dim ayDataAdapter As OleDbDataAdapter
             Dim ayDataRow As DataRow
-            Dim ayDataSet As DataSet
 
             ayFromSource = New OleDbConnection(strConnection_localPublic)
             ayDataAdapter = New OleDbDataAdapter
@@ -437,7 +437,7 @@ Partial Public Class frmQueryResult
 
             Dim strSingleFromTable As String
             strSingleFromTable = "[" + QueryCurrent.SQL_SingleFromSource + "].[" + astrReservedFieldTranslated_tData(tData.Parameter) + "] "
-            Dim strSqlFast As String = "SELECT DISTINCT " + strSingleFromTable + QueryCurrent.SQL_From + QueryCurrent.SQL_Where + " ORDER BY " + strSingleFromTable + QueryCurrent.SQL_Having
+            Dim strSqlFast As String = "SELECT DISTINCT " + strSingleFromTable + QueryCurrent.SQL_From + QueryCurrent.SQL_Where + QueryCurrent.SQL_Having + " ORDER BY " + strSingleFromTable
 
             g_objConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, strSqlFast)
             g_objConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, strSqlFast)
@@ -468,6 +468,9 @@ Partial Public Class frmQueryResult
 
         Catch ex As Exception
             blnTabVistiedP = False
+            If ayDataSet IsNot Nothing Then ayDataSet.Dispose()
+            If ayDataAdapter IsNot Nothing Then ayDataAdapter.Dispose()
+            If ayFromSource IsNot Nothing Then ayFromSource.Close()
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
