@@ -130,6 +130,12 @@ Partial Public Class frmQueryResult
             ''Remove those record marked with EPI_QaPending and need to be
             ''deleted permanently. Only #Info_HQ will keep those deleted results
             ''in the current database.
+            pstrQuerySql = "SELECT * INTO [" & strResultQAQuery & "].[PendingBackup] FROM [" & gTDATA & "] WHERE [QAFlag] = 'EPI_QaPending'"
+            If RunQueryInAccess(pstrQuerySql, SelectedDataset.EpiDatasetPath) = False Then
+                InsertMessage("Query result QA/QC failed.", True)
+                Exit Sub
+            End If
+
             pstrQuerySql = "DELETE * FROM " & gTDATA _
                                 & " WHERE [QAFlag] = 'EPI_QaPending'"
 
@@ -143,6 +149,7 @@ Partial Public Class frmQueryResult
                                  "SELECT [CurrentQueryResult].* " & _
                                  "FROM [" & strResultQAQuery & "].[CurrentQueryResult]"
             If RunQueryInAccess(pstrQuerySql, SelectedDataset.EpiDatasetPath) = False Then
+                RunQueryInAccess("INSERT INTO [" & gTDATA & "] SELECT [PendingBackup].* FROM [" & strResultQAQuery & "].[PendingBackup]", SelectedDataset.EpiDatasetPath)
                 InsertMessage("Query result QA/QC failed.", True)
                 Exit Sub
             End If
@@ -570,7 +577,7 @@ Partial Public Class frmQueryResult
             ' After the loop iInt equals intTotalRowCount, so the array is resized only when some
             ' cells were skipped.
             If intPositiveCount < iInt Then
-                ReDim Preserve dblTotalConcat(intPositiveCount)
+                ReDim Preserve dblTotalConcat(intPositiveCount - 1)
 
             End If
 
@@ -622,6 +629,7 @@ Partial Public Class frmQueryResult
                         End If
                     End If
                 Next
+                If intPositiveCount < intFinalNewCount Then ReDim Preserve dblSelected(intPositiveCount - 1)
                 dblFinalInt = Math.Round(CalculateStandardDeviation(dblSelected, dblStatMean, dblstatMax, dblstatMin, dblStatNextMax, dblstatNextMin, dblStatSum), 2)
 
                 strMsg = strMsg & vbCrLf & vbCrLf
