@@ -168,6 +168,7 @@ Public Class frmSelectOtherFields
                 Exit Sub
             ElseIf lstConditions.Items.Count = 0 Then
                 JoinWherePhase = ""
+                JoinConditionsList.Clear()
             Else
                 JoinConditionsList.Clear()
                 For intRow = 0 To (lstConditions.Items.Count - 1)
