@@ -274,6 +274,8 @@ Partial Public Class frmSimpleLogicFieldsSelector
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            xmlFieldsSelectorFile.Close()
         End Try
     End Function
 
