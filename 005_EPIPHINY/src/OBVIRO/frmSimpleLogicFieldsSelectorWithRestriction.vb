@@ -103,8 +103,8 @@ Public Class frmSimpleLogicFieldsSelectorWithRestriction
 
         UserCanceled = False
         ' UserCanceled is set to False before Close so that Closing runs the validation. If
-        ' validation fails, the close is cancelled and the form stays open with UserCanceled still
-        ' False.
+        ' validation fails, the close is cancelled and the form stays open with UserCanceled set
+        ' back to True.
         Me.Close()
 
     End Sub
@@ -191,6 +191,7 @@ Public Class frmSimpleLogicFieldsSelectorWithRestriction
                 ' validation shows its own message.
                 If WrapupFinalSelection() = False Then
                     e.Cancel = True
+                    Me.UserCanceled = True
                     Exit Sub
                 End If
 
@@ -311,7 +312,8 @@ Public Class frmSimpleLogicFieldsSelectorWithRestriction
                     objTempField.FieldFlag = Me.chklstFields.GetItemCheckState(intIndex)
 
                     'Checking record length: text field counts? 
-                    If Me.chklstFields.Items(intIndex).FieldDataFormat.ToString.ToUpper = "system.string".ToUpper Then
+                    If Me.chklstFields.Items(intIndex).FieldDataFormat.ToString.ToUpper = "system.string".ToUpper _
+                        AndAlso Me.chklstFields.Items(intIndex).FieldDescription.ToString.ToUpper <> "MEMO" Then
                         ' FieldCategory is read as the text length. For example, 13 text fields of
                         ' 255 sum to 3315, which is above 4000 * 0.8 = 3200, so only a warning is
                         ' shown. Sixteen such fields sum to 4080 and the selection is rejected.
@@ -332,8 +334,8 @@ Public Class frmSimpleLogicFieldsSelectorWithRestriction
                     End If
 
 
-                    ' Memo fields are dropped only here, after their length may already have been
-                    ' added to the text total above.
+                    ' Memo fields are dropped here. Their length is not added to the text total
+                    ' above.
                     If Me.chklstFields.Items(intIndex).FieldDescription.ToString.ToUpper = "MEMO" Then
                         'Filtered out memo field.
                         MessageBox.Show("Invalid field selection: " & Me.chklstFields.Items(intIndex).ToString & " is a memo field, will not be exported.", g_objPublic.EPI_PRODUCTNAME, _
