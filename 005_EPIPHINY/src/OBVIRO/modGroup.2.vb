@@ -124,6 +124,9 @@ Partial Module modGroup
          Return True
 
       Catch ex As Exception
+         If writerXML IsNot Nothing Then
+            writerXML.Close()
+         End If
          MessageBox.Show("Error @ [Function_InsertNewParameterToGroupList]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
          strReturnMsg = Err.Description
          Return False
@@ -346,10 +349,10 @@ Partial Module modGroup
          For intExamine = 0 To dSetA.Tables("ParameterAlias").Rows.Count - 1
             drA = dSetA.Tables("ParameterAlias").Rows(intExamine)
             If drA.Item("AliasType").ToString.ToUpper = "Parameter".ToUpper Then
-               strStandardName = drA("StandardName")
-               strName = drA("OtherName")
                ' A failure while matching one alias skips only that alias, not the whole import.
                Try
+                  strStandardName = drA("StandardName")
+                  strName = drA("OtherName")
                   For intExamineOther = intExamineParameter To aReturnArrayList.Count - 1
                      If strStandardName.ToUpper = aReturnArrayList(intExamineOther).ParameterName.ToString.ToUpper Then
                         intExamineParameter = intExamineOther
