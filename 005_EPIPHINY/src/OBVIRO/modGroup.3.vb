@@ -192,6 +192,7 @@ Partial Module modGroup
             Return SetAssociatedInfoToAnySingleGroupFile(strGivenDestinationPath, MyProject.ProjectCurrentSelectedDB, objGivenGroup)            'after the file is ready, we are going to update its GeneralInfo block
 
         Catch ex As Exception
+            myXmlTextReader.Close()
             MessageBox.Show("Error @ [Function_SaveLocationGroupSingle]" & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -217,7 +218,7 @@ Partial Module modGroup
         Dim strAltNames As String = ""
         Dim strStartTag As String = ""
         Dim strEndTag As String = ""
-        Dim myXmlTextReader As XmlTextReader
+        Dim myXmlTextReader As XmlTextReader = Nothing
         Dim objLocation As EltaTix.clsLocation
 
         Try
@@ -299,6 +300,7 @@ Partial Module modGroup
 
             Return True
         Catch ex As Exception
+            If myXmlTextReader IsNot Nothing Then myXmlTextReader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -479,7 +481,7 @@ Partial Module modGroup
 
                 myGroup = New clsGeneralGroup(strGroupListName, strGroupListPath)
 
-                If rowLibrary("GroupListAsDefault") Is System.DBNull.Value Or Len(rowLibrary("GroupListAsDefault")) = 0 Then
+                If rowLibrary("GroupListAsDefault") Is System.DBNull.Value OrElse Len(rowLibrary("GroupListAsDefault")) = 0 Then
                     'no default flag for this group
                 Else
                     myGroup.GroupListAsDefault = CBool(rowLibrary("GroupListAsDefault").ToString)
@@ -488,7 +490,7 @@ Partial Module modGroup
                     End If
                 End If
 
-                If rowLibrary("GroupListAsLibrary") Is System.DBNull.Value Or Len(rowLibrary("GroupListAsLibrary")) = 0 Then
+                If rowLibrary("GroupListAsLibrary") Is System.DBNull.Value OrElse Len(rowLibrary("GroupListAsLibrary")) = 0 Then
                     Continue For
                 End If
                 myGroup.GroupListAsLibrary = CBool(rowLibrary("GroupListAsLibrary").ToString)
@@ -524,9 +526,11 @@ Partial Module modGroup
         End If
 
 
+        Dim myXmlTextReader As XmlTextReader = Nothing
+
         Try
 
-            Dim myXmlTextReader As New XmlTextReader(strGivenPath)
+            myXmlTextReader = New XmlTextReader(strGivenPath)
             myXmlTextReader.XmlResolver = Nothing
             Dim myDs As New DataSet
             Dim TBLLocation As New DataTable
@@ -561,7 +565,7 @@ Partial Module modGroup
             Next
 
             If blnRemovedSuccessfully Then
-                If TBLLocation.Rows.Count = 0 Then
+                If TBLLocation.Select().Length = 0 Then
                     'important, if empty table, it cannot save XML data later and XML reader class will have error when reading. Insert one empty record for this condition.
                     MessageBox.Show("Location Group is empty." & vbNewLine & vbNewLine & strGivenPath, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     rowLocation = TBLLocation.NewRow
@@ -594,6 +598,7 @@ Partial Module modGroup
             strReturnMsg = "Location (" & strLocationName & ") is not found in group: " & strGivenPath
             Return False
         Catch ex As Exception
+            If myXmlTextReader IsNot Nothing Then myXmlTextReader.Close()
             MessageBox.Show("Error @ [Function_RemoveLocationFromList]" & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
