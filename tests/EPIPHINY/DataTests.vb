@@ -185,6 +185,22 @@ Public Class DataTests
         Assert.Contains("not found", strMsg)
     End Sub
 
+    ''' <summary>The job list adds a location with its aliases to a location group.</summary>
+    <Fact>
+    Public Sub JobListAddsALocationWithItsAliases()
+        Dim strLocations As String = Path.Combine(NewProject().DirectoryOfMetaLocation, "Wells.xml")
+        Assert.True(CBool(M("modGroup", "SaveLocationGroupSingle", New ArrayList From {New EltaTix.clsLocation("MW-1")}, True, strLocations, New EltaTix.clsGeneralGroup, False)))
+        Dim objInsert As New clsTaskList
+        objInsert.TaskIndex = 10
+        objInsert.NeededFilePath = strLocations
+        objInsert.NeededLocation.LocationName = "MW-2"
+        objInsert.NeededLocation.AddAliasLocationName("Well 2")
+        Assert.True(New frmJobList().RunJob(objInsert, ""))
+        Dim aRead() As Object = {strLocations, New ArrayList}
+        Assert.True(CBool(M("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
+        Assert.Equal({"Well 2"}, CType(CType(aRead(1), ArrayList)(1), EltaTix.clsLocation).AltNames)
+    End Sub
+
     <Fact>
     Public Sub AllGroupPathOfAnAccessDatasetSitsBesideIt()
         Dim strDB As String = NewProject().ProjectCurrentSelectedDB

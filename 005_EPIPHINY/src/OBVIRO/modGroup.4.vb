@@ -18,8 +18,9 @@ Partial Module modGroup
         '20101111 copied from InsertNewLocationToGroupList
         If strGivenPath Is Nothing OrElse File.Exists(strGivenPath) = False Then GoTo InvalidInput
         If objGivenOriginalLocation Is Nothing Then GoTo InvalidInput
+        Dim xmr As XmlTextReader = Nothing
         Try
-            Dim xmr As New XmlTextReader(strGivenPath)
+            xmr = New XmlTextReader(strGivenPath)
             xmr.XmlResolver = Nothing
             Dim ds As New DataSet
             Dim dt As New DataTable
@@ -88,6 +89,7 @@ Partial Module modGroup
                 Return False
             End If
         Catch ex As Exception
+            If xmr IsNot Nothing Then xmr.Close()
             MessageBox.Show("Error @ [Function_UpdateLocationInList]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
@@ -102,8 +104,9 @@ InvalidInput:
     Public Function InsertNewLocationToGroupList(ByVal strGivenPath As String, ByVal objGivenNewLocation As EltaTix.clsLocation, ByRef strReturnMsg As String) As Boolean
         If strGivenPath Is Nothing OrElse File.Exists(strGivenPath) = False Then GoTo InvalidInput
         If objGivenNewLocation Is Nothing OrElse Len(objGivenNewLocation.LocationName) = 0 Then GoTo InvalidInput
+        Dim xmr As XmlTextReader = Nothing
         Try
-            Dim xmr As New XmlTextReader(strGivenPath)
+            xmr = New XmlTextReader(strGivenPath)
             xmr.XmlResolver = Nothing
             Dim ds As New DataSet
             Dim dt As New DataTable
@@ -154,6 +157,8 @@ InvalidInput:
             drow("LocationCoordinatesName") = objGivenNewLocation.LocationCoordinatesName.ToString
             drow("LocationEast") = objGivenNewLocation.LocationEast.ToString
             drow("LocationNorth") = objGivenNewLocation.LocationNorth.ToString
+            drow("AltNames") = strAltNames
+            drow("AltNamesTotal") = objGivenNewLocation.AltNamesTotal
             dt.Rows.Add(drow)
 
             ds.WriteXml(strGivenPath)
@@ -165,6 +170,7 @@ InvalidInput:
             Return True
 
         Catch ex As Exception
+            If xmr IsNot Nothing Then xmr.Close()
             MessageBox.Show("Error @ [Function_InsertNewLocationToGroupList]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             strReturnMsg = Err.Description
             Return False
