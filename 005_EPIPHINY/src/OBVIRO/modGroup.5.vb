@@ -26,17 +26,20 @@ Partial Module modGroup
         Try
             Dim xmlFile As XmlTextReader
             xmlFile = New XmlTextReader(strGivenDestinationPath)
-            ' No resolver is set, so external DTDs or entities referenced in the file are not
-            ' fetched while reading.
-            xmlFile.XmlResolver = Nothing
-            objDataSet.Clear()
-            objDataSet.ReadXml(xmlFile)
-            ' The file must contain a DateListMeta table. Without it the save stops with a format
-            ' error and the file is left as it was read.
-            objDataTable = objDataSet.Tables("DateListMeta")
-            ' The reader is closed before WriteXml rewrites the same path, which would fail while
-            ' the file is still open for reading.
-            xmlFile.Close()
+            Try
+                ' No resolver is set, so external DTDs or entities referenced in the file are not
+                ' fetched while reading.
+                xmlFile.XmlResolver = Nothing
+                objDataSet.Clear()
+                objDataSet.ReadXml(xmlFile)
+                ' The file must contain a DateListMeta table. Without it the save stops with a format
+                ' error and the file is left as it was read.
+                objDataTable = objDataSet.Tables("DateListMeta")
+            Finally
+                ' The reader is closed before WriteXml rewrites the same path, which would fail while
+                ' the file is still open for reading.
+                xmlFile.Close()
+            End Try
 
             If objDataTable Is Nothing Then
                 MessageBox.Show("Format error." & Chr(13) & Chr(10) & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -136,11 +139,14 @@ Partial Module modGroup
         Try
             Dim xmlFile As XmlTextReader
             xmlFile = New XmlTextReader(strGivenDestinationPath)
-            xmlFile.XmlResolver = Nothing
-            objDataSet.Clear()
-            objDataSet.ReadXml(xmlFile)
-            objDataTable = objDataSet.Tables("LimitsMeta")
-            xmlFile.Close()
+            Try
+                xmlFile.XmlResolver = Nothing
+                objDataSet.Clear()
+                objDataSet.ReadXml(xmlFile)
+                objDataTable = objDataSet.Tables("LimitsMeta")
+            Finally
+                xmlFile.Close()
+            End Try
 
             If objDataTable Is Nothing Then
                 MessageBox.Show("Format error." & Chr(13) & Chr(10) & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -218,11 +224,14 @@ Partial Module modGroup
         Try
             Dim xmlFile As XmlTextReader
             xmlFile = New XmlTextReader(strGivenDestinationPath)
-            xmlFile.XmlResolver = Nothing
-            objDataSet.Clear()
-            objDataSet.ReadXml(xmlFile)
-            objDataTable = objDataSet.Tables("LimitsMeta")
-            xmlFile.Close()
+            Try
+                xmlFile.XmlResolver = Nothing
+                objDataSet.Clear()
+                objDataSet.ReadXml(xmlFile)
+                objDataTable = objDataSet.Tables("LimitsMeta")
+            Finally
+                xmlFile.Close()
+            End Try
 
             If objDataTable Is Nothing Then
                 MessageBox.Show("Format error." & Chr(13) & Chr(10) & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -337,10 +346,13 @@ Partial Module modGroup
             Dim objDataTable As New DataTable
             Dim xmlFile As XmlTextReader
             xmlFile = New XmlTextReader(strGivenMetaFilePath)
-            xmlFile.XmlResolver = Nothing
-            objDataSet.Clear()
-            objDataSet.ReadXml(xmlFile)
-            xmlFile.Close()
+            Try
+                xmlFile.XmlResolver = Nothing
+                objDataSet.Clear()
+                objDataSet.ReadXml(xmlFile)
+            Finally
+                xmlFile.Close()
+            End Try
             If objDataSet.Tables("LimitsMeta") Is Nothing Then
                 strRetunrErrMsg = "Invalid file format of Limits Meta File: " & strGivenMetaFilePath
                 MessageBox.Show(strRetunrErrMsg, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
