@@ -102,6 +102,8 @@ Partial Module modGroup
         Catch ex As Exception
             MessageBox.Show("Error @ [Function_SaveLimitsGroupSingle]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
+        Finally
+            myXmlTextReader.Close()
         End Try
     End Function
 
@@ -125,8 +127,11 @@ Partial Module modGroup
             Dim xlsDataTable As New DataTable
 
             xlsDataSet.Clear()
-            xlsDataSet.ReadXml(xlsXmlReader)
-            xlsXmlReader.Close()
+            Try
+                xlsDataSet.ReadXml(xlsXmlReader)
+            Finally
+                xlsXmlReader.Close()
+            End Try
 
             If xlsDataSet.Tables("LimitsItem") Is Nothing Then
                 MessageBox.Show("Invalid file format of Limits File: " & strGivenTemplateFilePath, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -435,6 +440,8 @@ Partial Module modGroup
         Catch ex As Exception
             MessageBox.Show("Error @ [Function_SaveCustomerizedQuery]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
+        Finally
+            myXmlTextReader.Close()
         End Try
     End Function
 #End Region
