@@ -105,6 +105,7 @@ Partial Module modGroup
             Return True
 
         Catch ex As Exception
+            cXmlTextReader.Close()
             MessageBox.Show("Error @ [Function_SaveContacts]" & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -175,11 +176,14 @@ Partial Module modGroup
         Dim cTField As clsTableField = New clsTableField
 
         mDS.Clear()
-        ' These reads sit outside the Try, so a malformed file throws to the caller instead of
+        ' These reads have no Catch, so a malformed file throws to the caller instead of
         ' showing a message.
-        mDS.ReadXml(cXmlTextReader)
-        mDT = mDS.Tables("TableFieldsSelector")
-        cXmlTextReader.Close()
+        Try
+            mDS.ReadXml(cXmlTextReader)
+            mDT = mDS.Tables("TableFieldsSelector")
+        Finally
+            cXmlTextReader.Close()
+        End Try
 
         If mDT Is Nothing Then
             MessageBox.Show("Format error." & vbNewLine & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -361,6 +365,7 @@ Partial Module modGroup
             ' True is returned even with an empty list when initialization was not requested.
             Return True
         Catch ex As Exception
+            XMLTextReader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -418,7 +423,7 @@ Partial Module modGroup
         '          for accesing. But the "aGivenTableFieldsCollection ArrayList" should be blank.
         '  ==>> In this particular case, the XML file should be override by the template file.
         If aGivenTableFieldsCollection.Count = 0 Then
-            Return MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath)
+            Return MakeCopyFromLatestTemplate_TableField(strGivenDestinationPath)
         End If
 
         Dim cXmlTextReader As XmlTextReader '  a. read file 
@@ -575,7 +580,7 @@ Partial Module modGroup
                     If mDT.Columns.Contains("FieldDataFormat") AndAlso Not mDR.Item("FieldDataFormat") Is DBNull.Value Then cValiAbstractData.FieldDataFormat = mDR.Item("FieldDataFormat").ToString
                     If mDT.Columns.Contains("TableDescription") AndAlso Not mDR.Item("TableDescription") Is DBNull.Value Then cValiAbstractData.TableDescription = mDR.Item("TableDescription").ToString
                     If mDT.Columns.Contains("FieldDescription") AndAlso Not mDR.Item("FieldDescription") Is DBNull.Value Then cValiAbstractData.FieldDescription = mDR.Item("FieldDescription").ToString
-                    If mDT.Columns.Contains("FieldCategory") AndAlso Not mDR.Item("FieldCategory") Is DBNull.Value Then cValiAbstractData.FieldDataType = mDR.Item("FieldCategory").ToString
+                    If mDT.Columns.Contains("FieldCategory") AndAlso Not mDR.Item("FieldCategory") Is DBNull.Value Then cValiAbstractData.FieldCategory = mDR.Item("FieldCategory").ToString
 
                     aReturnArrayList.Add(cValiAbstractData)
                 End If
