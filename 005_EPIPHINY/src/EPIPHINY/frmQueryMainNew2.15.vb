@@ -225,6 +225,7 @@ Partial Public Class frmQueryMainNew2
                         "Error: " & Err.Number.ToString, _
                         MessageBoxButtons.OK, _
                         MessageBoxIcon.Stop)
+            xtr.Close()
         End Try
 
     End Sub
