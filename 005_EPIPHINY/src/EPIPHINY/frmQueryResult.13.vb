@@ -102,7 +102,7 @@ Partial Public Class frmQueryResult
                 System.Diagnostics.Process.Start(todoFile)
             ElseIf SelectedDataset.ConnectionTypeIndex = 1 Or SelectedDataset.ConnectionTypeIndex = 2 Then
                 Dim todoConn As String = SelectedDataset.ConnectionString
-                Dim mySQLConn As New OleDbConnection(todoConn)
+                Using mySQLConn As New OleDbConnection(todoConn)
                 mySQLConn.Open()
                 ' The restriction array is catalog, schema, table name and type, so only user
                 ' tables of type "TABLE" are listed.
@@ -115,6 +115,7 @@ Partial Public Class frmQueryResult
                 todoFrm.NeedPickTableWhenLeave = False
                 todoFrm.ConnectionTypeIndex = SelectedDataset.ConnectionTypeIndex
                 todoFrm.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
 
