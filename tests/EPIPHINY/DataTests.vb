@@ -472,6 +472,36 @@ Public Class DataTests
         End Using
         Assert.Equal(2L, CLng(Scalar(strDB, "SELECT Count(*) FROM tBoringLog WHERE QAFlag = ''")))
     End Sub
+
+    ''' <summary>In edit mode under a day-first, decimal-comma culture (French) a new layer goes in
+    ''' below the last with its depths and its sample date (05/03/2020 is 5 March); a position typed
+    ''' without Enter does not take the shown fields when the user moves to the last record.</summary>
+    <Fact>
+    Public Sub GemsGeologyAddsALayerInTheUsersCulture()
+        Dim strDB As String = NewDataset()
+        Exec(strDB, "INSERT INTO tBoringLog (SiteID, Type, LayerTop, LayerBottom) VALUES ('B-1', 'Layer', 0, 2.5)")
+        Dim objCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
+        Using frm As New frmGemsGeology, objWatcher As New DialogWatcher
+            Try
+                System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("fr-FR")
+                Click(frm, "frmGemsGeology_Load")
+                CType(Ctl(frm, "cboSiteList"), ComboBox).SelectedIndex = 0
+                CType(Ctl(frm, "optEdit"), RadioButton).Checked = True
+                CType(Ctl(frm, "chkAutoLayerDepth"), CheckBox).Checked = True
+                CType(Ctl(frm, "txtSampleDate"), TextBox).Text = "05/03/2020"
+                Click(frm, "btnMakeNew_Click")
+                ' The new layer is shown (2 of 2); 1 is typed but not entered.
+                CType(Ctl(frm, "txtRecPosition"), TextBox).Text = "1"
+                Click(frm, "btnOptionsForwardToEnd_Click")
+                frm.UserCanceled = True
+            Finally
+                System.Threading.Thread.CurrentThread.CurrentCulture = objCulture
+            End Try
+            Assert.True(objWatcher.Messages.Count = 1, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tBoringLog WHERE LayerTop = 2.5 AND LayerBottom = 5 AND SampleDate LIKE '2020-03-05%'")))
+        Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tBoringLog WHERE LayerTop = 0 AND LayerBottom = 2.5")))
+    End Sub
 #End Region
 
 #Region "Import, data checker clean-up, connections, GEMS locations"

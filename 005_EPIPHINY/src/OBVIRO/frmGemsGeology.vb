@@ -597,6 +597,7 @@ Public Class frmGemsGeology
             dstShowResult.Clear()
 
             adpCurrentQueryResult.Fill(dstShowResult, "CurrentQueryResult")
+            cnUnit.Close()
             dtbResult = dstShowResult.Tables("CurrentQueryResult")
 
             If dtbResult Is Nothing OrElse dtbResult.Rows.Count = 0 Then
@@ -645,6 +646,7 @@ Public Class frmGemsGeology
             ' back on, so an error cannot leave them muted.
             blnStartReact = False
             txtRecPosition.Text = (intGivenPositionIndexInTable + 1)
+            txtRecPosition.Tag = CStr(intGivenPositionIndexInTable + 1)
 
             txtTop.Text = drGiveRow("LayerTop").ToString()
             txtBottom.Text = drGiveRow("LayerBottom").ToString()
@@ -810,7 +812,7 @@ Public Class frmGemsGeology
             End If
 
 
-            strCurrentPosition = txtRecPosition.Text
+            strCurrentPosition = CStr(txtRecPosition.Tag)
             If IsNumeric(strCurrentPosition) Then
                 intGivenPositionIndex = CType(strCurrentPosition, Integer)
 
@@ -863,7 +865,7 @@ Public Class frmGemsGeology
             End If
 
 
-            strCurrentPosition = txtRecPosition.Text
+            strCurrentPosition = CStr(txtRecPosition.Tag)
             If IsNumeric(strCurrentPosition) Then
                 intGivenPositionIndex = CType(strCurrentPosition, Integer)
 
@@ -908,7 +910,7 @@ Public Class frmGemsGeology
             End If
 
 
-            strCurrentPosition = txtRecPosition.Text
+            strCurrentPosition = CStr(txtRecPosition.Tag)
             If IsNumeric(strCurrentPosition) Then
                 intGivenPositionIndex = CType(strCurrentPosition, Integer)
 
@@ -955,7 +957,7 @@ Public Class frmGemsGeology
             End If
 
 
-            strCurrentPosition = txtRecPosition.Text
+            strCurrentPosition = CStr(txtRecPosition.Tag)
             If IsNumeric(strCurrentPosition) Then
                 intGivenPositionIndex = CType(strCurrentPosition, Integer)
 
@@ -1012,6 +1014,9 @@ Public Class frmGemsGeology
                 End If
 
                 intWantGoTo = intGivenPositionIndex - 1
+                If intWantGoTo < 0 Then
+                    Exit Sub
+                End If
 
                 PopulateContentsBasedOnPosition(intWantGoTo)
 
@@ -1719,12 +1724,11 @@ Public Class frmGemsGeology
             End If
 
             If Len(txtSampleDate.Text) > 0 AndAlso IsDate(txtSampleDate.Text) Then
-                ' The date goes in as an Access #...# literal written in the current culture's
-                ' date format.
-                strOptionalSampleDate = "#" & CDate(txtSampleDate.Text) & "#  AS Expr5"
-                strSQLInsert = "INSERT INTO tBoringLog (SiteID, [Type], LayerTop, LayerBottom, [SampleDate]) SELECT '" & Replace(strCurrentSite, "'", "''") & "' AS Expr1, 'Layer' AS Expr2, " & dblSelectedLayerTop & " AS Expr3, " & dblSelectedLayerBottom & " AS Expr4, " & strOptionalSampleDate
+                ' The date goes in as an Access #...# literal written in month/day/year order.
+                strOptionalSampleDate = "#" & CDate(txtSampleDate.Text).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#  AS Expr5"
+                strSQLInsert = "INSERT INTO tBoringLog (SiteID, [Type], LayerTop, LayerBottom, [SampleDate]) SELECT '" & Replace(strCurrentSite, "'", "''") & "' AS Expr1, 'Layer' AS Expr2, " & dblSelectedLayerTop.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AS Expr3, " & dblSelectedLayerBottom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AS Expr4, " & strOptionalSampleDate
             Else
-                strSQLInsert = "INSERT INTO tBoringLog (SiteID, [Type], LayerTop, LayerBottom) SELECT '" & Replace(strCurrentSite, "'", "''") & "' AS Expr1, 'Layer' AS Expr2, " & dblSelectedLayerTop & " AS Expr3, " & dblSelectedLayerBottom & " AS Expr4 "
+                strSQLInsert = "INSERT INTO tBoringLog (SiteID, [Type], LayerTop, LayerBottom) SELECT '" & Replace(strCurrentSite, "'", "''") & "' AS Expr1, 'Layer' AS Expr2, " & dblSelectedLayerTop.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AS Expr3, " & dblSelectedLayerBottom.ToString(System.Globalization.CultureInfo.InvariantCulture) & " AS Expr4 "
             End If
 
             intOriginalSelectedSiteIndex = cboSiteList.SelectedIndex
@@ -1797,6 +1801,9 @@ Public Class frmGemsGeology
                 ' doubled to keep the name a valid literal.
                 strSqlDeleteSite = "DELETE * FROM [tBoringLog] Where [SiteID] = '" & Replace(strCurrentSite, "'", "''") & "'"
                 If RunQueryGeneral(strSqlDeleteSite, strConnection) = True Then
+                    dstShowResult.Clear()
+                    ClearControlContents()
+                    HideNavigation()
                     ' Handlers stay muted while the combo is refilled. They come back on before
                     ' the selection is set, so that change loads a site.
                     blnStartReact = False
