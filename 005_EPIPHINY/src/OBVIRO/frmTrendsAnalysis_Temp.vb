@@ -66,13 +66,15 @@ Public Class frmTrendsAnalysis_Temp
     End Sub
 
     Private Sub frmTrendsAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim cntDbLocalPublic As OleDbConnection = Nothing
         Try
-            If UserLocationCollection Is Nothing Or UserLocationCollection.Count < 1 Then
+            If UserLocationCollection Is Nothing OrElse UserLocationCollection.Count < 1 Then
                 Me.Close()
+                Exit Sub
             End If
             Dim strMySqlQueryCommand As String = ""
             Dim strCurrentLocation As String = ""
-            Dim cntDbLocalPublic As OleDbConnection = New OleDbConnection(strConnection_localPublic)
+            cntDbLocalPublic = New OleDbConnection(strConnection_localPublic)
             cntDbLocalPublic.Open()
             TabControl1.SuspendLayout()
             ' Load reuses the form-level DataSet, so old tables' rows are cleared first.
@@ -210,6 +212,10 @@ Public Class frmTrendsAnalysis_Temp
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+        Finally
+            If cntDbLocalPublic IsNot Nothing Then
+                cntDbLocalPublic.Dispose()
+            End If
         End Try
     End Sub
 
@@ -400,7 +406,7 @@ Public Class frmTrendsAnalysis_Temp
                 For row As Integer = 0 To dtCurrentDataTable.Rows.Count - 1 Step 1 ' loop to each row 
                     RankResultStringTEST = RankResultStringTEST & vbNewLine & row & ": " & clsCurrentTrendsAnalysisItemGroup.TrendsGroup(row).TrendsItemTextValue & " RANK as " & clsCurrentTrendsAnalysisItemGroup.TrendsGroup(row).TrendsItemRank & " GROUP in " & clsCurrentTrendsAnalysisItemGroup.TrendsGroup(row).TrendsItemGroupIndex
                 Next
-                MsgBox(RankResultStringTEST)
+                System.Diagnostics.Debug.WriteLine(RankResultStringTEST)
 
                 ' Step 2: sum the rank for each group for each of the location 
 
