@@ -432,9 +432,9 @@ Partial Public Class frmQueryMainNew2
                                 If bonSameActionForTheRest Then
                                     GoTo lblSkipTheGroup
                                 Else
-                                    ' Only the group file is rewritten here. The list entry and
-                                    ' bonDatasetPathUpdated stay unchanged.
+                                    aLocationGroupList(i).DataSetPath = strDataSetPathInNeed
                                     Call SetAssociatedInfoToAnySingleGroupFile(aLocationGroupList(i).GroupListPath, strDataSetPathInNeed, objGeneralGroup)
+                                    bonDatasetPathUpdated = True
                                 End If
                             End If
                         End If
