@@ -212,16 +212,15 @@ Partial Public Class frmPanelLocation
                                             MyResetPathForm.Dispose()
 
                                         Else
-                                            ' Only the group file is rewritten in this branch;
-                                            ' aGroupListMeta and
-                                            ' blnNeedToUpdateDatasetPathIntoMeta stay as they are.
                                             If blnDoNotUpdate = True Then
                                                 '  keep old path !!!
 
                                             Else
+                                                aGroupListMeta(i).DataSetPath = strTentativeDatasetPath
                                                 ' update group file
                                                 SetAssociatedInfoToAnySingleGroupFile(aGroupListMeta(i).GroupListPath, _
                                                         strTentativeDatasetPath, MyGeneralGroup)
+                                                blnNeedToUpdateDatasetPathIntoMeta = True
                                             End If
 
                                         End If
@@ -245,7 +244,7 @@ Partial Public Class frmPanelLocation
                 End If
             Next
 
-            ' The meta file is saved only when a path was chosen in the dialog. The query window
+            ' The meta file is saved only when a dataset path was set. The query window
             ' is told only after the save succeeds.
             If blnNeedToUpdateDatasetPathIntoMeta = True Then
                 If SaveGeneralGroupMeta("LocationListMeta", aGroupListMeta, MyProject.MetaLocationTemplate) = True Then

@@ -98,6 +98,8 @@ Partial Public Class frmPanelParameter
                                     ' reused here without asking. If it happened through Cancel,
                                     ' Never is True and nothing is written.
                                     If Not blnGroupFileNeverContinueLocateDataSet Then
+                                        aGroupListMeta.Item(i).DataSetPath = strNewDatasetPath
+                                        blnHaveNewDataSetPathReset = True
                                         ' Refresh THe Datasetfile as given Datasetpath
                                         SetAssociatedInfoToAnySingleGroupFile(aGroupListMeta.Item(i).GroupListPath, strNewDatasetPath, cGeneralGroup)
 
