@@ -297,6 +297,8 @@ Partial Public Class frmQueryMainNew2
         Catch ex As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
@@ -332,6 +334,8 @@ Partial Public Class frmQueryMainNew2
         Catch ex As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 #End Region

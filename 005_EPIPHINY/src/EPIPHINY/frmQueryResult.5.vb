@@ -483,6 +483,8 @@ Partial Public Class frmQueryResult
         Catch eX As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
@@ -537,6 +539,8 @@ Partial Public Class frmQueryResult
         Catch eX As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
@@ -569,6 +573,8 @@ Partial Public Class frmQueryResult
         Catch eX As Exception
             InsertMessage(Err.Description, True)
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
