@@ -27,8 +27,8 @@ Namespace EPIPHINY
                 strSQLstring = "SELECT DISTINCT " & strFieldArray & _
                             QueryCurrent.SQL_From & _
                             QueryCurrent.SQL_Where & _
-                               " ORDER BY " & strFieldArray & _
-                               QueryCurrent.SQL_Having
+                            QueryCurrent.SQL_Having & _
+                               " ORDER BY " & strFieldArray
                 ' Both handlers take the finished statement and the connection type. Keep them
                 ' after the last concatenation so every appended part goes through the same
                 ' rewrite.
@@ -212,8 +212,8 @@ Namespace EPIPHINY
                 strSQLstring = "SELECT DISTINCT " & strFieldArray & " AS Expr1 " & _
                             QueryCurrent.SQL_From & _
                             QueryCurrent.SQL_Where & _
-                               " ORDER BY " & strFieldArray & _
-                               QueryCurrent.SQL_Having
+                            QueryCurrent.SQL_Having & _
+                               " ORDER BY " & strFieldArray
                 g_objConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, strSQLstring)
                 g_objConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, strSQLstring)
 
