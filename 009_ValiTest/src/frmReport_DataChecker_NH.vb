@@ -116,9 +116,8 @@ Public Class frmReport_DataChecker_NH
             lstValues.ResumeLayout()
 
             intTotalValues = FieldsValueArrayList.Count
-            ' ReDim takes an upper bound, so this gives intTotalValues + 1 slots, enough even if
-            ' every value is numeric.
-            ReDim arrayValidValues(intTotalValues)
+            ' ReDim takes an upper bound, so this gives intTotalValues slots, one for each value.
+            ReDim arrayValidValues(intTotalValues - 1)
             intValidCount = 0
             strVal = ""
             For i = 0 To intTotalValues - 1
@@ -132,7 +131,7 @@ Public Class frmReport_DataChecker_NH
             ' After the loop i equals intTotalValues, so the array is resized only when some
             ' values were not numeric.
             If intValidCount < i Then
-                ReDim Preserve arrayValidValues(intValidCount)
+                ReDim Preserve arrayValidValues(intValidCount - 1)
             End If
             ' Rounded to two decimals for display; the other statistics are shown unrounded.
             dblSTDEV = Math.Round(modAction.CalculateStandardDeviation(arrayValidValues, dblMean, dblMax, dblMin, dblNextHighest, dblPrevLowOrHigh, dblSum), 2)
