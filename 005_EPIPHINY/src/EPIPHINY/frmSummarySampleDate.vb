@@ -34,7 +34,7 @@ Public Class frmSummarySampleDate
         End Set
     End Property
 
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
     Public Property UserCancel() As Boolean
         Get
             Return m_blnUserCancel
@@ -205,6 +205,7 @@ Public Class frmSummarySampleDate
                     e.Cancel = False
                 Else
                     e.Cancel = True
+                    UserCancel = True
 
                 End If
                 Exit Sub

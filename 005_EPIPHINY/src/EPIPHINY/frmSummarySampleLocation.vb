@@ -13,7 +13,7 @@ Public Class frmSummarySampleLocation
     Private m_objAdditionalGroupByFields As New ArrayList
 
 
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
 
     Private m_CurrentQuery As New clsQuerySqlStatement
 
@@ -259,6 +259,7 @@ Public Class frmSummarySampleLocation
                 Else
                     'The user select the "No" button so the window will stay
                     e.Cancel = True
+                    UserCancel = True
                     Exit Sub
 
                 End If
