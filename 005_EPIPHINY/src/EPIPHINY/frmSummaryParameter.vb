@@ -1304,8 +1304,6 @@ Public Class frmSummaryParameter
     End Function
     Private Sub lnkAddMoreColumns_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAddMoreColumns.LinkClicked
         Try
-            AdditionalGroupByFields.Clear()
-
             Dim dlgNewAddField = New frmAddFields
             'Then we call this new form with paramter: intSummaryIndex=1
 
@@ -1330,6 +1328,7 @@ Public Class frmSummaryParameter
             End If
 
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub

@@ -852,7 +852,6 @@ Public Class frmSummarySampleDate
 
     Private Sub lnkAddMoreColumns_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAddMoreColumns.LinkClicked
         Try
-            Me.AdditionalGroupByFields.Clear()
             Dim objFrm As New frmAddFields
 
             objFrm.SummaryIndex = 2
@@ -864,6 +863,7 @@ Public Class frmSummarySampleDate
                 Call PopulateSummaryTableGrid(objFrm.strOtherFieldNameOnlyInSQL_Saved)
             End If
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
