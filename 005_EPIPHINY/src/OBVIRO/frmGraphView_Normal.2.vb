@@ -69,6 +69,7 @@ Partial Public Class frmGraphView_Normal
     ''' test already fails.
     ''' </summary>
     Private Sub lstSubset4_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSubset4.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.Text) Then Exit Sub
         Dim MyString As String = e.Data.GetData(DataFormats.Text).ToString
         If lstSubset3.Items.Count = 0 Or intListSourceIndex = 4 Or CanAccept(4) = False Then Exit Sub
         intListTargetIndex = 4
@@ -131,6 +132,7 @@ Partial Public Class frmGraphView_Normal
     End Sub
 
     Private Sub lstSubset5_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSubset5.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.Text) Then Exit Sub
         Dim MyString As String = e.Data.GetData(DataFormats.Text).ToString
 
         ' Chart 5 takes series only when chart 4 has some.
@@ -192,6 +194,7 @@ Partial Public Class frmGraphView_Normal
     End Sub
 
     Private Sub lstSubset6_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSubset6.DragDrop
+        If Not e.Data.GetDataPresent(DataFormats.Text) Then Exit Sub
         Dim MyString As String = e.Data.GetData(DataFormats.Text).ToString
 
         ' Chart 6 takes series only when chart 5 has some.
