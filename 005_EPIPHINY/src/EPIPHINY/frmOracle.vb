@@ -59,8 +59,7 @@ Public Class frmOracle
 
     ''' <summary>
     ''' UserCancel starts False, so closing from the title bar is treated like OK and must pass the
-    ''' connection test before the form closes. Cancel returns without saving only when nothing is
-    ''' selected or the dialog was opened with a preselected index.
+    ''' connection test before the form closes. Cancel returns without saving.
     ''' </summary>
     Private Sub frmSQLServer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
@@ -76,6 +75,8 @@ Public Class frmOracle
                     e.Cancel = True
                     Return
                 End If
+            Else
+                Return
             End If
 
             ' SelectedSQLConnection is reset and refilled from the text boxes, not from the

@@ -100,6 +100,8 @@ Public Class frmMySQL
                     e.Cancel = True
                     Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
 
 
