@@ -5,7 +5,7 @@ Public Class frmOracle
 
 #Region " Private variables "
 
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
     Private m_objFinalSQL As New clsConnectionSQL
     Private m_aSqlConnectionArrayList As New ArrayList
     Private intPreSelectedIndex As Integer = -1
@@ -58,8 +58,8 @@ Public Class frmOracle
 #Region " Private form functions "
 
     ''' <summary>
-    ''' UserCancel starts False, so closing from the title bar is treated like OK and must pass the
-    ''' connection test before the form closes. Cancel returns without saving.
+    ''' UserCancel starts True and a failed test sets it again, so closing from the title bar is
+    ''' treated like Cancel. Cancel returns without saving.
     ''' </summary>
     Private Sub frmSQLServer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
@@ -72,6 +72,7 @@ Public Class frmOracle
                 ' A failed test keeps the dialog open through e.Cancel. An empty database with no
                 ' tables also fails here, so OK cannot close on it.
                 If TestConnectionAndPreViewTable(False, False) = False Then
+                    UserCancel = True
                     e.Cancel = True
                     Return
                 End If

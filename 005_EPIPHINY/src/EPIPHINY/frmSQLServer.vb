@@ -6,7 +6,7 @@ Namespace EPIPHINY
 
 Public Class frmSQLServer
 
-    Private m_blnUserCancel As Boolean
+    Private m_blnUserCancel As Boolean = True
     Private m_objFinalSQL As New clsConnectionSQL
     Private m_aSqlConnectionArrayList As New System.Collections.ArrayList
     ''' <summary>
@@ -75,10 +75,11 @@ Public Class frmSQLServer
             End If
             ' Only an OK close runs the test here, without a success message. A failed test sets
             ' e.Cancel, so the dialog stays open with its values. Closing from the title bar does
-            ' not set UserCancel, so it keeps its last value, False by default, and is handled
-            ' like OK.
+            ' not set UserCancel; it starts True and a failed test sets it again, so that close is
+            ' handled like Cancel.
             If Not UserCancel Then
                 If TestConnectionAndPreViewTable(False, False) = False Then
+                    UserCancel = True
                     e.Cancel = True
                     Exit Sub
                 End If
