@@ -462,6 +462,7 @@ Public Class frmOracle
 
                     objPreViewForm.aFieldsNameReadFromInputFile = objArrayListJustTable
                     objPreViewForm.ShowDialog()
+                    objPreViewForm.Dispose()
 
                     ' True is returned once the preview closes, whatever the user did in it.
                     Return True

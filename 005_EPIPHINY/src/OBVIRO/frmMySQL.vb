@@ -520,6 +520,7 @@ Public Class frmMySQL
                 ' The dialog is modal, and the connection stays open until it returns and Finally
                 ' closes it.
                 objNewForm.ShowDialog()
+                objNewForm.Dispose()
                 Return True
 
             Catch ex As Exception
