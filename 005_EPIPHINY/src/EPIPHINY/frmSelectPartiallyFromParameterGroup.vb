@@ -157,7 +157,7 @@ Public Class frmSelectPartiallyFromParameterGroup
                 ElseIf Me.optSaveAs.Checked Then
                     If Me.SaveIndivisualModifiedParameterGroupAs() Then
                         SaveUpdated = True
-                    Else : e.Cancel = True : SaveUpdated = True
+                    Else : e.Cancel = True : SaveUpdated = False
                     End If
 
                 ElseIf Me.optSaveTemp.Checked Then
@@ -288,10 +288,11 @@ Public Class frmSelectPartiallyFromParameterGroup
             objTmpGroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
             objTmpGroup.LastModifiedOn = Now
             If SaveParameterGroupSingle(aParameterList_CurrentSelected_Temp, True, objTmpGroup.GroupListPath, objTmpGroup, False) = False Then Return False
-            ' The new file now exists, so the edits count as saved even if registering it below
-            ' fails.
+            ' The new file now exists. The edits count as saved only once it is registered, so a
+            ' failed registration leaves them pending.
+            If InsertAndSaveSingleGroupListToMeta("ParameterListMeta", objTmpGroup, MyProject.MetaParameterTemplate) = False Then Return False
             Me.GroupChanged = False
-            Return InsertAndSaveSingleGroupListToMeta("ParameterListMeta", objTmpGroup, MyProject.MetaParameterTemplate)
+            Return True
         Catch ex As Exception
             MessageBox.Show("Can't update the GroupList meta template." & vbCrLf & Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
