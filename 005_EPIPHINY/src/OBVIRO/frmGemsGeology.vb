@@ -64,7 +64,7 @@ Public Class frmGemsGeology
 
     ''' <summary>
     ''' OK and the window's close button both save the shown record in edit mode; only Cancel skips
-    ''' it. Saving needs a numeric position in txtRecPosition.
+    ''' it. Saving needs a shown record, whose position txtRecPosition.Tag holds.
     ''' </summary>
     Private Sub frmGemsGeology_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim strGivenRecNumber As String
@@ -76,7 +76,7 @@ Public Class frmGemsGeology
             End If
 
             If optEdit.Checked = True Then
-                strGivenRecNumber = txtRecPosition.Text
+                strGivenRecNumber = CStr(txtRecPosition.Tag)
                 If IsNumeric(strGivenRecNumber) Then
                     lngGivenRecNumber = CType(strGivenRecNumber, Integer)
                     CommitChangesOnRecord(lngGivenRecNumber)
@@ -1656,7 +1656,7 @@ Public Class frmGemsGeology
             End If
 
 
-            strGivenPosition = txtRecPosition.Text
+            strGivenPosition = CStr(txtRecPosition.Tag)
             If IsNumeric(strGivenPosition) = False Then
                 Exit Sub
             End If
