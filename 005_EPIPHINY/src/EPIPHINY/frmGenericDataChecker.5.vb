@@ -554,7 +554,7 @@ Partial Public Class frmGenericDataChecker
                             Continue For
                         End If
                         If sender.SelectedIndex <> MyInnerCombobox.SelectedIndex Then
-                            Me.ErrorProvider1.SetError(MyInnerCombobox, "")
+                            If Not Me.TableLayoutPanel1.Controls.OfType(Of ComboBox)().Any(Function(objOtherCombobox) objOtherCombobox IsNot MyInnerCombobox AndAlso objOtherCombobox.SelectedIndex <> -1 AndAlso objOtherCombobox.SelectedIndex = MyInnerCombobox.SelectedIndex) Then Me.ErrorProvider1.SetError(MyInnerCombobox, "")
                         Else
                             Me.ErrorProvider1.SetError(MyInnerCombobox, "Sort field " & strInner_ComboxTag & " is the same as field " & strComboxTag)
                         End If
