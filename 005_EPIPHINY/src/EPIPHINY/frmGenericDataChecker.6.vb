@@ -405,6 +405,7 @@ Partial Public Class frmGenericDataChecker
             ' An empty result leaves only the three fixed items, with no values and no trailing
             ' separator.
             If aValidValueList.Count = 0 Then 'No valid values field.
+                ErrorProvider1.SetError(cboFFName, "")
                 Exit Sub
             End If
             For intCount = 0 To aValidValueList.Count - 1
