@@ -376,9 +376,9 @@ Partial Module modGroup
          For intExamine = 0 To dSetA.Tables("ParameterAlias").Rows.Count - 1
             drA = dSetA.Tables("ParameterAlias").Rows(intExamine)
             If drA.Item("AliasType").ToString.ToUpper = "CasNum".ToUpper Then
-               strStandardName = drA("StandardName")
-               strName = drA("OtherName")
                Try
+                  strStandardName = drA("StandardName")
+                  strName = drA("OtherName")
                   For intExamineOther = 0 To aReturnArrayList.Count - 1
                      If strStandardName.ToUpper = aReturnArrayList(intExamineOther).CasNum.ToString.ToUpper Then
                         aReturnArrayList(intExamineOther).AddAliasParameterCasNum(strName)
