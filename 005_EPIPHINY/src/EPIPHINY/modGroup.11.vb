@@ -162,7 +162,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Modifier"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiMODIFIER)
 
                             ' ToString turns numeric or date values into text, so every valid
                             ' value is stored as a string.
@@ -189,7 +189,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Qualifier"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiQUALIFIER)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
@@ -216,7 +216,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Source"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiSOURCE)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
@@ -244,7 +244,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "CustomFlag"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiCUSTOM_FLAG)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
@@ -436,7 +436,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Modifier"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiMODIFIER)
 
                             ' Values are stored as text whatever the column type.
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
@@ -462,7 +462,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Qualifier"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiQUALIFIER)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
@@ -490,7 +490,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "Source"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiSOURCE)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
@@ -517,7 +517,7 @@ Partial Module modGroup
                         For iRowsCounter = 0 To objSqlTableCollectedData.Rows.Count - 1
                             aVvlGivenSqlField = New EltaTix.clsValidValueList
                             aVvlGivenSqlField.FieldTableName = gTDATA
-                            aVvlGivenSqlField.FieldName = "CustomFlag"
+                            aVvlGivenSqlField.FieldName = astrReservedFieldTranslated_tData(tdata.eiCUSTOM_FLAG)
 
                             aVvlGivenSqlField.FieldValidValue = objSqlTableCollectedData.Rows(iRowsCounter).Item(0).ToString
                             aValidValueList_CurrentUI_Query.Add(aVvlGivenSqlField)
