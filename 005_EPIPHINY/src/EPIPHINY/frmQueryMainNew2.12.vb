@@ -379,7 +379,7 @@ Partial Public Class frmQueryMainNew2
         ' entries for the same field are skipped. Entries of other tables never stop it.
         For intJ = 0 To aValidValueList_CurrentUI_Query.Count - 1
             If aValidValueList_CurrentUI_Query(intJ).FieldTableName.ToString.ToUpper() = gTDATA.ToUpper And bInputTableName Then
-                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = "Modifier".ToUpper Then
+                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = astrReservedFieldTranslated_tData(tdata.eiMODIFIER).ToUpper Then
                     bFilterAttributeFieldNamePositive = True
                     cboFFValueModifier.Items.Add(CType(aValidValueList_CurrentUI_Query(intJ).FieldValidValue.ToString(), String))
                 ElseIf bFilterAttributeFieldNamePositive Then
@@ -402,7 +402,7 @@ Partial Public Class frmQueryMainNew2
 
         For intJ = 0 To aValidValueList_CurrentUI_Query.Count - 1
             If aValidValueList_CurrentUI_Query(intJ).FieldTableName.ToString.ToUpper() = gTDATA.ToUpper And bInputTableName Then
-                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = "Qualifier".ToUpper Then
+                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = astrReservedFieldTranslated_tData(tdata.eiQUALIFIER).ToUpper Then
                     bFilterAttributeFieldNamePositive = True
                     cboFFValueQualifier.Items.Add(CType(aValidValueList_CurrentUI_Query(intJ).FieldValidValue.ToString(), String))
                 ElseIf bFilterAttributeFieldNamePositive Then
@@ -422,7 +422,7 @@ Partial Public Class frmQueryMainNew2
 
         For intJ = 0 To aValidValueList_CurrentUI_Query.Count - 1
             If aValidValueList_CurrentUI_Query(intJ).FieldTableName.ToString.ToUpper() = gTDATA.ToUpper And bInputTableName Then
-                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = "Source".ToUpper Then
+                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = astrReservedFieldTranslated_tData(tdata.eiSOURCE).ToUpper Then
                     bFilterAttributeFieldNamePositive = True
                     cboFFValueSource.Items.Add(CType(aValidValueList_CurrentUI_Query(intJ).FieldValidValue.ToString(), String))
                 ElseIf bFilterAttributeFieldNamePositive Then
@@ -443,7 +443,7 @@ Partial Public Class frmQueryMainNew2
 
         For intJ = 0 To aValidValueList_CurrentUI_Query.Count - 1
             If aValidValueList_CurrentUI_Query(intJ).FieldTableName.ToString.ToUpper() = gTDATA.ToUpper And bInputTableName Then
-                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = "CustomFlag".ToUpper Then
+                If aValidValueList_CurrentUI_Query(intJ).FieldName.ToString.ToUpper() = astrReservedFieldTranslated_tData(tdata.eiCUSTOM_FLAG).ToUpper Then
                     bFilterAttributeFieldNamePositive = True
                     cboFFValueCustomFlag.Items.Add(CType(aValidValueList_CurrentUI_Query(intJ).FieldValidValue.ToString(), String))
                 ElseIf bFilterAttributeFieldNamePositive Then
