@@ -230,9 +230,8 @@ Public Class clsGeneralTemplateFileOperation
             NeedToRemoveTemplateRecord = False
         End If
 
-        ' An empty collection resets the whole file to the blank template. This drops the entries
-        ' of every other table and field as well, not only the given one.
-        If aGivenVVLCollection.Count = 0 Then
+        ' An empty collection for a new destination leaves it as the blank template.
+        If aGivenVVLCollection.Count = 0 AndAlso NeedToRemoveTemplateRecord = False Then
             Return MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath)
         End If
 
@@ -306,6 +305,10 @@ Public Class clsGeneralTemplateFileOperation
 
                 Else
                     TempDatatable.Rows.Clear()
+                End If
+
+                If aGivenVVLCollection.Count = 0 AndAlso TempDatatable.Select().Length = 0 Then
+                    Return MakeCopyFromLatestTemplate_ValiValueList(strGivenDestinationPath)
                 End If
 
                 ' Older files may have no FieldCategory column. It is added so the assignment in
@@ -402,6 +405,9 @@ Public Class clsGeneralTemplateFileOperation
                         Continue For
                     End If
                 Next
+            End If
+            If TempDatatable.Select().Length = 0 Then
+                Return MakeCopyFromLatestTemplate_ValiValueList(strGivenTemplateFilePath)
             End If
             TempDataSet.WriteXml(strGivenTemplateFilePath)
             TempDatatable.Dispose()

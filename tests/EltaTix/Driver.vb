@@ -19,6 +19,13 @@ Public Module Driver
                 Application.DoEvents()
                 CType(frmDl.Controls.Find("btnOK", True)(0), Button).PerformClick()
                 Return If(frmDl.SuccessfullyDone, 0, 1)
+            Case "ValidValueList"
+                ' As the valid value list editor does: a field's values all go, then the last field.
+                Dim objOps As New EltaTix.clsGeneralTemplateFileOperation
+                Dim strFile As String = Environment.GetEnvironmentVariable("ELTATIX_FILE")
+                If Not objOps.MergeValidValueListCollection(New ArrayList, False, strFile, "tData", "Unit") Then Return 1
+                IO.File.Copy(strFile, strFile & ".merged")
+                Return If(objOps.RemoveTableAndFieldFromValidValueListTemplateFile(strFile, "tData", "Medium", False), 0, 1)
         End Select
         Return 2
     End Function

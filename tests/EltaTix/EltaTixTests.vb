@@ -104,6 +104,24 @@ Public Class EltaTixTests
         Assert.True(objOps.OpenGeneralValidValueListCollection(strFile, aRead))
         Assert.Equal(1, aRead.Count)
         Assert.Equal("Medium", CType(aRead(0), EltaTix.clsValidValueList).FieldName)
+
+        ' An empty list for one field removes that field's values only; removing the last field
+        ' leaves the blank list. Both copy the template from the program folder, so they run there.
+        Assert.True(objOps.SaveValidValueListCollection(aList, False, strFile))
+        Dim strFolder As String = NewProgramFolder("EltaTix.Tests.exe", "EltaTix.dll")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "Templates"))
+        IO.File.Copy(IO.Path.Combine(strShippedTemplates, "ValidValueListTemplate.xml"), IO.Path.Combine(strFolder, "Templates", "ValidValueListTemplate.xml"))
+        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "EltaTix.Tests.exe"), "", New Dictionary(Of String, String) From {{"ELTATIX_DRIVER", "ValidValueList"}, {"ELTATIX_FILE", strFile}})
+        Dim blnEnded As Boolean = objRun.WaitForExit(60000)
+        StopProgram(objRun)
+        Assert.True(blnEnded, "the valid value list driver did not finish")
+        Assert.Equal(0, objRun.ExitCode)
+        Dim dsRead As New DataSet
+        dsRead.ReadXml(strFile & ".merged")
+        Assert.Equal(New String() {"Water"}, dsRead.Tables("FieldsValidValueList").Select().Select(Function(r) r("FieldValidValue").ToString).ToArray())
+        dsRead = New DataSet
+        dsRead.ReadXml(strFile)
+        Assert.NotNull(dsRead.Tables("FieldsValidValueList"))
     End Sub
 
     <Fact>
