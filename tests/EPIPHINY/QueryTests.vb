@@ -249,7 +249,7 @@ Public Class QueryTests
         End Using
     End Sub
 
-    ''' <summary>A start date typed in its box (Enter) sets the day list of its month: the 31st while February's is loaded.</summary>
+    ''' <summary>A start date typed in its box (Enter, or taken by the query check) sets the day list of its month: the 31st while February's is loaded.</summary>
     <Fact>
     Public Sub QueryWindow_TypedStartDateSetsTheDayOfItsMonth()
         MakeDataset("TypedDate")
@@ -258,6 +258,11 @@ Public Class QueryTests
             Ctl(frmQuery, "txtStartDate").Text = New Date(2020, 1, 31).ToShortDateString
             CallForm(frmQuery, "txtStartDate_KeyUp", Nothing, New KeyEventArgs(Keys.Return))
             Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+            Assert.Equal(31, CType(Ctl(frmQuery, "cboDay"), ComboBox).SelectedItem)
+            ' Typed without Enter, the date is taken when the query is checked.
+            CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 2, 1)
+            Ctl(frmQuery, "txtStartDate").Text = New Date(2020, 1, 31).ToShortDateString
+            Assert.True(frmQuery.SeeQueryResult(True), String.Join(" / ", objWatcher.Messages))
             Assert.Equal(31, CType(Ctl(frmQuery, "cboDay"), ComboBox).SelectedItem)
         End Using
     End Sub

@@ -232,6 +232,7 @@ Partial Public Class frmQueryMainNew2
                     dtpStart.Value = datXXXX
                     Call SetYearSelectIndex(cboYear, datXXXX.Year)
                     cboMonth.SelectedIndex = datXXXX.Month - 1
+                    Call SetDayBasedOnYearAndMonth(datXXXX.Year, datXXXX.Month, cboDay)
                     cboDay.SelectedIndex = datXXXX.Day - 1
 
                     'set to other format
@@ -248,6 +249,7 @@ Partial Public Class frmQueryMainNew2
                     dtpEnd.Value = datYYYY
                     Call SetYearSelectIndex(cboYear2, datYYYY.Year)
                     cboMonth2.SelectedIndex = datYYYY.Month - 1
+                    Call SetDayBasedOnYearAndMonth(datYYYY.Year, datYYYY.Month, cboDay2)
                     cboDay2.SelectedIndex = datYYYY.Day - 1
 
 
