@@ -279,11 +279,14 @@ Module modTableStructure
             dtTableTemp = New DataTable
 
             xrReader = New XmlTextReader(strGivenTemplatePath)
+            Try
             xrReader.XmlResolver = Nothing
             dsTemp.Clear()
             dsTemp.ReadXml(xrReader)
             dtTableTemp = dsTemp.Tables("FieldsDefinationAndSelection")
-            xrReader.Close()
+            Finally
+                xrReader.Close()
+            End Try
 
             If dtTableTemp Is Nothing Then
                 MessageBox.Show("Invalid file format", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -389,13 +392,16 @@ Module modTableStructure
             dtTableTemp = New DataTable
 
             xrReader = New XmlTextReader(strGivenTemplatePath)
+            Try
             xrReader.XmlResolver = Nothing
             dsTemp.Clear()
             dsTemp.ReadXml(xrReader)
             ' This file is matched through its FieldsValidValueList table, not the
             ' FieldsDefinationAndSelection table used by the per-table templates.
             dtTableTemp = dsTemp.Tables("FieldsValidValueList")
-            xrReader.Close()
+            Finally
+                xrReader.Close()
+            End Try
 
             If dtTableTemp Is Nothing Then
                 MessageBox.Show("Invalid file format", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
