@@ -1327,9 +1327,10 @@ NextTable:
             Dim strDay As String
             Dim strMth As String
             Dim strYear As String
+            Dim dtNow As DateTime = Now
 
-            strMth = Now.Month
-            strDay = Now.Day
+            strMth = dtNow.Month
+            strDay = dtNow.Day
 
             ' Month and day are padded to two digits: 3 becomes "03". The year is not padded.
             If Len(strMth) = 1 Then
@@ -1339,7 +1340,7 @@ NextTable:
                 strDay = "0" & strDay
             End If
 
-            strYear = Now.Year
+            strYear = dtNow.Year
             Return strYear & strMth & strDay
 
         Catch ex As Exception
