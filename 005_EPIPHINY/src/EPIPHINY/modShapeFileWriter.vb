@@ -864,9 +864,10 @@ Module modShapeFileWriter
             Dim intMM As Integer
             Dim intDD As Integer
 
-            intDD = Date.Now.Day
-            intMM = Date.Now.Month
-            intYY = Date.Now.Year
+            Dim dtToday As Date = Date.Today
+            intDD = dtToday.Day
+            intMM = dtToday.Month
+            intYY = dtToday.Year
 
             ' dBASE stores the year as years since 1900. "1" plus the last two digits gives that
             ' for 2000 to 2099; 2024 becomes "124".
