@@ -74,9 +74,7 @@ Partial Public Class frmQueryMainNew2
             Next ii
 
             aUICollection.Clear()
-            For Each aNewItem As clsValidValueList In aNewItems
-                aUICollection.Add(aNewItem)
-            Next
+            aUICollection.AddRange(aNewItems)
 
             aDT.Dispose()
             aDS.Dispose()
