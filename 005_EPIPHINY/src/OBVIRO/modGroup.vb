@@ -30,13 +30,16 @@ Partial Module modGroup
         Try
             DatasetMetaReader = New XmlTextReader(strGivenDestinationPath)
 
-            ' Reads XML into Dataset
-            MyReadDatasetSet.Clear()
-            MyReadDatasetSet.ReadXml(DatasetMetaReader)
-            DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
-            ' The reader is closed before WriteXml rewrites the same path below; the file stays
-            ' open for as long as the reader is.
-            DatasetMetaReader.Close()
+            Try
+                ' Reads XML into Dataset
+                MyReadDatasetSet.Clear()
+                MyReadDatasetSet.ReadXml(DatasetMetaReader)
+                DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
+            Finally
+                ' The reader is closed before WriteXml rewrites the same path below; the file stays
+                ' open for as long as the reader is.
+                DatasetMetaReader.Close()
+            End Try
 
             ' ReadXml infers tables from the elements present, so a file holding no DatasetMeta
             ' element yields Nothing here.
@@ -139,11 +142,14 @@ Partial Module modGroup
         Dim AllDatasetMeta As ArrayList
         Try
             DatasetMetaReader = New XmlTextReader(strGivenDestinationPath)
-            ' Reads XML into Dataset
-            MyReadDatasetSet.Clear()
-            MyReadDatasetSet.ReadXml(DatasetMetaReader)
-            DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
-            DatasetMetaReader.Close()
+            Try
+                ' Reads XML into Dataset
+                MyReadDatasetSet.Clear()
+                MyReadDatasetSet.ReadXml(DatasetMetaReader)
+                DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
+            Finally
+                DatasetMetaReader.Close()
+            End Try
             If DatasetMetaTable Is Nothing Then
                 MessageBox.Show("Format error." & vbNewLine & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
@@ -246,11 +252,14 @@ Partial Module modGroup
             Dim AllDatasetMeta As ArrayList
             ' XML file always in application path 
             DatasetMetaReader = New XmlTextReader(MyProject.MetaDatasetTemplate)
-            ' Reads XML into Dataset
-            MyReadDatasetSet.Clear()
-            MyReadDatasetSet.ReadXml(DatasetMetaReader)
-            DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
-            DatasetMetaReader.Close()
+            Try
+                ' Reads XML into Dataset
+                MyReadDatasetSet.Clear()
+                MyReadDatasetSet.ReadXml(DatasetMetaReader)
+                DatasetMetaTable = MyReadDatasetSet.Tables("DatasetMeta")
+            Finally
+                DatasetMetaReader.Close()
+            End Try
             If DatasetMetaTable Is Nothing Then
                 MessageBox.Show("Format error." & vbNewLine & MyProject.MetaDatasetTemplate, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
