@@ -138,12 +138,14 @@ Module modLog
             xmlFile.XmlResolver = Nothing
 
             dsLog.Clear()
-            dsLog.ReadXml(xmlFile)
-            dtWorkTable = dsLog.Tables("ObviroLog")
-
-            ' The reader is closed before WriteXml writes to the same path, which an open reader
-            ' would keep in use.
-            xmlFile.Close()
+            Try
+                dsLog.ReadXml(xmlFile)
+                dtWorkTable = dsLog.Tables("ObviroLog")
+            Finally
+                ' The reader is closed before WriteXml writes to the same path, which an open reader
+                ' would keep in use.
+                xmlFile.Close()
+            End Try
 
             If dtWorkTable Is Nothing Then
                 MessageBox.Show("Format error." & ControlChars.NewLine & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -226,10 +228,12 @@ Module modLog
             xmlFile.XmlResolver = Nothing
 
             dsLog.Clear()
-            dsLog.ReadXml(xmlFile)
-            dtWorkTable = dsLog.Tables("ObviroLog")
-
-            xmlFile.Close()
+            Try
+                dsLog.ReadXml(xmlFile)
+                dtWorkTable = dsLog.Tables("ObviroLog")
+            Finally
+                xmlFile.Close()
+            End Try
 
             If dtWorkTable Is Nothing Then
                 MessageBox.Show("Format error." & ControlChars.NewLine & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
