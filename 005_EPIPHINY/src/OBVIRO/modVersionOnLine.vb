@@ -101,12 +101,13 @@ Module modVersionOnLine
         Dim xmlDstDataTable As DataTable = New DataTable
         Try
             '########## Load each valid value list ###########
-            Dim thisTextReader As New XmlTextReader(strPathOfTemplate)
-            thisTextReader.XmlResolver = Nothing
-            xmlDataSet.Clear()
-            xmlDataSet.ReadXml(thisTextReader)
-            xmlDstDataTable = xmlDataSet.Tables("FieldsValidValueList")
-            thisTextReader.Close()
+            Using thisTextReader As New XmlTextReader(strPathOfTemplate)
+                thisTextReader.XmlResolver = Nothing
+                xmlDataSet.Clear()
+                xmlDataSet.ReadXml(thisTextReader)
+                xmlDstDataTable = xmlDataSet.Tables("FieldsValidValueList")
+                thisTextReader.Close()
+            End Using
             ' \\\\\\\\\\ End of the valid value lists loading /////////
 
         Catch objException As Exception
@@ -240,18 +241,18 @@ Module modVersionOnLine
         Dim xmlDstDataTable_Server As DataTable = New DataTable
         Try
             '########## Load each valid value list ###########
-            Dim thisTextReader As New XmlTextReader(strPathOfVersionFile)
-            Dim thisTextReader_Server As New XmlTextReader(strPathOfVersionFileOnServer)
-            thisTextReader.XmlResolver = Nothing
-            thisTextReader_Server.XmlResolver = Nothing
-            xmlDataSet.Clear()
-            xmlDataSet_Server.Clear()
-            xmlDataSet.ReadXml(thisTextReader)
-            xmlDstDataTable = xmlDataSet.Tables("FieldsValidValueList")
-            xmlDataSet_Server.ReadXml(thisTextReader_Server)
-            xmlDstDataTable_Server = xmlDataSet_Server.Tables("FieldsValidValueList")
-            thisTextReader.Close()
-            thisTextReader_Server.Close()
+            Using thisTextReader As New XmlTextReader(strPathOfVersionFile), thisTextReader_Server As New XmlTextReader(strPathOfVersionFileOnServer)
+                thisTextReader.XmlResolver = Nothing
+                thisTextReader_Server.XmlResolver = Nothing
+                xmlDataSet.Clear()
+                xmlDataSet_Server.Clear()
+                xmlDataSet.ReadXml(thisTextReader)
+                xmlDstDataTable = xmlDataSet.Tables("FieldsValidValueList")
+                xmlDataSet_Server.ReadXml(thisTextReader_Server)
+                xmlDstDataTable_Server = xmlDataSet_Server.Tables("FieldsValidValueList")
+                thisTextReader.Close()
+                thisTextReader_Server.Close()
+            End Using
             ' \\\\\\\\\\ End of the valid value lists loading /////////
 
         Catch objException As Exception
