@@ -21,11 +21,11 @@ Public Class clsTemplateActions
     Public Sub New()
         InitializeAll()
     End Sub
-    Property TemplatePath() As Integer
+    Property TemplatePath() As String
         Get
             Return m_strTemplatePath
         End Get
-        Set(ByVal value As Integer)
+        Set(ByVal value As String)
             m_strTemplatePath = value
         End Set
     End Property
@@ -182,6 +182,7 @@ Public Class clsTemplateActions
 
             Return True
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -305,6 +306,7 @@ Public Class clsTemplateActions
             objDataSet_CurrentTemplate.Dispose()
             Return True
         Catch ex As Exception
+            sr.Close()
             MessageBox.Show("Error @ [Function_SaveCurrentAsTemplate]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             System.GC.Collect()
             Return False
