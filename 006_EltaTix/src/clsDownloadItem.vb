@@ -150,6 +150,7 @@ Public Class clsDownloadItem 'used both for Controller and Account
             m_strLocalPath = objTemp.LocalPath
             m_blnFlag = objTemp.FieldFlag
             m_blnTempExternalFlag = objTemp.ExtTempFlag
+            m_strFileName = objTemp.FileName
         Catch ex As Exception
 
         End Try
