@@ -132,6 +132,7 @@ Public Class clsGroupOperation
             blnReturn = True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not x Is Nothing Then x.Close()
             blnReturn = False
         End Try
         Return blnReturn
@@ -184,10 +185,10 @@ Public Class clsGroupOperation
                 If dt.Columns.Contains("LocationName") Then
                     If Not dr("LocationName") Is Nothing Then
                         m_Location.LocationName = dr("LocationName").ToString
-                        ' Unlike the other fields, AltNamesTotal and AltNames are read without a
-                        ' Columns.Contains check. A Location file lacking either column makes the
-                        ' indexer throw, and the whole read returns False.
-                        If Not dr("AltNamesTotal") Is Nothing AndAlso Not dr("AltNames") Is Nothing AndAlso IsNumeric(dr("AltNamesTotal").ToString) AndAlso Len(dr("AltNames").ToString) > 0 Then
+                        ' Like the other fields, AltNamesTotal and AltNames are read only when
+                        ' Columns.Contains finds both columns, so a Location file lacking either
+                        ' column still loads without alternative names.
+                        If dt.Columns.Contains("AltNamesTotal") AndAlso dt.Columns.Contains("AltNames") AndAlso Not dr("AltNamesTotal") Is Nothing AndAlso Not dr("AltNames") Is Nothing AndAlso IsNumeric(dr("AltNamesTotal").ToString) AndAlso Len(dr("AltNames").ToString) > 0 Then
                             intAltNamesTotal = CInt(dr("AltNamesTotal").ToString)
                             If intAltNamesTotal > 0 Then
                                 strAltNamesTmp = dr("AltNames").ToString
@@ -230,6 +231,7 @@ Public Class clsGroupOperation
             blnReturn = True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not x Is Nothing Then x.Close()
             blnReturn = False
         End Try
         Return blnReturn
@@ -370,6 +372,7 @@ Public Class clsGroupOperation
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            x.Close()
             Return False
         End Try
     End Function
@@ -437,6 +440,7 @@ Public Class clsGroupOperation
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            x.Close()
             Return False
         End Try
     End Function
@@ -587,6 +591,7 @@ Public Class clsGroupOperation
             Return True
         Catch ex As Exception
             MessageBox.Show("Error@[FUNCTION_ReadAssociatedInfoFromAnySingleGroupFile]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            x.Close()
             GC.Collect()
             Return False
         End Try

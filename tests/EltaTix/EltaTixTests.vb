@@ -174,6 +174,14 @@ Public Class EltaTixTests
         Assert.True(objOps.ReadAssociatedInfoFromAnySingleGroupFile(strLocations, objReadGroup))
         Assert.Equal("Site wells", objReadGroup.GroupDescription)
         Assert.Equal(strParameters, objReadGroup.DataSetPath)
+
+        ' A location file written without alias elements loads as well.
+        Dim tmrAnswer As Timer = AnswerDialogs(New List(Of String))
+        IO.File.WriteAllText(strLocations, "<NewDataSet><Location><LocationName>MW-2</LocationName></Location></NewDataSet>")
+        Dim blnRead As Boolean = objOps.ReadLocationGroupAndPopulateArrayList(strLocations, aLocations)
+        tmrAnswer.Stop()
+        Assert.True(blnRead)
+        Assert.Equal("MW-2", CType(aLocations(0), EltaTix.clsLocation).LocationName)
     End Sub
 
     <Fact>
