@@ -66,6 +66,7 @@ Public Class clsLocation
     'ADDED: 2015 12 30
     Public Sub New(ByVal myLocationName As String, ByVal AltNames() As String, ByVal myEast As Double, ByVal myNorth As Double, ByVal myCoorSys As String, ByVal myDescription As String, ByVal myDataSource As String)
         'Last Updated: 2015 12 30
+        InitializeAll()
         m_strLocationName = myLocationName
         m_AltNames = AltNames
         m_Easting = myEast
