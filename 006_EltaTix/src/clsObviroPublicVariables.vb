@@ -158,10 +158,10 @@ Public Class clsObviroPublicVariables
             ' callers cannot assume a document folder.
             m_MyDocumentFolder = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
             If Not Directory.Exists(m_MyDocumentFolder) Then
-                m_MyDocumentFolder = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+                m_MyDocumentFolder = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
                 If Not Directory.Exists(m_MyDocumentFolder) Then
                     MsgBox("Environment.SpecialFolder.Personal Folder Error: " & Environment.GetFolderPath(Environment.SpecialFolder.Personal) & vbCrLf & _
-                                    "Environment.SpecialFolder.MyDocuments Folder Error: " & Environment.GetFolderPath(Environment.SpecialFolder.Personal))
+                                    "Environment.SpecialFolder.MyDocuments Folder Error: " & Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments))
                     m_MyDocumentFolder = "C:"
                 End If
             End If
