@@ -279,15 +279,20 @@ Public Class clsParameter
         If ParameterName.ToUpper = objTargetParameter.ParameterName.ToUpper Then Return True
 
         '2
-        If Len(ParameterName) > 0 AndAlso (Mid(ParameterName, Len(ParameterName)) = " " OrElse Mid(ParameterName, Len(ParameterName)) = vbTab) Then
-            ' This trims trailing spaces and tabs from this instance's own ParameterName and keeps
-            ' the change; the target's name is left untouched.
-            Do While Len(ParameterName) > 0 AndAlso (Mid(ParameterName, Len(ParameterName)) = " " OrElse Mid(ParameterName, Len(ParameterName)) = vbTab)
-                ParameterName = Mid(ParameterName, 1, Len(ParameterName) - 1)
+        Dim strOwnName As String = ParameterName
+        Dim strTargetName As String = objTargetParameter.ParameterName
+        If Len(strOwnName) > 0 AndAlso (Mid(strOwnName, Len(strOwnName)) = " " OrElse Mid(strOwnName, Len(strOwnName)) = vbTab) Then
+            ' This trims trailing spaces and tabs from copies of both names; the stored names
+            ' are left untouched.
+            Do While Len(strOwnName) > 0 AndAlso (Mid(strOwnName, Len(strOwnName)) = " " OrElse Mid(strOwnName, Len(strOwnName)) = vbTab)
+                strOwnName = Mid(strOwnName, 1, Len(strOwnName) - 1)
             Loop
         End If
+        Do While Len(strTargetName) > 0 AndAlso (Mid(strTargetName, Len(strTargetName)) = " " OrElse Mid(strTargetName, Len(strTargetName)) = vbTab)
+            strTargetName = Mid(strTargetName, 1, Len(strTargetName) - 1)
+        Loop
 
-        If ParameterName.ToUpper = objTargetParameter.ParameterName.ToUpper Then Return True
+        If strOwnName.ToUpper = strTargetName.ToUpper Then Return True
 
         '3 compare only names
         If objTargetParameter.AltNamesTotal = 0 Then
@@ -296,7 +301,7 @@ Public Class clsParameter
             Next
         Else
             For Lintindex2 = 0 To objTargetParameter.AltNamesTotal - 1
-                If ParameterName.ToUpper = objTargetParameter.AltNames(Lintindex2).ToUpper Then Return True
+                If strOwnName.ToUpper = objTargetParameter.AltNames(Lintindex2).ToUpper Then Return True
 
                 For Lintindex = 0 To AltNamesTotal - 1
                     If AltNames(Lintindex).ToUpper = objTargetParameter.ParameterName.ToUpper Then Return True

@@ -185,6 +185,16 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub LooseParameterMatchIgnoresTrailingBlanksAndKeepsTheNames()
+        Dim objOwn As New EltaTix.clsParameter("Benzene ", "")
+        Assert.True(objOwn.ParameterPossibleEqualsTo(New EltaTix.clsParameter("benzene" & vbTab, ""), False))
+        Assert.Equal("Benzene ", objOwn.ParameterName)
+        Dim objAlias As New EltaTix.clsParameter("Benzol", "")
+        objAlias.AddAliasParameterName("benzene")
+        Assert.True(objOwn.ParameterPossibleEqualsTo(objAlias, False))
+    End Sub
+
+    <Fact>
     Public Sub DefaultTrialThatEltaTixWritesReadsBackEveryTime()
         ' The default trial is written with random key positions; each one written must read back,
         ' or the program stops at its start with "System Error (Error# H001)".
