@@ -590,7 +590,7 @@ Public Class clsTableFieldWithSqlCondition
 
     ''' <summary>
     ''' Returns -1 for an empty list or on any exception. Returns 0 for a single condition,
-    ''' whatever its logic. Otherwise returns the number of OR conditions. Example: AND, OR,
+    ''' whatever its logic. Otherwise returns the number of OR conditions outside group 0. Example: AND, OR,
     ''' AND, OR gives 2. InsertSimpleaSqlConditionAsOR adds 1 to this value to open the next
     ''' group.
     ''' </summary>
@@ -616,7 +616,8 @@ Public Class clsTableFieldWithSqlCondition
 
             intCtr2 = 0
             For intCtr = 0 To m_objlstSqlCondition.Count - 1
-                If (m_objlstSqlCondition(intCtr).ConditionLogicAsAnd = False) Then
+                If (m_objlstSqlCondition(intCtr).ConditionLogicAsAnd = False AndAlso _
+                    m_objlstSqlCondition(intCtr).ConditionGroupIndex <> 0) Then
                     intCtr2 = intCtr2 + 1
                 End If
             Next

@@ -195,6 +195,17 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub EachOrConditionOfAFieldFilterOpensTheNextGroup()
+        ' The attribute filter builds its tree and WHERE text from group numbers 0 to the last,
+        ' so a first OR condition and two more must give groups 0, 1 and 2.
+        Dim objField As New EltaTix.clsTableFieldWithSqlCondition
+        For Each strCondition As String In {"=1", "=2", "=3"}
+            objField.InsertSimpleaSqlConditionAsOR(strCondition)
+        Next
+        Assert.Equal(New Integer() {0, 1, 2}, objField.SqlCondition.Select(Function(c) c.ConditionGroupIndex).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub DefaultTrialThatEltaTixWritesReadsBackEveryTime()
         ' The default trial is written with random key positions; each one written must read back,
         ' or the program stops at its start with "System Error (Error# H001)".
