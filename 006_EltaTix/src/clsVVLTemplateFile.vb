@@ -195,7 +195,7 @@ Public Class clsVVLTemplateFile
     Public Function SimplyAsSameAs(ByVal objTemp As clsVVLTemplateFile) As Boolean
 
         ' The table and field names must not have been set to Nothing, or ToUpper throws.
-        If m_strSelectedGroupPath.ToUpper <> objTemp.TemplatePath.ToUpper Then
+        If TemplatePath.ToUpper <> objTemp.TemplatePath.ToUpper Then
 
             Return False
 
