@@ -288,8 +288,9 @@ Public Class frmDownload
 
     Private Function DownloadFromUrl(ByVal strGivenURL As String, ByVal strGivenPath As String) As Boolean
         Try
-            Dim myWebClient As New WebClient()
-            myWebClient.DownloadFile(strGivenURL, strGivenPath)
+            Using myWebClient As New WebClient()
+                myWebClient.DownloadFile(strGivenURL, strGivenPath)
+            End Using
             Return True
         Catch ex As Exception
             MessageBox.Show("Could not download the file." & vbCrLf & Err.Description, "System Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)  '1.2.4797.37292 Modified
@@ -303,8 +304,9 @@ Public Class frmDownload
     ''' </summary>
     Private Function DownloadFromUrlWithMsg(ByVal strGivenURL As String, ByVal strGivenPath As String) As String   '1.2.4797.37292 Modified
         Try
-            Dim myWebClient As New WebClient()
-            myWebClient.DownloadFile(strGivenURL, strGivenPath)
+            Using myWebClient As New WebClient()
+                myWebClient.DownloadFile(strGivenURL, strGivenPath)
+            End Using
             Return "File downloaded: " & strGivenPath
         Catch ex As Exception
             MessageBox.Show("Could not download the file." & vbCrLf & Err.Description, "System Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
