@@ -147,6 +147,7 @@ continueVVLReading:
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            oReader.Close()
             Return False
         End Try
 
@@ -169,9 +170,12 @@ continueVVLReading:
         Dim strFieldDB As String
         Dim strFieldVVL As String
 
-        ' If either list is empty, nothing is reset or marked. Because this exit comes before the
-        ' Try, the progress bar and the status message are skipped too.
+        ' If either list is empty, the working flags are reset and nothing is marked. Because this
+        ' exit comes before the Try, the progress bar and the status message are skipped too.
         If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then
+            For Each objVVL_DB In aFieldValueVVLFromDB
+                objVVL_DB.FieldFlag = False
+            Next
             Exit Sub
         End If
 
@@ -430,6 +434,7 @@ continueVVLReading:
             ' reload from half-filled lists.
             blnStartReact = False
             If Not PreScanVVLTemplate(OpenFileDialog1.FileName, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, Me.cboSelectedFieldFromDB) Then
+                blnStartReact = True
                 Exit Sub
             End If
             blnStartReact = True
