@@ -41,7 +41,7 @@ Partial Public Class frmValidValueListManagement
             ' An empty FieldValue means the field has no template file to read.
             If Len(strSelectedFieldValue) = 0 Then
                 ToolTip1.SetToolTip(Me.cboSelectedFieldFromDB, "Valid value list template for field [" & strSelectedFieldName & "] is empty")
-                aFieldValueVVLFromLib.Clear()
+                aFieldValueVVLFromDB.Clear()
             Else
                 ToolTip1.SetToolTip(Me.cboSelectedFieldFromDB, "Valid value list template for field [" & strSelectedFieldName & "]: " & strSelectedFieldValue)
                 '--- populate Arraylist

@@ -422,6 +422,20 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub ValidValueListEditorShowsNoValuesForAFieldWithoutList()
+        ' A field added from the library has no list file yet: choosing it must not show (and
+        ' let the user edit and save) the values of the field chosen before.
+        Dim strFile As String = Nothing
+        Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False)})
+        Dim cboFields As ComboBox = CType(frmVVL.Controls.Find("cboSelectedFieldFromDB", True)(0), ComboBox)
+        cboFields.SelectedIndex = cboFields.Items.Add(New EltaTix.clsTableField("tData", "Medium", ""))
+        Application.DoEvents()
+        Assert.Empty(ValuesShown(frmVVL))
+        frmVVL.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ValidValueListEditorSwitchesBetweenOneAndTwoLists()
         Dim strFile As String = Nothing
         Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
