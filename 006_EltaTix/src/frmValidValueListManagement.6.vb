@@ -436,6 +436,7 @@ Partial Public Class frmValidValueListManagement
 
             Dim objValueListFromLibItem As clsValidValueList
             Dim objValueListFromDBItem As clsValidValueList
+            Dim objValueListNewItem As clsValidValueList
 
             Dim blnCanBeAdded As Boolean
             Dim blnOtherFieldValueFlag As Boolean
@@ -503,11 +504,18 @@ Partial Public Class frmValidValueListManagement
                         End If
 
                         'maintain the name 
-                        objValueListFromLibItem.FieldTableName = objValueListFromDBItem.FieldTableName
-                        objValueListFromLibItem.FieldName = objValueListFromDBItem.FieldName
+                        objValueListNewItem = New clsValidValueList
+                        objValueListNewItem.CopyFrom(objValueListFromLibItem)
+                        If aFieldValueVVLFromDB.Count > 0 Then
+                            objValueListNewItem.FieldTableName = objValueListFromDBItem.FieldTableName
+                            objValueListNewItem.FieldName = objValueListFromDBItem.FieldName
+                        ElseIf cboSelectedFieldFromDB.SelectedIndex <> -1 Then
+                            objValueListNewItem.FieldTableName = cboSelectedFieldFromDB.SelectedItem.TableName.ToString
+                            objValueListNewItem.FieldName = cboSelectedFieldFromDB.SelectedItem.FieldName.ToString
+                        End If
 
                         'Do insert - to db array list
-                        aFieldValueVVLFromDB.Insert(iInsertPosition, objValueListFromLibItem)
+                        aFieldValueVVLFromDB.Insert(iInsertPosition, objValueListNewItem)
 
 
                         'tab is modified, need to save   

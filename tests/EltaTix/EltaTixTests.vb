@@ -436,6 +436,26 @@ Public Class EltaTixTests
     End Sub
 
     <Fact>
+    Public Sub ValidValueListEditorAddsLibraryValuesToAnEmptyListUnderItsField()
+        Dim strFile As String = Nothing
+        Dim tmrAnswer As Timer = AnswerDialogs(New List(Of String))
+        Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
+            New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "", False)})
+        Dim cboFields As ComboBox = CType(frmVVL.Controls.Find("cboSelectedFieldFromDB", True)(0), ComboBox)
+        cboFields.SelectedIndex = cboFields.Items.Add(New EltaTix.clsTableField("tData", "Medium", ""))
+        ClickMenu(frmVVL, "cmnuOpenOtherVVL")
+        Dim lstLibrary As ListBox = CType(frmVVL.Controls.Find("lstFieldValueFromVVLLib", True)(0), ListBox)
+        lstLibrary.SelectedIndex = lstLibrary.Items.Add(New EltaTix.clsValidValueList("tLib", "Matrix", "Text", "Water", "surface water", False))
+        ClickButton(frmVVL, "btnAddItems")
+        ClickButton(frmVVL, "btnSaveGroupWorkingOn")
+        tmrAnswer.Stop()
+        frmVVL.Dispose()
+        Dim aRead As New ArrayList
+        Assert.True(New EltaTix.clsGeneralTemplateFileOperation().OpenGeneralValidValueListCollection(strFile, aRead))
+        Assert.Contains("tData.Medium=Water (surface water)", aRead.Cast(Of EltaTix.clsValidValueList).Select(Function(o) o.FieldTableName & "." & o.FieldName & "=" & o.FieldValidValue & " (" & o.FieldDescription & ")"))
+    End Sub
+
+    <Fact>
     Public Sub ValidValueListEditorSwitchesBetweenOneAndTwoLists()
         Dim strFile As String = Nothing
         Dim frmVVL As EltaTix.frmValidValueListManagement = OpenListEditor(strFile, New ArrayList From {
