@@ -241,8 +241,16 @@ Public Class clsValidValueList_RR
             Exit Function
         End If
 
+        If CInt(m_strFieldDataFormat) > CInt(objTemp.FieldDataFormat) Then
+            Exit Function
+        End If
+
         If CInt(m_strValidValue) < CInt(objTemp.FieldValidValue) Then
             SimplyOldererThan = True
+            Exit Function
+        End If
+
+        If CInt(m_strValidValue) > CInt(objTemp.FieldValidValue) Then
             Exit Function
         End If
 

@@ -681,6 +681,17 @@ Public Class RapidReportTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The update check: version 2.0 here is not older than 1.5 on the web.
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateCheckTakesANewerVersionAsNotOlder()
+        Dim objLocal As New RapidReport.clsValidValueList_RR("Version", "Program", "2", "", "0", "0", True)
+        Dim objWeb As New RapidReport.clsValidValueList_RR("Version", "Program", "1", "", "5", "0", True)
+        Assert.False(objLocal.SimplyOldererThan(objWeb))
+        Assert.True(objWeb.SimplyOldererThan(objLocal))
+    End Sub
+
     <Fact>
     Public Sub SEEditionRefusesAnExpiredGems()
         Using objWatch As New DialogWatcher
