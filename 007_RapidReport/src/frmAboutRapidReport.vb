@@ -148,6 +148,7 @@ Public Class frmAboutRapidReport
         Dim blnNeedTemplateUpgrade As Boolean
         Dim blnNeedHelpUpgrade As Boolean
         Dim blnNeedUpdatesUpgrade As Boolean
+        Dim blnDownloadFailed As Boolean = False
         Dim strMsg As String = ""
 
         Try
@@ -182,14 +183,14 @@ Public Class frmAboutRapidReport
                     If blnNeedTemplateUpgrade Then
                         Dim strTemplateFile As String = g_strApplPath & "\Templates\DummyTable.mdb"
                         strWebRapidReportUrl = gRapidReportConst.WebUrl_DownloadSite & "Templates/DummyTable.zip"
-                        If (File.Exists(strTemplateFile)) Then File.Delete(strTemplateFile)
-                        If DownloadFromUrl(strWebRapidReportUrl, strTemplateFile) = True Then
+                        If DownloadReplacing(strWebRapidReportUrl, strTemplateFile) = True Then
                             If Len(strMsg) = 0 Then
                                 strMsg = "The internal database template has been updated to the latest edition."
                             Else
                                 strMsg = strMsg & vbNewLine & "The internal database template has been updated to the latest edition."
                             End If
                         Else
+                            blnDownloadFailed = True
                             If Len(strMsg) = 0 Then
                                 strMsg = "The internal database template failed to update to the latest edition."
                             Else
@@ -208,14 +209,14 @@ Public Class frmAboutRapidReport
                             strWebRapidReportUrl = gRapidReportConst.WebUrl_DownloadSite & "RapidReport/help.chm"
                         End If
                         strDestinationFile = g_strApplPath & "\Help\help.chm"
-                        If (File.Exists(strDestinationFile)) Then File.Delete(strDestinationFile)
-                        If DownloadFromUrl(strWebRapidReportUrl, strDestinationFile) = True Then
+                        If DownloadReplacing(strWebRapidReportUrl, strDestinationFile) = True Then
                             If Len(strMsg) = 0 Then
                                 strMsg = "The help file has been updated to the latest edition."
                             Else
                                 strMsg = strMsg & vbNewLine & "The help file has been updated to the latest edition."
                             End If
                         Else
+                            blnDownloadFailed = True
                             If Len(strMsg) = 0 Then
                                 strMsg = "The help file failed to update to the latest edition."
                             Else
@@ -230,14 +231,14 @@ Public Class frmAboutRapidReport
                     If blnNeedClassUpdate Then
                         strWebRapidReportUrl = gRapidReportConst.WebUrl_DownloadSite & "EltaTix.dll"
                         strDestinationFile = g_strApplPath & "\EltaTix.dll"
-                        If (File.Exists(strDestinationFile)) Then File.Delete(strDestinationFile)
-                        If DownloadFromUrl(strWebRapidReportUrl, strDestinationFile) = True Then
+                        If DownloadReplacing(strWebRapidReportUrl, strDestinationFile) = True Then
                             If Len(strMsg) = 0 Then
                                 strMsg = "The EltaTix.dll file has been updated to the latest edition."
                             Else
                                 strMsg = strMsg & vbNewLine & "The EltaTix.dll file has been updated to the latest edition."
                             End If
                         Else
+                            blnDownloadFailed = True
                             If Len(strMsg) = 0 Then
                                 strMsg = "The EltaTix.dll file failed to update to the latest edition."
                             Else
@@ -256,14 +257,14 @@ Public Class frmAboutRapidReport
                             strWebRapidReportUrl = gRapidReportConst.WebUrl_DownloadSite & "RapidReport/Updates.exe"
                         End If
                         strDestinationFile = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Updates.exe"
-                        If (File.Exists(strDestinationFile)) Then File.Delete(strDestinationFile)
-                        If DownloadFromUrl(strWebRapidReportUrl, strDestinationFile) = True Then
+                        If DownloadReplacing(strWebRapidReportUrl, strDestinationFile) = True Then
                             If Len(strMsg) = 0 Then
                                 strMsg = "The online updates executable file has been updated to the latest edition."
                             Else
                                 strMsg = strMsg & vbNewLine & "The online updates executable file has been updated to the latest edition."
                             End If
                         Else
+                            blnDownloadFailed = True
                             If Len(strMsg) = 0 Then
                                 strMsg = "The online updates executable file failed to update to the latest edition."
                             Else
@@ -291,6 +292,7 @@ Public Class frmAboutRapidReport
                                 strMsg = strMsg & vbNewLine & "The latest edition of RapidReport has been downloaded, please click OK to start the self-update."
                             End If
                         Else
+                            blnDownloadFailed = True
                             If Len(strMsg) = 0 Then
                                 strMsg = "RapidReport failed to update to the latest edition."
                             Else
@@ -306,10 +308,10 @@ Public Class frmAboutRapidReport
                     Else
                         MessageBox.Show(strMsg)
                         If blnShowHourglass = False Then
-                            Call CleanDownloadedTrash(True, True, False)
+                            Call CleanDownloadedTrash(Not blnDownloadFailed, True, False)
                             Exit Sub
                         Else
-                            Dim p As New Process()
+                            Using p As New Process()
 
                             ProgressBar1.Value = 6
                             ProgressBar1.PerformStep()
@@ -341,6 +343,7 @@ Public Class frmAboutRapidReport
 
                             ProgressBar1.Value = 10
                             ProgressBar1.PerformStep()
+                            End Using
                             Exit Sub
                         End If
                     End If
@@ -356,6 +359,30 @@ Public Class frmAboutRapidReport
             ProgressBar1.Visible = False
         End Try
     End Sub
+
+    'Downloads over an existing file, keeping the existing one aside until the download succeeds
+    Private Function DownloadReplacing(ByVal strUrl As String, ByVal strFile As String) As Boolean
+        Dim strBackup As String = strFile & ".bak"
+        Dim blnDone As Boolean = False
+        If File.Exists(strBackup) Then File.Delete(strBackup)
+        If File.Exists(strFile) Then File.Move(strFile, strBackup)
+        Try
+            blnDone = DownloadFromUrl(strUrl, strFile)
+        Finally
+            If blnDone = False AndAlso File.Exists(strBackup) Then
+                If File.Exists(strFile) Then File.Delete(strFile)
+                File.Move(strBackup, strFile)
+            End If
+        End Try
+        If blnDone AndAlso File.Exists(strBackup) Then
+            Try
+                File.Delete(strBackup)
+            Catch ex As Exception
+                'Still in use; it is removed on a later run
+            End Try
+        End If
+        Return blnDone
+    End Function
 
     Private Sub CleanDownloadedTrash(ByVal blnGivenReplaceOldVersionFile As Boolean, _
                                      ByVal blnGivenShowMoreErrMsgIfFailed As Boolean, _
