@@ -408,6 +408,8 @@ Public Class frmAddNewField
 
         Catch
             MessageBox.Show("Could not open the template." & vbCrLf & Err.Description, "System Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Not xmlRdr Is Nothing Then xmlRdr.Close()
         End Try
 
     End Sub
