@@ -170,8 +170,9 @@ Public Class frmFormatting
         Dim objValidList As clsValidValueList_RR
         Dim r As DataRow
 
+        Dim xr As XmlTextReader = Nothing
         Try
-            Dim xr As XmlTextReader = New XmlTextReader(strGivenFilePath)
+            xr = New XmlTextReader(strGivenFilePath)
             xr.XmlResolver = Nothing
 
             ' Loads the XML file
@@ -267,6 +268,7 @@ Public Class frmFormatting
         Catch ex As Exception
             MessageBox.Show("Could not open the template." & vbCrLf & Err.Description, _
             "System Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not xr Is Nothing Then xr.Close()
             OpenSavedSetup3File = False
         End Try
     End Function
@@ -681,6 +683,7 @@ Public Class frmFormatting
 
         ' temporary variables.
         Dim i, intPivot As Integer
+        Dim xr As XmlTextReader = Nothing
         Dim dstTempHolder As DataSet = New DataSet
         Dim dtbValidValue As DataTable = New DataTable
         Dim objValidList As clsValidValueList_RR
@@ -688,7 +691,7 @@ Public Class frmFormatting
 
         Try
             ' If the user says "Yes" then read the selected template into this form 
-            Dim xr As XmlTextReader = New XmlTextReader(strGivenFilePath)
+            xr = New XmlTextReader(strGivenFilePath)
             xr.XmlResolver = Nothing
 
             ' Loads the XML file
@@ -816,6 +819,7 @@ Public Class frmFormatting
         Catch ex As Exception
             MessageBox.Show("Could not open the template." & vbCrLf & Err.Description, _
             "System Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not xr Is Nothing Then xr.Close()
         End Try
 
     End Sub
@@ -1145,6 +1149,7 @@ Public Class frmFormatting
         If Not FixDateFormatToMetricSystem() Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1153,6 +1158,7 @@ Public Class frmFormatting
         If Not CreateSortedTempTable(g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1168,6 +1174,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1178,6 +1185,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1188,6 +1196,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1198,6 +1207,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1208,6 +1218,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
@@ -1218,6 +1229,7 @@ Public Class frmFormatting
         g_strDbTableNameNewTemp) Then
             StatusBarPanel2.Style = StatusBarPanelStyle.Text
             ProgressBar1.Visible = False
+            cnnCurrentDb.Close()
             Return False
         End If
 
