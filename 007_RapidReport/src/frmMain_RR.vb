@@ -473,8 +473,10 @@ NextStep6:
                                 ' Back from the preview returns to formatting with its state kept.
                                 ' Any other result leaves all loops.
                                 If objfrmPreview.UserNextAction = "Back" Then
+                                    objfrmPreview.Dispose()
                                     objfrmFormatting.StartAsNew = False
                                 Else
+                                    objfrmPreview.Dispose()
                                     ' this is the only way to terminated the loop
                                     ' and all loops ("do loop")
                                     Exit Do
@@ -495,7 +497,7 @@ NextStep6:
                 Exit Do
             Loop
             ' Only a normal finish reaches these calls. The Exit Sub paths above return without
-            ' closing the step forms, and the preview form is not closed here.
+            ' closing the step forms; the preview form is disposed after each pass.
             objfrmSelectFields.Close()
             objfrmLeftCol.Close()
             objfrmTopRow.Close()
@@ -647,8 +649,10 @@ NextStep6:
                                 ' showing the last page (previous page)
                                 objfrmPreview.ShowDialog()
                                 If objfrmPreview.UserNextAction = "Back" Then
+                                    objfrmPreview.Dispose()
                                     objfrmFormatting.StartAsNew = False
                                 Else
+                                    objfrmPreview.Dispose()
                                     ' this is the only way to terminated the loop
                                     ' and all loops ("do loop")
                                     Exit Do
