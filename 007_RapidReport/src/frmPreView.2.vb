@@ -595,6 +595,7 @@ Partial Public Class frmPreView
             ' Err reflects the exception just caught, so its description and number are shown; the
             ' form stays open after the error.
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            btnFinish.Enabled = False
         End Try
     End Sub
 
