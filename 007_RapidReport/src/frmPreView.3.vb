@@ -21,7 +21,7 @@ Partial Public Class frmPreView
 
         mstrSqlQuery = "" : mstrTempFieldName_1 = "" : mstrTempFieldName_2 = ""
         Dim mintStep As Integer = -1
-        Dim mstrTempTableName As String
+        Dim mstrTempTableName As String = ""
 
         Try
             'first delete
@@ -104,6 +104,10 @@ Partial Public Class frmPreView
                 .CommandText = mstrSqlQuery
                 .ExecuteNonQuery()
 
+                mintStep = 6
+                .CommandText = "ALTER TABLE [" & strGivenTableName & "] DROP COLUMN [" & mstrTempFieldName_1 & "]; "
+                .ExecuteNonQuery()
+
 
             End With ' With cmdCurrentDb
             End With ' With cnnCurrentDb
@@ -128,6 +132,14 @@ Partial Public Class frmPreView
             ' Finally still closes the connection after this return.
             Return False
         Finally
+            Try
+                If mintStep >= 0 Then
+                    cmdCurrentDb.CommandText = "DROP TABLE " & mstrTempTableName
+                    cmdCurrentDb.ExecuteNonQuery()
+                End If
+            Catch ex As Exception
+
+            End Try
             With cnnCurrentDb
                 .Close()
             End With
