@@ -142,6 +142,12 @@ Partial Public Class frmPreView
                 Return False
             End If
             '
+            If intRowData_ColumnsTotal = 0 Then
+                MessageBox.Show("The template has invalid value: RowData needs at least one column.", _
+                "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
+            '
             ReDim strRowData_Fiedls(0 To intRowData_ColumnsTotal - 1)
             ReDim strColumnData_Fiedls(0 To intColumnData_ColumnsTotal - 1)
             ReDim strOtherPivotData_Fields(0 To intOtherPivotData_ColumnsTotal - 1)
@@ -259,7 +265,7 @@ Partial Public Class frmPreView
             ' once, in sorted order, as the header rows.
             Me.SQL_ColumnDataHeaders = "SELECT " & strColumnData_AllFields & " FROM [" & strGivenTableName & "] " & " GROUP BY " & strColumnData_AllFields & " ORDER BY " & strColumnData_AllFields
             ' UBound 0 means exactly one row field, and the queries pivot on it directly. Two or
-            ' more fields, and also none (UBound -1), take the Else branch and pivot on
+            ' more fields take the Else branch and pivot on
             ' g_strInstantFieldName(7).
             If UBound(strRowData_Fiedls) = 0 Then
                 Me.SQL_RowDataHeaders = "SELECT " & strRowData_AllFields & " FROM [" & strGivenTableName & "] " & " GROUP BY " & strRowData_AllFields & " ORDER BY " & strRowData_AllFields
@@ -296,6 +302,8 @@ Partial Public Class frmPreView
             ' shown.
             System.Windows.Forms.MessageBox.Show(Err.Description, "System Error: " & Err.Number, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Return False
+        Finally
+            If s IsNot Nothing Then s.Close()
         End Try
     End Function
 
