@@ -331,7 +331,7 @@ SKIP_PIVOT_CELL_VALUE:
                                     ' match, rises to 4 over the three count rows, and the
                                     ' decrement below leaves 3. If no count row matches, counter
                                     ' stays 1 and the cell shows 1.
-                                    For Pos = intStartPoint To intPivotData_RowsTotal - 1     'start with intStartPoint
+                                    For Pos = intStartPoint To dtbPivotDataCount.Rows.Count - 1     'start with intStartPoint
                                         Dim strPivotCount_ColumnPart As String = ""
                                         For Col = 0 To intColumnData_ColumnsTotal - 1
                                             Value = "N/A"
@@ -514,7 +514,7 @@ SKIP_ROW_DATA_VALUE4:
                                         strCurrentRowHeader = strCurrentRowHeader & " " & Value
                                     Next
 
-                                    For intPivotDataIndex = intInterPivotDataIndex To intPivotData_RowsTotal - 1
+                                    For intPivotDataIndex = intInterPivotDataIndex To dtbPivotConditionData.Rows.Count - 1
                                         Dim strCurrentPivot_ColumnPart As String = ""
                                         For Col = 0 To intColumnData_ColumnsTotal - 1
                                             Value = "N/A"

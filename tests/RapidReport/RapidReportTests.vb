@@ -528,10 +528,14 @@ Public Class RapidReportTests
         Using objWatch As New DialogWatcher
             Dim strDb As String = StartBehindLicence("WideFormat", objWatch)
             Exec(strDb, "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 300) INSERT INTO tSales SELECT 'West', 'P' || i, i FROM n")
+            Exec(strDb, "INSERT INTO tSales VALUES ('West', 'P99', 99)")
             Step0()
             Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3(), "[Amount] > 250")
             Assert.Contains("multiple", Assert.Single(objWatch.Messages))
             objWatch.Messages.Clear()
+            ' West's last product, P99, has two records: the count grid shows 2 in West's row.
+            Dim dtbCount As DataTable = CType(CType(Ctl(frmPreview, "DataGridCount"), DataGrid).DataSource, DataView).Table
+            Assert.Contains("2", dtbCount.Rows(dtbCount.Rows.Count - 1).ItemArray)
             Assert.True(frmPreview.ApplyConditionalFormatting)
             Dim strXls As String = Path.Combine(s_strRoot, "WideFormat.xls")
             CallModule("InitilizeExcelPosition")
