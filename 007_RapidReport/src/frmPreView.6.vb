@@ -17,6 +17,7 @@ Partial Public Class frmPreView
     Inherits System.Windows.Forms.Form
 
 #Region " Form Level Variables used by Form & Sub Routines "
+    Private m_strTargetExcelPath As String = ""
 
 #End Region
 
@@ -199,6 +200,7 @@ Partial Public Class frmPreView
                 ' sheets.
                 intNumberOfSheets = CInt(intMaxTotalRows \ intMaxColumnsPerSheet) + 1
 
+                m_strTargetExcelPath = strGivenPath
                 If ApplyConditionalFormatting Then
                     Return ExportToMultipleWorkSheetsWithMutiplePivotFieldsInMutipleColumnsAndFromatting(intNumberOfSheets)
 
@@ -588,6 +590,7 @@ Partial Public Class frmPreView
                     End If
                 Next
             Next
+            xlBook.SaveAs(m_strTargetExcelPath, , , , , , XlSaveAsAccessMode.xlNoChange)
             xlApp.Visible = True
             Return True
 
@@ -708,6 +711,7 @@ Partial Public Class frmPreView
 
                 Next
             Next
+            xlBook.SaveAs(m_strTargetExcelPath, , , , , , XlSaveAsAccessMode.xlNoChange)
             xlApp.Visible = True
             Return True
 

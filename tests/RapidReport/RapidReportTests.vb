@@ -473,13 +473,15 @@ Public Class RapidReportTests
     ''' <summary>
     ''' The preview with Qty (Amount / 10) as a second data field beside Amount.
     ''' </summary>
-    Private Shared Function TwoFieldPreview(ByVal strName As String, ByVal objWatch As DialogWatcher) As RapidReport.frmPreView
+    Private Shared Function TwoFieldPreview(ByVal strName As String, ByVal objWatch As DialogWatcher, Optional ByVal blnWide As Boolean = False) As RapidReport.frmPreView
         Dim strDb As String = StartBehindLicence(strName, objWatch)
+        If blnWide Then Exec(strDb, "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 300) INSERT INTO tSales SELECT 'West', 'P' || i, i FROM n")
         Exec(strDb, "ALTER TABLE tSales ADD COLUMN Qty INTEGER")
         Exec(strDb, "UPDATE tSales SET Qty = Amount / 10")
         Step0()
         Dim frmPreview As RapidReport.frmPreView = FormattingAndPreview(Steps1To3("Qty"))
         Assert.Equal(1, frmPreview.TotalOtherPivot)
+        If blnWide Then Assert.Contains("multiple", Assert.Single(objWatch.Messages)) : objWatch.Messages.Clear()
         Assert.Empty(objWatch.Messages)
         CallModule("InitilizeExcelPosition")
         Return frmPreview
@@ -501,6 +503,22 @@ Public Class RapidReportTests
             Assert.Equal("Apple", dtbSheet.Columns(1).ColumnName)
             Assert.Equal("Pear", dtbSheet.Columns(3).ColumnName)
             Assert.Contains("North;10;1;20;2/", SheetText(strXls, "Sheet1"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' More products than one sheet holds: the sheets are saved to the chosen file.
+    ''' </summary>
+    <Fact>
+    Public Sub WideMultiColumnExportIsSavedToTheChosenFile()
+        Using objWatch As New DialogWatcher
+            Dim frmPreview As RapidReport.frmPreView = TwoFieldPreview("WideMultiColumn", objWatch, True)
+            Dim strXls As String = Path.Combine(s_strRoot, "WideMultiColumn.xls")
+            frmPreview.MultipleExcelWorksheets = True
+            Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
+            Assert.Empty(objWatch.Messages)
+            Assert.True(File.Exists(strXls))
+            Assert.Contains("North;10;1;", SheetText(strXls, "Sheet1"))
         End Using
     End Sub
 
