@@ -374,6 +374,11 @@ Partial Public Class frmPreView
             ' Inside a Catch, Err is filled from the caught exception, so Err.Description and
             ' Err.Number describe it.
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If TheAppExcel IsNot Nothing Then
+                TheAppExcel.DisplayAlerts = False
+                TheAppExcel.Quit()
+                TheAppExcel = Nothing
+            End If
             Return False
         End Try
     End Function
@@ -614,6 +619,11 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If TheAppExcel IsNot Nothing Then
+                TheAppExcel.DisplayAlerts = False
+                TheAppExcel.Quit()
+                TheAppExcel = Nothing
+            End If
             Return False
         End Try
     End Function

@@ -43,6 +43,11 @@ Public Class Application
         End Set
     End Property
 
+    ''' <summary>
+    ''' Kept only; the stand-in shows no alerts.
+    ''' </summary>
+    Public Property DisplayAlerts() As Boolean = True
+
     Public ReadOnly Property ActiveSheet() As Object
         Get
             If m_objWorkbooks.ActiveWorkbook Is Nothing Then Return Nothing
