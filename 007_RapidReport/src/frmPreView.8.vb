@@ -79,7 +79,7 @@ Partial Public Class frmPreView
                             ' Only the data body gets a number format. Rows before
                             ' intRowData_ColumnsTotal and columns before
                             ' intColumnData_ColumnsTotal are never formatted.
-                            If intRowIndex >= intRowData_ColumnsTotal AndAlso intColumnIndex >= intColumnData_ColumnsTotal Then '2010-5-24 the first one has to be backked up solid
+                            If ApplyConditionalFormatting AndAlso intRowIndex >= intRowData_ColumnsTotal AndAlso intColumnIndex >= intColumnData_ColumnsTotal Then '2010-5-24 the first one has to be backked up solid
                                 ' A DBNull condition leaves the cell's format untouched.
                                 If rowCondition(intColumnIndex) Is DBNull.Value Then '2010-5-24 the first one has to be backked up solid
                                 Else
@@ -293,6 +293,7 @@ Partial Public Class frmPreView
                                         objExcelSheets(intTheMthOutputSheet_repeated).Range(strCurrentExcelCellPosition).Value = ""
                                     Else
                                         strCellValue = rowData(intColumnIndex).ToString
+                                        strCellValue = strCellValue.Replace(strSoftReturnReserved, vbCrLf)
                                         objExcelSheets(intTheMthOutputSheet_repeated).Range(strCurrentExcelCellPosition).Value = strCellValue
                                     End If
                                 Next
@@ -456,8 +457,9 @@ Partial Public Class frmPreView
         ' This runs outside the Try, so a failed copy is not reported here and reaches the
         ' caller's handler. Any file already at strGivenPath is replaced.
         File.Copy(g_strValidValueTemplatePath, strGivenPath, True) 'first, we make a copy of the template to the given path, then we use this file to store our customerized AutoPilot data
+        Dim objReader As XmlTextReader = Nothing
         Try
-            Dim objReader As XmlTextReader = New XmlTextReader(strGivenPath)
+            objReader = New XmlTextReader(strGivenPath)
             ' With no resolver, the reader does not fetch external resources the file refers to.
             objReader.XmlResolver = Nothing
 
@@ -468,6 +470,7 @@ Partial Public Class frmPreView
             dtbAutoPilotData = dsAutoPilot.Tables("FieldsValidValueList")
             objReader.Close()
         Catch ex As Exception
+            If objReader IsNot Nothing Then objReader.Close()
             MessageBox.Show("XML file handler failed." & VB.vbCrLf & Err.Description, "System Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         End Try
