@@ -168,7 +168,7 @@ Public Class frmSetupColumn_Step2
         Dim intLooper As Integer
 
         Try
-            Dim myReader = New Xml.XmlTextReader(strGivenFilePath)
+            Using myReader = New Xml.XmlTextReader(strGivenFilePath)
             ' External references in the XML are not resolved during ReadXml.
             myReader.XmlResolver = Nothing
             dstTemplate.Clear()
@@ -177,6 +177,7 @@ Public Class frmSetupColumn_Step2
             ' check throws into the Catch.
             ds_PriorTabletemp = dstTemplate.Tables("FieldsValidValueList")
             myReader.Close()
+            End Using
 
             If ds_PriorTabletemp.Rows.Count = 0 Then
                 MessageBox.Show("Your template is empty", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -693,6 +694,9 @@ Public Class frmSetupColumn_Step2
             End If
             If e.KeyCode = Keys.Delete Then
                 Call RemoveField()
+
+                'Refresh the sample data grid
+                RefreshGridStep2()
             End If
 
         Catch ex As Exception
@@ -701,7 +705,14 @@ Public Class frmSetupColumn_Step2
     End Sub
 
     Private Sub lstColumnHeadings_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstColumnHeadings.DoubleClick
+        If lstColumnHeadings.Items.Count = 0 Then Exit Sub
+
+        If lstColumnHeadings.SelectedIndex = -1 Then Exit Sub
+
         Call RemoveField()
+
+        'Refresh the sample data grid
+        RefreshGridStep2()
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemove.Click
