@@ -140,7 +140,11 @@ Public Class frmSetupData_Step3
             objDataSet.Clear()
 
 
-            objDataSet.ReadXml(XmlReader1)
+            Try
+                objDataSet.ReadXml(XmlReader1)
+            Finally
+                XmlReader1.Close()
+            End Try
             ' If the file has no "FieldsValidValueList" table this is Nothing, the Count check
             ' below throws, and the catch reports that the file could not be opened.
             dtbFieldValidValue = objDataSet.Tables.Item("FieldsValidValueList")
@@ -709,6 +713,7 @@ Public Class frmSetupData_Step3
         End If
         If e.KeyCode = Keys.Delete Then
             RemoveField(1)
+            RefreshGridStep3()
         End If
     End Sub
 
@@ -723,6 +728,7 @@ Public Class frmSetupData_Step3
 
     Private Sub lstPivotData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstPivotData.DoubleClick
         RemoveField(1)
+        RefreshGridStep3()
     End Sub
 
     Private Sub lstOtherPivotData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstOtherPivotData.DoubleClick
