@@ -339,11 +339,14 @@ Public Class frmSetupRow_Step1
         Try
             'step 1: read templte from give file path and update dtbFieldValidValueList
             Dim xmlReader1 As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(strGivenFilePath)
-            xmlReader1.XmlResolver = Nothing
-            dstRowHeadingsTemplate.Clear()
-            dstRowHeadingsTemplate.ReadXml(xmlReader1)
-            dtbFieldValidValueList = dstRowHeadingsTemplate.Tables("FieldsValidValueList")
-            xmlReader1.Close()
+            Try
+                xmlReader1.XmlResolver = Nothing
+                dstRowHeadingsTemplate.Clear()
+                dstRowHeadingsTemplate.ReadXml(xmlReader1)
+                dtbFieldValidValueList = dstRowHeadingsTemplate.Tables("FieldsValidValueList")
+            Finally
+                xmlReader1.Close()
+            End Try
             ' If the file has no FieldsValidValueList table, the lookup gives Nothing and the
             ' Catch below reports it. A table with no rows is rejected before either list is
             ' cleared.
@@ -991,6 +994,7 @@ Public Class frmSetupRow_Step1
 
             If e.KeyCode = Keys.Delete Then
                 RemoveField()
+                RefreshGrid()
             End If
 
         Catch ex As Exception
@@ -999,6 +1003,7 @@ Public Class frmSetupRow_Step1
     End Sub
     Private Sub lstRowHeaders_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstRowHeadings.DoubleClick
         RemoveField()
+        RefreshGrid()
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
