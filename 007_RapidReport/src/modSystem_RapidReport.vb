@@ -652,7 +652,11 @@ Module modSystem_RapidReport
             xmlinput.XmlResolver = Nothing
 
             adsInput.Clear()
-            adsInput.ReadXml(xmlinput)
+            Try
+                adsInput.ReadXml(xmlinput)
+            Finally
+                xmlinput.Close()
+            End Try
             ' If the file has no FieldsValidValueList table this is Nothing, the Rows access below
             ' throws, and the function returns False through the Catch.
             adtInput = adsInput.Tables("FieldsValidValueList")
