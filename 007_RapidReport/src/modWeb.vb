@@ -40,10 +40,11 @@ Public Function CreateEmptyVersionFile() As Boolean
     ds = New DataSet
     dt = New DataTable
 
+    Dim reader As System.Xml.XmlTextReader = Nothing
     Try
         ' The template is read to get the FieldsValidValueList columns. If it has no table of that
         ' name, dt is Nothing and the first use of dt.Rows fails in the next Try.
-        Dim reader As New System.Xml.XmlTextReader(modSystem_RapidReport.g_strValidValueTemplatePath)
+        reader = New System.Xml.XmlTextReader(modSystem_RapidReport.g_strValidValueTemplatePath)
 
         'read template xml file to dataset named ds
         ds.Clear()
@@ -54,6 +55,7 @@ Public Function CreateEmptyVersionFile() As Boolean
 
         reader.Close()
     Catch ex As Exception
+        If Not reader Is Nothing Then reader.Close()
         System.Windows.Forms.MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "System error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         CreateEmptyVersionFile = False
         Exit Function
@@ -156,11 +158,13 @@ Public Function CompareVersionFile(ByRef blnProgramNeedUpdate As Boolean, ByRef 
     dsWeb = New DataSet
     dtWeb = New DataTable
 
+    Dim reader As System.Xml.XmlTextReader = Nothing
+    Dim reader2 As System.Xml.XmlTextReader = Nothing
     Try
         ' Both readers are opened before either file is read. A missing local or web file shows
         ' one message and returns False.
-        Dim reader As New System.Xml.XmlTextReader(strLocalPath)
-        Dim reader2 As New System.Xml.XmlTextReader(strWebPath)
+        reader = New System.Xml.XmlTextReader(strLocalPath)
+        reader2 = New System.Xml.XmlTextReader(strWebPath)
         'read local and web xml files to datasets
         dsLocal.Clear()
         dsWeb.Clear()
@@ -175,6 +179,8 @@ Public Function CompareVersionFile(ByRef blnProgramNeedUpdate As Boolean, ByRef 
         reader.Close()
         reader2.Close()
     Catch ex As Exception
+        If Not reader Is Nothing Then reader.Close()
+        If Not reader2 Is Nothing Then reader2.Close()
         System.Windows.Forms.MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "System error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         CompareVersionFile = False
         Exit Function
