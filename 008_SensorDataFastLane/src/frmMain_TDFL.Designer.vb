@@ -286,9 +286,9 @@ Partial Class frmMain_TDFL
         '
         'frmMain_TDFL
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnOK
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.CancelButton = Me.btnOK
+        Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(492, 266)
         Me.Controls.Add(Me.ProgressBar1)
         Me.Controls.Add(Me.StatusBar1)

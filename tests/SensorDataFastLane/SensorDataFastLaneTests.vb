@@ -225,6 +225,20 @@ Public Class SensorDataFastLaneTests
         Assert.Equal(strOther, GetGlobal("g_strDefaultDatabasePath"))
     End Sub
 
+    <Fact>
+    Public Sub EscapeQuitsTheMainWindow()
+        Dim strWork As String = NewWorkFolder("keys")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 2, 800)
+        Dim messages As New List(Of String)
+        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+            WithModalDriver(Driver(messages, Sub(st As SensorDataFastLane.frmShowTable) CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)),
+                Sub() CallPrivate(frm, "ProcessDialogKey", Keys.Escape))
+            Assert.Empty(messages)
+            Assert.True(frm.IsDisposed OrElse Not frm.Visible)
+        End Using
+    End Sub
+
     ''' <summary>005 opens the window with its remembered folders: Add Files starts in the folder 005 handed on.</summary>
     <Fact>
     Public Sub AddFilesStartsInTheFolderEpiphinyHandsOn()
