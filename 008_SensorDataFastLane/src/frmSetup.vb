@@ -639,7 +639,7 @@ Public Class frmSetup
 
                 'Convert the ground water elevation to groudwater level.
                 cmdCopytoTcommit.CommandText = "UPDATE [" & strThisTableName & _
-                    "] SET [Groundwater_Elevation] = cDbl(" & strThisReferenceElevation & " - " & strThisSensorDepth & _
+                    "] SET [Groundwater_Elevation] = cDbl(" & CDbl(strThisReferenceElevation).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " - " & CDbl(strThisSensorDepth).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & _
                     " + [Feet_Above_Sensor]) " & _
                     " WHERE NOT([Feet_Above_Sensor] is null); "
                 ' Runs on cnnTargetAccess, which must already be open. ExecuteNonQuery throws on a
@@ -733,8 +733,8 @@ Public Class frmSetup
                         MessageBox.Show("File (" & strThisLocationname & ") has invalid [Well.ReferenceElevation] as empty.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     Else
-                        ' The text that passes this check is pasted unchanged into the UPDATE
-                        ' statement, so it must also read as a number to Access.
+                        ' The text that passes this check is converted to a number and written
+                        ' into the UPDATE statement in a form Access reads as a number.
                         If IsNumeric(aFileRow.Item(6)) = False Then
                             MessageBox.Show("File (" & strThisLocationname & ") has invalid [Well.ReferenceElevation] as non-numeric value.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Exit Sub
@@ -771,7 +771,7 @@ Public Class frmSetup
 
                 'Convert the ground water elevation to groudwater level.
                 cmdTCopyL.CommandText = "UPDATE [" & strThisTableName & _
-                    "] SET [Groundwater_Elevation] = ROUND(" & strThisReferenceElevation & " - " & strThisSensorDepth & _
+                    "] SET [Groundwater_Elevation] = ROUND(" & CDbl(strThisReferenceElevation).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " - " & CDbl(strThisSensorDepth).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & _
                     " + CDbl([Feet_Above_Sensor])" & _
                     ", 2)"
                 cmdTCopyL.ExecuteNonQuery()

@@ -319,17 +319,24 @@ Public Class SensorDataFastLaneTests
         Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
             Dim lst As ListBox = GetControl(Of ListBox)(frm, "lstFiles")
             lst.Items.Add(strSource)
-            WithModalDriver(Driver(messages,
+            Dim drive As Action(Of Form) = Driver(messages,
                 Sub(st As SensorDataFastLane.frmShowTable)
                     GetControl(Of TabControl)(st, "TabControl1").SelectedIndex = 1
                     blnChart = GetControl(Of Gigasoft.ProEssentials.Pesgo)(st, "PegoAll").PeData.Points > 0
                     CallPrivate(st, "btnClose_Click", st, EventArgs.Empty)
-                End Sub),
+                End Sub)
+            ' in frmSetup the reference elevation is typed with digit grouping
+            WithModalDriver(Sub(f As Form)
+                                If TypeOf f Is SensorDataFastLane.frmSetup Then CType(GetGlobal("dtbFileWellTableInfo"), DataTable).Rows(0)(6) = (1020.5).ToString("N1")
+                                drive(f)
+                            End Sub,
                 Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
         End Using
         Assert.Empty(messages)
         Assert.True(blnChart)
         Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'"))
+        ' 1020.5 - 30 + 11.25 feet above the sensor
+        Assert.Equal(1001.75, CDbl(ScalarOf(strDb, "SELECT MAX(NumericResult) FROM tData")))
     End Sub
 
     <Fact>
