@@ -129,7 +129,8 @@ Public Class frmShowTableDup
             cnnDb.Close()
         Catch ex As Exception
 
-            'Do nothing
+            UpdatedChanges = False
+            If cnnDb IsNot Nothing Then cnnDb.Close()
         End Try
 
     End Sub
@@ -176,6 +177,7 @@ Public Class frmShowTableDup
         Catch eFillOutDatagrid As System.Exception
             MessageBox.Show("Error Number: " & Err.Number & vbCrLf & Err.Description & vbCrLf & vbCrLf & _
                     "Can't open the table.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
         End Try
 
     End Sub
