@@ -207,6 +207,7 @@ Public Class frmShowTableResample
 
         Catch ex As Exception
             MessageBox.Show(Err.Description & vbCrLf & SQL_Statement, "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
         End Try
 
     End Sub
@@ -636,7 +637,7 @@ Public Class frmShowTableResample
                             ' 209 (0.045) is removed and 210 (0.05) is kept. While the reference
                             ' is 0 the ratio is Infinity or NaN, neither is below the threshold,
                             ' so the row is kept.
-                            If (Math.Abs(dteThisValue - dtePrevValue) / dtePrevValue) < dblThreshold Then
+                            If (Math.Abs(dteThisValue - dtePrevValue) / Math.Abs(dtePrevValue)) < dblThreshold Then
                                 dstShowResult.Tables("CurrentTable").Rows(i).Delete()
 
                                 intCountFail = intCountFail + 1
@@ -700,7 +701,10 @@ Public Class frmShowTableResample
                 Catch ex As Exception
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", _
                                     "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    UpdatedChanges = False
                 End Try
+            Else
+                UpdatedChanges = False
             End If
 
             ' Cleared whatever the answer, because the reload below discards any unsaved
@@ -723,7 +727,7 @@ Public Class frmShowTableResample
 
         ' FillOutDatagrid already sets btnRUN, but if it fails before that, an empty table still
         ' disables Run here.
-        If dstShowResult.Tables("CurrentTable").Rows.Count = 0 Then btnRUN.Enabled = False
+        If dstShowResult.Tables("CurrentTable") Is Nothing OrElse dstShowResult.Tables("CurrentTable").Rows.Count = 0 Then btnRUN.Enabled = False
 
 
     End Sub

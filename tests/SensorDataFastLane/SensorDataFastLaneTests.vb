@@ -293,18 +293,40 @@ Public Class SensorDataFastLaneTests
         MakeGemsDatabase(strDb, GWE, "MW-1", 12, 800)
         WriteProgramIni(strDb, strWork)
         Dim messages As New List(Of String)
+        Dim resample = Sub(strLocation As String, strBox As String, strValue As String)
+                           Using frm As New SensorDataFastLane.frmSystemSetup_TDFL
+                               frm.Show()
+                               CallPrivate(frm, "lnkLoadLocs_LinkClicked", frm, New LinkLabelLinkClickedEventArgs(Nothing))
+                               GetControl(Of ComboBox)(frm, "cboLocation").SelectedItem = strLocation
+                               WithModalDriver(Driver(messages, Nothing, Sub(f As Form)
+                                                                             GetControl(Of TextBox)(f, strBox).Text = strValue
+                                                                             CallPrivate(f, "btnRUN_Click", f, EventArgs.Empty)
+                                                                             CallPrivate(f, "btnClose_Click", f, EventArgs.Empty)
+                                                                         End Sub),
+                                   Sub() CallPrivate(frm, "btnResample_Click", frm, EventArgs.Empty))
+                           End Using
+                       End Sub
+        resample("MW-1", "txtCount", "3")
+        Assert.Equal(1, messages.Count)
+        Assert.Equal(4L, CountRows(strDb, "SELECT COUNT(*) FROM tData"))
+        ' by percentage change below zero: -10, -20, -30, -40 each differ by more than 5 %, so all stay
+        AddReadings(strDb, GWE, "MW-2", 4, -10, -10, 0)
+        resample("MW-2", "txtValue2", "5")
+        Assert.Equal(4L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE SampleLocation = 'MW-2'"))
+        ' all fields shown on a tData that lacks some: the fill fails with a message and Refresh goes on
+        Dim blnRefreshed As Boolean
         Using frm As New SensorDataFastLane.frmSystemSetup_TDFL
             frm.Show()
             CallPrivate(frm, "lnkLoadLocs_LinkClicked", frm, New LinkLabelLinkClickedEventArgs(Nothing))
             WithModalDriver(Driver(messages, Nothing, Sub(f As Form)
-                                                          GetControl(Of TextBox)(f, "txtCount").Text = "3"
-                                                          CallPrivate(f, "btnRUN_Click", f, EventArgs.Empty)
+                                                          GetControl(Of CheckBox)(f, "chkShowAllFields").Checked = True
+                                                          CallPrivate(f, "btnRefresh_Click", f, EventArgs.Empty)
+                                                          blnRefreshed = True
                                                           CallPrivate(f, "btnClose_Click", f, EventArgs.Empty)
                                                       End Sub),
                 Sub() CallPrivate(frm, "btnResample_Click", frm, EventArgs.Empty))
         End Using
-        Assert.Equal(1, messages.Count)
-        Assert.Equal(4L, CountRows(strDb, "SELECT COUNT(*) FROM tData"))
+        Assert.True(blnRefreshed)
     End Sub
 
     <Fact>
