@@ -526,6 +526,9 @@ Public Class frmSystemSetup_TDFL
             MessageBox.Show(Err.Description(), "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cboLocation.ResumeLayout()
+            If myConnection IsNot Nothing Then
+                myConnection.Dispose()
+            End If
         End Try
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
