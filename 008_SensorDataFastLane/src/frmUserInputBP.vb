@@ -62,7 +62,7 @@ Public Class frmUserInputBP
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         OpenSuccessfully = CheckAllInput()
-        Me.Close()
+        If OpenSuccessfully Then Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -79,6 +79,7 @@ Public Class frmUserInputBP
             Return True
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
     End Function
