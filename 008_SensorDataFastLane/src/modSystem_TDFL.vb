@@ -209,9 +209,10 @@ Module modSystem_TDFL
             Return False
         End If
 
+        Dim fileStreamReader As System.IO.StreamReader = Nothing
         Try
             Dim strLine As String
-            Dim fileStreamReader As System.IO.StreamReader = System.IO.File.OpenText(strGivenIniPath)
+            fileStreamReader = System.IO.File.OpenText(strGivenIniPath)
 
             While fileStreamReader.Peek <> -1
                 strLine = fileStreamReader.ReadLine()
@@ -440,6 +441,9 @@ Module modSystem_TDFL
 
         Catch ex As Exception
             ' Everything parsed so far is discarded and the defaults below replace it.
+            If fileStreamReader IsNot Nothing Then
+                fileStreamReader.Close()
+            End If
             MessageBox.Show("Could not read the system file SensorDataFastLane.ini" & vbNewLine & Err.Description & vbNewLine & _
                             "RealFlow (Sensor Data Fast Lane) will reset to defaults", "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -643,8 +647,10 @@ Module modSystem_TDFL
                         blnNameExisted = True
                         ' Treats the last two characters as a numeric suffix. "Well01" gives 1, so
                         ' the next try is "Well02". A name matching an existing one but not ending
-                        ' in two digits makes CType throw, and the function returns False. A name
-                        ' shorter than two characters also fails in Mid.
+                        ' in two digits first gets "00" appended, so the next try ends in "01".
+                        If Not Right(strGivenTestingName, 2) Like "##" Then
+                            strGivenTestingName = strGivenTestingName & "00"
+                        End If
                         intMatchedSuffix = CType(Mid(strGivenTestingName, Len(strGivenTestingName) - 1), _
                                        Integer)
                         Exit For
@@ -791,8 +797,9 @@ Module modSystem_TDFL
 
         strVersionFilePath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) _
                                 & "\System\RealFlow.version"
+        Dim tmpReader As Xml.XmlTextReader = Nothing
         Try
-            Dim tmpReader As New Xml.XmlTextReader(strTemplateFilePath)
+            tmpReader = New Xml.XmlTextReader(strTemplateFilePath)
             ' With no resolver, external DTDs or entities referenced in the template are not
             ' fetched.
             tmpReader.XmlResolver = Nothing
@@ -807,6 +814,9 @@ Module modSystem_TDFL
             tmpReader.Close()
 
         Catch ex As Exception
+            If tmpReader IsNot Nothing Then
+                tmpReader.Close()
+            End If
             MessageBox.Show("XML file handler failed." & vbNewLine & Err.Description, "System error: " & Err.Number, _
                         MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
@@ -896,9 +906,11 @@ Module modSystem_TDFL
                                 & "\System\RealFlow.version"
         strWebVersionPath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) _
                                 & "\System\WebRealFlow.version"
+        Dim tmpReader1 As Xml.XmlTextReader = Nothing
+        Dim tmpReader2 As Xml.XmlTextReader = Nothing
         Try
-            Dim tmpReader1 As New Xml.XmlTextReader(strLocalVersionPath)
-            Dim tmpReader2 As New Xml.XmlTextReader(strWebVersionPath)
+            tmpReader1 = New Xml.XmlTextReader(strLocalVersionPath)
+            tmpReader2 = New Xml.XmlTextReader(strWebVersionPath)
             ' With no resolver, external DTDs or entities referenced in the file are not fetched.
             tmpReader1.XmlResolver = Nothing
             tmpReader2.XmlResolver = Nothing
@@ -915,6 +927,12 @@ Module modSystem_TDFL
             tmpReader2.Close()
 
         Catch ex As Exception
+            If tmpReader1 IsNot Nothing Then
+                tmpReader1.Close()
+            End If
+            If tmpReader2 IsNot Nothing Then
+                tmpReader2.Close()
+            End If
             MessageBox.Show("XML file handler failed." & vbNewLine & Err.Description, "System error: " & Err.Number, _
                         MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
