@@ -239,14 +239,16 @@ Partial Public Class frmFieldMatching
             Dim aReader As XmlTextReader
 
             aReader = New XmlTextReader(strGivenPath)
-            ' External resources named in the file are not resolved while reading.
-            aReader.XmlResolver = Nothing
+            Try
+                ' External resources named in the file are not resolved while reading.
+                aReader.XmlResolver = Nothing
 
-            ValidListTable.Clear()
-            ValidListTable.ReadXml(aReader)
-            aDataTable = ValidListTable.Tables("FieldsValidValueList")
-
-            aReader.Close()
+                ValidListTable.Clear()
+                ValidListTable.ReadXml(aReader)
+                aDataTable = ValidListTable.Tables("FieldsValidValueList")
+            Finally
+                aReader.Close()
+            End Try
 
             ' A template with no FieldsValidValueList table, or an empty one, marks nothing.
             If aDataTable Is Nothing Then Exit Sub
@@ -414,7 +416,7 @@ Partial Public Class frmFieldMatching
         Dim intJ As Integer     'as looper variable
         Try
             'while the array is not empty, refil the list to lstFieldsFromInput
-            If aFieldsNameReadFromInputFile.Count > 1 Then
+            If aFieldsNameReadFromInputFile.Count > 0 Then
                 lstFieldsFromInput.Items.Clear()
                 lstHide.Items.Clear()
                 For intJ = 0 To aFieldsNameReadFromInputFile.Count - 1
@@ -563,13 +565,15 @@ Partial Public Class frmFieldMatching
             Dim aReader As XmlTextReader
 
             aReader = New XmlTextReader(strXmlFilePath)
-            aReader.XmlResolver = Nothing
+            Try
+                aReader.XmlResolver = Nothing
 
-            ValidListTable.Clear()
-            ValidListTable.ReadXml(aReader)
-            aDataTable = ValidListTable.Tables("FieldsValidValueList")
-
-            aReader.Close()
+                ValidListTable.Clear()
+                ValidListTable.ReadXml(aReader)
+                aDataTable = ValidListTable.Tables("FieldsValidValueList")
+            Finally
+                aReader.Close()
+            End Try
 
             If aDataTable Is Nothing Then
                 Call InsertMessage("Invalid file format: " & strXmlFilePath, True)

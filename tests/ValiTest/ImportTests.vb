@@ -201,4 +201,21 @@ Partial Public Class ValiTestTests
         SetGlobal("g_RunAutoPilot", Activator.CreateInstance(tAutoPilot))
     End Sub
 
+    ''' <summary>Field matching: Refresh puts the column of a one-column input back in the list once it was matched.</summary>
+    <Fact>
+    Public Sub RefreshReturnsTheOnlyColumnToTheList()
+        Dim strInput As String = Path.ChangeExtension(NewDataset("One"), ".csv")
+        File.WriteAllText(strInput, "Parameter" & vbCrLf & "Benzene" & vbCrLf)
+        SetUpImport(strInput)
+        Dim frmMatch As ValiTest.frmFieldMatching = RunImport(strInput, False, Nothing, False)
+        Dim lst As ListBox = Find(Of ListBox)(frmMatch, "lstFieldsFromInput")
+        lst.SelectedIndex = 0
+        CallPrivate(frmMatch, "lstFieldsFromInput_DoubleClick", lst, EventArgs.Empty)
+        Assert.Empty(lst.Items)
+        Find(Of Button)(frmMatch, "btnRefresh").PerformClick()
+        Assert.Equal("Parameter", Assert.Single(lst.Items.Cast(Of Object)).FieldName)
+        Assert.Empty(lstMessages)
+        frmMatch.Close()
+    End Sub
+
 End Class
