@@ -182,15 +182,19 @@ Public Class clsValiTestInput
 
                         ' Worksheets come back from the OLE DB schema ending in "$", or in "$'"
                         ' when Excel quotes the name; entries without either are not listed.
-                        If Mid(strTemp, Len(strTemp), 1) = "$" Or Mid(strTemp, Len(strTemp) - 1, 1) = "$" Then
+                        If strTemp.EndsWith("$") OrElse (Len(strTemp) >= 2 AndAlso Mid(strTemp, Len(strTemp) - 1, 1) = "$") Then
                             ' Names holding "$Print_" belong to print ranges defined on a sheet,
                             ' not to the sheet itself, so they are left out.
                             If InStr(strTemp, "$Print_") = 0 Then
 
-                                ' Every "$" is removed, not only the trailing one. For example,
+                                ' Only the "$" that closes the sheet name is removed. For example,
                                 ' "'My Sheet$'" becomes "'My Sheet'", and then "My Sheet" once the
                                 ' quotes below are stripped.
-                                strTemp = strTemp.Replace("$", "")
+                                If strTemp.EndsWith("$") Then
+                                    strTemp = strTemp.Remove(strTemp.Length - 1)
+                                Else
+                                    strTemp = strTemp.Remove(strTemp.Length - 2, 1)
+                                End If
 
                                 If InStr(strTemp, "'") = 1 Then
                                     strTemp = Mid(strTemp, 2)

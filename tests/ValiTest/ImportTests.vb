@@ -143,6 +143,18 @@ Partial Public Class ValiTestTests
         frmHost.Close()
     End Sub
 
+    ' A workbook whose sheet name holds a dollar sign is listed and imported under that very name.
+    <Fact>
+    Public Sub ImportReadsASheetWhoseNameHoldsADollarSign()
+        Dim strInput As String = Path.ChangeExtension(NewCsv(), ".xls")
+        Scalar(strInput, "CREATE TABLE ""Lab$Data"" (Location, SampleDate, Chemical, TextResult, Medium, Unit); INSERT INTO ""Lab$Data"" VALUES ('MW-1', '2020-01-02', 'Benzene', '12.5', 'Water', 'ug/L'), ('MW-2', '2020-02-03', 'Toluene', 'ND', 'Water', 'ug/L')")
+        SetUpImport(strInput)
+        Assert.Equal("Lab$Data", CType(GetGlobal("g_aAllFiles"), ArrayList)(0).InputItems(0).ItemName)
+        Dim strReportDB As String = Nothing
+        Assert.True(RunImport(strInput, True, Sub(f) strReportDB = f.CurrentWorkingOnDatabasePath).OpenSuccessful, String.Join(" | ", lstMessages))
+        Assert.Equal(2L, Scalar(strReportDB, "SELECT COUNT(*) FROM tblData_User"))
+    End Sub
+
     ''' <summary>
     ''' Field matching's right-click Pre-Check marks a field that names a column the input lacks;
     ''' editing the field clears the mark, and Pre-Check All then warns of the empty required field
