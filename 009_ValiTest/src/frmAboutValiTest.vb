@@ -172,6 +172,7 @@ Public Class frmAboutValiTest
                 End If
                 m_Str_LocalDowloadFileVersionFileName = g_strApplPath & "\Help\help.chm"
                 If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName) Then
+                    System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName & ".bak", True)
                     System.IO.File.Delete(m_Str_LocalDowloadFileVersionFileName)
                 End If
                 If DownloadFromUrl(m_Str_DowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName) Then
@@ -181,6 +182,7 @@ Public Class frmAboutValiTest
                         m_Str_DowloadFileName = m_Str_DowloadFileName & vbCrLf & "The help file has been updated to the latest edition."
                     End If
                 Else
+                    If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName & ".bak") Then System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName & ".bak", m_Str_LocalDowloadFileVersionFileName, True)
                     If Len(m_Str_DowloadFileName) = 0 Then
                         m_Str_DowloadFileName = "The help file failed to update to the latest edition."
                     Else
@@ -196,6 +198,7 @@ Public Class frmAboutValiTest
                 m_Str_DowloadFileVersionFileName = gValiTestConst.WebUrl_DownloadSite & "EltaTix.dll"
                 m_Str_LocalDowloadFileVersionFileName = g_strApplPath & "\EltaTix.dll"
                 If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName) Then
+                    System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName & ".bak", True)
                     System.IO.File.Delete(m_Str_LocalDowloadFileVersionFileName)
                 End If
                 If DownloadFromUrl(m_Str_DowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName) Then
@@ -205,6 +208,7 @@ Public Class frmAboutValiTest
                         m_Str_DowloadFileName = m_Str_DowloadFileName & vbCrLf & "The EltaTix.dll file has been updated to the latest edition."
                     End If
                 Else
+                    If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName & ".bak") Then System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName & ".bak", m_Str_LocalDowloadFileVersionFileName, True)
                     If Len(m_Str_DowloadFileName) = 0 Then
                         m_Str_DowloadFileName = "The EltaTix.dll file failed to update to the latest edition."
                     Else
@@ -223,6 +227,7 @@ Public Class frmAboutValiTest
                 End If
                 m_Str_LocalDowloadFileVersionFileName = g_strApplPath & "\Updates.exe"
                 If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName) Then
+                    System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName & ".bak", True)
                     System.IO.File.Delete(m_Str_LocalDowloadFileVersionFileName)
                 End If
                 If DownloadFromUrl(m_Str_DowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName) Then
@@ -232,6 +237,7 @@ Public Class frmAboutValiTest
                         m_Str_DowloadFileName = m_Str_DowloadFileName & vbCrLf & "The online updates executable file has been updated to the latest edition."
                     End If
                 Else
+                    If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName & ".bak") Then System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName & ".bak", m_Str_LocalDowloadFileVersionFileName, True)
                     If Len(m_Str_DowloadFileName) = 0 Then
                         m_Str_DowloadFileName = "The online updates executable file failed to update to the latest edition."
                     Else
@@ -276,7 +282,7 @@ Public Class frmAboutValiTest
             Else
                 MessageBox.Show(m_Str_DowloadFileName)
                 If boolDownloaded = False Then
-                    CleanDownloadedTrash(True, True, False)
+                    CleanDownloadedTrash(InStr(m_Str_DowloadFileName, "failed to update") = 0, True, False)
                     Exit Sub
                 End If
             End If
@@ -303,6 +309,7 @@ Public Class frmAboutValiTest
                     psi.StartInfo.Arguments = strVerFileName
                     psi.StartInfo.WindowStyle = ProcessWindowStyle.Normal
                     psi.Start()
+                    psi.Dispose()
                 End If
             End If
             ProgressBar1.Value = 10
