@@ -227,9 +227,9 @@ Public Class frmActionCrossTab
         ProgressBar1.Visible = True
 
         ' This runs synchronously and returns only after the report dialog is closed.
-        ' OpenSuccessful is set after that.
+        ' OpenSuccessful is set there once the files have been appended.
+        OpenSuccessful = False
         AppendCrossTabData()
-        OpenSuccessful = True
 
         'Ready to open the new Validation test form
         Close()
@@ -441,6 +441,8 @@ Public Class frmActionCrossTab
             End Select
 
         Next
+
+        OpenSuccessful = True
 
         'Open the databse file in the crosstab data
         aWrite2AccessDB = New frmReport
@@ -858,6 +860,8 @@ Public Class frmActionCrossTab
             ' Errors are reported per file. AppendCrossTabData keeps looping, so later files are
             ' still appended.
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If aOC4AdoAccess IsNot Nothing Then aOC4AdoAccess.Close()
         End Try
 
     End Sub
