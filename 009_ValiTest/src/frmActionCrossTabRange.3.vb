@@ -170,10 +170,8 @@ Partial Public Class frmActionCrossTabRange
 
             '//ReDefine the AutoPilot field setup as GREEN - save time and enable further changes after Scan
             If g_RunAutoPilot.Enabled AndAlso g_HeaderAutoPilot.Enabled Then
-                ' Without the AutoPilot file, Load returns here, before the last-setup comparison
-                ' and before the AutoLog and AutoSource flags are reset.
-                If File.Exists(g_HeaderAutoPilot.AutoPilotPath) = False Then Exit Sub
-                If OpenValidValueListTemplate(g_HeaderAutoPilot.AutoPilotPath, aValidValueList, False) Then
+                ' Without the AutoPilot file, the AutoPilot setup is skipped and Load carries on.
+                If File.Exists(g_HeaderAutoPilot.AutoPilotPath) AndAlso OpenValidValueListTemplate(g_HeaderAutoPilot.AutoPilotPath, aValidValueList, False) Then
                     g_HeaderAutoPilot.Enabled = True
                     g_HeaderAutoPilot.AutoPilotName = "Header"
                     g_HeaderAutoPilot.AutoPilotPath = g_HeaderAutoPilot.AutoPilotPath
@@ -229,7 +227,7 @@ Partial Public Class frmActionCrossTabRange
 
             strPivotSource = ""
             For i = 0 To intFileAmount - 1
-                ProgressBar1.Step = i + 1
+                ProgressBar1.Step = 1
                 ProgressBar1.PerformStep()
 
                 Select Case SelectedFileType
@@ -300,6 +298,7 @@ Partial Public Class frmActionCrossTabRange
                 Me.Visible = True
                 Me.Refresh()
             Else
+                frmAppendReview.Dispose()
                 OpenSuccessful = True
                 Close()
             End If
