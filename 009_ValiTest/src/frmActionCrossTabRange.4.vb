@@ -475,6 +475,7 @@ NextColumnIndex:
 
         Catch ex As Exception
             MessageBox.Show("Unable to open the database file." & vbNewLine & Err.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            dc.Close()
             AppendCrossTabExcelFile = False
         End Try
 
