@@ -32,12 +32,15 @@ Partial Public Class frmActionCrossTabRange
             tmpXMLTextReader.XmlResolver = Nothing
             tmpDataSet.Clear()
             ' read definition xml into dataset
-            tmpDataSet.ReadXml(tmpXMLTextReader)
-            ' select table FieldsValidValueList into datatable
-            tmpDataTable = tmpDataSet.Tables("FieldsValidValueList")
-            ' ReadXml has already loaded the rows into the data set, so the reader can be closed
-            ' before the comparison, which works only on tmpDataTable.
-            tmpXMLTextReader.Close()
+            Try
+                tmpDataSet.ReadXml(tmpXMLTextReader)
+                ' select table FieldsValidValueList into datatable
+                tmpDataTable = tmpDataSet.Tables("FieldsValidValueList")
+            Finally
+                ' ReadXml has already loaded the rows into the data set, so the reader can be closed
+                ' before the comparison, which works only on tmpDataTable.
+                tmpXMLTextReader.Close()
+            End Try
             ' First check the data table has any rows
             If tmpDataTable.Rows.Count = 0 Then
                 ' An empty table means there is no earlier setup to compare with, so no control is
@@ -77,8 +80,8 @@ Partial Public Class frmActionCrossTabRange
                 If tmpValidValueList.FieldName = "Row" Then
                   ' The bounds test must come before Items(lngExistRow). That way a file with more
                   ' Row entries than the list has items is treated as a difference instead of
-                  ' raising an out-of-range error. Only entries present in the file are checked,
-                  ' so list items past the last saved Row entry are not compared.
+                  ' raising an out-of-range error. List items past the last saved Row entry are
+                  ' counted as a difference after the loop.
                   If lngExistRow > 999 OrElse lngExistRow >= lstRow.Items.Count OrElse lstRow.Items(lngExistRow).ToString.ToUpper <> tmpValidValueList.FieldDescription.ToUpper Then
                     ' The item is not in list
                     lngExistRow = 999
@@ -447,6 +450,14 @@ Partial Public Class frmActionCrossTabRange
                   End If
                 End If
             Next            ' end of compare all lines of definition
+            If lngExistRow < lstRow.Items.Count Then
+              Me.ErrorProvider1.SetError(Me.lstRow, "The setup is changed when you used Autopilot last time, you may need to modify it this time too")
+              bolDifferent = True
+            End If
+            If lngExistColumn < lstColumn.Items.Count Then
+              Me.ErrorProvider1.SetError(Me.lstColumn, "The setup is changed when you used Autopilot last time, you may need to modify it this time too")
+              bolDifferent = True
+            End If
             ' The summary marks are set only after the whole file has been read. An exception part
             ' way through skips them even though individual controls may already be marked.
             If bolDifferent = True Then
