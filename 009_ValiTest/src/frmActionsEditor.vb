@@ -152,6 +152,8 @@ Public Class frmActionsEditor
                     If MakeCopyFromLatestTemplate_ValiValueList(g_strINIOriginals(6)) = False Then
                         'failed to make one
                         Me.Close()
+                    Else
+                        UserSetMetaFilePath = g_strINIOriginals(6)
                     End If
                 Else
                     'just use the system setting
@@ -245,6 +247,7 @@ Public Class frmActionsEditor
             txtGroupName.Text = ""
             txtActionName.Text = ""
             txtSingleItemFilePath.Text = ""
+            txtFieldDescription.Text = ""
             rtbDetails.Text = ""
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation) 'give the user a form level error msg
@@ -367,6 +370,7 @@ Public Class frmActionsEditor
             'pops out file selection box
             If OpenFileDialog1.ShowDialog <> System.Windows.Forms.DialogResult.OK Then Exit Sub 'do nothing if no file name to check
             _strFileName = OpenFileDialog1.FileName
+            txtActionFilePath.Text = _strFileName
             'need to reset the current directory
             ResetCurrentDirectory_AfterFileReturned(_strFileName, False)
             'start read in the file 
@@ -377,6 +381,8 @@ Public Class frmActionsEditor
             If OpenValidValueListTemplate(_strFileName, aActionsReadFromMetaFile, False) Then
                 'fill the group names
                 SetupUserInterface()
+            Else
+                CleanAllControls()
             End If
             ' Same order as in Load: re-enable the handlers first so selecting group 0 fills
             ' lstItems before its count is checked.

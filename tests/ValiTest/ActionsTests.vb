@@ -34,6 +34,11 @@ Partial Public Class ValiTestTests
         CallPrivate(frmEditor, "btnSave_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         Assert.Equal(strSaved, Find(Of TextBox)(frmEditor, "txtActionFilePath").Text)
+        ' Another template opened is the one the editor then saves to.
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strAct)
+        CallPrivate(frmEditor, "btnOpen_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(strAct, Find(Of TextBox)(frmEditor, "txtActionFilePath").Text)
         frmEditor.Dispose()
 
         CType(GetGlobal("g_strINIOriginals"), String())(6) = strSaved
