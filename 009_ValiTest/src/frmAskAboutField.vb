@@ -116,11 +116,10 @@ Public Class frmAskAboutField
                         cboFieldCollections.Items.Add(UserAllFieldsCollection.Item(i))
                         aCertianTypeFieldSum = aCertianTypeFieldSum + 1
                     End If
-                    If Len(UserSelectedFieldName_Pre) > 0 Then
+                    If Len(UserSelectedFieldName_Pre) > 0 AndAlso UserDefaultFieldType.ToUpper = UserAllFieldsCollection.Item(i).FieldDataFormat.ToString.ToUpper Then
                         If UserSelectedFieldName_Pre = UserAllFieldsCollection.Item(i).ToString Then
                             ' Running count minus one, e.g. the third matching field gives 2. It
-                            ' lines up with the combo only when this field passed the type filter
-                            ' above.
+                            ' lines up with the combo, as this field passed the type filter too.
                             aCertianTypeFieldIndex = aCertianTypeFieldSum - 1
                             optUserChoice.Checked = True
                         End If
