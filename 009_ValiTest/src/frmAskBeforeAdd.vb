@@ -331,8 +331,13 @@ Public Class frmAskBeforeAdd
     Try
       ' Clearing the shared path forces Step1 to open the file dialog even if the old file still
       ' exists.
+      Dim strOldPath As String = g_strINIOriginals(5)
       g_strINIOriginals(5) = ""
       PreViewAccessTableStep1()
+      If Len(g_strINIOriginals(5)) = 0 Then
+        g_strINIOriginals(5) = strOldPath
+        Exit Sub
+      End If
       PreViewAccessTableStep2()
 
     Catch ex As Exception
@@ -394,7 +399,7 @@ Public Class frmAskBeforeAdd
   Private Sub PreViewAccessTableStep2()
    
     Try
-      Dim NewTargetDatabase As New frmOpenDBSelectTable
+      Using NewTargetDatabase As New frmOpenDBSelectTable
       NewTargetDatabase.extDatabasePath = g_strINIOriginals(5)
       NewTargetDatabase.SelectedTableName = UserSelectedTableName_Target
       ' The table picker opens read-only, so previewing cannot change the target database.
@@ -406,6 +411,7 @@ Public Class frmAskBeforeAdd
       If Len(NewTargetDatabase.SelectedTableName) = 0 Then Exit Sub
 
       UserSelectedTableName_Target = NewTargetDatabase.SelectedTableName
+      End Using
 
     Catch ex As Exception
       MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -455,12 +461,13 @@ Public Class frmAskBeforeAdd
         Exit Sub
 
       Else
-        Dim NewTargetDatabase As New frmOpenSQLAndSelectTable
+        Using NewTargetDatabase As New frmOpenSQLAndSelectTable
         NewTargetDatabase.SQLConnection = ConnectionString
         NewTargetDatabase.ShowDialog()
         If Len(NewTargetDatabase.SelectedTableName) = 0 Then
           Exit Sub
         End If
+        End Using
 
 
       End If
