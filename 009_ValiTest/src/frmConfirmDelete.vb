@@ -79,6 +79,7 @@ Public Class frmConfirmDelete
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ConfirmedDelete = False
         AskAgain = True
+        chkRememberChoice.Checked = False
         Close()
     End Sub
 
