@@ -49,6 +49,7 @@ Public Class frmDictionaryEditor
     ''' While False, the selection handlers ignore events raised by code that refills the lists.
     ''' </summary>
     Private blnStartReact As Boolean
+    Private blnOpenSucceeded As Boolean
 
     ''' <summary>
     ''' This is a 40-slot ring of status messages, browsed with the &lt; and &gt; panels.
@@ -137,12 +138,14 @@ Public Class frmDictionaryEditor
         Dim newRow As DataRow
         Dim i As Integer, j As Integer
 
+        blnOpenSucceeded = False
         Try
-            Dim xmlFile As New XmlTextReader(strGivenPath)
-            FieldsVVLDataSet.Clear()
-            FieldsVVLDataSet.ReadXml(xmlFile)
-            FieldVVLTable = FieldsVVLDataSet.Tables("FieldsValidValueList")
-            xmlFile.Close()
+            Using xmlFile As New XmlTextReader(strGivenPath)
+                FieldsVVLDataSet.Clear()
+                FieldsVVLDataSet.ReadXml(xmlFile)
+                FieldVVLTable = FieldsVVLDataSet.Tables("FieldsValidValueList")
+                xmlFile.Close()
+            End Using
 
             ' Returning here leaves all collections from the previous file untouched, because they
             ' are cleared only after rows are known to exist.
@@ -214,6 +217,7 @@ Public Class frmDictionaryEditor
 
             ProgressBar1.Value = FieldVVLTable.Rows.Count
             ProgressBar1.PerformStep()
+            blnOpenSucceeded = True
 
         Catch myerror As Exception
             MessageBox.Show("Could not open the file" + strGivenPath & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -226,7 +230,7 @@ Public Class frmDictionaryEditor
 
     ''' <summary>
     ''' This rebuilds the two per-field arrays for SelectTableName only, from the entries loaded by
-    ''' OpenFieldSetup.
+    ''' OpenFieldSetup and refreshed by each save.
     ''' </summary>
     Private Sub ReMakeDictionaryCollection()
 
@@ -336,7 +340,7 @@ Public Class frmDictionaryEditor
     Private Sub PopulateFieldsListBox()
         Dim i As Integer
         Try
-            If UBound(CurrentDictionary) = 0 Then Exit Sub
+            If CurrentDictionary Is Nothing Then Exit Sub
             lstGEMS.Items.Clear()
             lstUser.Items.Clear()
             lstPredefined.Items.Clear()
@@ -746,14 +750,18 @@ Public Class frmDictionaryEditor
             blnStartReact = False
             Call OpenFieldSetup(OpenFileDialog1.FileName)
             blnStartReact = True
+            If blnOpenSucceeded = False Then Exit Sub
+            blnNewChange = False
+            blnNewChange2 = False
             ' As at load, the combo was cleared by OpenFieldSetup, so setting index 0 fires the
             ' table load.
             cboTableName.SelectedIndex = 0
 
-            blnNewChange = False
-            blnNewChange2 = False
             ' The path and label are updated only after the new file has been loaded.
             DictionaryPath = OpenFileDialog1.FileName
+            ' The roll-back copy on Cancel is taken from the file now being edited.
+            strTempPath = g_strApplPath + "\ValiTest.bak"
+            System.IO.File.Copy(DictionaryPath, strTempPath, True)
             lblPath.Text = DictionaryPath
             Call Me.InsertMessage("Dictionary changed to: " + DictionaryPath, False)
 
@@ -791,7 +799,7 @@ Public Class frmDictionaryEditor
             If Result = DialogResult.Yes Then
                 WriteBackDictionaryLocally(DictionaryPath)
             ElseIf Result = DialogResult.No Then
-                System.IO.File.Copy(DictionaryPath, strTempPath, True)
+                System.IO.File.Copy(strTempPath, DictionaryPath, True)
             Else
                 Dim Result1 As DialogResult
                 Result1 = MessageBox.Show("Quit without save?", "More Options", MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
@@ -817,7 +825,7 @@ Public Class frmDictionaryEditor
             If Result = DialogResult.Cancel Then
                 Exit Sub
             ElseIf Result = DialogResult.Yes Then
-                WriteBackDictionaryLocally(DictionaryPath)
+                If WriteBackDictionaryLocally(DictionaryPath) = False Then Exit Sub
             End If
         End If
         Me.Close()
@@ -834,11 +842,12 @@ Public Class frmDictionaryEditor
         Try
             ' The file is read again from disk so that the other tables' rows come from the file
             ' as it is now. The reader is closed before WriteXml rewrites the same path.
-            Dim xmlFile As New XmlTextReader(strGivenDictionaryPath)
-            FieldsVVLDataSet.Clear()
-            FieldsVVLDataSet.ReadXml(xmlFile)
-            FieldVVLTable = FieldsVVLDataSet.Tables("FieldsValidValueList")
-            xmlFile.Close()
+            Using xmlFile As New XmlTextReader(strGivenDictionaryPath)
+                FieldsVVLDataSet.Clear()
+                FieldsVVLDataSet.ReadXml(xmlFile)
+                FieldVVLTable = FieldsVVLDataSet.Tables("FieldsValidValueList")
+                xmlFile.Close()
+            End Using
         Catch myerror As Exception
             MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             WriteBackDictionaryLocally = False
@@ -931,6 +940,15 @@ Public Class frmDictionaryEditor
 
             FieldsVVLDataSet.WriteXml(strGivenDictionaryPath)
 
+            aobjAllEntry.Clear()
+            aobjFieldEntryAsVVL.Clear()
+            aobjTextEntryAsVVL.Clear()
+            For j = 0 To astrValidVvalue.Count - 1
+                aobjAllEntry.Add(astrValidVvalue(j))
+                If astrValidVvalue(j).FieldDescription.ToUpper = "Matching Fields Dictionary".ToUpper Then aobjFieldEntryAsVVL.Add(astrValidVvalue(j))
+                If astrValidVvalue(j).FieldDescription.ToUpper = "Predefined Fields Dictionary".ToUpper Then aobjTextEntryAsVVL.Add(astrValidVvalue(j))
+            Next
+
             FieldVVLTable.AcceptChanges()
             FieldsVVLDataSet.AcceptChanges()
             FieldsVVLDataSet.Dispose()
@@ -949,8 +967,20 @@ Public Class frmDictionaryEditor
             ' before selecting field 0, so that selection loads that field's lists.
             blnStartReact = False
 
+            If blnNewChange = True Or blnNewChange2 = True Then
+                If MessageBox.Show("Do you want to save all the changes you have made?", "QA/QC", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+                    If WriteBackDictionaryLocally(DictionaryPath) = False Then
+                        cboTableName.SelectedItem = SelectTableName
+                        blnStartReact = True
+                        Exit Sub
+                    End If
+                End If
+                blnNewChange = False
+                blnNewChange2 = False
+            End If
+
             ' This overwrites whatever SelectTableName was set to in OpenFieldSetup. Switching
-            ' tables rebuilds the arrays from the entries loaded when the file was opened.
+            ' tables rebuilds the arrays from the in-memory entries, which each save refreshes.
             SelectTableName = cboTableName.SelectedItem.ToString
             Call ReMakeDictionaryCollection()
             Call PopulateFieldsListBox()

@@ -36,7 +36,10 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
-    ''' <summary>Dictionary editor: a user name added to a field's matching names is saved in the dictionary.</summary>
+    ''' <summary>
+    ''' Dictionary editor: a user name added to a field's matching names is saved in the dictionary,
+    ''' and stays after going to another table and back; Cancel's roll-back restores the file as opened.
+    ''' </summary>
     <Fact>
     Public Sub DictionaryEditorSavesAnAddedMatchingName()
         Dim strFolder As String = Path.GetDirectoryName(NewDataset("Dictionary"))
@@ -45,8 +48,8 @@ Partial Public Class ValiTestTests
         Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
         Dim strDic As String = Path.Combine(strFolder, "ValiTest.dic")
         Dim aEntries As New ArrayList
-        For Each astrEntry As String() In New String()() {New String() {"SampleLocation", "Location"}, New String() {"Parameter", "Chemical"}}
-            aEntries.Add(New EltaTix.clsValidValueList With {.FieldTableName = "tData", .FieldName = astrEntry(0), .FieldDataFormat = "System.String", .FieldValidValue = astrEntry(1), .FieldDescription = "Matching Fields Dictionary"})
+        For Each astrEntry As String() In New String()() {New String() {"tData", "SampleLocation", "Location"}, New String() {"tData", "Parameter", "Chemical"}, New String() {"tLocation", "SiteID", "Site"}}
+            aEntries.Add(New EltaTix.clsValidValueList With {.FieldTableName = astrEntry(0), .FieldName = astrEntry(1), .FieldDataFormat = "System.String", .FieldValidValue = astrEntry(2), .FieldDescription = "Matching Fields Dictionary"})
         Next
         Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {aEntries, True, strDic})))
 
@@ -58,12 +61,31 @@ Partial Public Class ValiTestTests
         Find(Of TextBox)(frm, "txtInput").Text = "Analyte"
         CallPrivate(frm, "btnInsert_Click", Nothing, EventArgs.Empty)
         CallPrivate(frm, "btnSave_Click", Nothing, EventArgs.Empty)
+        Find(Of ComboBox)(frm, "cboTableName").SelectedItem = "tLocation"
+        Find(Of ComboBox)(frm, "cboTableName").SelectedItem = "tData"
+        CallPrivate(frm, "btnSave_Click", Nothing, EventArgs.Empty)
 
-        Dim dsSaved As New DataSet
-        dsSaved.ReadXml(strDic)
-        Assert.Equal(New String() {"Analyte", "Chemical"}, dsSaved.Tables("FieldsValidValueList").Select("FieldName = 'Parameter'", "FieldValidValue").Select(Function(r) r("FieldValidValue").ToString).ToArray())
-        Assert.Equal(1, lstMessages.Count)
+        Dim SavedNames = Function() As String()
+                             Dim dsSaved As New DataSet
+                             dsSaved.ReadXml(strDic)
+                             Return dsSaved.Tables("FieldsValidValueList").Select("FieldName = 'Parameter'", "FieldValidValue").Select(Function(r) r("FieldValidValue").ToString).ToArray()
+                         End Function
+        Assert.Equal(New String() {"Analyte", "Chemical"}, SavedNames())
+        Assert.Equal(2, lstMessages.Count)
         Assert.Contains("is saved", lstMessages(0))
+
+        ' A further unsaved name, then Cancel answered No: the file is as it was when opened.
+        SelectOnly(Find(Of ListBox)(frm, "lstGEMS"), "Parameter")
+        Find(Of TextBox)(frm, "txtInput").Text = "Compound"
+        CallPrivate(frm, "btnInsert_Click", Nothing, EventArgs.Empty)
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") Then Return False
+                        f.DialogResult = DialogResult.No
+                        Return True
+                    End Function
+        CallPrivate(frm, "btnCancel_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Equal(New String() {"Chemical"}, SavedNames())
         frm.Dispose()
     End Sub
 
