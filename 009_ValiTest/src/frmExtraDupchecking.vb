@@ -101,8 +101,9 @@ Public Class frmExtraDupchecking
             PopulateFiledsName()
             PopulateGeneralInfo()
         Catch exp As Exception
-
-
+            MessageBox.Show(exp.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            UserCanceled = True
+            Me.Close()
         End Try
     End Sub
 
@@ -154,7 +155,7 @@ Public Class frmExtraDupchecking
 
     Private Sub PopulateGeneralInfo()
         Dim objOleDbCommand As OleDbCommand
-        Dim objOleDbConnection As OleDbConnection
+        Dim objOleDbConnection As OleDbConnection = Nothing
         Dim intMaxSelectedID As Integer
         Dim intMaxTargetID As Integer
         Dim strSQL As String
@@ -201,6 +202,10 @@ Public Class frmExtraDupchecking
 
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+        Finally
+            If objOleDbConnection IsNot Nothing Then
+                objOleDbConnection.Dispose()
+            End If
         End Try
     End Sub
 
@@ -262,11 +267,11 @@ Public Class frmExtraDupchecking
             End If
             If lstSelectedFields.SelectedItem.ToString.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
                 ' The reserved field at index 0 goes back to the top of the available list. Every
-                ' other field is inserted at position 1, below it.
+                ' other field is inserted at position 1, below it, or first when the list is empty.
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
             Else
-                lstAllFieldsForDupsChecking.Items.Insert(1, lstSelectedFields.SelectedItem)
+                lstAllFieldsForDupsChecking.Items.Insert(Math.Min(1, lstAllFieldsForDupsChecking.Items.Count), lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
             End If
         Catch e1 As System.Exception
@@ -284,7 +289,7 @@ Public Class frmExtraDupchecking
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
             Else
-                lstAllFieldsForDupsChecking.Items.Insert(1, lstSelectedFields.SelectedItem)
+                lstAllFieldsForDupsChecking.Items.Insert(Math.Min(1, lstAllFieldsForDupsChecking.Items.Count), lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
             End If
         Catch e1 As System.Exception
@@ -418,11 +423,11 @@ Public Class frmExtraDupchecking
 
             Next i
             'check if there are null values
-            strExecuteStatementCount_full = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM " & InputDataTableName & " GROUP BY " & strTempStatement & ")"
+            strExecuteStatementCount_full = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM [" & InputDataTableName & "] GROUP BY " & strTempStatement & ")"
             ' The first count is the number of distinct key combinations. The second keeps only
             ' combinations with no NULL key. For keys (A,1), (A,1) and (B,NULL) the counts are 2
             ' and 1, so the message appears.
-            strExecuteStatementCount_nonulls = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM " & InputDataTableName & " GROUP BY " & strTempStatement & strSQL_WhoseNotNull & ")"
+            strExecuteStatementCount_nonulls = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM [" & InputDataTableName & "] GROUP BY " & strTempStatement & strSQL_WhoseNotNull & ")"
 
             ' The loop counters i and j are reused here to receive the two counts, so their loop
             ' values are no longer needed after this point.
@@ -462,9 +467,9 @@ Public Class frmExtraDupchecking
                         ' Source and target lists are paired by index, so entry i of the source
                         ' list is joined to entry i of the target list. Any change to either list
                         ' must keep them the same length and order.
-                        strSQL_EqualOfPKs = " ([" & strTempTableName & "]." & aDupCheckingFieldsSource(i).ToString & " = [" & UserSelectedTableName_Target & "]." & aDupCheckingFieldsTarget(i).ToString & ")"
+                        strSQL_EqualOfPKs = " ([" & strTempTableName & "].[" & aDupCheckingFieldsSource(i).ToString & "] = [" & UserSelectedTableName_Target & "]." & aDupCheckingFieldsTarget(i).ToString & ")"
                     Else
-                        strSQL_EqualOfPKs = strSQL_EqualOfPKs & " AND  ([" & strTempTableName & "]." & aDupCheckingFieldsSource(i).ToString & " = [" & UserSelectedTableName_Target & "]." & aDupCheckingFieldsTarget(i).ToString & ")"
+                        strSQL_EqualOfPKs = strSQL_EqualOfPKs & " AND  ([" & strTempTableName & "].[" & aDupCheckingFieldsSource(i).ToString & "] = [" & UserSelectedTableName_Target & "]." & aDupCheckingFieldsTarget(i).ToString & ")"
                     End If
                 Else
                     If Len(strTempStatement) = 0 Then
@@ -487,8 +492,8 @@ Public Class frmExtraDupchecking
             Next i
 
             'check if there are null values
-            strExecuteStatementCount_full = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM " & UserSelectedTableName_Target & " GROUP BY " & strTempStatement & ")"
-            strExecuteStatementCount_nonulls = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM " & UserSelectedTableName_Target & " GROUP BY " & strTempStatement & strSQL_WhoseNotNull & ")"
+            strExecuteStatementCount_full = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM [" & UserSelectedTableName_Target & "] GROUP BY " & strTempStatement & ")"
+            strExecuteStatementCount_nonulls = "SELECT Count(*) AS countNum FROM (SELECT " & strTempStatement & " FROM [" & UserSelectedTableName_Target & "] GROUP BY " & strTempStatement & strSQL_WhoseNotNull & ")"
 
             If Not RunQueryAsExecuteScalar(strExecuteStatementCount_full, UserTargetDataset.ConnectionString, i, "") Then
                 Exit Sub
@@ -507,8 +512,8 @@ Public Class frmExtraDupchecking
             ' The inner join uses equality on every key, and NULL never equals NULL. Records with
             ' a NULL key therefore never appear in either preview, which matches the warning
             ' above.
-            strSelectionSQL_Source = "SELECT " & strTempTableName & ".*  FROM " & strTempTableName & " INNER JOIN " & Me.UserSelectedTableName_Target & " ON " & strSQL_EqualOfPKs
-            strSelectionSQL_Target = "SELECT " & UserSelectedTableName_Target & ".*  FROM " & UserSelectedTableName_Target & " INNER JOIN " & strTempTableName & " ON " & strSQL_EqualOfPKs
+            strSelectionSQL_Source = "SELECT [" & strTempTableName & "].*  FROM [" & strTempTableName & "] INNER JOIN [" & Me.UserSelectedTableName_Target & "] ON " & strSQL_EqualOfPKs
+            strSelectionSQL_Target = "SELECT [" & UserSelectedTableName_Target & "].*  FROM [" & UserSelectedTableName_Target & "] INNER JOIN [" & strTempTableName & "] ON " & strSQL_EqualOfPKs
 
             Cursor = Cursors.Default
 
