@@ -147,6 +147,7 @@ Public Class frmExtraShowTables
             Return False
         Finally
             DataGridView1.ResumeLayout()
+            cnnDb1.Close()
         End Try
     End Function
 
@@ -174,6 +175,7 @@ Public Class frmExtraShowTables
             Return False
         Finally
             DataGridView2.ResumeLayout()
+            cnnDb2.Close()
         End Try
     End Function
 
