@@ -770,7 +770,7 @@ Partial Class frmFieldEditor
         Me.TableLayoutPanel1.Controls.Add(Me.Label17, 1, 4)
         Me.TableLayoutPanel1.Controls.Add(Me.Label16, 1, 2)
         Me.TableLayoutPanel1.Controls.Add(Me.Label15, 1, 0)
-        Me.TableLayoutPanel1.Controls.Add(Me.lstRecommended_Logic, 0, 5)
+        Me.TableLayoutPanel1.Controls.Add(Me.lstRecommended_Logic, 1, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.lstPKFields_logic, 1, 1)
         Me.TableLayoutPanel1.Controls.Add(Me.lstRequired_logic, 1, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.lstRecommended, 0, 5)
