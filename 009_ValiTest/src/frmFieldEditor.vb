@@ -3,7 +3,7 @@ Imports EltaTix
 ''' <summary>
 ''' Edits one table field definition template. lstAllValues holds the clsTableField objects
 ''' themselves and serves as the working copy. AllFieldArrayList is rebuilt from it only before a
-''' save, and aOriginalFieldArrayList is the baseline that FinalChangeCheck compares against.
+''' save or a logic matching, and aOriginalFieldArrayList is the baseline that FinalChangeCheck compares against.
 ''' </summary>
 Public Class frmFieldEditor
     'Date: July 23, 2005
@@ -387,11 +387,13 @@ Public Class frmFieldEditor
     Private Sub PopulateListBox()
         Dim intCounter As Integer
         Try
-            ' An empty AllFieldArrayList leaves lstAllValues as it was.
-            If AllFieldArrayList.Count = 0 Then Exit Sub
-
             blnReactNow = False
             lstAllValues.Items.Clear()
+            ' An empty AllFieldArrayList leaves lstAllValues empty.
+            If AllFieldArrayList.Count = 0 Then
+                CleanAllTextBoxes()
+                Exit Sub
+            End If
             For intCounter = 0 To AllFieldArrayList.Count - 1
                 ' The list box receives the same objects that AllFieldArrayList holds.
                 lstAllValues.Items.Add(AllFieldArrayList(intCounter))
@@ -409,8 +411,11 @@ Public Class frmFieldEditor
     Private Sub PopulateArrayListBasedOnListBox()
         Dim intCounter As Integer
         Try
-            ' With an empty list box, AllFieldArrayList keeps its previous contents.
-            If lstAllValues.Items.Count = 0 Then Exit Sub
+            ' With an empty list box, AllFieldArrayList is emptied as well.
+            If lstAllValues.Items.Count = 0 Then
+                AllFieldArrayList.Clear()
+                Exit Sub
+            End If
             ' The shown item's edits are committed before the copy, and the save writes items in
             ' list-box order.
             If lstAllValues.SelectedIndex <> -1 Then ReflectTableField(lstAllValues.SelectedIndex)
@@ -430,14 +435,17 @@ Public Class frmFieldEditor
 
     Private Sub PushBaskToOriginalArryList()
         Dim intCounter As Integer
+        Dim objTableField As clsTableField
         Try
             If lstAllValues.Items.Count = 0 Then Exit Sub
             blnReactNow = False
             ' After a save, the baseline is set to the saved items so that FinalChangeCheck
-            ' reports no change. It holds the list-box objects themselves, not copies.
+            ' reports no change. It holds copies of the list-box objects, not the objects themselves.
             aOriginalFieldArrayList.Clear()
             For intCounter = 0 To lstAllValues.Items.Count - 1
-                aOriginalFieldArrayList.Add((lstAllValues.Items(intCounter)))
+                objTableField = New clsTableField(False)
+                objTableField.CopyFrom(lstAllValues.Items(intCounter))
+                aOriginalFieldArrayList.Add(objTableField)
             Next
 
             blnReactNow = True
@@ -503,6 +511,7 @@ Public Class frmFieldEditor
                 Call InsertMessage("File saved at: " & lblDefaultPath.Text, False)
                 PushBaskToOriginalArryList()
                 blnUserMadeChanges = False
+                UpdatedChanges = True
             End If
 
         Catch exError As Exception
@@ -538,6 +547,7 @@ Public Class frmFieldEditor
 
 
             'we have to ask user if want to save the recent changes here
+            If lstAllValues.SelectedIndex <> -1 Then ReflectTableField(lstAllValues.SelectedIndex)
             If FinalChangeCheck() Then
                 drResult = MessageBox.Show("Do you want to save the chages?",
                                             "Table Field Definition Template",
@@ -1031,11 +1041,11 @@ Public Class frmFieldEditor
     End Sub
 
     ''' <summary>
-    ''' txtFieldName is not in this handler list, so editing only the field name does not set
+    ''' txtFieldName is in this handler list, so editing only the field name also sets
     ''' blnUserMadeChanges.
     ''' </summary>
     Private Sub User_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
-            Handles txtTableName.TextChanged, txtDisplayName.TextChanged,
+            Handles txtTableName.TextChanged, txtFieldName.TextChanged, txtDisplayName.TextChanged,
                     txtFieldValue.TextChanged, txtFieldDataType.TextChanged, txtFieldDataFormat.TextChanged,
                     txtTableDescription.TextChanged,
                     txtFieldCategory.TextChanged,
@@ -1083,10 +1093,10 @@ Public Class frmFieldEditor
                     If strTemp.ToUpper = "qc".ToUpper Then
                         strTemp = "QC"
                     End If
-                    ' Replace acts on every occurrence of the word in the whole string, not just
-                    ' at this position.
-                    strInput = strInput.Replace(strInterFiled(intIndex), Mid(strTemp, 1, 1).ToUpper & Mid(strTemp, 2))
+                    ' Only the word at this position is capitalised.
+                    strInterFiled(intIndex) = Mid(strTemp, 1, 1).ToUpper & Mid(strTemp, 2)
                 Next
+                strInput = String.Join(" ", strInterFiled)
 
                 txtDisplayName.Text = strInput
             End If
@@ -1108,8 +1118,9 @@ Public Class frmFieldEditor
             ' -1 means the table type has no matching index, and then nothing is matched.
             If intReturnedVal = -1 Then Exit Sub
 
-            ' The matching works on AllFieldArrayList, which is rebuilt from the list box only
-            ' before a save. PopulateListBox then replaces the list-box entries with it.
+            ' The matching works on AllFieldArrayList, which is first rebuilt from the list box.
+            ' PopulateListBox then replaces the list-box entries with it.
+            PopulateArrayListBasedOnListBox()
             If LogicFieldMatchingWithAi(AllFieldArrayList, intReturnedVal) Then
                 'Changes made: May 21, 2006
                 PopulateListBox()

@@ -89,4 +89,40 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Field editor: a field renamed in its text box alone is written back when another field is
+    ''' selected, and saved; an edit made after the save is still asked about on closing.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldEditorSavesARenamedFieldAndAsksAboutLaterEdits()
+        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Fields"))
+        SetUpAsEpiphiny(Path.Combine(strFolder, "Fields.mdb"))
+        Dim strData As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "OBVIRO", "OBVIRO_DATA.xml")
+        Dim strTemplate As String = Path.Combine(strFolder, "Fields.xml")
+        Directory.CreateDirectory(Path.Combine(strFolder, "Templates"))
+        File.Copy(strData, Path.Combine(strFolder, "Templates", "TableField.xml"))
+        File.Copy(strData, strTemplate)
+
+        Dim frm As New ValiTest.frmFieldEditor With {.WorkingTemplatePath = strTemplate, .EditingTableType = "tData"}
+        frm.OutSideCallToInitializeAll("")
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtFieldName").Text = "SampleDay"
+        Find(Of ListBox)(frm, "lstAllValues").SelectedIndex = 1
+        AnswerYes("Save")
+        CallPrivate(frm, "btnSave_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.True(frm.UpdatedChanges)
+        Dim dsSaved As New DataSet
+        dsSaved.ReadXml(strTemplate)
+        Assert.Equal("SampleDay", dsSaved.Tables("FieldsDefinationAndSelection").Rows(0)("FieldName"))
+        Assert.Empty(lstMessages)
+
+        Find(Of ListBox)(frm, "lstAllValues").SelectedIndex = 1
+        Find(Of TextBox)(frm, "txtDisplayName").Text = "Sample location"
+        frm.Close()
+        Assert.Contains("save the chages", Assert.Single(lstMessages))
+        frm.Dispose()
+    End Sub
+
 End Class
