@@ -434,7 +434,7 @@ Partial Public Class frmFieldMatching
 
         Catch
             MessageBox.Show("Unable to open the database file." & vbNewLine & Err.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
+            Throw
         End Try
 
     End Sub
