@@ -52,7 +52,12 @@ Partial Public Class frmFieldMatching
         ' Open and Fill run outside the Try, so a failure to open the file or read the table is
         ' raised to the caller instead of returning False.
         dbConnection.Open()
-        dbDataAdapter.Fill(dbataDataset, "ExcelBadData")
+        Try
+            dbDataAdapter.Fill(dbataDataset, "ExcelBadData")
+        Catch
+            dbConnection.Close()
+            Throw
+        End Try
         dbCommandBuilder = New OleDb.OleDbCommandBuilder(dbDataAdapter)
         Dim strField As String
         strField = objCurrentField.FieldValidValue
@@ -279,7 +284,12 @@ Partial Public Class frmFieldMatching
         ' Open and Fill run outside the Try, so a failure here is raised to the caller instead of
         ' returning False.
         dbConnection.Open()
-        dbDataAdapter.Fill(dbataDataset, "ExcelBadData")
+        Try
+            dbDataAdapter.Fill(dbataDataset, "ExcelBadData")
+        Catch
+            dbConnection.Close()
+            Throw
+        End Try
         dbCommandBuilder = New OleDb.OleDbCommandBuilder(dbDataAdapter)
         Dim strField As String
         strField = objCurrentField.FieldValidValue
