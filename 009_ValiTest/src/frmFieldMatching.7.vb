@@ -53,10 +53,12 @@ Partial Public Class frmFieldMatching
             aDataTable = New DataTable
 
             aDataSet.Clear()
-            aDataSet.ReadXml(objXmlReader)
+            Try
+                aDataSet.ReadXml(objXmlReader)
+            Finally
+                objXmlReader.Close()
+            End Try
             aDataTable = aDataSet.Tables.Item("FieldsDefinationAndSelection")
-
-            objXmlReader.Close()
 
             If aDataTable Is Nothing Then
                 MessageBox.Show("Wrong template format" & vbCrLf & strGivenPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -278,9 +280,9 @@ Partial Public Class frmFieldMatching
                         End If
 
                         If aField.FieldDataType.ToUpper() = "TEXT" Or aField.FieldDataType.ToUpper() = "STRING" Then
-                            pnlLabel.Controls(i).Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                            lbl.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                         Else
-                            pnlLabel.Controls(i).Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Italic, GraphicsUnit.Point, CType(0, Byte))
+                            lbl.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Italic, GraphicsUnit.Point, CType(0, Byte))
                         End If
                     End If
 
@@ -289,21 +291,21 @@ Partial Public Class frmFieldMatching
                         aField.FieldCategory = CStr(aDataRow.Item("FieldCategory"))
 
                         If FindGivenTextInTextArray(aField.FieldCategory, OutputTableType, False) Then
-                            pnlLabel.Controls(i).ForeColor = Color.Red
+                            lbl.ForeColor = Color.Red
                         End If
 
                         If FindGivenTextInTextArray(aField.FieldCategory, OutputTableType, True) Then
-                            pnlLabel.Controls(i).ForeColor = Color.Red
+                            lbl.ForeColor = Color.Red
 
                             If aField.FieldDataType.ToUpper() = "TEXT" Or aField.FieldDataType.ToUpper() = "STRING" Then
-                                pnlLabel.Controls(i).Font = New Font("Microsoft Sans Serif", 8.25!, (FontStyle.Bold), GraphicsUnit.Point, CType(0, Byte))
+                                lbl.Font = New Font("Microsoft Sans Serif", 8.25!, (FontStyle.Bold), GraphicsUnit.Point, CType(0, Byte))
                             Else
-                                pnlLabel.Controls(i).Font = New Font("Microsoft Sans Serif", 8.25!, (FontStyle.Bold Or FontStyle.Italic), GraphicsUnit.Point, CType(0, Byte))
+                                lbl.Font = New Font("Microsoft Sans Serif", 8.25!, (FontStyle.Bold Or FontStyle.Italic), GraphicsUnit.Point, CType(0, Byte))
                             End If
                         End If
                     End If
 
-                    pnlText.Controls(i).Tag = aField.FieldCategory
+                    txt.Tag = aField.FieldCategory
 
 
                     aFieldsNameInOutputFormat.Add(aField)
@@ -415,6 +417,7 @@ Partial Public Class frmFieldMatching
                 Else
                     StrConvertToString = lstFieldsFromInput.Items(lstFieldsFromInput.SelectedIndex).FieldDataFormat.ToString
                     cmnuDataType.Text = "Data Type: " & StrConvertToString
+                    cmnuDataType.Visible = True
                 End If
 
                 ctxDataFormatChecking.Show(lstFieldsFromInput, New Point(e.X, e.Y))
@@ -530,9 +533,12 @@ Partial Public Class frmFieldMatching
             objXmlReader = New XmlTextReader(strGivenPath)
             objXmlReader.XmlResolver = Nothing
             aDataSet.Clear()
-            aDataSet.ReadXml(objXmlReader)
+            Try
+                aDataSet.ReadXml(objXmlReader)
+            Finally
+                objXmlReader.Close()
+            End Try
             aDataTable = aDataSet.Tables.Item("FieldsValidValueList")
-            objXmlReader.Close()
 
             If aDataTable Is Nothing Then
                 MessageBox.Show("Your template is invalid", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
