@@ -651,7 +651,7 @@ Public Class frmFieldMatchingSimple
 
         Try
             intTextIndex = 0
-            For i = 0 To pnlText.Controls.Count - 1
+            For i = 0 To Math.Min(pnlText.Controls.Count, UserFieldsAsOutput.Count) - 1
                 ' Option Compare Text makes these comparisons ignore case, so "null" and "NULL"
                 ' also count as free.
                 If Me.pnlText.Controls(i).Text = "" Or Me.pnlText.Controls(i).Text = "Null" Then
