@@ -16,6 +16,7 @@ Public Class frmFieldUpdates
     ''' </summary>
     Private m_aFieldArrayListBackup As New ArrayList
     Private m_blnUserCancel As Boolean
+    Private m_objDragSource As Object
 
     ''' <summary>
     ''' Must be non-empty before Load. FinalInputCheck clears and refills this same instance when
@@ -127,6 +128,7 @@ Public Class frmFieldUpdates
     ''' </summary>
     Private Sub lstAll_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstAll.DragDrop
         '--- pushing it from selected to all
+        If m_objDragSource Is lstAll Then Return
         RemoveItemBackToAllList()
     End Sub
 
@@ -156,6 +158,7 @@ Public Class frmFieldUpdates
 
         Try
             strValue = lstAll.Items(lstAll.SelectedIndex)
+            m_objDragSource = lstAll
             ' DoDragDrop does not return until the drag ends; the DragDrop handlers perform the
             ' actual move.
             lstAll.DoDragDrop(strValue, DragDropEffects.Move)
@@ -182,6 +185,7 @@ Public Class frmFieldUpdates
     ''' </summary>
     Private Sub lstSelected_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstSelected.DragDrop
         '--- pushing it from all to selected list
+        If m_objDragSource Is lstSelected Then Return
         AddItemToSelectionList()
     End Sub
 
@@ -209,6 +213,7 @@ Public Class frmFieldUpdates
 
         Try
             strValue = lstSelected.Items(lstSelected.SelectedIndex)
+            m_objDragSource = lstSelected
             lstSelected.DoDragDrop(strValue, DragDropEffects.Move)
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
