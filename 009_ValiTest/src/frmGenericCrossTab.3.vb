@@ -19,16 +19,14 @@ Partial Public Class frmGenericCrossTab
       Try
 
          ' Each stored range is split at its first ":" into a start cell and an end cell. If there
-         ' is no ":", InStr returns 0 and Mid$ gets a length of -1, which throws. The empty Catch
-         ' then ends the load silently, so the drag handlers and the extra field rows are never
-         ' set up.
-         txtC1.Text = Mid$(SelectedRangeColumn, 1, InStr(SelectedRangeColumn, ":") - 1)
+         ' is no ":", the whole range is used as both the start cell and the end cell.
+         txtC1.Text = Split(SelectedRangeColumn, ":")(0)
          txtC2.Text = Mid$(SelectedRangeColumn, InStr(SelectedRangeColumn, ":") + 1)
 
-         txtR1.Text = Mid$(SelectedRangeRow, 1, InStr(SelectedRangeRow, ":") - 1)
+         txtR1.Text = Split(SelectedRangeRow, ":")(0)
          txtR2.Text = Mid$(SelectedRangeRow, InStr(SelectedRangeRow, ":") + 1)
 
-         txtD1.Text = Mid$(SelectedRangeData, 1, InStr(SelectedRangeData, ":") - 1)
+         txtD1.Text = Split(SelectedRangeData, ":")(0)
          txtD2.Text = Mid$(SelectedRangeData, InStr(SelectedRangeData, ":") + 1)
 
          StatusBar1.Controls.Add(Me.ProgressBar1)
@@ -635,7 +633,7 @@ Partial Public Class frmGenericCrossTab
             ' All pending files are appended into the one new table, in list order.
             For i As Int32 = 0 To j - 1
 
-               ProgressBar1.Step = (i + 2)
+               ProgressBar1.Step = 1
                ProgressBar1.PerformStep()
 
                RearrangeDataRowAndAppendToAccessTable(g_aAllToDoFiles(i).InputFilePath, g_aAllToDoFiles(i).InputItemName)
