@@ -22,6 +22,7 @@ Partial Public Class frmGenericCrossTab
     ''' record was written. On any error it shows the message and returns False.
     ''' </summary>
     Private Function RearrangeDataRowAndAppendToAccessTable(ByVal strGivenExcelPath As String, ByVal strGivenWorkSheetName As String) As Boolean
+        Dim objConnCrossTab As OleDbConnection = Nothing
         Try
             Dim daCrossTab As OleDbDataAdapter
             Dim daExcel As OleDbDataAdapter
@@ -29,7 +30,6 @@ Partial Public Class frmGenericCrossTab
             Dim cbCrosstab As OleDbCommandBuilder
 
             Dim objConnExcel As OleDbConnection
-            Dim objConnCrossTab As OleDbConnection
             ''--------------------------------
 
             Dim dtCrossTab As DataTable
@@ -308,6 +308,7 @@ Partial Public Class frmGenericCrossTab
             Dim ErrorNumber As Integer
             ErrorNumber = Err.Number
             MessageBox.Show(Err.Description, ("Error: " & ErrorNumber.ToString), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If objConnCrossTab IsNot Nothing Then objConnCrossTab.Close()
             ''Failed exporting excel data to access table
             RearrangeDataRowAndAppendToAccessTable = False
         End Try
@@ -548,7 +549,7 @@ Partial Public Class frmGenericCrossTab
             NewColumnNumber = GetExcelPosition(strNorC2) - GetExcelPosition(strNorC1) + 1
 
             ''If didn't select a correct range then don't change or remove
-            If NewColumnNumber = 0 Then : Exit Sub : End If
+            If NewColumnNumber <= 0 Then : Exit Sub : End If
 
             ' The disabled first pair still occupies its column, so one more column is subtracted
             ' when it is not in use.
@@ -785,10 +786,10 @@ Partial Public Class frmGenericCrossTab
                 ''Don't press the key like enter or tab to avoid retrigger the textchanged event
                 ''-----------------------------------------------------------------------------
 
-                If Len(strNorR2) = Len(strR2) Then
+                If strR2 = CStr(lngR2RowPosition) Then
                     ' The error must be set after txtR2.Text is written, because a changed text
-                    ' raises txtR2_TextChanged, which clears it. It is set when the extracted part
-                    ' is as long as the whole text, so R2 holds nothing besides it.
+                    ' raises txtR2_TextChanged, which clears it. It is set when the new row number
+                    ' is the whole text, so R2 holds nothing besides it.
                     ErrorProvider1.SetError(txtR2, "Please set row data range properly.")
                 End If
             End If
@@ -829,7 +830,7 @@ Partial Public Class frmGenericCrossTab
             NewRowNumber = (lngR2RowPosition - lngR1RowPosition) + 1
 
             ''If didn't select a correct range then don't change or remove
-            If NewRowNumber = 0 Then : Exit Sub : End If
+            If NewRowNumber <= 0 Then : Exit Sub : End If
 
             ' The disabled first pair still occupies its row, so one more row is subtracted when
             ' it is not in use.
