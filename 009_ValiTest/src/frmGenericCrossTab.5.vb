@@ -333,7 +333,7 @@ Partial Public Class frmGenericCrossTab
                 drRow = dtPropertyDataTable.Rows(intRowIndex)
                 objField = New clsTableField(False)
 
-                If drRow.Item("FieldName") Is Nothing Then Continue For
+                If drRow.Item("FieldName") Is Nothing OrElse IsDBNull(drRow.Item("FieldName")) Then Continue For
                 strFieldName = CStr(drRow.Item("FieldName"))
 
                 strDisplayName = CStr(drRow.Item("DisplayName"))
@@ -351,7 +351,7 @@ Partial Public Class frmGenericCrossTab
                 Else
                     ' With no FieldDataType the field defaults to TEXT with format 255.
                     ' FieldDataFormat is read only when a type is given.
-                    If drRow.Item("FieldDataType") Is Nothing Then
+                    If drRow.Item("FieldDataType") Is Nothing OrElse IsDBNull(drRow.Item("FieldDataType")) Then
                         objField.FieldDataType = "TEXT"
                         objField.FieldDataFormat = "255"
                     Else
@@ -377,6 +377,7 @@ Partial Public Class frmGenericCrossTab
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If xrXmlReader IsNot Nothing Then xrXmlReader.Close()
             LoadUpPropertyFileSimple = False
             Exit Function
         End Try
@@ -589,7 +590,6 @@ Partial Public Class frmGenericCrossTab
             strExportingPath = Path.GetFullPath(SaveFileDialog1.FileName)
 
             If SaveValidValueListCollection(aAllCrosstabDataFieldList, True, strExportingPath) = True Then
-            Else
                 MessageBox.Show("Current crossTab Row/Column/Pivot setup was saved successfully.", "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 Call InsertMessage("Current crossTab Row/Column/Pivot setup was saved as " & strExportingPath, False)
