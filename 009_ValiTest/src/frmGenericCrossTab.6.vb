@@ -187,9 +187,9 @@ Partial Public Class frmGenericCrossTab
 
             ''Step2- get the last column
             If InterpretExcelRange(strTBoxValue, strSheetName, sngRow) Then
-                ' The end row is the number typed as it stands, not an offset from the start row.
-                ' With a returned column of "D" and 10 entered, txtC2 becomes "D10".
-                txtC2.Text = GetExcelPositionByOffset(strSheetName, sngColumn) & intGivenRows
+                ' The end row is the start row plus the number typed, less one.
+                ' With a returned column of "D", a start row of 2 and 10 entered, txtC2 becomes "D11".
+                txtC2.Text = GetExcelPositionByOffset(strSheetName, sngColumn) & (sngRow + intGivenRows - 1)
             End If
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -4,6 +4,21 @@ Imports Xunit
 
 Partial Public Class ValiTestTests
 
+    ''' <summary>
+    ''' Generic cross-tab: a count of data rows typed for the column range (txtC1's double-click)
+    ''' ends the range that many rows below its start cell.
+    ''' </summary>
+    <Fact>
+    Public Sub GenericCrossTabEndsTheColumnRangeAfterTheRowsTyped()
+        StartWatch()
+        Dim frm As New ValiTest.frmGenericCrossTab With {.SelectedRangeColumn = "C3:C9", .SelectedRangeRow = "D1:E1", .SelectedRangeData = "D3:E9"}
+        frm.Show()
+        Application.DoEvents()
+        CallPrivate(frm, "AutoFillWithColumnData", 4)
+        Assert.Equal("C6", Find(Of TextBox)(frm, "txtC2").Text)
+        frm.Dispose()
+    End Sub
+
     ' The CSV saved as a workbook (as frmMain_ValiTest offers) and opened by frmPreOpen as a
     ' cross-tab, with the ranges given as pairs of box name and cell.
     Private Shared Function PreOpenCrossTab(ByVal strName As String, ByVal strText As String, ByVal ParamArray astrRanges() As String) As ValiTest.frmPreOpen
