@@ -68,6 +68,7 @@ Partial Public Class frmJoinUpdate
         ' first.
         If TableExist(strCurrentTableName, CurrentDatabasePath) Then
             If RunQueryGeneral("DROP TABLE [" & strCurrentTableName & "]", strConnection, "") = False Then
+                Me.Cursor = Cursors.Default
                 Return False
             End If
         End If
@@ -134,6 +135,7 @@ Partial Public Class frmJoinUpdate
             Return False
         Finally
             Me.Cursor = Cursors.Default
+            objMyConnection.Dispose()
 
         End Try
 
@@ -179,7 +181,7 @@ Partial Public Class frmJoinUpdate
                 For iIndex = 0 To Me.lstUpdateSets.Items.Count - 1
                     strUpdateSet = Me.lstUpdateSets.Items.Item(iIndex).ToString
                     If UpdatePhaseChecking(strUpdateSet) Then       'This function will check field tablename and value as string or number whether using single quotes or not
-                        If iIndex = 0 Then
+                        If strCalData = " SET " Then
                             strCalData = strCalData & strUpdateSet
                         Else
                             strCalData = strCalData & ", " & strUpdateSet
@@ -254,6 +256,7 @@ Partial Public Class frmJoinUpdate
             Dim iIndex As Integer
             Dim strTempFieldToBreakDown As String
             Dim strTempField As String
+            Dim iEqualPos As Integer
 
             If Len(strGivenUpdatePhase) = 0 Then
                 Return False
@@ -274,12 +277,11 @@ Partial Public Class frmJoinUpdate
                     strTempFieldToBreakDown = Me.lstCalFields2.Items.Item(iIndex).ToString
                     strTempField = "[" & strTempFieldToBreakDown & "]"
 
-                    ' The match test ignores case, but String.Replace is case-sensitive. The
-                    ' rename only happens where the text matches the list entry's case, and only
-                    ' the first matching cal field is renamed in each phase.
+                    ' The match test and the rename both ignore case. Every matching bracketed cal
+                    ' field after the first equals sign is renamed in each phase.
                     If InStr(strGivenUpdatePhase, strTempField, CompareMethod.Text) > 0 Then
-                        strGivenUpdatePhase = strGivenUpdatePhase.Replace(strTempFieldToBreakDown, "MaxOf" & strTempFieldToBreakDown)
-                        Exit For
+                        iEqualPos = InStr(strGivenUpdatePhase, "=")
+                        strGivenUpdatePhase = strGivenUpdatePhase.Substring(0, iEqualPos) & Microsoft.VisualBasic.Strings.Replace(Mid(strGivenUpdatePhase, iEqualPos + 1), strTempField, "[MaxOf" & strTempFieldToBreakDown & "]", 1, -1, CompareMethod.Text)
                     End If
                 End If
             Next iIndex

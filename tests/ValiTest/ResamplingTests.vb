@@ -143,6 +143,31 @@ Partial Public Class ValiTestTests
         Assert.Equal("Spring,Spring,Well,Well,Well,Well,Well", Scalar(strDB, "SELECT group_concat(Medium) FROM (SELECT Medium FROM tData WHERE ID > 7 ORDER BY Medium)"))
     End Sub
 
+    ''' <summary>Join calculation with the joined table's field typed in another case in the formula.</summary>
+    <Fact>
+    Public Sub JoinCalculationTakesAFieldTypedInAnotherCase()
+        Dim strDB As String = NewSeries()
+        Dim strOther As String = NewDataset("Kinds")
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Scalar(strOther, "CREATE TABLE tKind (ID INTEGER PRIMARY KEY, Location TEXT, Kind TEXT); INSERT INTO tKind (Location, Kind) VALUES ('MW-1', 'Well')")
+        Dim frm As New ValiTest.frmJoinUpdate With {.CurrentDatabasePath = strDB, .InputDataTableName = "tData", .aFiledNamesListFromDB = FieldsOf(strDB)}
+        PickOtherTable(frm, strOther, "tKind")
+        SelectOnly(Find(Of ListBox)(frm, "lstAllFieldsFromLocalTable"), "SampleLocation")
+        Find(Of Button)(frm, "btnJoinSource").PerformClick()
+        Find(Of TabControl)(frm, "TabControl1_overall").SelectedTab = Find(Of TabPage)(frm, "tabUpdates")
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboAllFieldsForUpdateSet")
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Medium")
+        Find(Of TextBox)(frm, "txtFormular").Text = "[kind]"
+        Find(Of Button)(frm, "btnAddSetup").PerformClick()
+        Find(Of Button)(frm, "btnCreate").PerformClick()
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        frm.Close()
+        actOnForm = Nothing
+
+        Assert.Empty(lstMessages)
+        Assert.Equal(5L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Medium = 'Well'"))
+    End Sub
+
     ''' <summary>Potential overlaps: the records of the table whose location, parameter, date and result are also in another database.</summary>
     <Fact>
     Public Sub PotentialOverlapsShowTheRecordsInBothDatabases()
