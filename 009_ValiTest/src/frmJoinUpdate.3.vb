@@ -28,6 +28,7 @@ Partial Public Class frmJoinUpdate
             lstCalFields2.Items.Clear()
             lstUpdateSets.Items.Clear()
             lstConditionLocal.Items.Clear()
+            lstConditionExternal.Items.Clear()
             txtConditionLocal.Text = ""
             txtFormular.Text = ""
 
@@ -218,8 +219,8 @@ Partial Public Class frmJoinUpdate
             If txtLinkDBPath.Text.ToUpper = strPath.ToUpper AndAlso
                 lblJoinTableName.Text.ToUpper = mForm.SelectedTableName.ToUpper Then Return
 
-            ClearJoinSetupInputs()
             txtLinkDBPath.Tag = txtLinkDBPath.Text
+            ClearJoinSetupInputs()
             txtLinkDBPath.Text = strPath
             ' Tag keeps the table name that was shown before this pick.
             lblJoinTableName.Tag = lblJoinTableName.Text
@@ -243,7 +244,7 @@ Partial Public Class frmJoinUpdate
         Try
             txtLinkDBPath.Text = ""
             lstJoinedFields.Items.Clear()
-            lstJoinedFields.Items.Clear()
+            lstCalFields2.Items.Clear()
             lstCalFields.Items.Clear()
         Catch ex As Exception
             MessageBox.Show(Information.Err.Description, "Error: " + Information.Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
