@@ -144,7 +144,9 @@ Partial Public Class frmJoinUpdate
             SimpleCheckInput()
             ' The tidy runs before the append. The " [" added here is only tightened the next
             ' time the check runs.
-            txtConditionLocal.Text = txtConditionLocal.Text & " [" & e.Data.GetData(DataFormats.Text).ToString & "]"
+            Dim strDropped As String = e.Data.GetData(DataFormats.Text).ToString
+            If Not (strDropped.StartsWith("[") AndAlso strDropped.EndsWith("]")) Then strDropped = "[" & strDropped & "]"
+            txtConditionLocal.Text = txtConditionLocal.Text & " " & strDropped
         Catch ex As Exception
         End Try
     End Sub
@@ -153,7 +155,9 @@ Partial Public Class frmJoinUpdate
         Try
             SimpleCheckInput()
             ' The tidy runs first, so the newly appended " [" stays until the next check.
-            txtFormular.Text = txtFormular.Text & " [" & e.Data.GetData(DataFormats.Text).ToString & "]"
+            Dim strDropped As String = e.Data.GetData(DataFormats.Text).ToString
+            If Not (strDropped.StartsWith("[") AndAlso strDropped.EndsWith("]")) Then strDropped = "[" & strDropped & "]"
+            txtFormular.Text = txtFormular.Text & " " & strDropped
         Catch ex As Exception
         End Try
     End Sub
