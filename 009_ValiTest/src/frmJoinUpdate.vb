@@ -108,7 +108,11 @@ Partial Public Class frmJoinUpdate
             ' file.
             objXmlReader.XmlResolver = Nothing
             aTmp_DS.Clear()
-            aTmp_DS.ReadXml(objXmlReader)
+            Try
+                aTmp_DS.ReadXml(objXmlReader)
+            Finally
+                objXmlReader.Close()
+            End Try
             ' Tables returns Nothing when the file has no FieldsValidValueList table. The Rows
             ' access below then throws, and the Catch reports it as a file that could not be
             ' opened.
@@ -255,10 +259,9 @@ Partial Public Class frmJoinUpdate
 
                 If SaveValidValueListCollection(aSavedTemplateAsVVLCollection, True, strFilePath) Then
                     InsertMessage("Calculation setup was saved as " & strFilePath, False)
+                    ' This is appended only when SaveValidValueListCollection returned True.
+                    UpdatesDescription = UpdatesDescription & vbCrLf & "     Join calculation template is saved at " & strFilePath
                 End If
-
-                ' This is appended even when SaveValidValueListCollection returned False.
-                UpdatesDescription = UpdatesDescription & vbCrLf & "     Join calculation template is saved at " & strFilePath
             ElseIf dlgResult = Windows.Forms.DialogResult.Cancel Then
                 ' Cancel keeps the form open. Nothing has been run at this point.
                 e.Cancel = True
@@ -345,11 +348,11 @@ Partial Public Class frmJoinUpdate
             strSelected = cboAllFieldsForUpdateSet.SelectedItem.ToString
 
             strTemp = txtFormular.Text
-            ' The target field's name, bracketed or bare, is removed so the box holds only the
-            ' right-hand side. For target Price, "[Price]*1.1" becomes "*1.1", giving "[Price] =
-            ' *1.1".
-            strTemp = strTemp.Replace("[" & strSelected & "]", "")
-            strTemp = strTemp.Replace(strSelected, "")
+            ' The target field's name, bracketed or bare, is removed when it leads the text as a
+            ' left-hand side, so the box holds only the right-hand side. For target Price,
+            ' "[Price] = [Price]*1.1" becomes "[Price]*1.1", giving "[Price] = [Price]*1.1".
+            strTemp = System.Text.RegularExpressions.Regex.Replace(strTemp, "^\s*\[" & System.Text.RegularExpressions.Regex.Escape(strSelected) & "\]\s*=\s*", "")
+            strTemp = System.Text.RegularExpressions.Regex.Replace(strTemp, "^\s*" & System.Text.RegularExpressions.Regex.Escape(strSelected) & "\s*=\s*", "")
 
             txtFormular.Text = strTemp
 
@@ -393,7 +396,7 @@ Partial Public Class frmJoinUpdate
 
             strTemp = txtConditionLocal.Text
             strTemp = strTemp.Replace("[" & strSelected & "]", "")
-            strTemp = strTemp.Replace(strSelected, "")
+            strTemp = System.Text.RegularExpressions.Regex.Replace(strTemp, "(?<!\w)" & System.Text.RegularExpressions.Regex.Escape(strSelected) & "(?!\w)(?![^\[]*\])", "")
 
             txtConditionLocal.Text = strTemp
 
@@ -575,6 +578,7 @@ Partial Public Class frmJoinUpdate
                             "Error: " & Err.Number.ToString, _
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Stop)
+            cnnDb.Close()
             Return False
         Finally
             Me.Cursor = Cursors.Default

@@ -143,7 +143,7 @@ Partial Public Class ValiTestTests
         Assert.Equal("Spring,Spring,Well,Well,Well,Well,Well", Scalar(strDB, "SELECT group_concat(Medium) FROM (SELECT Medium FROM tData WHERE ID > 7 ORDER BY Medium)"))
     End Sub
 
-    ''' <summary>Join calculation with the joined table's field typed in another case in the formula.</summary>
+    ''' <summary>Join calculation with the joined table's field typed in another case, and a target field used in its own formula.</summary>
     <Fact>
     Public Sub JoinCalculationTakesAFieldTypedInAnotherCase()
         Dim strDB As String = NewSeries()
@@ -159,6 +159,9 @@ Partial Public Class ValiTestTests
         cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Medium")
         Find(Of TextBox)(frm, "txtFormular").Text = "[kind]"
         Find(Of Button)(frm, "btnAddSetup").PerformClick()
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "DetectionLimit")
+        Find(Of TextBox)(frm, "txtFormular").Text = "[DetectionLimit] * 2"                 ' the target's own value in its formula
+        Find(Of Button)(frm, "btnAddSetup").PerformClick()
         Find(Of Button)(frm, "btnCreate").PerformClick()
         AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
         frm.Close()
@@ -166,6 +169,7 @@ Partial Public Class ValiTestTests
 
         Assert.Empty(lstMessages)
         Assert.Equal(5L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE Medium = 'Well'"))
+        Assert.Equal(1L, Scalar(strDB, "SELECT COUNT(*) FROM tData WHERE ID > 7 AND DetectionLimit = 2"))
     End Sub
 
     ''' <summary>Potential overlaps: the records of the table whose location, parameter, date and result are also in another database.</summary>
