@@ -162,16 +162,16 @@ Partial Public Class frmLibraryLocation
             If Me.WorkingOnGroupHasBeenChanged Then
                 dr = MessageBox.Show("Do you want to save the change?", EPI_ProductName_VT, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If dr = DialogResult.Yes Then
-                    ' A failed save still lets the form close.
+                    ' A failed save keeps the form open.
                     If SaveWorkingOnGroup() = False Then
                         MessageBox.Show("Save location list change failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        e.Cancel = False
+                        e.Cancel = True
                     End If
                 End If
                 If dr = DialogResult.No Then
                     e.Cancel = False
                 End If
-                ' Only Cancel keeps the form open. With no changes, the form closes without
+                ' Cancel also keeps the form open. With no changes, the form closes without
                 ' asking. The empty Catch below leaves e.Cancel as it was.
                 If dr = Windows.Forms.DialogResult.Cancel Then
                     e.Cancel = True
@@ -401,12 +401,16 @@ Partial Public Class frmLibraryLocation
                                 fQueryReplace.ShowDialog()
                                 drResult = fQueryReplace.UserConfirmedAction
                                 blnAskAgain = fQueryReplace.AskAgain
+                                fQueryReplace.Dispose()
                             End If
 
                             ' Cancel returns at once: items already inserted stay in
-                            ' aLocationWorkingOn, the list refresh and count message are skipped,
-                            ' and the Finally block still resumes layout.
-                            If drResult = Windows.Forms.DialogResult.Cancel Then Exit Sub
+                            ' aLocationWorkingOn and the list is refreshed, the count message is
+                            ' skipped, and the Finally block still resumes layout.
+                            If drResult = Windows.Forms.DialogResult.Cancel Then
+                                If nCopiedItemCount > 0 Then Call Me.WhenWorkingOnGroupChanged()
+                                Exit Sub
+                            End If
                             If drResult = Windows.Forms.DialogResult.Yes Then
                                 intFindMatchAt = iIndex
                                 Exit For
