@@ -31,8 +31,12 @@ Partial Public Class frmLibraryLocation
             Dim sSelectedItem As String
 
             nItems = aLocationWorkingOn.Count
-            ' With an empty list the box and the count labels keep whatever they showed before.
+            ' With an empty list the box is cleared and every count label shows zero.
             If nItems = 0 Then
+                lstWorkingOn.Items.Clear()
+                optShowAllL_DB.Text = " All (0)"
+                optShowML_DB.Text = " Matched (0)"
+                optShowUML_DB.Text = " Unmatched (0)"
                 Exit Sub
             End If
             Me.SuspendLayout()
@@ -121,6 +125,10 @@ Partial Public Class frmLibraryLocation
 
             nItems = aLocationSource.Count
             If nItems = 0 Then
+                lstSource.Items.Clear()
+                optShowAllL_Lib.Text = " All (0)"
+                optShowML_Lib.Text = " Matched (0)"
+                optShowUML_Lib.Text = " Unmatched (0)"
                 Exit Sub
             End If
             Me.SuspendLayout()

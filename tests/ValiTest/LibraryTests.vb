@@ -95,4 +95,27 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Location library editor: deleting every location empties the list and its counts.</summary>
+    <Fact>
+    Public Sub LocationLibraryEditorEmptiesTheListWhenEveryLocationIsDeleted()
+        Dim strDB As String = NewDataset("Locations")
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim strLibrary As String = Path.Combine(Path.GetDirectoryName(strDB), "Locations.xml")
+        Assert.True(CBool(GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary").GetMethod("SaveLocationGroupSingle").Invoke(Nothing, New Object() {New ArrayList From {New EltaTix.clsLocation("MW-1")}, True, strLibrary})))
+        Dim frm As New ValiTest.frmLibraryLocation With {.WorkingOnGroupPath = strLibrary}
+        frm.Show()
+        Application.DoEvents()
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstWorkingOn")
+        lst.SetSelected(0, True)
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        CallPrivate(frm, "cmnuDelete_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Empty(lst.Items)
+        Assert.Equal(" All (0)", Find(Of RadioButton)(frm, "optShowAllL_DB").Text)
+        Assert.Empty(lstMessages)
+        frm.WorkingOnGroupHasBeenChanged = False
+        frm.Dispose()
+    End Sub
+
 End Class
