@@ -442,7 +442,7 @@ Partial Public Class frmLibraryLocation
                 Windows.Forms.MessageBox.Show("Invalid name." & Microsoft.VisualBasic.Constants.vbCr & "The name cannot be blank.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 e.Node.BeginEdit()
             Else
-                WorkingOnItemDuringEditing = True
+                WorkingOnItemChangedByUserInput = True
             End If
         Else
             e.Node.EndEdit(False)

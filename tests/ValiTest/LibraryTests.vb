@@ -71,6 +71,31 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Location library editor: an alias renamed in its tree is kept when another location is chosen.</summary>
+    <Fact>
+    Public Sub LocationLibraryEditorSavesARenamedAlias()
+        Dim strDB As String = NewDataset("Locations")
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim strLibrary As String = Path.Combine(Path.GetDirectoryName(strDB), "Locations.xml")
+        Assert.True(CBool(GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary").GetMethod("SaveLocationGroupSingle").Invoke(Nothing, New Object() {New ArrayList From {New EltaTix.clsLocation("MW-1", New String() {"Well 1"}), New EltaTix.clsLocation("MW-2")}, True, strLibrary})))
+        Dim frm As New ValiTest.frmLibraryLocation With {.WorkingOnGroupPath = strLibrary}
+        frm.Show()
+        Application.DoEvents()
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstWorkingOn")
+        lst.SetSelected(0, True)
+        CallPrivate(frm, "cmnuEdit_Click", Nothing, EventArgs.Empty)
+        Dim tre As TreeView = Find(Of TreeView)(frm, "treItemAlias")
+        tre.Nodes(0).Text = "Well One"
+        CallPrivate(frm, "treItemAlias_AfterLabelEdit", tre, New NodeLabelEditEventArgs(tre.Nodes(0), "Well One"))
+        lst.SetSelected(1, True)
+        Assert.Equal("Well One", CType(lst.Items(0), EltaTix.clsLocation).AltNames(0))
+        Assert.True(frm.WorkingOnGroupHasBeenChanged)
+        Assert.Empty(lstMessages)
+        frm.WorkingOnGroupHasBeenChanged = False        ' saving takes EltaTix's template beside the test host
+        frm.Dispose()
+    End Sub
+
     ''' <summary>Library editor: the parameters shown, with their aliases, are exported to an Access library.</summary>
     <Fact>
     Public Sub LibraryEditorExportsToAnAccessLibrary()
