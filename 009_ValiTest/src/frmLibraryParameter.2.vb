@@ -148,7 +148,7 @@ Partial Public Class frmLibraryParameter
                 If responseR = Windows.Forms.DialogResult.Yes Then
                     If Not SaveWorkingOnGroup() Then
                         MessageBox.Show("Save parameter list change failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        eventArgs.Cancel = False
+                        eventArgs.Cancel = True
                     End If
                 End If
                 If responseR = Windows.Forms.DialogResult.No Then
