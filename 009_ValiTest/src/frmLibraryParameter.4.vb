@@ -454,6 +454,7 @@ Partial Public Class frmLibraryParameter
 
         Else
             WorkingOnItemDuringEditing = True
+            WorkingOnItemChangedByUserInput = True
             Exit Sub
         End If
 
