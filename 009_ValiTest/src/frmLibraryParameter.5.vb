@@ -204,6 +204,7 @@ Partial Public Class frmLibraryParameter
                     Do While Mid(strKeyword_Input, 1, 1) = " "
                         strKeyword_Input = Mid(strKeyword_Input, 2)
                     Loop
+                    If Len(strKeyword_Input) = 0 Then Exit Sub
 
                     Do While Mid(strKeyword_Input, Len(strKeyword_Input)) = " "
                         strKeyword_Input = Mid(strKeyword_Input, 1, Len(strKeyword_Input) - 1)
