@@ -126,6 +126,9 @@ Public Class frmLocationMoreOptions
     ''' </summary>
     Private Function ReadDepthInfoFromSampleCollection(ByVal strGivenDBPath As String, ByRef strReturnDescription As String) As Boolean
 
+        Dim newConnection As OleDb.OleDbConnection = Nothing
+        Dim newCommand As OleDb.OleDbCommand = Nothing
+
         Try
 
             ' The path is embedded in the SQL between square brackets, so a ']' in it would close
@@ -141,8 +144,8 @@ Public Class frmLocationMoreOptions
             g_objDbConnString.ConnectionFilePath = Me.CurrentWorkingOnDatabasePath
             strConn = g_objDbConnString.ConnectionString
 
-            Dim newConnection = New OleDb.OleDbConnection(strConn)
-            Dim newCommand = New OleDb.OleDbCommand()
+            newConnection = New OleDb.OleDbConnection(strConn)
+            newCommand = New OleDb.OleDbCommand()
 
             newConnection.Open()
             newCommand.Connection = newConnection
@@ -254,6 +257,10 @@ Public Class frmLocationMoreOptions
 
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+
+        Finally
+            If newCommand IsNot Nothing Then newCommand.Dispose()
+            If newConnection IsNot Nothing Then newConnection.Dispose()
 
         End Try
 
