@@ -207,6 +207,9 @@ Public Class frmMain_ValiTest
         Dim intNewFileIndex As Integer
         If ExcelsV3.Version < 9 Then
             MessageBox.Show("Excel.Version = " & ExcelsV3.Version, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            NAR(ExcelBooks)
+            ExcelsV3.Quit()
+            NAR(ExcelsV3)
             Return (False)
         End If
 
@@ -285,6 +288,7 @@ Public Class frmMain_ValiTest
             ' fixed folder path and kept in Tag.
             If objSystemSetup.PreferredFolder.ToLower = "Windows last opened folder".ToLower Then
                 g_objAiFolder.SelectIndex = 0
+                btnSetup.Tag = objSystemSetup.PreferredFolder
             Else
                 g_objAiFolder.SelectIndex = 2
                 g_objAiFolder.FixedFolder = objSystemSetup.PreferredFolder
@@ -432,6 +436,10 @@ Error_Prefile: 'if the field matching class(clsFieldMatching) specifies an resta
         Catch exp As Exception
             MessageBox.Show(modSystem_ValiTest.EPI_ProductName_VT & " can't start. Please contact tech-support for help." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If frmPreOpenSheet IsNot Nothing Then frmPreOpenSheet.Dispose()
+            If frmCrossTabRange IsNot Nothing Then frmCrossTabRange.Dispose()
+            If frmCrossTab IsNot Nothing Then frmCrossTab.Dispose()
+            If frmFieldMatch IsNot Nothing Then frmFieldMatch.Dispose()
             System.GC.Collect()
         End Try
     End Sub
@@ -868,6 +876,7 @@ Error_Prefile: 'if the field matching class(clsFieldMatching) specifies an resta
 
             g_RunAutoPilot.AutoPilotPath = strGivenAutopilotPath
         Catch exp As Exception
+            If aReader IsNot Nothing Then aReader.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             g_RunAutoPilot.Enabled = False
         End Try
