@@ -143,6 +143,7 @@ Public Class frmOpenDBSelectTable
             If Len(extDatabasePath) = 0 Then
                 SelectedTableName = ""
                 Me.Close()
+                Exit Sub
             End If
 
             ' Use the global object to generate the connection string.
@@ -368,8 +369,8 @@ Public Class frmOpenDBSelectTable
             ' the "CurrentTable" schema of the new fill.
             dstShowResult.Clear()
             dstShowResult.Tables.Clear()
-            ' At most 1000 rows are loaded into the preview, starting at record index 1.
-            adpCurrentTable.Fill(dstShowResult, 1, 1000, "CurrentTable")
+            ' At most 1000 rows are loaded into the preview, starting at record index 0.
+            adpCurrentTable.Fill(dstShowResult, 0, 1000, "CurrentTable")
 
             Dim dvCurrentTable As DataView
             dvCurrentTable = dstShowResult.Tables("CurrentTable").DefaultView
@@ -386,6 +387,7 @@ Public Class frmOpenDBSelectTable
             FillOutDatagrid = True
 
         Catch ex As Exception
+            cnnDb.Close()
             MessageBox.Show(Err.Description + vbCrLf + SQL_Statement, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             FillOutDatagrid = False
         End Try

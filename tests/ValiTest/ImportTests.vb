@@ -155,6 +155,22 @@ Partial Public Class ValiTestTests
         Assert.Equal(2L, Scalar(strReportDB, "SELECT COUNT(*) FROM tblData_User"))
     End Sub
 
+    ' The table picker's preview starts at the table's first row.
+    <Fact>
+    Public Sub OpenDBSelectTablePreviewsFromTheFirstRow()
+        Dim strDB As String = NewDataset("Pick")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim frm As New ValiTest.frmOpenDBSelectTable With {.extDatabasePath = strDB, .SelectedTableName = "tData"}
+        frm.Show()
+        Application.DoEvents()
+        Dim dv As DataView = CType(Find(Of DataGrid)(frm, "DataGrid1").DataSource, DataView)
+        Assert.Equal(3, dv.Count)
+        Assert.Equal("MW-1", dv(0)("SampleLocation"))
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
     ''' <summary>
     ''' Field matching's right-click Pre-Check marks a field that names a column the input lacks;
     ''' editing the field clears the mark, and Pre-Check All then warns of the empty required field
