@@ -31,6 +31,7 @@ Public Class frmOpenSQLAndSelectTable
     Private dstShowResult As New DataSet
     Private adpCurrentTable As New OleDbDataAdapter
     Private strMsg As String = ""
+    Private strShowingTable As String = ""
 
     Public Property SQL_Statement() As String
         Get
@@ -148,7 +149,7 @@ Public Class frmOpenSQLAndSelectTable
     End Sub
 
     Private Sub AnotherWayToGetTableNamesButWontWorkAnymore()
-        Dim cnnJoin As OleDbConnection
+        Dim cnnJoin As OleDbConnection = Nothing
         Dim i As Integer
         Dim intIndex As Integer
         Dim tblTables As DataTable
@@ -182,6 +183,8 @@ Public Class frmOpenSQLAndSelectTable
             cnnJoin.Close()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If cnnJoin IsNot Nothing Then cnnJoin.Close()
         End Try
     End Sub
 
@@ -220,6 +223,7 @@ Public Class frmOpenSQLAndSelectTable
                 SQL_Statement = "Select * from `" & strItem.Replace("`", "``") & "`"
             End If
             ' If the preview fails, the label and SelectedTableName keep their previous values.
+            strShowingTable = strItem
             If FillOutDatagrid() = False Then Exit Sub
 
             lblSelected.Text = "Selected table: " & strItem
@@ -261,6 +265,7 @@ Public Class frmOpenSQLAndSelectTable
                 SQL_Statement = "Select * from `" & lstViewedTables.SelectedItem.ToString.Replace("`", "``") & "`"
             End If
 
+            strShowingTable = lstViewedTables.SelectedItem.ToString
             If FillOutDatagrid() = False Then Exit Sub
 
             lblSelected.Text = "Selected table: " & lstViewedTables.SelectedItem
@@ -323,6 +328,7 @@ Public Class frmOpenSQLAndSelectTable
                     ' table.
                     blnStartReact = False
                     Me.Close()
+                    Exit Sub
                 End If
 
                 If lstLinkTables.SelectedIndex = -1 Then
@@ -360,9 +366,9 @@ Public Class frmOpenSQLAndSelectTable
             ' Exactly 5000 rows is also reported as partial, because a full read cannot be told
             ' apart from a capped one.
             If dstShowResult.Tables("CurrentTable").Rows.Count >= 5000 Then
-                StatusBarPanel2.Text = "Showing data of table: " & lstLinkTables.SelectedItem & " : It only shows partial (first 5000) of the real data to speed up the loading process."
+                StatusBarPanel2.Text = "Showing data of table: " & strShowingTable & " : It only shows partial (first 5000) of the real data to speed up the loading process."
             Else
-                StatusBarPanel2.Text = "Showing data of table: " & lstLinkTables.SelectedItem & " : " & dstShowResult.Tables("CurrentTable").Rows.Count
+                StatusBarPanel2.Text = "Showing data of table: " & strShowingTable & " : " & dstShowResult.Tables("CurrentTable").Rows.Count
             End If
             DataGridView1.SuspendLayout()
             DataGridView1.DataSource = DataView1
@@ -372,6 +378,7 @@ Public Class frmOpenSQLAndSelectTable
             MessageBox.Show(Err.Description & vbCrLf & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         Finally
+            cnnDb.Close()
             DataGridView1.ResumeLayout()
         End Try
     End Function

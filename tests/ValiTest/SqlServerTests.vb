@@ -63,6 +63,10 @@ Partial Public Class ValiTestTests
         lst.SelectedIndex = 0
         Assert.Equal("tData", frm.SelectedTableName)
         Assert.Equal(2, Find(Of DataGridView)(frm, "DataGridView1").Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        ' Back to tData through the Selected list, after tLab was picked in the other: the status names tData.
+        lst.SelectedIndex = 1
+        Find(Of ListBox)(frm, "lstViewedTables").SelectedIndex = 0
+        Assert.Contains("Showing data of table: tData : 2", Find(Of StatusBar)(frm, "StatusBar1").Panels.Cast(Of StatusBarPanel).Select(Function(p) p.Text))
         frm.Close()
         Assert.Empty(lstMessages)
     End Sub
