@@ -817,7 +817,7 @@ Public Class frmPreOpen
             ' A failure to save the setup is ignored and does not stop the open.
             If Me.chkRange.Checked Or Me.chkCrossTab.Checked Then
                 If Not GetTempDirectoryReady() Then
-                    Exit Sub
+                    Exit Try
                 End If
 
                 Dim strTempPath As String                                                            ' range setup path
@@ -1160,9 +1160,9 @@ Public Class frmPreOpen
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
-        ' Index 2 is the CSV/Text Format tab in the designer's tab order (Data, Excel Data Range,
+        ' Index 1 is the Excel Data Range tab in the designer's tab order (Data, Excel Data Range,
         ' CSV/Text Format, Output Data Configuration, Tips).
-        If TabControl1.SelectedIndex = 2 Then
+        If TabControl1.SelectedIndex = 1 Then
             ErrorProvider1.SetError(Me.lblHide, "")
         End If
     End Sub
