@@ -163,6 +163,7 @@ Partial Public Class frmReport
                 Me.InsertMessage(" - Duplications deleted: " & DBGrid.DeletedRowsDescription & " duplicates on fields (" & strListSelected & ")", False)
                 g_blnUserQAQC_RequiresRefresh = True
             End If
+            DBGrid.Dispose()
             ' Return inside Try still runs Finally, which restores the cursor.
             Return
         Catch ex As Exception
@@ -433,6 +434,7 @@ Partial Public Class frmReport
             ' Returns True even when no row matched, which leaves aFieldValueVVLFromLib empty.
             Return True
         Catch ex As Exception
+            XmlFile.Close()
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -453,6 +455,9 @@ Partial Public Class frmReport
             Me.lstAllValuesFromDB.Items.Clear()
 
             If iVVLFromDBCount = 0 Then
+                Me.optShowAll_DB.Text = " All (0)"
+                Me.optShowM_DB.Text = " Matched (0)"
+                Me.optShowUM_DB.Text = " Unmatched (0)"
                 Exit Sub
             End If
 
