@@ -350,6 +350,12 @@ Partial Public Class frmReport
             ' Exit Sub inside the Try still runs the Finally, so TurnOffProgressbar runs on this
             ' early exit too.
             If aLocationListFromDB.Count = 0 Or aLocationListFromLib.Count = 0 Then
+                For ii = 0 To aLocationListFromDB.Count - 1
+                    aLocationListFromDB.Item(ii).QAFlag = False
+                Next
+                For ii = 0 To aLocationListFromLib.Count - 1
+                    aLocationListFromLib.Item(ii).QAFlag = False
+                Next
                 Exit Sub
             End If
 
