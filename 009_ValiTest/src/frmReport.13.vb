@@ -155,7 +155,7 @@ Partial Public Class frmReport
             If blnHaveCASFieldName = True Then
                 ' CAS numbers are sorted descending within each name, and that order decides which
                 ' CAS becomes the main one in the merge below.
-                strSqlSelect = "SELECT " & strParameterFieldName & ", " & strGivenCASFieldName & " FROM " & strTableName & " GROUP BY " & strParameterFieldName & ", " & strGivenCASFieldName & " ORDER BY " & strParameterFieldName & ", " & strGivenCASFieldName & " DESC"
+                strSqlSelect = "SELECT " & strParameterFieldName & ", " & strCASFieldName & " FROM " & strTableName & " GROUP BY " & strParameterFieldName & ", " & strCASFieldName & " ORDER BY " & strParameterFieldName & ", " & strCASFieldName & " DESC"
             Else
                 strSqlSelect = "SELECT " & strParameterFieldName & " FROM " & strTableName & " GROUP BY " & strParameterFieldName & " ORDER BY " & strParameterFieldName
             End If
@@ -301,7 +301,7 @@ Partial Public Class frmReport
                 btnGraphNow.Visible = True
                 btnRefreshDate.Visible = True
 
-                Dim strMessage As String = "When the SampleDate contains too much data (" & lngTotalRowCount - 1 & "), it will take quite a while to populate the listbox, please click here to start."
+                Dim strMessage As String = "When the SampleDate contains too much data (" & lngTotalRowCount & "), it will take quite a while to populate the listbox, please click here to start."
 
                 ToolTip1.SetToolTip(btnRefreshDate, strMessage)
 
@@ -590,6 +590,7 @@ Partial Public Class frmReport
             ds.Dispose()
 
         Catch ex As Exception
+            xmlreader.Close()
             MessageBox.Show("Location list XML reader failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
@@ -657,6 +658,8 @@ Partial Public Class frmReport
                 drRow = dtTable.Rows(intRowIndex)
                 strParameterName = drRow.Item("ParameterName").ToString
                 strCASNum = drRow.Item("CasNum").ToString
+                strArrayOfAltNamesFromXML = Nothing
+                strArrayOfAltCasNumsFromXML = Nothing
 
                 If Len(drRow.Item("AltNamesTotal").ToString) <> 0 Then
                     ' Same implicit conversion as in the location list; non-numeric text ends the
@@ -731,6 +734,7 @@ Partial Public Class frmReport
             ds.Dispose()
 
         Catch ex As Exception
+            xmlreader.Close()
             MessageBox.Show("Parameter list XML reader failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try

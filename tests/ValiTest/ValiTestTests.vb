@@ -205,6 +205,35 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Parameter tab: the CAS numbers are read from the CAS field the user picks, here one with a space in its name.</summary>
+    <Fact>
+    Public Sub ReportReadsTheCasFieldTheUserPicks()
+        Dim strDB As String = NewDataset("Cas")
+        Scalar(strDB, "ALTER TABLE tData ADD COLUMN ""CAS No"" TEXT; UPDATE tData SET ""CAS No"" = 'X' || CAS")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
+        Dim blnPicked As Boolean = False
+        actOnForm = Function(f As Form)
+                        If TypeOf f Is ValiTest.frmAskAboutField AndAlso f.Visible AndAlso Not blnPicked Then
+                            Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboFieldCollections")
+                            cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "CAS No")
+                            ' Clicked after this tick, as OK asks for confirmation in a message box.
+                            f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnClose").PerformClick))
+                            blnPicked = True
+                        ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                            f.DialogResult = DialogResult.Yes
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "cmnuResetField_CAS_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Empty(lstMessages)
+        Assert.Equal("X71-43-2", Find(Of ListBox)(frm, "lstParameterFromDB").Items.Cast(Of Object).First(Function(o) o.ParameterName = "Benzene").CasNum)
+        frm.Dispose()
+    End Sub
+
     ''' <summary>The check that every library file under the folder can be read.</summary>
     <Fact>
     Public Sub TempLibraryFilesCheckPassesWhenEveryFileReads()
