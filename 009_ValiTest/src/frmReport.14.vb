@@ -279,9 +279,9 @@ Partial Public Class frmReport
         Try
             If lstParameterFromDB.SelectedIndex = -1 Then Exit Sub
 
-            ' The parameter name is added to the query string as it is. Process.Start passes the
+            ' The parameter name is escaped and added to the query string. Process.Start passes the
             ' URL to the shell, which opens the default browser.
-            Dim strCmdLine As String = "http://www.google.com/search?hl=en&q=" & lstParameterFromDB.SelectedItem.ParameterName
+            Dim strCmdLine As String = "http://www.google.com/search?hl=en&q=" & Uri.EscapeDataString(CStr(lstParameterFromDB.SelectedItem.ParameterName))
 
             Process.Start(strCmdLine)
 
@@ -296,7 +296,7 @@ Partial Public Class frmReport
         Try
             If lstParameterFromLib.SelectedIndex = -1 Then Exit Sub
 
-            Dim strCmdLine As String = "http://www.google.com/search?hl=en&q=" & lstParameterFromLib.SelectedItem.ParameterName
+            Dim strCmdLine As String = "http://www.google.com/search?hl=en&q=" & Uri.EscapeDataString(CStr(lstParameterFromLib.SelectedItem.ParameterName))
 
 
             Process.Start(strCmdLine)
@@ -377,7 +377,7 @@ Partial Public Class frmReport
 
             strLocName = lstLocationFromLib.SelectedItem.LocationName
 
-            strCmdLine = "http://www.google.com/search?hl=en&q=" & strLocName
+            strCmdLine = "http://www.google.com/search?hl=en&q=" & Uri.EscapeDataString(strLocName)
             Process.Start(strCmdLine)
 
 
@@ -438,14 +438,15 @@ Partial Public Class frmReport
         If chkAsk.Checked = True Then
 
             'Does confirmation form logic
-            Dim frmTemp As New frmConfirmDelete
-            frmTemp.ShowDialog()
-            ' The dialog's AskAgain is written back even when the delete is cancelled, so turning
-            ' it off there also stops future prompts.
-            chkAsk.Checked = frmTemp.AskAgain
-            If frmTemp.ConfirmedDelete = False Then
-                Exit Sub
-            End If
+            Using frmTemp As New frmConfirmDelete
+                frmTemp.ShowDialog()
+                ' The dialog's AskAgain is written back even when the delete is declined with No, so
+                ' turning it off there also stops future prompts.
+                chkAsk.Checked = frmTemp.AskAgain
+                If frmTemp.ConfirmedDelete = False Then
+                    Exit Sub
+                End If
+            End Using
 
         End If
 
@@ -466,8 +467,7 @@ Partial Public Class frmReport
                 frmNull.ShowDialog()
 
                 ' Choice 0 matches empty strings, 1 matches Null, and 2 matches both. Any other
-                ' choice leaves the tail empty, so the statement has no WHERE clause and applies
-                ' to every row.
+                ' choice leaves the tail empty, and nothing is deleted.
                 If frmNull.UserChoiceIndex = 0 Then
                     strSQLTail = " WHERE [" & strLogicField_Location & "] =''"
                 End If
@@ -479,6 +479,8 @@ Partial Public Class frmReport
                 If frmNull.UserChoiceIndex = 2 Then
                     strSQLTail = " WHERE [" & strLogicField_Location & "] Is Null OR [" & strLogicField_Location & "] =''"
                 End If
+
+                If Len(strSQLTail) = 0 Then Exit Sub
 
             ElseIf InStr(strSelectedLocation, "'", CompareMethod.Text) = 0 Then
                 ' dus not contain '
@@ -554,12 +556,13 @@ Partial Public Class frmReport
         If chkAsk.Checked = True Then
 
             'Does confirmation form logic
-            Dim frmTemp As New frmConfirmDelete
-            frmTemp.ShowDialog()
-            chkAsk.Checked = frmTemp.AskAgain
-            If frmTemp.ConfirmedDelete = False Then
-                Exit Sub
-            End If
+            Using frmTemp As New frmConfirmDelete
+                frmTemp.ShowDialog()
+                chkAsk.Checked = frmTemp.AskAgain
+                If frmTemp.ConfirmedDelete = False Then
+                    Exit Sub
+                End If
+            End Using
         End If
 
 
@@ -581,7 +584,7 @@ Partial Public Class frmReport
                 frmNull.ShowDialog()
 
                 ' Choice 0 matches empty strings, 1 matches Null, and 2 matches both. Any other
-                ' choice leaves the tail empty, so the statement deletes every row.
+                ' choice leaves the tail empty, and nothing is deleted.
                 If frmNull.UserChoiceIndex = 0 Then
                     strSQLTail = " WHERE [" & strLogicField_Parameter & "] =''"
                 End If
@@ -593,6 +596,8 @@ Partial Public Class frmReport
                 If frmNull.UserChoiceIndex = 2 Then
                     strSQLTail = " WHERE [" & strLogicField_Parameter & "] Is Null or [" & strLogicField_Parameter & "] =''"
                 End If
+
+                If Len(strSQLTail) = 0 Then Exit Sub
 
             ElseIf InStr(strSelectedParameter, "'", CompareMethod.Text) = 0 Then
                 ' dus not contain '
