@@ -31,10 +31,11 @@ Partial Public Class frmReport
         If lstQualifierFromDB.SelectedIndex = -1 Then Exit Sub
         If chkAsk.Checked Then
             'Asking to confirm here
-            Dim frmConfirm As New frmConfirmDelete
-            frmConfirm.ShowDialog()
-            chkAsk.Checked = frmConfirm.AskAgain
-            If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            Using frmConfirm As New frmConfirmDelete
+                frmConfirm.ShowDialog()
+                chkAsk.Checked = frmConfirm.AskAgain
+                If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            End Using
         End If
         strWHERE = ""
         Try
@@ -44,11 +45,12 @@ Partial Public Class frmReport
             'Handling Null, Empty
             If Len(strQualifierValueInWhere) = 0 Then
                 'Ambiguous
-                Dim frmNull As New frmAskAboutNull
-                frmNull.ShowDialog()
-                If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] =''"
-                If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is NULL"
-                If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is Null OR [" & astrReservedFieldTranslated_tData(8) & "] =''"
+                Using frmNull As New frmAskAboutNull
+                    frmNull.ShowDialog()
+                    If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] =''"
+                    If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is NULL"
+                    If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is Null OR [" & astrReservedFieldTranslated_tData(8) & "] =''"
+                End Using
             ElseIf InStr(strQualifierValueInWhere, "'") = 0 Then
                 strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] = '" & strQualifierValueInWhere & "'"
             Else
@@ -78,10 +80,11 @@ Partial Public Class frmReport
         If lstUnitsFromDB.SelectedIndex = -1 Then Exit Sub
         If chkAsk.Checked Then
             'Asking to confirm here
-            Dim frmConfirm As New frmConfirmDelete
-            frmConfirm.ShowDialog()
-            chkAsk.Checked = frmConfirm.AskAgain
-            If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            Using frmConfirm As New frmConfirmDelete
+                frmConfirm.ShowDialog()
+                chkAsk.Checked = frmConfirm.AskAgain
+                If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            End Using
         End If
         strWHERE = ""
         Try
@@ -100,11 +103,12 @@ Partial Public Class frmReport
             'Handling Null, Empty
             If Len(strUnit) = 0 Then
                 'Ambiguous
-                Dim frmNull As New frmAskAboutNull
-                frmNull.ShowDialog()
-                If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE ([" & strLogicField_Unit & "] ='' ) AND " & strLogic
-                If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & strLogicField_Unit & "] Is Null AND " & strLogic
-                If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE ([" & strLogicField_Unit & "] Is Null OR [" & strLogicField_Unit & "] ='' ) AND " & strLogic
+                Using frmNull As New frmAskAboutNull
+                    frmNull.ShowDialog()
+                    If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE ([" & strLogicField_Unit & "] ='' ) AND " & strLogic
+                    If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & strLogicField_Unit & "] Is Null AND " & strLogic
+                    If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE ([" & strLogicField_Unit & "] Is Null OR [" & strLogicField_Unit & "] ='' ) AND " & strLogic
+                End Using
             ElseIf InStr(strUnit, "'") = 0 Then
                 strWHERE = " WHERE ([" & strLogicField_Unit & "] = '" & strUnit & "') AND " & strLogic
             Else
@@ -140,10 +144,11 @@ Partial Public Class frmReport
         Try
             If chkAsk.Checked Then
                 'Asking to confirm here
-                Dim frmConfirm As New frmConfirmDelete
-                frmConfirm.ShowDialog()
-                chkAsk.Checked = frmConfirm.AskAgain
-                If frmConfirm.ConfirmedDelete = False Then Exit Sub
+                Using frmConfirm As New frmConfirmDelete
+                    frmConfirm.ShowDialog()
+                    chkAsk.Checked = frmConfirm.AskAgain
+                    If frmConfirm.ConfirmedDelete = False Then Exit Sub
+                End Using
             End If
             strSQL = "" : strSQLMul = ""
             astrSelectedToString = ""
@@ -182,16 +187,19 @@ Partial Public Class frmReport
                 strSampleDateInFirstItemB_DateTime = CDate(lstSampleDateFromDB.SelectedItems(intFirstNotNullDate).ToString).AddDays(-1).ToShortDateString()
                 strSampleDateInLastItem_DateTime = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString)
                 strSampleDateInLastItemB_DateTime = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString).AddDays(1).ToShortDateString()
-                If optShowDateOnly.Checked Then
-                    strSQL = "DELETE FROM " & InputDataTableName & " WHERE (" & strLogicField_SampleDate & " > #" & strSampleDateInFirstItemB_DateTime & _
-                    "# AND " & strLogicField_SampleDate & " < #" & strSampleDateInLastItemB_DateTime & "#)"
-
-
-                Else
-                    strSQL = "DELETE FROM " & InputDataTableName & " WHERE (" & strLogicField_SampleDate & " >= #" & strSampleDateIn_DateTime & _
-                                "# AND " & strLogicField_SampleDate & " <= #" & strSampleDateInLastItem_DateTime & "#)"
-
-                End If
+                For i As Integer = 0 To lstSampleDateFromDB.SelectedItems.Count - 1
+                    strSelectedItem = lstSampleDateFromDB.SelectedItems(i).ToString
+                    If Len(strSelectedItem) > 0 Then
+                        If Len(strSQL) > 0 Then strSQL = strSQL & " OR "
+                        If optShowDateOnly.Checked Then
+                            strSQL = strSQL & "(" & strLogicField_SampleDate & " >= #" & CDate(strSelectedItem).ToShortDateString() & _
+                            "# AND " & strLogicField_SampleDate & " < #" & CDate(strSelectedItem).AddDays(1).ToShortDateString() & "#)"
+                        Else
+                            strSQL = strSQL & "(" & strLogicField_SampleDate & " = #" & strSelectedItem & "#)"
+                        End If
+                    End If
+                Next
+                strSQL = "DELETE FROM " & InputDataTableName & " WHERE (" & strSQL & ")"
 
             End If
 
@@ -228,10 +236,11 @@ Partial Public Class frmReport
         End If
         If chkAsk.Checked Then
             'Asking to confirm here
-            Dim frmConfirm As New frmConfirmDelete
-            frmConfirm.ShowDialog()
-            chkAsk.Checked = frmConfirm.AskAgain
-            If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            Using frmConfirm As New frmConfirmDelete
+                frmConfirm.ShowDialog()
+                chkAsk.Checked = frmConfirm.AskAgain
+                If frmConfirm.ConfirmedDelete = False Then Exit Sub
+            End Using
         End If
         strInTable = "[" & InputDataTableName & "]"
         strFieldName = cboSelectedFieldFromDB.SelectedItem.FieldValidValue
@@ -308,6 +317,7 @@ Partial Public Class frmReport
                 rtfLog.Text = rtfLog.Text & vbCrLf & " - Table was opened and changed manually."
                 InsertMessage(" - Table was opened and changed manually.", False)
             End If
+            frmShow.Dispose()
 
         Catch excError As Exception
             InsertMessage(Err.Description, True)
@@ -325,11 +335,12 @@ Partial Public Class frmReport
                 strWHERE = lstParameterFromDB.SelectedItems(i).ParameterName
                 If Len(strWHERE) = 0 Then
                     If Not blnYesHave Then
-                        Dim frmNull As New frmAskAboutNull
-                        frmNull.ShowDialog()
-                        If frmNull.UserChoiceIndex = 0 Then str_Temp = strParameterIn & " = '' "
-                        If frmNull.UserChoiceIndex = 1 Then str_Temp = strParameterIn & " Is Null"
-                        If frmNull.UserChoiceIndex = 2 Then str_Temp = strParameterIn & " Is Null or " & strParameterIn & " = '' " : blnYesHave = True
+                        Using frmNull As New frmAskAboutNull
+                            frmNull.ShowDialog()
+                            If frmNull.UserChoiceIndex = 0 Then str_Temp = strParameterIn & " = '' "
+                            If frmNull.UserChoiceIndex = 1 Then str_Temp = strParameterIn & " Is Null"
+                            If frmNull.UserChoiceIndex = 2 Then str_Temp = strParameterIn & " Is Null or " & strParameterIn & " = '' " : blnYesHave = True
+                        End Using
                         If Len(strAsPWhereCondition) = 0 Then
                             strAsPWhereCondition = "(" & str_Temp & ")"
                         Else
@@ -362,6 +373,7 @@ Partial Public Class frmReport
                 rtfLog.Text = rtfLog.Text & vbCrLf & " - Table was opened and changed manually."
                 InsertMessage(" - Table was opened and changed manually.", False)
             End If
+            frmShow.Dispose()
 
         Catch excError As Exception
             InsertMessage(Err.Description, True)

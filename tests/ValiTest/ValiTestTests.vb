@@ -234,6 +234,26 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>SampleDate tab, date only: deleting two dates leaves the timed record of the day before.</summary>
+    <Fact>
+    Public Sub ReportDeletesOnlyTheSelectedSampleDates()
+        Dim strDB As String = NewDataset("Dates")
+        Scalar(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter) VALUES ('2020-02-02 09:30:00', 'MW-1', 'Benzene'), ('2020-03-04 00:00:00', 'MW-1', 'Benzene')")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDate")
+        Find(Of CheckBox)(frm, "chkAsk").Checked = False
+        Find(Of RadioButton)(frm, "optShowDateOnly").Checked = True
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstSampleDateFromDB")
+        Assert.Equal(4, lst.Items.Count)
+        lst.SetSelected(2, True)
+        lst.SetSelected(3, True)
+        CallPrivate(frm, "cmnuDeleteSampleDateFromDB_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("2020-01-02 00:00:00|MW-1,2020-01-02 00:00:00|MW-2,2020-02-02 09:30:00|MW-1", Convert.ToString(Scalar(strDB, "SELECT group_concat(SampleDate || '|' || SampleLocation) FROM (SELECT * FROM tData ORDER BY SampleDate, SampleLocation)")))
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
     ''' <summary>The check that every library file under the folder can be read.</summary>
     <Fact>
     Public Sub TempLibraryFilesCheckPassesWhenEveryFileReads()
