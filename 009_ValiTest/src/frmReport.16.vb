@@ -38,7 +38,7 @@ Partial Public Class frmReport
         '*Limitation: Only Active workign table is used. Not self working databases table (frmTablePicker) will be used.
         '*Effect: Open proper table and refresh the TimeStamp
         '***********************************************************************************
-        Dim frmFrmShowTable As frmShowTable
+        Dim frmFrmShowTable As frmShowTable = Nothing
         Dim strSampleDate As String
         Dim strSampleDateLast As String
         Dim strSampleDateLongLast As String
@@ -186,6 +186,8 @@ Partial Public Class frmReport
 
         Catch ex As Exception
             InsertMessage(Err.Description, True)
+        Finally
+            If frmFrmShowTable IsNot Nothing Then frmFrmShowTable.Dispose()
         End Try
     End Sub
 
