@@ -205,13 +205,13 @@ Partial Public Class frmReport
             If blnWithoutFilter = True Then
                 ' Without a filter the UPDATE has no WHERE clause, so every row of the table gets
                 ' the new value.
-                strSQL = "Update " & strDataTableName & " SET " & strUpdateValueAsSet
+                strSQL = "Update [" & strDataTableName & "] SET " & strUpdateValueAsSet
                 strLogmsg = " Field [" & strUpdateField & "] value changed:  set to " & strUpdateValue
             Else
                 ' On the filter path the WHERE clause is built only after the user has already
                 ' confirmed. A False here still returns before any SQL runs.
                 If GetSQL_InConditionPhase(cboSelectedFieldFromDB.SelectedItem, strValueCond, strValueCondAsWhere, SelectedDataset.ConnectionTypeIndex) = False Then Return
-                strSQL = "Update " & strDataTableName & " SET " & strUpdateValueAsSet & " WHERE " & strValueCondAsWhere
+                strSQL = "Update [" & strDataTableName & "] SET " & strUpdateValueAsSet & " WHERE " & strValueCondAsWhere
                 strLogmsg = " Field [" & strUpdateField & "] value changed:  set to " & strUpdateValue & " when Field [" & strValueCondField & "] = " & strValueCond
             End If
 
