@@ -172,7 +172,7 @@ Partial Public Class frmReport
                             "InvalidGroupedSampleDateGeneral")
                     int_blank_record_sql = objDataSet.Tables("InvalidGroupedSampleDateGeneral").Rows.Count
 
-                    If int_blank_record_sql > 1 Then
+                    If int_blank_record_sql > 0 Then
                         If blnGivenShowErr Then MessageBox.Show("General Histogram: " & int_blank_record_sql & " record(s) returned without sample date.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         InsertMessage("General Histogram: " & int_blank_record_sql & " record(s) returned without sample date.", False)
                     End If
