@@ -52,10 +52,10 @@ Partial Public Class frmReport
                     strOrderByString = " ORDER BY CONVERT(varchar, [" & strLogicField_SampleDate & "], 101) "
 
                 ElseIf SelectedDataset.ConnectionTypeIndex = 3 Then
-                    ' ROUND on the stored date number groups rows by whole day.
-                    strSelectString = "SELECT ROUND([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
-                    strGroupByString = " GROUP BY ROUND([" & strLogicField_SampleDate & "]) "
-                    strOrderByString = " ORDER BY ROUND([" & strLogicField_SampleDate & "]) "
+                    ' TRUNC drops the time of an Oracle date, grouping rows by calendar day.
+                    strSelectString = "SELECT TRUNC([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
+                    strGroupByString = " GROUP BY TRUNC([" & strLogicField_SampleDate & "]) "
+                    strOrderByString = " ORDER BY TRUNC([" & strLogicField_SampleDate & "]) "
                 Else
                     ' The yyyy/mm/dd text groups by day and also sorts in date order.
                     strSelectString = "SELECT Format([" & strLogicField_SampleDate & "], 'yyyy/mm/dd') AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
