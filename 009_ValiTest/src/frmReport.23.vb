@@ -590,7 +590,7 @@ Partial Public Class frmReport
         strPathToDestinationXML = strGivenPath
 
 		Try
-			Dim AutopilotReaderTextReader As New XmlTextReader(strPathToDestinationXML)
+			Using AutopilotReaderTextReader As New XmlTextReader(strPathToDestinationXML)
 			' With no resolver, ReadXml does not fetch external DTDs or entities that the file
 			' references.
 			AutopilotReaderTextReader.XmlResolver = Nothing
@@ -600,6 +600,7 @@ Partial Public Class frmReport
 			' and the second Catch reports it and returns False.
 			AutopilotDataTable = AutopilotDataset.Tables("FieldsValidValueList")
 			AutopilotReaderTextReader.Close()
+			End Using
 
 		Catch ex As Exception
 			MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -653,7 +654,9 @@ Partial Public Class frmReport
 
 				'make the default AP using prefilled field AP variables
 				If File.Exists(strCandidateSourceAP) Then
-					File.Copy(strCandidateSourceAP, strCandidateDestAP, True)
+					If System.IO.Path.GetFullPath(strCandidateSourceAP) <> System.IO.Path.GetFullPath(strCandidateDestAP) Then
+						File.Copy(strCandidateSourceAP, strCandidateDestAP, True)
+					End If
 					' This changes the shared g_FieldAutoPilot, so later saves reuse this copy and
 					' skip the lookup.
 					g_FieldAutoPilot.AutoPilotPath = strCandidateDestAP
