@@ -394,10 +394,10 @@ Partial Public Class frmReport
                 strMsg = "Copy unmatched Qualifier/DL to system clipboard"
             End If
             Dim Line1 As String
-            Line1 = lstQualifierFromDB.Items.Item(0).ToString & vbTab & lstUnitsFromLib.Items.Item(0).FieldDescription.ToString
+            Line1 = lstQualifierFromDB.Items.Item(0).ToString & vbTab & lstQualifierFromDB.Items.Item(0).FieldDescription.ToString
             Dim i As Integer
             For i = 1 To lstQualifierFromDB.Items.Count - 1
-                Line1 = Line1 & vbCrLf & lstQualifierFromDB.Items.Item(i).ToString & vbTab & lstUnitsFromLib.Items.Item(i).FieldDescription.ToString
+                Line1 = Line1 & vbCrLf & lstQualifierFromDB.Items.Item(i).ToString & vbTab & lstQualifierFromDB.Items.Item(i).FieldDescription.ToString
             Next i
             Clipboard.SetDataObject(Line1)
             InsertMessage(strMsg, False)
@@ -445,10 +445,10 @@ Partial Public Class frmReport
                 strMsg = "Copy unmatched Qualifier/DL to system clipboard"
             End If
             Dim Line1 As String
-            Line1 = lstQualifierFromLib.Items.Item(0).ToString & vbTab & lstPresetQDL.Items.Item(0).FieldDescription.ToString
+            Line1 = lstQualifierFromLib.Items.Item(0).ToString & vbTab & lstQualifierFromLib.Items.Item(0).FieldDescription.ToString
             Dim i As Integer
             For i = 1 To lstQualifierFromLib.Items.Count - 1
-                Line1 = Line1 & vbCrLf & lstQualifierFromLib.Items.Item(i).ToString & vbTab & lstPresetQDL.Items.Item(i).FieldDescription.ToString
+                Line1 = Line1 & vbCrLf & lstQualifierFromLib.Items.Item(i).ToString & vbTab & lstQualifierFromLib.Items.Item(i).FieldDescription.ToString
             Next i
             Clipboard.SetDataObject(Line1)
             InsertMessage(strMsg, False)
