@@ -514,12 +514,12 @@ Partial Public Class frmReport
             ' ToString of the item is used only in log messages. Matching uses LocationName.
             Dim strOriginalLocationName As String = lstLocationFromDB.Items.Item(lstLocationFromDB.SelectedIndex).ToString
 
-            ' The prompt appears only when the current library selection is strictly between the
-            ' first and last item. With no selection, or the first or last item selected, every
+            ' The prompt appears only when the current library selection is any item before the
+            ' last one. With no selection, or the last item selected, every
             ' pass starts at index 0. Answering No resumes just after the current selection, so
             ' repeated searches step through later matches. The search never wraps back to the
             ' top.
-            If lstLocationFromLib.SelectedIndex > 0 And lstLocationFromLib.SelectedIndex < lstLocationFromLib.Items.Count - 1 Then
+            If lstLocationFromLib.SelectedIndex >= 0 And lstLocationFromLib.SelectedIndex < lstLocationFromLib.Items.Count - 1 Then
                 myDialogResult = MessageBox.Show("Start from top?", "Searching", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If myDialogResult = Windows.Forms.DialogResult.No Then
                     intBeginningItem = lstLocationFromLib.SelectedIndex + 1
@@ -552,9 +552,9 @@ Partial Public Class frmReport
                 strLocationName_Lib = lstLocationFromLib.Items(intIndex_LibraryValue).LocationName.ToString.ToUpper
 
                 ' Containment is checked both ways, so "RIVER A" matches "RIVER A NORTH" and the
-                ' reverse. Under Option Compare Text, InStr ignores case. If exactly one of the
-                ' two names is empty, InStr reports a hit, so that library item is selected.
-                If InStr(strLocationName_DB, strLocationName_Lib) > 0 Or InStr(strLocationName_Lib, strLocationName_DB) > 0 Then
+                ' reverse. Under Option Compare Text, InStr ignores case. If only the library
+                ' name is empty, InStr reports a hit, so that library item is selected.
+                If strLocationName_DB <> "" AndAlso (InStr(strLocationName_DB, strLocationName_Lib) > 0 Or InStr(strLocationName_Lib, strLocationName_DB) > 0) Then
                     lstLocationFromLib.SelectedIndex = intIndex_LibraryValue
                     InsertMessage("Found partially possible matching item [" & strOriginalLocationName & "] : [" & strLocationName_Lib & "]", False)
                     Exit Sub
@@ -584,6 +584,7 @@ Partial Public Class frmReport
                 Do While Mid(strKeyWord, 1, 1) = " "
                     strKeyWord = Mid(strKeyWord, 2)
                 Loop
+                If Len(strKeyWord) = 0 Then Exit Sub
 
                 'remove all the space at the end
                 Do While Mid(strKeyWord, Len(strKeyWord)) = " "
