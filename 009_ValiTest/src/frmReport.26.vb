@@ -120,6 +120,7 @@ Partial Public Class frmReport
             Do Until Mid(strResult, 1, 1) <> " "
                strResult = Mid(strResult, 2)
             Loop
+            If Len(strResult) = 0 Then Exit Sub
             Do Until Mid(strResult, Len(strResult)) <> " "
                strResult = Mid(strResult, 1, Len(strResult) - 1)
             Loop
