@@ -464,12 +464,15 @@ Partial Public Class frmReport
                 Exit Sub
             End If
 
-            ' If a path is given but the file is missing, the menu items keep their previous
-            ' enabled state and ctxLabel.Tag keeps its previous path.
+            ' If a path is given but the file is missing, the menu items are disabled and
+            ' ctxLabel.Tag is cleared.
             If File.Exists(strFilePath) Then
                 TurnOnLabelMenus()
                 ctxLabel.Tag = strFilePath
                 Exit Sub
+            Else
+                TurnOffLabelMenus()
+                ctxLabel.Tag = ""
             End If
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
