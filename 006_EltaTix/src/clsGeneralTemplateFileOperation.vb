@@ -69,6 +69,9 @@ Public Class clsGeneralTemplateFileOperation
                             TempItem.FieldDataFormat = NewDataRow("FieldDataFormat")
                             TempItem.FieldValidValue = NewDataRow("FieldValidValue")
                             TempItem.FieldDescription = NewDataRow("FieldDescription")
+                            If TempDatatable.Columns.Contains("FieldCategory") AndAlso Not IsDBNull(NewDataRow("FieldCategory")) Then
+                                TempItem.FieldCategory = NewDataRow("FieldCategory")
+                            End If
                             TempItem.FieldFlag = NewDataRow("FieldFlag")
                             aReturnList.Add(TempItem)
                         End If
@@ -88,6 +91,7 @@ Public Class clsGeneralTemplateFileOperation
         Catch ex As Exception
 
             CompanyInfoError = ex
+            If xmlreader IsNot Nothing Then xmlreader.Close()
             ' Inside a Catch block, Err holds the caught exception, so the text and number shown
             ' come from ex.
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -207,6 +211,7 @@ Public Class clsGeneralTemplateFileOperation
 
             Catch ex As Exception
                 UpdateInfoError = ex
+                If xmlreader IsNot Nothing Then xmlreader.Close()
                 MessageBox.Show("Error in [function_SaveValidValueListCollection]" + vbCrLf + Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
@@ -338,6 +343,7 @@ Public Class clsGeneralTemplateFileOperation
 
             Catch ex As Exception
                 UpdateInfoError = ex
+                If xmlreader IsNot Nothing Then xmlreader.Close()
                 MessageBox.Show("Error@[function_MergeValidValueListCollection]." + vbCrLf + Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End Try
@@ -360,12 +366,12 @@ Public Class clsGeneralTemplateFileOperation
 
         Dim TempDataSet As New System.Data.DataSet
         Dim TempDatatable As New System.Data.DataTable
+        Dim xmlreader As System.Xml.XmlTextReader
 
 
         Try
 
             Dim j As Int32
-            Dim xmlreader As System.Xml.XmlTextReader
             xmlreader = New System.Xml.XmlTextReader(strGivenTemplateFilePath)
             xmlreader.XmlResolver = Nothing
             TempDataSet.Clear()
@@ -414,6 +420,7 @@ Public Class clsGeneralTemplateFileOperation
             TempDataSet.Dispose()
             Return True
         Catch ex As Exception
+            If xmlreader IsNot Nothing Then xmlreader.Close()
             MessageBox.Show("Error@[function_RemoveTableFromValidValueListTemplateFile]." + vbCrLf + Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
         Finally
@@ -516,6 +523,7 @@ Public Class clsGeneralTemplateFileOperation
             Return True
 
         Catch ex As Exception
+            xmlreader.Close()
             MessageBox.Show("Error @ [Function_SaveLimitsGroupSingle]" + vbCrLf + Err.Description, "Error: " + Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
 

@@ -85,7 +85,7 @@ Public Class EltaTixTests
         Dim aList As New ArrayList From {
             New EltaTix.clsValidValueList("tData", "Unit", "Text", "mg/L", "milligram per litre", True),
             New EltaTix.clsValidValueList("tData", "Unit", "Text", "ug/L", "", False),
-            New EltaTix.clsValidValueList("tData", "Medium", "Text", "Water", "", False)}
+            New EltaTix.clsValidValueList("tData", "Medium", "Text", "Water", "", False) With {.FieldCategory = "Matrix"}}
         Assert.True(objOps.SaveValidValueListCollection(aList, False, strFile))
 
         ' Merging a list for one field replaces that field's values and keeps the others.
@@ -98,6 +98,8 @@ Public Class EltaTixTests
         Next
         lstValues.Sort()
         Assert.Equal(New String() {"Medium=Water", "Unit=mg/kg"}, lstValues.ToArray())
+        ' The category is read back too, so a list opened and saved again keeps it.
+        Assert.Equal("Matrix", aRead.Cast(Of EltaTix.clsValidValueList).First(Function(o) o.FieldName = "Medium").FieldCategory)
 
         ' Removing a field leaves the other field.
         Assert.True(objOps.RemoveTableAndFieldFromValidValueListTemplateFile(strFile, "tData", "Unit", False))
