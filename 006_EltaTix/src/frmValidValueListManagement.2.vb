@@ -715,6 +715,7 @@ Partial Public Class frmValidValueListManagement
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " + Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            xml_tr.Close()
             Return False
         End Try
 
