@@ -38,8 +38,8 @@ Partial Public Class frmFieldMatching
         aDS = New DataSet
         aTable = New DataTable
 
+        Dim xrTextRead As XmlTextReader = Nothing
         Try
-            Dim xrTextRead As XmlTextReader
             xrTextRead = New XmlTextReader(strPreDefinedDictionaryFilePath)
 
             aDS.Clear()
@@ -121,6 +121,8 @@ Partial Public Class frmFieldMatching
                              Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             blnAiDictionaryLoaded = False
             OpenAiDictionary = False
+        Finally
+            If xrTextRead IsNot Nothing Then xrTextRead.Close()
         End Try
 
     End Function
