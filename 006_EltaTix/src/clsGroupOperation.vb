@@ -473,9 +473,9 @@ Public Class clsGroupOperation
             End If
         End If
 
+        Dim x As New XmlTextReader(strGivenGroupTemplatePath)
+        x.XmlResolver = Nothing
         Try
-            Dim x As New XmlTextReader(strGivenGroupTemplatePath)
-            x.XmlResolver = Nothing
             Dim ds As New DataSet
             Dim dt As New DataTable
             Dim dr As DataRow
@@ -508,6 +508,7 @@ Public Class clsGroupOperation
             Return True
         Catch ex As Exception
             MessageBox.Show("Error @ [Function_SetAssociatedInfoToAnySingleGroupFile]" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            x.Close()
             GC.Collect()
             Return False
         End Try
