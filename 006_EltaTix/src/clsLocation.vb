@@ -283,19 +283,20 @@ Public Class clsLocation
             'ADDED: 2011 04 04
             'Check begin Locaiton with no space or tabs
             'IF End of Location Name includes SPACE or TABs Characters then REMOVE them in a loop
-            If Mid(LocationName, Len(LocationName)) = " " OrElse Mid(LocationName, Len(LocationName)) = Chr(9) Then
-                ' Trailing spaces and tabs are removed from this location's own name through the
-                ' property, so the object keeps the trimmed name after the call. The target's name
-                ' is never trimmed. This only runs when the untrimmed names did not already match.
+            Dim strOwnName As String = LocationName
+            If Mid(strOwnName, Len(strOwnName)) = " " OrElse Mid(strOwnName, Len(strOwnName)) = Chr(9) Then
+                ' Trailing spaces and tabs are removed from a copy of this location's own name, so
+                ' the stored name is left untouched. The target's name is never trimmed. This only
+                ' runs when the untrimmed names did not already match.
                 ' Example: "MW-1 " followed by a tab becomes "MW-1". An empty or all-blank name
                 ' makes Mid receive start 0, which raises an exception, and the Catch then returns
                 ' False.
                 Do
-                    LocationName = Mid(LocationName, 1, Len(LocationName) - 1)
-                Loop While Mid(LocationName, Len(LocationName)) = " " OrElse Mid(LocationName, Len(LocationName)) = Chr(9)
+                    strOwnName = Mid(strOwnName, 1, Len(strOwnName) - 1)
+                Loop While Mid(strOwnName, Len(strOwnName)) = " " OrElse Mid(strOwnName, Len(strOwnName)) = Chr(9)
             End If
             'END ADDED: 2011 04 04
-            If LocationName.ToUpper = objTargetLocation.LocationName.ToUpper Then Return True
+            If strOwnName.ToUpper = objTargetLocation.LocationName.ToUpper Then Return True
             'If the comparing Location is having no Alias name then
             'Check compare with Current Name only
             If objTargetLocation.AltNamesTotal = 0 Then
@@ -307,7 +308,7 @@ Public Class clsLocation
             Else    'Else check compare with both current name and alias name
                 For j As Integer = 0 To objTargetLocation.AltNamesTotal - 1
                     'First compare the current Name with the already Alias Name if the given objTargetLocation
-                    If LocationName.ToUpper = objTargetLocation.AltNames(j).ToUpper Then Return True
+                    If strOwnName.ToUpper = objTargetLocation.AltNames(j).ToUpper Then Return True
                     'If still not yet same then
                     'Compare its Alias up with the already Alias of the given objTargetLocation
                     For i As Integer = 0 To AltNamesTotal - 1
