@@ -159,10 +159,11 @@ Partial Public Class frmValidValueListManagement
                     WorkingOnGroupHasBeenChanged = False
                     UserUpdatedInfoAndNeedRefresh = True
                     ' blnStartReact is held False while PreScanVVLTemplate repopulates the
-                    ' collection and combo, and is set True only after the display is updated. The
-                    ' early exit on a failed rescan leaves it False.
+                    ' collection and combo, and is set True again after the display is updated or
+                    ' on the early exit of a failed rescan.
                     blnStartReact = False
                     If PreScanVVLTemplate(UserCurrentWorkingOnTemplateFilePath, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, cboSelectedFieldFromDB) = False Then
+                        blnStartReact = True
                         Exit Sub
                     End If
                     txtValidValueListAsCurrentWorkingOn.Text = Path.GetFileName(UserCurrentWorkingOnTemplateFilePath)
@@ -410,9 +411,10 @@ Partial Public Class frmValidValueListManagement
             If objTempAction.MergeValidValueListCollection(aFieldValueVVLFromDB, False, strTemplateFilePath, strOriginalTableName, strOriginalFieldName, "", "") = True Then
                 If blnGivenUserAskRefreshScreenAfterSavingTheChanges = True Then
                     WorkingOnGroupHasBeenChanged = False
-                    ' Held False during the rescan; a failed rescan returns with it still False.
+                    ' Held False during the rescan only.
                     blnStartReact = False
                     If PreScanVVLTemplate(UserCurrentWorkingOnTemplateFilePath, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, cboSelectedFieldFromDB) = False Then
+                        blnStartReact = True
                         Return False
                     End If
                     txtValidValueListAsCurrentWorkingOn.Text = Path.GetFileName(UserCurrentWorkingOnTemplateFilePath)
@@ -489,9 +491,10 @@ Partial Public Class frmValidValueListManagement
             File.Copy(strOrigFilePath, UserCurrentWorkingOnTemplateFilePath, True)
             If objTempAction.MergeValidValueListCollection(aFieldValueVVLFromDB, False, UserCurrentWorkingOnTemplateFilePath, strTableName, strFieldName, "", "") = True Then
                 WorkingOnGroupHasBeenChanged = False
-                ' Held False during the rescan; a failed rescan exits with it still False.
+                ' Held False during the rescan only.
                 blnStartReact = False
                 If PreScanVVLTemplate(UserCurrentWorkingOnTemplateFilePath, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, cboSelectedFieldFromDB) = False Then
+                    blnStartReact = True
                     Exit Sub
                 End If
                 txtValidValueListAsCurrentWorkingOn.Text = Path.GetFileName(UserCurrentWorkingOnTemplateFilePath)
@@ -564,6 +567,7 @@ Partial Public Class frmValidValueListManagement
                 WorkingOnGroupHasBeenChanged = False
                 blnStartReact = False
                 If PreScanVVLTemplate(UserCurrentWorkingOnTemplateFilePath, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, cboSelectedFieldFromDB) = False Then
+                    blnStartReact = True
                     Exit Sub
                 End If
                 txtValidValueListAsCurrentWorkingOn.Text = Path.GetFileName(UserCurrentWorkingOnTemplateFilePath)
@@ -615,6 +619,7 @@ Partial Public Class frmValidValueListManagement
                 WorkingOnGroupHasBeenChanged = False
                 blnStartReact = False
                 If PreScanVVLTemplate(UserCurrentWorkingOnTemplateFilePath, blnWorkingOnTemplateFileAsTFD, aFieldValueVVLFromDB, cboSelectedFieldFromDB) = False Then
+                    blnStartReact = True
                     Exit Sub
                 End If
                 txtValidValueListAsCurrentWorkingOn.Text = Path.GetFileName(UserCurrentWorkingOnTemplateFilePath)
