@@ -64,8 +64,9 @@ Module modVersionOnLine
         Try
             strItemName = Path.GetFileName(strGivenPath)
 
-            Dim objWebClient As WebClient = New WebClient
-            objWebClient.DownloadFile(strGivenURL, strGivenPath)
+            Using objWebClient As WebClient = New WebClient
+                objWebClient.DownloadFile(strGivenURL, strGivenPath)
+            End Using
             Return True
         Catch ex As Exception
             MessageBox.Show("Could not download the file." & vbCrLf & strItemName & vbCrLf & vbCrLf & _
