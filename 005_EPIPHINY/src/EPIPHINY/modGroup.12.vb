@@ -486,10 +486,13 @@ Partial Module modGroup
 
             objXmlTextReader = New XmlTextReader(strGivenDestinationPath)
             objXmlTextReader.XmlResolver = Nothing
-            objDataSet.Clear()
-            objDataSet.ReadXml(objXmlTextReader)
-            objDataTable = objDataSet.Tables("DatasetMeta")
-            objXmlTextReader.Close()
+            Try
+                objDataSet.Clear()
+                objDataSet.ReadXml(objXmlTextReader)
+                objDataTable = objDataSet.Tables("DatasetMeta")
+            Finally
+                objXmlTextReader.Close()
+            End Try
 
             If objDataTable Is Nothing Then
                 MessageBox.Show("Format error." & vbCrLf & strGivenDestinationPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
