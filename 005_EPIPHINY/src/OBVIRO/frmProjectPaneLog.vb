@@ -79,10 +79,12 @@ Public Class frmProjectPaneLog
 
 		Try
 			LogDatas.Clear()
-			LogDatas.ReadXml(xReader)
-			LogItems = LogDatas.Tables("ObviroLog")
-
-			xReader.Close()
+			Try
+				LogDatas.ReadXml(xReader)
+				LogItems = LogDatas.Tables("ObviroLog")
+			Finally
+				xReader.Close()
+			End Try
 			If LogItems Is Nothing Then
 				MessageBox.Show("Invalid Log file: " & vbNewLine & strGivenPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Return False
