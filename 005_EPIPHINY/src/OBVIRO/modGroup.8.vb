@@ -91,10 +91,9 @@ Partial Module modGroup
                             strCurrentItemName = objDataRow1("ParameterName").ToString
                             aReturnTextArraylist.Add(strCurrentItemName)
                         End If
-                        ' The AltNamesTotal and AltNames columns are read without a Contains
-                        ' check. A Parameter table lacking them throws into the catch block and
-                        ' returns False, and the items added so far stay in the list.
-                        If objDataRow1("AltNamesTotal") IsNot System.DBNull.Value AndAlso objDataRow1("AltNames") IsNot System.DBNull.Value Then
+                        ' The AltNamesTotal and AltNames columns are read only when both exist, so a
+                        ' Parameter table lacking them still gives its names.
+                        If objOrderedTable.Columns.Contains("AltNamesTotal") AndAlso objOrderedTable.Columns.Contains("AltNames") AndAlso objDataRow1("AltNamesTotal") IsNot System.DBNull.Value AndAlso objDataRow1("AltNames") IsNot System.DBNull.Value Then
                             If IsNumeric(objDataRow1("AltNamesTotal").ToString) AndAlso Len(objDataRow1("AltNames").ToString) > 0 Then
                                 intAltNamesTotal = CInt(objDataRow1("AltNamesTotal").ToString)
 
@@ -128,7 +127,7 @@ Partial Module modGroup
                             strCurrentItemName = objDataRow1("LocationName").ToString
                             aReturnTextArraylist.Add(strCurrentItemName)
                         End If
-                        If objDataRow1("AltNamesTotal") IsNot System.DBNull.Value AndAlso objDataRow1("AltNames") IsNot System.DBNull.Value Then
+                        If objOrderedTable.Columns.Contains("AltNamesTotal") AndAlso objOrderedTable.Columns.Contains("AltNames") AndAlso objDataRow1("AltNamesTotal") IsNot System.DBNull.Value AndAlso objDataRow1("AltNames") IsNot System.DBNull.Value Then
                             If IsNumeric(objDataRow1("AltNamesTotal").ToString) AndAlso Len(objDataRow1("AltNames").ToString) > 0 Then
                                 intAltNamesTotal = CInt(objDataRow1("AltNamesTotal").ToString)
 
