@@ -93,10 +93,9 @@ Partial Public Class frmQueryMainNew2
                             intReturnMaxLength = tmpLength
                         End If
 
-                        ' AltNamesTotal must exist as a column. Unlike the optional columns below,
-                        ' it is read without a Contains check, so a missing column raises an error
-                        ' caught below.
-                        If (Len(tmpDataRow.Item("AltNamesTotal").ToString) <> 0) Then
+                        ' Like the optional columns below, AltNamesTotal and AltNames are read only
+                        ' when both columns exist.
+                        If tmpDataTable.Columns.Contains("AltNamesTotal") AndAlso tmpDataTable.Columns.Contains("AltNames") AndAlso (Len(tmpDataRow.Item("AltNamesTotal").ToString) <> 0) Then
 
                             ' A non-numeric total raises an error in CInt, which the Catch turns
                             ' into False.
