@@ -170,11 +170,14 @@ continueVVLReading:
         Dim strFieldDB As String
         Dim strFieldVVL As String
 
-        ' If either list is empty, the working flags are reset and nothing is marked. Because this
-        ' exit comes before the Try, the progress bar and the status message are skipped too.
+        ' If either list is empty, the flags of both lists are reset and nothing is marked. Because
+        ' this exit comes before the Try, the progress bar and the status message are skipped too.
         If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then
             For Each objVVL_DB In aFieldValueVVLFromDB
                 objVVL_DB.FieldFlag = False
+            Next
+            For Each objVVL_VVLLib In aFieldValueVVLFromLib
+                objVVL_VVLLib.FieldFlag = False
             Next
             Exit Sub
         End If
