@@ -240,6 +240,7 @@ Public Class frmShowTableDup
 
 		Catch excThrown As Exception
 			MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
+			cnnDb.Close()
 			FillOutDatagrid = False
 		Finally
 			DataGridView1.ResumeLayout()
