@@ -244,6 +244,7 @@ Public Class frmShowTableResample
 
         Catch ex As Exception
             MessageBox.Show(Err.Description & vbCrLf & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
             Return False
 
         End Try
