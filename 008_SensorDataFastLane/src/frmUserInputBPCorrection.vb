@@ -82,10 +82,8 @@ Public Class frmUserInputBPCorrection
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        ' The form closes whether or not the factor parsed, so callers must read SelectedFactor
-        ' only when OpenSuccessfully is True.
         OpenSuccessfully = CheckAllInput()
-        Me.Close()
+        If OpenSuccessfully Then Me.Close()
 
     End Sub
 
@@ -101,6 +99,7 @@ Public Class frmUserInputBPCorrection
             SelectedFactor = CDbl(txtFactorInput.Text)
             Return True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End Try
     End Function
