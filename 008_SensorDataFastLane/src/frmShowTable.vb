@@ -618,7 +618,7 @@ Public Class frmShowTable
             End If
             ' Drawdown per row = SWL − Groundwater_Elevation. Example: SWL 100 and elevation 92.5
             ' give 7.5. The sanitised location is stored, not the original.
-            cmdTargetAccess.CommandText = "SELECT SampleDate, ? AS SampleLocation, 'Drawdown' AS Parameter, cdbl(" & CStr(dblStaticWaterLevel) & _
+            cmdTargetAccess.CommandText = "SELECT SampleDate, ? AS SampleLocation, 'Drawdown' AS Parameter, cdbl(" & dblStaticWaterLevel.ToString("R", System.Globalization.CultureInfo.InvariantCulture) & _
                                           "- [Groundwater_Elevation]) AS TextResult INTO " & strDestinationTableName & " FROM " & strSourceTableName
             cmdTargetAccess.Parameters.Clear()
             cmdTargetAccess.Parameters.AddWithValue("@SampleLocation", strNoSpaceLocation)
