@@ -729,7 +729,7 @@ Public Class frmDictionaryEditor
                     MessageBoxButtons.YesNo, _
                     MessageBoxIcon.Question)
                 If Result = DialogResult.Yes Then
-                    Call WriteBackDictionaryLocally(DictionaryPath)
+                    If WriteBackDictionaryLocally(DictionaryPath) = False Then Exit Sub
                 End If
             End If
 
@@ -797,7 +797,7 @@ Public Class frmDictionaryEditor
                 MessageBoxButtons.YesNoCancel, _
                 MessageBoxIcon.Question)
             If Result = DialogResult.Yes Then
-                WriteBackDictionaryLocally(DictionaryPath)
+                If WriteBackDictionaryLocally(DictionaryPath) = False Then Exit Sub
             ElseIf Result = DialogResult.No Then
                 System.IO.File.Copy(strTempPath, DictionaryPath, True)
             Else
