@@ -575,6 +575,7 @@ Public Class frmAskBeforeAdd
       End With
 
       objOverlap.ShowDialog()
+      objOverlap.Dispose()
 
     Catch ex As Exception
       
