@@ -437,7 +437,11 @@ Public Class frmFieldEditor
         Dim intCounter As Integer
         Dim objTableField As clsTableField
         Try
-            If lstAllValues.Items.Count = 0 Then Exit Sub
+            ' After saving an empty list, the baseline is empty as well.
+            If lstAllValues.Items.Count = 0 Then
+                aOriginalFieldArrayList.Clear()
+                Exit Sub
+            End If
             blnReactNow = False
             ' After a save, the baseline is set to the saved items so that FinalChangeCheck
             ' reports no change. It holds copies of the list-box objects, not the objects themselves.
