@@ -570,6 +570,7 @@ Public Class frmFieldEditor
                     If SaveTableFieldCollection(aInputArrayList, True, lblDefaultPath.Text) Then
                         Call InsertMessage("File saved at: " & lblDefaultPath.Text, False)
                         blnUserMadeChanges = False
+                        UpdatedChanges = True
                     End If
 
                 End If
