@@ -526,7 +526,7 @@ Partial Public Class frmFieldMatching
 
         Catch
             MessageBox.Show("Unable to open the database file as an Excel file." & vbNewLine & Err.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
+            Throw
         End Try
 
     End Sub
@@ -596,7 +596,7 @@ Partial Public Class frmFieldMatching
 
         Catch
             MessageBox.Show("Unable to open the database file as a text file." & vbNewLine & Err.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
+            Throw
         End Try
 
     End Sub
