@@ -468,7 +468,12 @@ Partial Public Class frmFieldMatching
         objConnection.Open()
 
         'STEP 1: Fill DataSet with both tables.
-        objData.Fill(objDataSet, "ExcelBadData")
+        Try
+            objData.Fill(objDataSet, "ExcelBadData")
+        Catch
+            objConnection.Close()
+            Throw
+        End Try
 
         'STEP 3: Create CommandBuilder to update data source of ExcelBadData
         'CommandBuilder sets up various InsertCommand, UpdateCommand, and DeleteCommand
