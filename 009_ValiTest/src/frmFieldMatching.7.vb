@@ -495,7 +495,8 @@ Partial Public Class frmFieldMatching
             intTempSeq = 0 ' just set the default value
             For i = 0 To intLastSeq
                 ' "Null" counts as empty. Under Option Compare Text, "null" or "NULL" match too.
-                If pnlText.Controls(i).Text = "" Or pnlText.Controls(i).Text = "Null" Then
+                ' Boxes hidden for lack of a template field are not used.
+                If pnlText.Controls(i).Visible AndAlso (pnlText.Controls(i).Text = "" Or pnlText.Controls(i).Text = "Null") Then
                     intTempSeq = i
                     Return intTempSeq
                 End If
