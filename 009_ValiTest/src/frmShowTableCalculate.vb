@@ -1290,7 +1290,9 @@ Public Class frmShowTableCalculate
     Private Sub txtFormular_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFormular.DragDrop
 
         SimpleCheckInput()
-        txtFormular.Text = txtFormular.Text & " [" & e.Data.GetData(DataFormats.Text).ToString & "]"
+        Dim strDropped As String = e.Data.GetData(DataFormats.Text).ToString
+        If Not (strDropped.StartsWith("[") AndAlso strDropped.EndsWith("]")) Then strDropped = "[" & strDropped & "]"
+        txtFormular.Text = txtFormular.Text & " " & strDropped
 
     End Sub
 
