@@ -470,6 +470,7 @@ Public Class frmActionCrossTab
         End If
 
         aWrite2AccessDB.ShowDialog()
+        aWrite2AccessDB.Dispose()
 
         ' Closs current form
 
