@@ -357,14 +357,14 @@ Partial Public Class frmGenericCrossTab
                     Else
                         objField.FieldDataType = CStr(drRow.Item("FieldDataType"))
 
-                        If drRow.Item("FieldDataFormat") Is Nothing Then
+                        If drRow.Item("FieldDataFormat") Is Nothing OrElse IsDBNull(drRow.Item("FieldDataFormat")) Then
                             'nothing
                         Else
                             objField.FieldDataFormat = CStr(drRow.Item("FieldDataFormat"))
                         End If
                     End If
 
-                    If drRow.Item("FieldCategory") Is Nothing Then
+                    If drRow.Item("FieldCategory") Is Nothing OrElse IsDBNull(drRow.Item("FieldCategory")) Then
                     Else
                         objField.FieldCategory = CStr(drRow.Item("FieldCategory"))
                     End If

@@ -133,4 +133,20 @@ Partial Public Class ValiTestTests
         Assert.Equal(New String() {"Benzene", "Toluene", "Xylene"}, astrParameters)
     End Sub
 
+    ''' <summary>
+    ''' Generic cross-tab (frmPreOpen's way on): the window lists the fields of the shipped data
+    ''' template, whose dates and numbers have no format.
+    ''' </summary>
+    <Fact>
+    Public Sub GenericCrossTabListsTheFieldsOfTheDataTemplate()
+        StartWatch()
+        Dim frm As New ValiTest.frmGenericCrossTab With {.SelectedRangeColumn = "A2:B4", .SelectedRangeRow = "C1:E1", .SelectedRangeData = "C2:E4", _
+            .AttributeTemplatePath = Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "OBVIRO", "OBVIRO_DATA.xml")}
+        frm.Show()
+        Application.DoEvents()
+        Assert.Empty(lstMessages)
+        Assert.Equal(19, Find(Of ListBox)(frm, "lstAllFields").Items.Count)
+        frm.Dispose()
+    End Sub
+
 End Class
