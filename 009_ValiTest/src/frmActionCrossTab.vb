@@ -502,11 +502,14 @@ Public Class frmActionCrossTab
             ' With no resolver, external DTDs and entities named in the XML file are not fetched.
             xmlFilePath.XmlResolver = Nothing
             xlSchema.Clear()
-            xlSchema.ReadXml(xmlFilePath)
+            Try
+                xlSchema.ReadXml(xmlFilePath)
+            Finally
+                xmlFilePath.Close()
+            End Try
             ' This is Nothing when the file has no FieldsValidValueList table. The next use then
             ' throws and the function returns False.
             xltblFieldsDefault = xlSchema.Tables("FieldsValidValueList")
-            xmlFilePath.Close()
             ' Clearing means the saved field list always describes only the current import and
             ' never accumulates.
             xltblFieldsDefault.Rows.Clear()
