@@ -38,9 +38,15 @@ Partial Public Class frmReport
             Dim strParamNameLib As String
 
 
-            ' With either list empty nothing is reset, so flags from an earlier run stay as they
-            ' were. The Finally block still turns the progress bar off.
+            ' With either list empty, the flags from an earlier run are cleared. The Finally block
+            ' still turns the progress bar off.
             If aParameterListFromDB.Count = 0 Or aParameterListFromLib.Count = 0 Then
+                For iDB = 0 To aParameterListFromDB.Count - 1
+                    aParameterListFromDB(iDB).QAFlag = False
+                Next
+                For iLib = 0 To aParameterListFromLib.Count - 1
+                    aParameterListFromLib(iLib).QAFlag = False
+                Next
                 Exit Sub
             End If
 
@@ -164,6 +170,9 @@ Partial Public Class frmReport
             Dim strCodeNamelib As String
 
             If aQualifierListFromDB.Count = 0 Or lstQualifierFromLib.Items.Count = 0 Then
+                For iDB = 0 To aQualifierListFromDB.Count - 1
+                    aQualifierListFromDB(iDB).FieldFlag = False
+                Next
                 Exit Sub
             End If
 
@@ -237,6 +246,9 @@ Partial Public Class frmReport
             Dim strCodeNamelib As String
 
             If aUnitListFromDB.Count = 0 Or lstUnitsFromLib.Items.Count = 0 Then
+                For iDB = 0 To aUnitListFromDB.Count - 1
+                    aUnitListFromDB(iDB).FieldFlag = False
+                Next
                 Exit Sub
             End If
             iDBCount = aUnitListFromDB.Count - 1
@@ -311,8 +323,14 @@ Partial Public Class frmReport
 
 
         ' This check sits outside the Try, so with an empty list the progress bar is not touched
-        ' and no message is logged.
+        ' and no message is logged; the flags from an earlier run are cleared.
         If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then
+            For iDB = 0 To aFieldValueVVLFromDB.Count - 1
+                aFieldValueVVLFromDB(iDB).FieldFlag = False
+            Next
+            For iLib = 0 To aFieldValueVVLFromLib.Count - 1
+                aFieldValueVVLFromLib(iLib).FieldFlag = False
+            Next
             Exit Sub
         End If
 

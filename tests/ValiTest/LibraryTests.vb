@@ -96,6 +96,23 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Parameter tab: once every parameter is deleted from the data, no library parameter stays matched.</summary>
+    <Fact>
+    Public Sub ReportUnmatchesTheLibraryWhenTheDataHasNoParameterLeft()
+        Dim strDB As String = NewDataset("Unmatch")
+        Dim strLibrary As String = Nothing
+        Dim frm As ValiTest.frmReport = NewReportWithLibrary(strDB, strLibrary, New EltaTix.clsParameter("Toluene", "108-88-3"))
+        Find(Of CheckBox)(frm, "chkAsk").Checked = False
+        For Each strName As String In {"Benzene", "Toluene"}
+            SelectOnly(Find(Of ListBox)(frm, "lstParameterFromDB"), strName)
+            CallPrivate(frm, "cmnuDeleteParameterFromDB_Click", Nothing, EventArgs.Empty)
+        Next
+        Assert.Equal(0L, Scalar(strDB, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal(" Matched (0)", Find(Of RadioButton)(frm, "optShowMP_Lib").Text)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
     ''' <summary>Library editor: the parameters shown, with their aliases, are exported to an Access library.</summary>
     <Fact>
     Public Sub LibraryEditorExportsToAnAccessLibrary()
