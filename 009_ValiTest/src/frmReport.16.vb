@@ -273,6 +273,7 @@ Partial Public Class frmReport
                 Me.rtfLog.Text = Me.rtfLog.Text & vbCrLf & " - Table was opened and changed manually."
                 InsertMessage(" - Table was opened and changed manually.", False)
             End If
+            frmFrmShowTable.Dispose()
 
         Catch ex As Exception
             InsertMessage(Err.Description, True)
@@ -381,6 +382,7 @@ Partial Public Class frmReport
                 Me.rtfLog.Text = Me.rtfLog.Text & vbCrLf & " - Table was opened and changed manually."
                 InsertMessage(" - Table was opened and changed manually.", False)
             End If
+            frmFrmShowTable.Dispose()
 
 
         Catch ex As Exception
@@ -453,6 +455,7 @@ Partial Public Class frmReport
                 InsertMessage(" - Table was opened and changed manually (opened with field - value : " & _
                     strFiledSelected & " - " & strFieldValueSelected & ").", False)
             End If
+            frmFrmShowTable.Dispose()
 
         Catch ex As Exception
             InsertMessage(Err.Description, True)
