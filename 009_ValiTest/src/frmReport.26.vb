@@ -51,10 +51,10 @@ Partial Public Class frmReport
          strNameFromDBOriginal = lstParameterFromDB.Items(lstParameterFromDB.SelectedIndex).ToString
 
 
-         ' The user is only asked when the current library selection is strictly between the first
-         ' and last item. With no selection, the first item or the last item selected, the search
-         ' starts at index 0 without asking.
-         If lstParameterFromLib.SelectedIndex > 0 _
+         ' The user is only asked when the current library selection is any item before the last
+         ' one. With no selection or the last item selected, the search starts at index 0
+         ' without asking.
+         If lstParameterFromLib.SelectedIndex >= 0 _
             And lstParameterFromLib.SelectedIndex < lstParameterFromLib.Items.Count - 1 Then
             strAnswer = MessageBox.Show("Start from top?", "Searching", MessageBoxButtons.YesNo, _
                                         MessageBoxIcon.Question)
@@ -84,8 +84,8 @@ Partial Public Class frmReport
          For intCtr1 = intCtrStart To lstParameterFromLib.Items.Count - 1
             strNameFromLibrary = lstParameterFromLib.Items(intCtr1).ParameterName.ToString.ToUpper
 
-            If InStr(strNameFromDB, strNameFromLibrary, CompareMethod.Text) > 0 _
-               Or InStr(strNameFromLibrary, strNameFromDB, CompareMethod.Text) > 0 Then
+            If strNameFromDB <> "" AndAlso (InStr(strNameFromDB, strNameFromLibrary, CompareMethod.Text) > 0 _
+               Or InStr(strNameFromLibrary, strNameFromDB, CompareMethod.Text) > 0) Then
                lstParameterFromLib.SelectedIndex = intCtr1
                Me.InsertMessage("Found possible matching item [" & strNameFromDBOriginal & _
             "] : [" & strNameFromLibrary & "]", False)
