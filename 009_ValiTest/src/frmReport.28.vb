@@ -484,8 +484,8 @@ Partial Public Class frmReport
         Try
             Dim ctlCurrentLable As Label = sender.SourceControl
             Dim strFilePath As String = ctlCurrentLable.Text.ToString
-            ' An empty label cancels the menu. Otherwise the menu opens, and Tag is updated only
-            ' when the file exists.
+            ' An empty label cancels the menu. Otherwise the menu opens, and Tag holds the path
+            ' when the file exists and is cleared when it is missing.
             If Len(strFilePath) = 0 Then
                 e.Cancel = True
                 Exit Sub
@@ -495,6 +495,8 @@ Partial Public Class frmReport
 
                 ctxLabelSimple.Tag = strFilePath
                 Exit Sub
+            Else
+                ctxLabelSimple.Tag = ""
             End If
 
         Catch ex As Exception
