@@ -32,8 +32,6 @@ Partial Public Class frmReport
             ' 7 flagged give All (10), Matched (7), Unmatched (3).
             intArrayRecordCount = aFieldValueVVLFromLib.Count
             lstFieldValueFromVVLLib.Items.Clear()
-            ' An empty list leaves the radio captions showing their previous counts.
-            If intArrayRecordCount = 0 Then Exit Sub
             intMatchedFlag = 0
 
             If optShowAllVVL_Lib.Checked = True Then
