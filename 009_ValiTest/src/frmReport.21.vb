@@ -378,7 +378,7 @@ Partial Public Class frmReport
                     objOleDbDataAdapter.Fill(objDataSet, "InvalidGroupedSampleDateByLocation")
                     int_blank_record_sql = objDataSet.Tables("InvalidGroupedSampleDateByLocation").Rows.Count
 
-                    If int_blank_record_sql > 1 Then
+                    If int_blank_record_sql > 0 Then
                         If blnGivenShowErr Then MessageBox.Show("Histogram: " & int_blank_record_sql & " record(s) returned without sample date, which is not showed for SampleLocation " & strGivenLocation, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         InsertMessage("Histogram: " & int_blank_record_sql & " record(s) returned without sample date, which is not showed for SampleLocation " & strGivenLocation, False)
                     End If
