@@ -164,9 +164,7 @@ Partial Public Class frmReport
 
 
                     lngBlankRecordForTheSelectedGroup = myOleDbDataSet.Tables("InvalidGroupedSampleDateByParameter").Rows.Count
-                    ' Reported only when two or more dateless rows are found. A single one is not
-                    ' reported.
-                    If lngBlankRecordForTheSelectedGroup > 1 Then
+                    If lngBlankRecordForTheSelectedGroup > 0 Then
                         If blnGivenShowErr = True Then
                             MessageBox.Show("Histogram: " & lngBlankRecordForTheSelectedGroup & " record(s) returned without sample date, which is not showed for SampleLocation " & strGivenParameter, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
