@@ -61,9 +61,9 @@ Partial Public Class frmReport
                         str_OB_SQL = " ORDER BY CONVERT(varchar, [" & strLogicField_SampleDate & "], 101) "
                     Case 3
                         'Oracle
-                        str_Fields_SQL = "SELECT ROUND([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
-                        str_GB_SQL = " GROUP BY ROUND([" & strLogicField_SampleDate & "]) "
-                        str_OB_SQL = " ORDER BY ROUND([" & strLogicField_SampleDate & "]) "
+                        str_Fields_SQL = "SELECT TRUNC([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
+                        str_GB_SQL = " GROUP BY TRUNC([" & strLogicField_SampleDate & "]) "
+                        str_OB_SQL = " ORDER BY TRUNC([" & strLogicField_SampleDate & "]) "
                     Case 0
                         'Access
                         str_Fields_SQL = "SELECT Format([" & strLogicField_SampleDate & "], 'yyyy/mm/dd') AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
@@ -277,9 +277,9 @@ Partial Public Class frmReport
                         str_OB_SQL = " ORDER BY CONVERT(varchar, [" & strLogicField_SampleDate & "], 101) "
                     Case 3
                         'Oracle
-                        str_Fields_SQL = "SELECT ROUND([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
-                        str_GB_SQL = " GROUP BY ROUND([" & strLogicField_SampleDate & "]) "
-                        str_OB_SQL = " ORDER BY ROUND([" & strLogicField_SampleDate & "]) "
+                        str_Fields_SQL = "SELECT TRUNC([" & strLogicField_SampleDate & "]) AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
+                        str_GB_SQL = " GROUP BY TRUNC([" & strLogicField_SampleDate & "]) "
+                        str_OB_SQL = " ORDER BY TRUNC([" & strLogicField_SampleDate & "]) "
                     Case Else
                         'Access
                         str_Fields_SQL = "SELECT Format([" & strLogicField_SampleDate & "], 'yyyy/mm/dd') AS Expr1, Count([" & strLogicField_SampleDate & "]) AS CountOfSampleDate "
