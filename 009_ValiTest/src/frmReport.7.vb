@@ -400,7 +400,7 @@ Partial Public Class frmReport
             ' The path is shown only after the whole load and refresh succeeded.
             lblVVL_Qualifier.Text = strGivenFilePath
         Catch ex As Exception
-
+            If objXmlTextReader IsNot Nothing Then objXmlTextReader.Close()
         End Try
     End Sub
 
