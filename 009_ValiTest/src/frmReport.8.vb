@@ -207,10 +207,10 @@ Partial Public Class frmReport
     End Sub
 
     Private Sub OpenFileAndRefreshUI_U(ByVal strGivenFilePath As String)
+        Dim xmlFile As XmlTextReader = Nothing
         Try
             Dim dsReadData As DataSet = New DataSet
             Dim dtTable As DataTable = New DataTable
-            Dim xmlFile As XmlTextReader
 
             xmlFile = New XmlTextReader(strGivenFilePath)
             ' Setting the resolver to Nothing stops the reader from fetching external DTDs or
@@ -258,6 +258,7 @@ Partial Public Class frmReport
             Me.lblVVL_Unit.Text = strGivenFilePath
 
         Catch ex As Exception
+            If xmlFile IsNot Nothing Then xmlFile.Close()
             MessageBox.Show("Open file failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
