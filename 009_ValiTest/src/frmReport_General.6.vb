@@ -105,9 +105,17 @@ Partial Public Class frmReport_General
         Dim intDBIndexMost As Integer                    'Large index of the DB list
         Dim intVVLIndexMost As Integer                   'Large index of the VVL List
 
-        ' When either list is empty the method returns before any flag is reset, so both lists
-        ' keep the flags from the previous run.
-        If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then Exit Sub
+        ' When either list is empty the flags from the previous run are cleared and the method
+        ' returns.
+        If aFieldValueVVLFromDB.Count = 0 Or aFieldValueVVLFromLib.Count = 0 Then
+            For intIndexOfFieldDB = 0 To aFieldValueVVLFromDB.Count - 1
+                aFieldValueVVLFromDB(intIndexOfFieldDB).FieldFlag = False
+            Next
+            For intIndexOfFieldLib = 0 To aFieldValueVVLFromLib.Count - 1
+                aFieldValueVVLFromLib(intIndexOfFieldLib).FieldFlag = False
+            Next
+            Exit Sub
+        End If
         intDBIndexMost = aFieldValueVVLFromDB.Count - 1
         intVVLIndexMost = aFieldValueVVLFromLib.Count - 1
         Try
