@@ -268,6 +268,7 @@ Partial Public Class frmPreView
 
             If MultipleExcelWorksheets Then
                 If TotalOtherPivot > 0 Then
+                    m_strTargetExcelPath = strGivenPath
                     Return ExportToMultipleWorkSheetsWithMutiplePivotFields_SoftRows(intNumberOfSheets)
 
                 Else

@@ -224,8 +224,8 @@ Partial Public Class frmPreView
 
     ''' <summary>
     ''' Follows the same layout as the single-field export but reads dtbAllMutipleFieldsData and
-    ''' turns the soft-return marker into line breaks inside cells. It neither saves nor closes the
-    ''' workbook.
+    ''' turns the soft-return marker into line breaks inside cells. It saves the workbook to the
+    ''' chosen file and leaves it open.
     ''' </summary>
     Private Function ExportToMultipleWorkSheetsWithMutiplePivotFields_SoftRows(ByVal intGivenTotalSheets As Integer) As Boolean
         'ExportToMultipleWorkSheetsWithMutiplePivotFields_SoftRows: 2010-6-21 this function, will export data that have more than one pivot fields and more than 2 data fields for so these data field values would be placed on the same row and separated with soft return with soft return flag as carrige returns inside the cell.
@@ -375,8 +375,8 @@ Partial Public Class frmPreView
                 End If
             Next
 
-            ' Nothing is saved here. The workbook is left open in a visible Excel window for the
-            ' user to save.
+            ' The workbook is saved to the chosen file, then left open in a visible Excel window.
+            objExcelBook.SaveAs(m_strTargetExcelPath)
             objExcelApp.Visible = True
             Return True
         Catch ex As Exception

@@ -507,18 +507,20 @@ Public Class RapidReportTests
     End Sub
 
     ''' <summary>
-    ''' More products than one sheet holds: the sheets are saved to the chosen file.
+    ''' More products than one sheet holds, in columns and in one cell: the sheets are saved to the
+    ''' chosen file.
     ''' </summary>
-    <Fact>
-    Public Sub WideMultiColumnExportIsSavedToTheChosenFile()
+    <Theory, InlineData(True), InlineData(False)>
+    Public Sub WideTwoFieldExportIsSavedToTheChosenFile(ByVal blnColumns As Boolean)
         Using objWatch As New DialogWatcher
-            Dim frmPreview As RapidReport.frmPreView = TwoFieldPreview("WideMultiColumn", objWatch, True)
-            Dim strXls As String = Path.Combine(s_strRoot, "WideMultiColumn.xls")
+            Dim frmPreview As RapidReport.frmPreView = TwoFieldPreview("WideTwoField" & blnColumns, objWatch, True)
+            Dim strXls As String = Path.Combine(s_strRoot, "WideTwoField" & blnColumns & ".xls")
+            CType(Ctl(frmPreview, "chkMutipleColumns"), CheckBox).Checked = blnColumns
             frmPreview.MultipleExcelWorksheets = True
             Assert.True(CBool(CallForm(frmPreview, "ExportToExcel", strXls)))
             Assert.Empty(objWatch.Messages)
             Assert.True(File.Exists(strXls))
-            Assert.Contains("North;10;1;", SheetText(strXls, "Sheet1"))
+            Assert.Contains(If(blnColumns, "North;10;1;", "North;10" & vbCrLf & "1;"), SheetText(strXls, "Sheet1"))
         End Using
     End Sub
 
