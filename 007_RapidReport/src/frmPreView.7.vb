@@ -462,6 +462,11 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If TheAppExcel IsNot Nothing Then
+                TheAppExcel.DisplayAlerts = False
+                TheAppExcel.Quit()
+                TheAppExcel = Nothing
+            End If
             Return False
         End Try
     End Function
