@@ -448,6 +448,11 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+                xlApp = Nothing
+            End If
             Return False
 
         End Try
@@ -597,6 +602,11 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+                xlApp = Nothing
+            End If
             Return False
 
         End Try
@@ -718,6 +728,11 @@ Partial Public Class frmPreView
 
         Catch ex As Exception
             MessageBox.Show("System Error: " & vbCrLf & vbCrLf & Err.Description, "Error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+                xlApp = Nothing
+            End If
             Return False
 
         End Try
