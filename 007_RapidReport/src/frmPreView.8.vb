@@ -218,6 +218,11 @@ Partial Public Class frmPreView
             ' The user has already been told here, so callers only need to act on the False
             ' result.
             MessageBox.Show("System Error: " & VB.vbCrLf & VB.vbCrLf & Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If objExcelApp IsNot Nothing Then
+                objExcelApp.DisplayAlerts = False
+                objExcelApp.Quit()
+                objExcelApp = Nothing
+            End If
             Return False
         End Try
     End Function
@@ -381,6 +386,11 @@ Partial Public Class frmPreView
             Return True
         Catch ex As Exception
             MessageBox.Show("System Error: " & VB.vbCrLf & VB.vbCrLf & Err.Description, "Error: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If objExcelApp IsNot Nothing Then
+                objExcelApp.DisplayAlerts = False
+                objExcelApp.Quit()
+                objExcelApp = Nothing
+            End If
             Return False
         End Try
     End Function
