@@ -1002,6 +1002,8 @@ Public Class frmSetupRow_Step1
         End Try
     End Sub
     Private Sub lstRowHeaders_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstRowHeadings.DoubleClick
+        If lstRowHeadings.SelectedIndex = -1 Then Exit Sub
+
         RemoveField()
         RefreshGrid()
     End Sub
