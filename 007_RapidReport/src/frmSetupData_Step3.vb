@@ -723,6 +723,7 @@ Public Class frmSetupData_Step3
         End If
         If e.KeyCode = Keys.Delete Then
             RemoveField(2)
+            RefreshGridStep3()
         End If
     End Sub
 
@@ -733,6 +734,7 @@ Public Class frmSetupData_Step3
 
     Private Sub lstOtherPivotData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstOtherPivotData.DoubleClick
         RemoveField(2)
+        RefreshGridStep3()
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
