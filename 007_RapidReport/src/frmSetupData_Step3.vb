@@ -728,11 +728,13 @@ Public Class frmSetupData_Step3
     End Sub
 
     Private Sub lstPivotData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstPivotData.DoubleClick
+        If lstPivotData.Items.Count = 0 Then Exit Sub
         RemoveField(1)
         RefreshGridStep3()
     End Sub
 
     Private Sub lstOtherPivotData_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstOtherPivotData.DoubleClick
+        If lstOtherPivotData.SelectedIndex = -1 Then Exit Sub
         RemoveField(2)
         RefreshGridStep3()
     End Sub
