@@ -582,8 +582,14 @@ Public Class clsValidValueList
             If CInt(m_strFieldDataFormat) < CInt(objTemp.FieldDataFormat) Then
                 Return True
             End If
+            If CInt(m_strFieldDataFormat) > CInt(objTemp.FieldDataFormat) Then
+                Return False
+            End If
             If CInt(m_strValidValue) < CInt(objTemp.FieldValidValue) Then
                 Return True
+            End If
+            If CInt(m_strValidValue) > CInt(objTemp.FieldValidValue) Then
+                Return False
             End If
             If CInt(m_strDescription) < CInt(objTemp.FieldDescription) Then
                 Return True
