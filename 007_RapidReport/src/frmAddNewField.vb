@@ -469,6 +469,8 @@ Public Class frmAddNewField
             Catch ex As Exception
                 MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "System error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
+            Finally
+                If Not xmlRdr Is Nothing Then xmlRdr.Close()
             End Try
 
             ' Start writing
