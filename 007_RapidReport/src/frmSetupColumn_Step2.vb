@@ -262,12 +262,13 @@ Public Class frmSetupColumn_Step2
             'A DataSet represent ONLY our control table
             Dim dstTemplate As New DataSet
 
-            Dim myReader = New Xml.XmlTextReader(g_strDummyTableTemplatePath)
+            Using myReader = New Xml.XmlTextReader(g_strDummyTableTemplatePath)
             myReader.XmlResolver = Nothing
             dstTemplate.Clear()
             dstTemplate.ReadXml(myReader)
             dtbFieldValidValueStep2 = dstTemplate.Tables("DummyTable")
             myReader.Close()
+            End Using
 
             'Start formating the grid
             Dim tsDefault As New DataGridTableStyle
@@ -493,12 +494,13 @@ Public Class frmSetupColumn_Step2
 
             'From now on, we will be working on the destination file
             Try
-                Dim myReader = New Xml.XmlTextReader(g_strValidValueTemplatePath)
+                Using myReader = New Xml.XmlTextReader(g_strValidValueTemplatePath)
                 myReader.XmlResolver = Nothing
                 dstTemplate.Clear()
                 dstTemplate.ReadXml(myReader)
                 dtbTemplate = dstTemplate.Tables("FieldsValidValueList")
                 myReader.Close()
+                End Using
             Catch ex As Exception
                 MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, "System error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
