@@ -251,7 +251,11 @@ Public Class frmSetupData_Step3
             'Clear the dataset to remove, if existed
             dsFieldValidValue = New System.Data.DataSet
             dsFieldValidValue.Clear()
-            dsFieldValidValue.ReadXml(XmlReader1)
+            Try
+                dsFieldValidValue.ReadXml(XmlReader1)
+            Finally
+                XmlReader1.Close()
+            End Try
             dtbFieldValidValueStep3 = dsFieldValidValue.Tables.Item("DummyTable")
             XmlReader1.Close()
 
@@ -472,7 +476,11 @@ Public Class frmSetupData_Step3
                 XmlTextReader1 = New Xml.XmlTextReader(g_strValidValueTemplatePath)
                 XmlTextReader1.XmlResolver = Nothing
                 dsChecklist.Clear()
-                dsChecklist.ReadXml(XmlTextReader1)
+                Try
+                    dsChecklist.ReadXml(XmlTextReader1)
+                Finally
+                    XmlTextReader1.Close()
+                End Try
                 dtbCurrent = dsChecklist.Tables.Item("FieldsValidValueList")
                 XmlTextReader1.Close()
             Catch excError As Exception
