@@ -143,7 +143,11 @@ Public Class frmSetupRow_Step1
             ' With no resolver, the XML reader does not fetch external DTDs or entities.
             xmlReaderDummyTable.XmlResolver = Nothing
             dstDummyTable.Clear()
-            dstDummyTable.ReadXml(xmlReaderDummyTable)
+            Try
+                dstDummyTable.ReadXml(xmlReaderDummyTable)
+            Finally
+                xmlReaderDummyTable.Close()
+            End Try
             ' From here the class-level dtbFieldValidValue is the sample table that RefreshGrid
             ' writes into, so RefreshGrid depends on this having run first.
             dtbFieldValidValue = dstDummyTable.Tables("DummyTable")
@@ -586,7 +590,11 @@ Public Class frmSetupRow_Step1
                 Dim xmlReader1 As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(g_strValidValueTemplatePath)
                 xmlReader1.XmlResolver = Nothing
                 ds.Clear()
-                ds.ReadXml(xmlReader1)
+                Try
+                    ds.ReadXml(xmlReader1)
+                Finally
+                    xmlReader1.Close()
+                End Try
                 dtbFieldValidValue = ds.Tables("FieldsValidValueList")
                 xmlReader1.Close()
             Catch ex As Exception
