@@ -880,8 +880,9 @@ Public Class frmFormatting
                 dstTempHolder_OLD = New DataSet
                 dtbValidValue = New DataTable
 
+                Dim xr As XmlTextReader = Nothing
                 Try
-                    Dim xr As XmlTextReader = New XmlTextReader(g_strStep3Path)
+                    xr = New XmlTextReader(g_strStep3Path)
                     xr.XmlResolver = Nothing
                     ' Loads the XML file
                     dstTempHolder_OLD.Clear()
@@ -890,6 +891,7 @@ Public Class frmFormatting
                     dtbValidValue = dstTempHolder_OLD.Tables("FieldsValidValueList")
                     xr.Close()
                 Catch ex As Exception
+                    If Not xr Is Nothing Then xr.Close()
                     MessageBox.Show("XML file handler failed." & vbCrLf & Err.Description, _
                         "System error: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False
