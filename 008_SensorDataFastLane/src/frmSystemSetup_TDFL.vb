@@ -250,6 +250,7 @@ Public Class frmSystemSetup_TDFL
         strMsgTotal = ""
         Dim bNeedRestart As Boolean
         bNeedRestart = False
+        Dim blnDownloadFailed As Boolean = False
         Try
             If Not System.IO.File.Exists(strLocalVersionPath) Then
                 If CreateEmptyVersionFile() Then
@@ -280,16 +281,14 @@ Public Class frmSystemSetup_TDFL
                 If blnUpdate_Template Then
                     strWebFileAddress = c_strWebUpdateUrl & "Templates/template.zip"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\template.mdb"
-                    If File.Exists(strLocalFilePath) Then
-                        File.Delete(strLocalFilePath)
-                    End If
-                    If DownloadFromUrl(strWebFileAddress, strLocalFilePath) Then
+                    If DownloadReplacing(strWebFileAddress, strLocalFilePath) Then
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The internal database template has been updated to the latest edition."
                         Else
                             strMsgTotal += vbCrLf & "The internal database template has been updated to the latest edition."
                         End If
                     Else
+                        blnDownloadFailed = True
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The internal database template failed to update to the latest edition."
                         Else
@@ -303,16 +302,14 @@ Public Class frmSystemSetup_TDFL
                 If blnUpdate_HelpFile Then
                     strWebFileAddress = c_strWebUpdateUrl & "SensorFastLane/help.chm"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Help\help.chm"
-                    If File.Exists(strLocalFilePath) Then
-                        File.Delete(strLocalFilePath)
-                    End If
-                    If DownloadFromUrl(strWebFileAddress, strLocalFilePath) Then
+                    If DownloadReplacing(strWebFileAddress, strLocalFilePath) Then
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The help file has been updated to the latest edition."
                         Else
                             strMsgTotal += vbCrLf & "The help file has been updated to the latest edition."
                         End If
                     Else
+                        blnDownloadFailed = True
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The help file failed to update to the latest edition."
                         Else
@@ -326,16 +323,14 @@ Public Class frmSystemSetup_TDFL
                 If blnUpdate_Updater Then
                     strWebFileAddress = c_strWebUpdateUrl & "SensorFastLane/Updates.exe"
                     strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\Updates.exe"
-                    If File.Exists(strLocalFilePath) Then
-                        File.Delete(strLocalFilePath)
-                    End If
-                    If DownloadFromUrl(strWebFileAddress, strLocalFilePath) Then
+                    If DownloadReplacing(strWebFileAddress, strLocalFilePath) Then
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The online updates executable file has been updated to the latest edition."
                         Else
                             strMsgTotal += vbCrLf & "The online updates executable file has been updated to the latest edition."
                         End If
                     Else
+                        blnDownloadFailed = True
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "The online updates executable file failed to update to the latest edition."
                         Else
@@ -360,6 +355,7 @@ Public Class frmSystemSetup_TDFL
                             strMsgTotal += vbCrLf & "The latest edition of Sensor Data Fast Lane has been downloaded, please click OK to start the self-update."
                         End If
                     Else
+                        blnDownloadFailed = True
                         If Len(strMsgTotal) = 0 Then
                             strMsgTotal = "Sensor Data Fast Lane failed to update to the latest edition."
                         Else
@@ -374,7 +370,7 @@ Public Class frmSystemSetup_TDFL
                     MessageBox.Show(strMsgTotal)
                 End If
                 strLocalFilePath = Path.GetDirectoryName(Application.ExecutablePath) & "\System\WebRealFlow.version"
-                System.IO.File.Copy(strLocalFilePath, strLocalVersionPath, True)
+                If bNeedRestart Or Not blnDownloadFailed Then System.IO.File.Copy(strLocalFilePath, strLocalVersionPath, True)
                 File.Delete(strLocalFilePath)
                 ProgressBar1.Value = 6
                 ProgressBar1.PerformStep()
@@ -406,6 +402,30 @@ Public Class frmSystemSetup_TDFL
             Exit Sub
         End Try
     End Sub
+
+    'Downloads over an existing file, keeping the existing one aside until the download succeeds
+    Private Function DownloadReplacing(ByVal strUrl As String, ByVal strFile As String) As Boolean
+        Dim strBackup As String = strFile & ".bak"
+        Dim blnDone As Boolean = False
+        If File.Exists(strBackup) Then File.Delete(strBackup)
+        If File.Exists(strFile) Then File.Move(strFile, strBackup)
+        Try
+            blnDone = DownloadFromUrl(strUrl, strFile)
+        Finally
+            If blnDone = False AndAlso File.Exists(strBackup) Then
+                If File.Exists(strFile) Then File.Delete(strFile)
+                File.Move(strBackup, strFile)
+            End If
+        End Try
+        If blnDone AndAlso File.Exists(strBackup) Then
+            Try
+                File.Delete(strBackup)
+            Catch ex As Exception
+                'Still in use; it is removed on a later run
+            End Try
+        End If
+        Return blnDone
+    End Function
 #End Region
     Private Sub chkSaveCopies_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveCopies.CheckedChanged
         g_blnSaveCopyOfEachFile = chkSaveCopies.Checked
