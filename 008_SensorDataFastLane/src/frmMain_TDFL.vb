@@ -1183,10 +1183,14 @@ Public Class frmMain_TDFL
             ' Worksheet names end in "$", or in "$'" when Jet quotes them. These are reduced to
             ' the bare sheet name so the query below can wrap it again as [name$]. Names
             ' containing "$Print_" are left as they are.
-            If (Microsoft.VisualBasic.Mid(strSheetname, Len(strSheetname), 1) = "$" Or Microsoft.VisualBasic.Mid(strSheetname, Len(strSheetname) - 1, 1) = "$") _
+            If (strSheetname.EndsWith("$") OrElse (Len(strSheetname) >= 2 AndAlso Microsoft.VisualBasic.Mid(strSheetname, Len(strSheetname) - 1, 1) = "$")) _
                             AndAlso InStr(strSheetname, "$Print_", vbTextCompare) = 0 Then
 
-                strSheetname = strSheetname.Replace("$", "")
+                If strSheetname.EndsWith("$") Then
+                    strSheetname = strSheetname.Remove(strSheetname.Length - 1)
+                Else
+                    strSheetname = strSheetname.Remove(strSheetname.Length - 2, 1)
+                End If
                 If InStr(strSheetname, "'", vbTextCompare) = 1 Then
                     strSheetname = Microsoft.VisualBasic.Mid(strSheetname, 2)
                 End If
