@@ -41,9 +41,14 @@ Partial Public Class frmLibraryParameter
             Dim intCurrentSelectedIndex As Integer = -1
             Dim strSelectedObjName As String = ""
             intTotal = aParameterWorkingOn.Count
-            ' An empty working group leaves the list, its selection and the option captions
-            ' exactly as they were, because the exit happens before anything is cleared.
-            If intTotal = 0 Then Exit Sub
+            ' With an empty working group the list is cleared and every count caption shows zero.
+            If intTotal = 0 Then
+                lstWorkingOn.Items.Clear()
+                Me.optShowAllP_DB.Text = " All (0)"
+                Me.optShowMP_DB.Text = " Matched (0)"
+                Me.optShowUMP_DB.Text = " Unmatched (0)"
+                Exit Sub
+            End If
             Me.SuspendLayout()
             intCurrentSelectedIndex = -1
             strSelectedObjName = ""
@@ -125,7 +130,13 @@ Partial Public Class frmLibraryParameter
             Dim intCurrentSelectedIndex As Integer = -1
             Dim strSelectedObjName As String = ""
             intTotal = aParameterSource.Count
-            If intTotal = 0 Then Exit Sub
+            If intTotal = 0 Then
+                lstSource.Items.Clear()
+                Me.optShowALLP_Lib.Text = " All (0)"
+                Me.optShowMP_Lib.Text = " Matched (0)"
+                Me.optShowUMP_Lib.Text = " Unmatched (0)"
+                Exit Sub
+            End If
             Me.SuspendLayout()
             intCurrentSelectedIndex = -1
             strSelectedObjName = ""
