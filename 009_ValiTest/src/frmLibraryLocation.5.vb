@@ -111,6 +111,7 @@ Partial Public Class frmLibraryLocation
 				Do Until Mid(strInput, 1, 1) <> " "
 					strInput = Mid(strInput, 2)
 				Loop
+				If Len(strInput) = 0 Then Exit Sub
 				Do Until Mid(strInput, Len(strInput)) <> " "
 					strInput = Mid(strInput, 1, Len(strInput) - 1)
 				Loop
