@@ -377,11 +377,14 @@ Partial Public Class frmLibraryParameter
                                 frmConfirm.ShowDialog()
                                 eResponse = frmConfirm.UserConfirmedAction
                                 blnDialogShown = frmConfirm.AskAgain
+                                frmConfirm.Dispose()
                             End If
 
                             If eResponse = DialogResult.Cancel Then
                                 ' Exit Sub still runs the Finally block, so layout resumes. Items
-                                ' inserted before the Cancel stay in aParameterWorkingOn.
+                                ' inserted before the Cancel stay in aParameterWorkingOn and the
+                                ' list is refreshed.
+                                If iTotalDBs > 0 Then WhenWorkingOnGroupChanged()
                                 Exit Sub
                             End If
 
