@@ -124,6 +124,7 @@ Public Class frmOpenSQLAndSelectTable
             If Len(SQLConnection) = 0 Then
                 SelectedTableName = ""
                 Me.Close()
+                Exit Sub
             End If
             For i = 0 To aFieldsNameReadFromInputFile.Count - 1
                 strItem = aFieldsNameReadFromInputFile.Item(i).ToString
@@ -162,6 +163,7 @@ Public Class frmOpenSQLAndSelectTable
             If Len(SQLConnection) = 0 Then
                 SelectedTableName = ""
                 Me.Close()
+                Exit Sub
             End If
             cnnJoin = New OleDbConnection(SQLConnection)
             cnnJoin.Open()
