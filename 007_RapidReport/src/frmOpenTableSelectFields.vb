@@ -297,6 +297,7 @@ Public Class frmOpenTableSelectFields
             cnnDb.Close()
             Return True
         Catch ex As Exception
+            cnnDb.Close()
             MessageBox.Show(Err.Description & vbCrLf & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
