@@ -144,6 +144,7 @@ Public Class frmAboutValiTest
                 m_Str_DowloadFileVersionFileName = gValiTestConst.WebUrl_DownloadSite & "Templates/template.zip"
                 m_Str_LocalDowloadFileVersionFileName = g_strApplPath & "\Templates\template.mdb"
                 If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName) Then
+                    System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName & ".bak", True)
                     System.IO.File.Delete(m_Str_LocalDowloadFileVersionFileName)
                 End If
                 If DownloadFromUrl(m_Str_DowloadFileVersionFileName, m_Str_LocalDowloadFileVersionFileName) Then
@@ -153,6 +154,7 @@ Public Class frmAboutValiTest
                         m_Str_DowloadFileName = m_Str_DowloadFileName & vbCrLf & "The internal database template has been updated to the latest edition."
                     End If
                 Else
+                    If System.IO.File.Exists(m_Str_LocalDowloadFileVersionFileName & ".bak") Then System.IO.File.Copy(m_Str_LocalDowloadFileVersionFileName & ".bak", m_Str_LocalDowloadFileVersionFileName, True)
                     If Len(m_Str_DowloadFileName) = 0 Then
                         m_Str_DowloadFileName = "The internal database template failed to update to the latest edition."
                     Else
