@@ -1548,6 +1548,9 @@ Public Class frmMain_TDFL
         ' Excel versions below 9.0 are refused before any file is touched.
         If (xl.Version < 9.0) Then
             MessageBox.Show("Excel.Version = " & xl.Version, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            NAR(objWorkbooks)
+            xl.Quit()
+            NAR(xl)
             Return False
         End If
 
