@@ -203,10 +203,10 @@ Partial Public Class frmGroupEditorParameter
             If WorkingOnGroupHasBeenChanged = True Then
                 intResponse1 = MessageBox.Show("Do you want to save the change?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If intResponse1 = DialogResult.Yes Then
-                    ' A failed save still lets the form close. Only Cancel keeps it open.
+                    ' A failed save keeps the form open, as Cancel does.
                     If SaveWorkingOnGroup() = False Then
                         MessageBox.Show("Save parameter list change failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        eventArgs.Cancel = False
+                        eventArgs.Cancel = True
                     End If
                 End If
                 If intResponse1 = DialogResult.No Then
