@@ -194,12 +194,12 @@ Partial Public Class frmGroupEditorLocation
             If WorkingOnGroupHasBeenChanged Then
                 Dim dlgResult As DialogResult = MessageBox.Show("Do you want to save the change?", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 If dlgResult = DialogResult.Yes Then
-                    ' A failed save still lets the form close; only Cancel keeps it open. Any
-                    ' exception here is swallowed and the close goes ahead.
+                    ' A failed save keeps the form open, as Cancel does. Any exception here is
+                    ' swallowed and the close goes ahead.
                     If SaveWorkingOnGroup() Then
                     Else
                         MessageBox.Show("Save Location list change failed.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        e.Cancel = False
+                        e.Cancel = True
                     End If
                 End If
                 If dlgResult = DialogResult.No Then
