@@ -99,10 +99,12 @@ Partial Public Class frmGroupEditorLocation
         Try
             intTotalCount = aLocationWorkingOn.Count
 
-            ' With an empty group the list is cleared and the option labels keep their previous
-            ' counts.
+            ' With an empty group the list is cleared and every option label shows zero.
             If aLocationWorkingOn.Count = 0 Then
                 lstWorkingOn.Items.Clear()
+                optShowAllL_DB.Text = " All (0)"
+                optShowML_DB.Text = " Matched (0)"
+                optShowUML_DB.Text = " Unmatched (0)"
                 Exit Sub
             End If
 
@@ -173,6 +175,9 @@ Partial Public Class frmGroupEditorLocation
 
             If intTotalCount = 0 Then
                 lstSource.Items.Clear()
+                optShowAllL_Lib.Text = " All (0)"
+                optShowML_Lib.Text = " Matched (0)"
+                optShowUML_Lib.Text = " Unmatched (0)"
                 Exit Sub
             End If
 
