@@ -146,6 +146,9 @@ Partial Public Class frmGroupEditorParameter
             If aParameterWorkingOn.Count = 0 Then
 
                 Me.lstWorkingOn.Items.Clear()
+                Me.optShowAllP_DB.Text = " All (0)"
+                Me.optShowMP_DB.Text = " Matched (0)"
+                Me.optShowUMP_DB.Text = " Unmatched (0)"
                 Exit Sub
 
             End If
@@ -249,6 +252,9 @@ Partial Public Class frmGroupEditorParameter
 
             If p1 = 0 Then
                 Me.lstSource.Items.Clear()
+                Me.optShowAllP_Lib.Text = " All (0)"
+                Me.optShowMP_Lib.Text = " Matched (0)"
+                Me.optShowUMP_Lib.Text = " Unmatched (0)"
                 Exit Sub
             End If
 
