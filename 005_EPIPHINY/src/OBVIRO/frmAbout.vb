@@ -277,6 +277,7 @@ Public Class frmAbout
             If blnSystemWebTemplateNeedUpdate = True Then
                 strDownloadURL = gObviroConst.WebUrl_DownloadSite + "Templates/template.zip"
                 strFileName = g_strApplPath + "\Templates\template.mdb"
+                If System.IO.File.Exists(strFileName) Then System.IO.File.Copy(strFileName, strFileName + ".bak", True)
                 If System.IO.File.Exists(strFileName) Then System.IO.File.Delete(strFileName)
                 If DownloadFromUrl(strDownloadURL, strFileName) = True Then
                     If (Len(strOutPut) = 0) Then
@@ -290,6 +291,7 @@ Public Class frmAbout
                     objLogItem.LogEvent = "Internal Access MDB Template was updated."
                     InsertLogItem(objLogItem)
                 Else
+                    If System.IO.File.Exists(strFileName + ".bak") Then System.IO.File.Copy(strFileName + ".bak", strFileName, True)
                     If (Len(strOutPut) = 0) Then
                         strOutPut = "The internal database template failed to update to the latest edition."
                     Else
@@ -302,6 +304,7 @@ Public Class frmAbout
             If blnSystemHelpFileNeedUpdate = True Then
                 strDownloadURL = gObviroConst.WebUrl_DownloadSite + "OBVIRO/help.chm"
                 strFileName = g_strApplPath + "\Help\help.chm"
+                If System.IO.File.Exists(strFileName) Then System.IO.File.Copy(strFileName, strFileName + ".bak", True)
                 If System.IO.File.Exists(strFileName) Then System.IO.File.Delete(strFileName)
                 If DownloadFromUrl(strDownloadURL, strFileName) = True Then
                     If (Len(strOutPut) = 0) Then
@@ -315,6 +318,7 @@ Public Class frmAbout
                     objLogItem.LogEvent = "Help file was updated."
                     InsertLogItem(objLogItem)
                 Else
+                    If System.IO.File.Exists(strFileName + ".bak") Then System.IO.File.Copy(strFileName + ".bak", strFileName, True)
                     If (Len(strOutPut) = 0) Then
                         strOutPut = "The help file failed to update to the latest edition."
                     Else
@@ -357,6 +361,7 @@ Public Class frmAbout
 
                 strDownloadURL = gObviroConst.WebUrl_DownloadSite + "OBVIRO/Updates.exe"
                 strFileName = g_strApplPath + "\Updates.exe"
+                If System.IO.File.Exists(strFileName) Then System.IO.File.Copy(strFileName, strFileName + ".bak", True)
                 If System.IO.File.Exists(strFileName) Then System.IO.File.Delete(strFileName)
                 If DownloadFromUrl(strDownloadURL, strFileName) = True Then
                     If (Len(strOutPut) = 0) Then
@@ -370,6 +375,7 @@ Public Class frmAbout
                     objLogItem.LogEvent = "Self-Updates Program was updated."
                     InsertLogItem(objLogItem)
                 Else
+                    If System.IO.File.Exists(strFileName + ".bak") Then System.IO.File.Copy(strFileName + ".bak", strFileName, True)
                     If (Len(strOutPut) = 0) Then
                         strOutPut = "The online updates executable file failed to update to the latest edition."
                     Else
@@ -392,6 +398,7 @@ Public Class frmAbout
                     End If
                 Next
 
+                If System.IO.File.Exists(strFileName) Then System.IO.File.Copy(strFileName, strFileName + ".bak", True)
                 If System.IO.File.Exists(strFileName) Then System.IO.File.Delete(strFileName)
                 If DownloadFromUrl(strDownloadURL, strFileName) = True Then
                     If (Len(strOutPut) = 0) Then
@@ -405,6 +412,7 @@ Public Class frmAbout
                     objLogItem.LogEvent = "TalneLio.exe was about to be updated."
                     InsertLogItem(objLogItem)
                 Else
+                    If System.IO.File.Exists(strFileName + ".bak") Then System.IO.File.Copy(strFileName + ".bak", strFileName, True)
                     If (Len(strOutPut) = 0) Then
                         strOutPut = "TalneLio failed to update to the latest edition."
                     Else
@@ -601,6 +609,7 @@ Public Class frmAbout
                 objShell.StartInfo.Arguments = strVersionFile
                 objShell.StartInfo.WindowStyle = Diagnostics.ProcessWindowStyle.Normal
                 objShell.Start()
+                objShell.Dispose()
             End If
 
             ProgressBar1.Value = 12
