@@ -250,8 +250,8 @@ continueVVLReading:
 
     ''' <summary>
     ''' Fills the working list box by the chosen filter. The matched count covers all entries in
-    ''' every mode, so all three captions show full totals. On an empty list the box is cleared, but
-    ''' the captions keep their earlier counts.
+    ''' every mode, so all three captions show full totals. On an empty list the box is cleared and
+    ''' the captions show zero.
     ''' </summary>
     Private Sub ShowVVLsFromDB()
         '******************************************************************************************
@@ -265,9 +265,6 @@ continueVVLReading:
         Try
             intTotalEntries = aFieldValueVVLFromDB.Count
             lstAllValuesWorkingOn.Items.Clear()
-            If intTotalEntries = 0 Then
-                Exit Sub
-            End If
 
             intMatchedEntry = 0
 
@@ -333,9 +330,6 @@ continueVVLReading:
         Try
             intTotalEntries = aFieldValueVVLFromLib.Count
             lstFieldValueFromVVLLib.Items.Clear()
-            If intTotalEntries = 0 Then
-                Exit Sub
-            End If
 
             intMatchedEntry = 0
 
