@@ -135,9 +135,6 @@ Partial Public Class frmReport
     Private Sub cmnuDeleteSampleDateFromDB_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuDeleteSampleDateFromDB.Click
         Dim strSQL As String, strSQLMul As String
         Dim strDateInWhere As String, astrSelectedToString As String, strDateInWhereB As String, strSelectedItem As String
-        Dim strSampleDateIn_DateTime As String, strSampleDateInFirstItemB_DateTime As String, strSampleDateInLastItem_DateTime As String
-        Dim strSampleDateInLastItemB_DateTime As String
-        Dim intFirstNotNullDate As Integer
 
         If lstSampleDateFromDB.SelectedIndex = -1 Then Exit Sub
         ResetLogicField()
@@ -172,24 +169,11 @@ Partial Public Class frmReport
                 End If
             Else
                 'Handle Null item in Listbox 
-                intFirstNotNullDate = lstSampleDateFromDB.SelectedItems.Count
-                strSelectedItem = ""
                 For i As Integer = 0 To lstSampleDateFromDB.SelectedItems.Count - 1
                     strSelectedItem = lstSampleDateFromDB.SelectedItems(i).ToString
                     If Len(strSelectedItem) = 0 Then
                         strSQLMul = " OR (" & strLogicField_SampleDate & " Is Null)"
                     Else
-                        intFirstNotNullDate = Math.Min(intFirstNotNullDate, i)
-                    End If
-                Next
-
-                strSampleDateIn_DateTime = CDate(lstSampleDateFromDB.SelectedItems(intFirstNotNullDate).ToString)
-                strSampleDateInFirstItemB_DateTime = CDate(lstSampleDateFromDB.SelectedItems(intFirstNotNullDate).ToString).AddDays(-1).ToShortDateString()
-                strSampleDateInLastItem_DateTime = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString)
-                strSampleDateInLastItemB_DateTime = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString).AddDays(1).ToShortDateString()
-                For i As Integer = 0 To lstSampleDateFromDB.SelectedItems.Count - 1
-                    strSelectedItem = lstSampleDateFromDB.SelectedItems(i).ToString
-                    If Len(strSelectedItem) > 0 Then
                         If Len(strSQL) > 0 Then strSQL = strSQL & " OR "
                         If optShowDateOnly.Checked Then
                             strSQL = strSQL & "(" & strLogicField_SampleDate & " >= #" & CDate(strSelectedItem).ToShortDateString() & _
