@@ -66,7 +66,7 @@ Partial Public Class frmReport
             Dim strFolder As String = System.IO.Path.GetDirectoryName(ctxLabel.Tag.ToString)
             System.Diagnostics.Process.Start(strFolder)
         Catch myErr As Exception
-
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public Class frmReport
                     ' delimiters.
                     strStartDate = CDate(lstSampleDateFromDB.SelectedItems(myIndex).ToString) 'need to find the first date
                     strEndDate = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString) 'last date
-                    strWhere = " WHERE " & strLogicField_SampleDate & " >= #" & strStartDate & "# AND " & strLogicField_SampleDate & " <= #" & strEndDate & "#"
+                    strWhere = " WHERE [" & strLogicField_SampleDate & "] >= #" & strStartDate & "# AND [" & strLogicField_SampleDate & "] <= #" & strEndDate & "#"
                 End If
 
                 ' blnUseEntireColumn only gates the second Yes/No prompt. Clearing it here skips
@@ -283,7 +283,7 @@ Partial Public Class frmReport
                     ' for the start, and the last selected item is the end.
                     strStartDate = CDate(lstSampleDateFromDB.SelectedItems(myIndex).ToString) 'need to find the first date
                     strEndDate = CDate(lstSampleDateFromDB.SelectedItems(lstSampleDateFromDB.SelectedItems.Count - 1).ToString) 'last date
-                    strWhere = " WHERE " & strLogicField_SampleDate & " >= #" & strStartDate & "# AND " & strLogicField_SampleDate & " <= #" & strEndDate & "#"
+                    strWhere = " WHERE [" & strLogicField_SampleDate & "] >= #" & strStartDate & "# AND [" & strLogicField_SampleDate & "] <= #" & strEndDate & "#"
                 End If
 
                 ' As in the day version, Yes skips the extra prompt while blnUseSelect stays
@@ -439,7 +439,7 @@ Partial Public Class frmReport
         Try
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
-            frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
+            frmA.UserSelectedFieldName_Pre = strLogicField_Location
             frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(2)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
@@ -465,7 +465,7 @@ Partial Public Class frmReport
         Try
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
-            frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
+            frmA.UserSelectedFieldName_Pre = strLogicField_Parameter
             frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(3)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
@@ -495,7 +495,7 @@ Partial Public Class frmReport
         Try
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
-            frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
+            frmA.UserSelectedFieldName_Pre = strLogicField_CAS
             frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(7)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
@@ -523,7 +523,7 @@ Partial Public Class frmReport
         Try
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
-            frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
+            frmA.UserSelectedFieldName_Pre = strLogicField_Unit
             frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(6)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
@@ -552,7 +552,7 @@ Partial Public Class frmReport
         Try
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
-            frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
+            frmA.UserSelectedFieldName_Pre = strLogicField_Medium
             frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(5)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()

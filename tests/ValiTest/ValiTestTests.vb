@@ -254,6 +254,68 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Reassigning a logic field: the dialog starts on the field that logic field reads now.</summary>
+    <Fact>
+    Public Sub ReportOffersTheFieldInUseWhenALogicFieldIsReassigned()
+        Dim strDB As String = NewDataset("Fields")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
+        Dim strOffered As String = Nothing
+        actOnForm = Function(f As Form)
+                        If Not TypeOf f Is ValiTest.frmAskAboutField OrElse Not f.Visible OrElse strOffered IsNot Nothing Then Return False
+                        strOffered = Convert.ToString(Find(Of ComboBox)(f, "cboFieldCollections").SelectedItem)
+                        f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnCancel").PerformClick))
+                        Return True
+                    End Function
+        For Each astrCase As String() In {({"SampleLocation", "SampleLocation"}), ({"Parameter", "Parameter"}), ({"CAS", "CAS"}), ({"Unit", "Units"}), ({"Medium", "Medium"})}
+            strOffered = Nothing
+            CallPrivate(frm, "cmnuResetField_" & astrCase(0) & "_Click", Nothing, EventArgs.Empty)
+            Assert.Equal(astrCase(1), strOffered)
+        Next
+        actOnForm = Nothing
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
+    ''' <summary>SampleDate tab: only the selected dates are cut to the day, in a date field the user picked whose name holds a space.</summary>
+    <Fact>
+    Public Sub ReportCutsTheSelectedDatesOfThePickedFieldToTheDay()
+        Dim strDB As String = NewDataset("DateField")
+        Scalar(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter) VALUES ('2020-03-04 00:00:00', 'MW-1', 'Benzene'); ALTER TABLE tData ADD COLUMN ""Sample Day"" DATETIME; UPDATE tData SET ""Sample Day"" = replace(SampleDate, '00:00:00', '09:30:00')")
+        SetUpAsEpiphiny(strDB)
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
+        Dim blnPicked As Boolean = False
+        actOnForm = Function(f As Form)
+                        If TypeOf f Is ValiTest.frmAskAboutField AndAlso f.Visible AndAlso Not blnPicked Then
+                            Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboFieldCollections")
+                            cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Sample Day")
+                            f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnClose").PerformClick))
+                            blnPicked = True
+                        ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                            f.DialogResult = DialogResult.Yes
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "cmnuResetField_SampleDate_Click", Nothing, EventArgs.Empty)
+        Dim lst As ListBox = Find(Of ListBox)(frm, "lstSampleDateFromDB")
+        Assert.Equal(3, lst.Items.Count)
+        lst.SetSelected(0, True)
+        lst.SetSelected(1, True)
+        ' No: not the whole column, only the dates selected.
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> CStr(GetGlobal("EPI_ProductName_VT")) Then Return False
+                        f.DialogResult = DialogResult.No
+                        Return True
+                    End Function
+        CallPrivate(frm, "cmnuDowngrageToDate_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+        Assert.Empty(lstMessages)
+        Assert.Equal("2020/01/02,2020/01/02,2020/02/03,2020-03-04 09:30:00", Convert.ToString(Scalar(strDB, "SELECT group_concat(""Sample Day"") FROM (SELECT * FROM tData ORDER BY ID)")))
+        frm.Dispose()
+    End Sub
+
     ''' <summary>The check that every library file under the folder can be read.</summary>
     <Fact>
     Public Sub TempLibraryFilesCheckPassesWhenEveryFileReads()
