@@ -360,16 +360,21 @@ Partial Public Class frmReport
 
             '   STEP 2. Default file path
             strSavedFilePath = g_strINIOriginals(6)
+            Dim blnSingleActionFile As Boolean = False
             ' A file the user opened, remembered in Tag, takes precedence over the default path
             ' g_strINIOriginals(6).
             If Not TabControl_dataChecker_savedActions.Tag Is Nothing Then
                 If Len(TabControl_dataChecker_savedActions.Tag.ToString) > 0 Then
                     strSavedFilePath = TabControl_dataChecker_savedActions.Tag.ToString
+                    ' A file the user opened is read as btnOpenSavedActionTemplate_Click read it: an .xml
+                    ' file as a single-action template.
+                    blnSingleActionFile = (Path.GetExtension(strSavedFilePath) = ".xml")
                 End If
             End If
 
             '   STEP 3. Initialize
-            If LoadUpSavedActionTemplateFileAndPopulateUI(strSavedFilePath) = True Then
+            If (blnSingleActionFile AndAlso LoadUpSavedSingleActionTemplateFileAndPopulateUI(strSavedFilePath) = True) _
+                OrElse (Not blnSingleActionFile AndAlso LoadUpSavedActionTemplateFileAndPopulateUI(strSavedFilePath) = True) Then
                 ' The flag is set only on success, so a failed load is retried on the next tab
                 ' change.
                 blnDataCheckerSavedFileInitialized = True
@@ -406,7 +411,7 @@ Partial Public Class frmReport
             objNewForm = New frmSaveTemplate
             objNewForm.UserSelectedOperationAsVVL = objOperationAsVVL
             objNewForm.ShowDialog()
-            If objNewForm.UserCanceled = True Then Exit Sub
+            If objNewForm.UserCanceled = True Then objNewForm.Dispose() : Exit Sub
 
             strFinalSavedPath = objNewForm.UserFinalFilePath
             ' Going by the messages, option 0 appends to an existing template and any other option
@@ -418,6 +423,7 @@ Partial Public Class frmReport
                 InsertMessage("Data Checker Operation was saved as : " & strFinalSavedPath, False)
                 rtfLog.Text = rtfLog.Text & vbCrLf & " - Data Checker Operation saved as : " & strFinalSavedPath
             End If
+            objNewForm.Dispose()
             lnkSaveOperation.LinkVisited = True
             ' Forces the saved-actions tab to reload on its next activation. It uses the Tag path
             ' if one is set, otherwise the default template.

@@ -98,4 +98,51 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Data checker: a single-action template (.xml) the user opened is listed again after the last
+    ''' operation is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub OpenedSingleActionTemplateIsListedAgainAfterASave()
+        Dim strDB As String = NewDataset("Single")
+        Dim strFolder As String = Path.GetDirectoryName(strDB)
+        Directory.CreateDirectory(Path.Combine(strFolder, "OBVIRO", "System"))
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        CType(GetGlobal("g_strINIOriginals"), String())(6) = Nothing
+        Dim strSingle As String = Path.Combine(strFolder, "Medium.xml")
+        Assert.True(CBool(GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary").GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {New ArrayList From {New EltaTix.clsValidValueList With {.FieldTableName = "tData", .FieldName = "Medium", .FieldDataFormat = "SavedAction", .FieldValidValue = "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'", .FieldDescription = "Water to GW"}}, True, strSingle})))
+        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
+        Find(Of TabControl)(frm, "TabControl1").SelectedTab = Find(Of TabPage)(frm, "tabDataChecker")
+        actOnForm = Function(f As Form) f.Visible AndAlso ChooseFile(f, strSingle)
+        CallPrivate(frm, "btnOpenSavedActionTemplate_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(New Object() {"Unknown group name"}, Find(Of ComboBox)(frm, "cboActionGroup").Items.Cast(Of Object).ToArray())
+
+        Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
+        objOperation.FieldValidValue = "UPDATE tData SET Units = 'mg/L' WHERE Units = 'ug/L'"
+        objOperation.FieldDescription = "ug/L to mg/L"
+        Dim blnAsked As Boolean
+        actOnForm = Function(f As Form)
+                        If f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                            f.DialogResult = DialogResult.Yes
+                        ElseIf TypeOf f Is ValiTest.frmSaveTemplate AndAlso f.Visible AndAlso Not blnAsked Then
+                            blnAsked = True
+                            Find(Of TextBox)(f, "txtSaveAsPath").Text = Path.Combine(strFolder, "Units.xml")
+                            Find(Of TextBox)(f, "txtGroupName").Text = "Cleanup"
+                            Find(Of TextBox)(f, "txtActionName").Text = "Units to mg/L"
+                            Find(Of Button)(f, "btnOK").PerformClick()
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "lnkSaveOperation_LinkClicked", Nothing, Nothing)
+        actOnForm = Nothing
+        Assert.True(blnAsked)
+        Find(Of TabControl)(frm, "TabControl_dataChecker_savedActions").SelectedIndex = 1
+        Assert.Empty(lstMessages)
+        Assert.Equal(New Object() {"Unknown group name"}, Find(Of ComboBox)(frm, "cboActionGroup").Items.Cast(Of Object).ToArray())
+        frm.Dispose()
+    End Sub
+
 End Class
