@@ -335,6 +335,7 @@ Partial Public Class frmReport
                                     "     " & obj.UpdatedRowsDescription & vbCrLf
                 InsertMessage(" - Setup Sample Begin/End Depth info based on " & cboDepthField.Text, False)
             End If
+            obj.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -365,6 +366,7 @@ Partial Public Class frmReport
 
                 InsertMessage(" - Setup Sample Begin/End Depth info based on external EPIPHINY database", False)
             End If
+            objDepthSyncFromDatabase.Dispose()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
