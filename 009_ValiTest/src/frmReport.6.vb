@@ -25,9 +25,6 @@ Partial Public Class frmReport
             ' Suspend graph layout
             Me.SuspendLayout()
 
-            ' Clear everything
-            lstParameterFromLib.Items.Clear()
-
             iSelectedParameterAfterRefresh = -1
             strSelectedParam = ""
 
@@ -35,6 +32,9 @@ Partial Public Class frmReport
             If lstParameterFromLib.SelectedIndex <> -1 Then
                 strSelectedParam = lstParameterFromLib.Items.Item(lstParameterFromLib.SelectedIndex).ToString
             End If
+
+            ' Clear everything
+            lstParameterFromLib.Items.Clear()
 
             iMatchedCount = 0
             If optShowALLP_Lib.Checked = True Then
@@ -104,6 +104,7 @@ Partial Public Class frmReport
 
             ForceRefreshWhenDatabaseChanged()
         Catch ex As Exception
+            MessageBox.Show(Err.Description, "Error number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub lstParameterFromLib_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstParameterFromLib.SelectedIndexChanged
@@ -440,7 +441,7 @@ Partial Public Class frmReport
                 FindAllSampleDateFromDB(SelectedDataset.ConnectionString, True, InputDataTableName, strLogicField_SampleDate)
                 MarkSampleDate()
             Else
-                strConfirmationMsg = "You have totally " & aSampleDateListFromDB.Count - 1 & " unique " & strLogicField_SampleDate & ", are you sure you want to show the graph?" & vbCrLf & "Please notice it will take quite a while to complete."
+                strConfirmationMsg = "You have totally " & aSampleDateListFromDB.Count & " unique " & strLogicField_SampleDate & ", are you sure you want to show the graph?" & vbCrLf & "Please notice it will take quite a while to complete."
 
                 dlgResult = MessageBox.Show(strConfirmationMsg, "QA/QC", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If dlgResult = System.Windows.Forms.DialogResult.No Then

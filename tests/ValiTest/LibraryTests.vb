@@ -71,6 +71,20 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Parameter tab: the library parameter selected stays selected when the lists are matched again.</summary>
+    <Fact>
+    Public Sub ReportKeepsTheSelectedLibraryParameterOnRematch()
+        Dim strDB As String = NewDataset("Rematch")
+        Dim strLibrary As String = Nothing
+        Dim frm As ValiTest.frmReport = NewReportWithLibrary(strDB, strLibrary, New EltaTix.clsParameter("Benzene", "71-43-2"), New EltaTix.clsParameter("Toluene", "108-88-3"))
+        Dim lstLib As ListBox = Find(Of ListBox)(frm, "lstParameterFromLib")
+        SelectOnly(lstLib, "Toluene")
+        CallPrivate(frm, "lnkReMatchParameter_LinkClicked", Nothing, Nothing)
+        Assert.Equal("Toluene", Convert.ToString(lstLib.SelectedItem))
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
     ''' <summary>Location library editor: an alias renamed in its tree is kept when another location is chosen.</summary>
     <Fact>
     Public Sub LocationLibraryEditorSavesARenamedAlias()
