@@ -218,12 +218,14 @@ Partial Public Class frmReport
             xmlFile.XmlResolver = Nothing
 
             dsReadData.Clear()
-            dsReadData.ReadXml(xmlFile)
+            Try
+                dsReadData.ReadXml(xmlFile)
+            Finally
+                xmlFile.Close()
+            End Try
             ' If the file has no FieldsValidValueList table, dtTable becomes Nothing. The row
             ' count check then throws and the Catch reports it.
             dtTable = dsReadData.Tables("FieldsValidValueList")
-
-            xmlFile.Close()
 
             If dtTable.Rows.Count = 0 Then
                 MessageBox.Show("Your template is empty", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
