@@ -79,6 +79,8 @@ Partial Public Class frmReport
             Me.Cursor = Cursors.Default
         End Try
 
+        Dim cnaIxD As OleDb.OleDbConnection = Nothing
+
         Try
 
             ''' 8/12/2012
@@ -101,7 +103,7 @@ Partial Public Class frmReport
             ' returns.
             iConnect = modSystem_ValiTest.g_objDbConnString.ConnectionString
 
-            Dim cnaIxD As OleDb.OleDbConnection = New OleDb.OleDbConnection(iConnect)
+            cnaIxD = New OleDb.OleDbConnection(iConnect)
             Dim cmdaIxD As OleDb.OleDbCommand = New OleDb.OleDbCommand
 
             cnaIxD.Open()
@@ -144,6 +146,7 @@ Partial Public Class frmReport
             MessageBox.Show(Err.Description, "Error number: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         Finally
             Me.Cursor = Cursors.Default
+            If cnaIxD IsNot Nothing Then cnaIxD.Close()
         End Try
 
     End Sub
