@@ -177,6 +177,8 @@ Partial Public Class frmReport_General
             MessageBox.Show("Could not use as Valid Value List group: " + vbNewLine + Err.Description, _
             "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             RefreshDataGridVVL = False
+        Finally
+            objConnection.Close()
         End Try
     End Function
 
@@ -386,6 +388,8 @@ Partial Public Class frmReport_General
             MessageBox.Show("Could not use as Limits group: " + vbNewLine + Err.Description, _
             "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             RefreshDataGridLimits = False
+        Finally
+            objConnection.Close()
         End Try
     End Function
 
