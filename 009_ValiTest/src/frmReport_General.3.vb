@@ -47,7 +47,7 @@ Partial Public Class frmReport_General
     Private Sub Limits8Fields_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtLimitsUnits.DragEnter, txtLimitsValue.DragEnter, txtLimitsCAS.DragEnter, txtLimitsName.DragEnter, txtLimitsMedium.DragEnter, txtLimitsPName.DragEnter, txtLimitsStatus.DragEnter, txtLimitsComments.DragEnter
         ' Without setting Effect the drop is refused and DragDrop never fires. Move matches the
         ' only effect that DoDragDrop offers.
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
 
     Private Sub Limits8Fields_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtLimitsUnits.DragDrop, txtLimitsValue.DragDrop, txtLimitsCAS.DragDrop, txtLimitsName.DragDrop, txtLimitsMedium.DragDrop, txtLimitsPName.DragDrop, txtLimitsStatus.DragDrop, txtLimitsComments.DragDrop
@@ -167,7 +167,7 @@ Partial Public Class frmReport_General
     End Sub
 
     Private Sub VVL6Fields_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFieldValue.DragEnter, txtFieldFormat.DragEnter, txtTableName.DragEnter, txtFieldFlag.DragEnter, txtFieldName.DragEnter, txtFieldDescription.DragEnter
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
 
     Private Sub VVL6Fields_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFieldValue.DragDrop, txtFieldFormat.DragDrop, txtTableName.DragDrop, txtFieldFlag.DragDrop, txtFieldName.DragDrop, txtFieldDescription.DragDrop
