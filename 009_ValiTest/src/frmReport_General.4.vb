@@ -95,6 +95,7 @@ Partial Public Class frmReport_General
                         Exit Sub
                     Else
                         If GetImportedFields(aReturnListCombined, SystemSavedFieldMatchingTemplatePath, optUpdateByColumns.Checked) = False Then
+                            RunQueryGeneral("DROP TABLE " & strTempTableName, strConnString, "")
                             Exit Sub
                         Else
                             If chkKeepExtraFields.Checked = True Then
@@ -118,11 +119,11 @@ Partial Public Class frmReport_General
                                         intMisMatchFieldCount += 1
                                         If intMisMatchFieldCount = 1 Then
                                             ' Two missing fields A and B give "ALTER TABLE [Out]
-                                            ' ADD COLUMN A TEXT(255), B TEXT(255)". Every added
+                                            ' ADD COLUMN [A] TEXT(255), [B] TEXT(255)". Every added
                                             ' column is TEXT(255).
-                                            strSQLAlterStatement &= strTargetFieldName & " TEXT(255)"
+                                            strSQLAlterStatement &= "[" & strTargetFieldName & "] TEXT(255)"
                                         Else
-                                            strSQLAlterStatement &= ", " & strTargetFieldName & " TEXT(255)"
+                                            strSQLAlterStatement &= ", [" & strTargetFieldName & "] TEXT(255)"
                                         End If
                                     End If
                                 Next n01
@@ -140,7 +141,7 @@ Partial Public Class frmReport_General
                             If optAppendNewRecordsOnly.Checked = True Then
                                 ' With no key there is nothing to match against, so the temp copy
                                 ' stays whole and every row is inserted.
-                                If Len(FieldAsPrimaryKey) = 0 AndAlso ReportTypeIndex = 3 Then
+                                If Len(FieldAsPrimaryKey) = 0 AndAlso ReportTypeIndex >= 3 Then
                                     'By pass the process, no need to delete any old rows as we have none, simply append the new records is all we need to do
                                     InsertMessage(strZWARE, False)
                                 Else
@@ -235,7 +236,7 @@ Partial Public Class frmReport_General
         Dim epiVVL As clsValidValueList
         Dim epiDRow As DataRow
         Dim n01 As Integer
-        Dim objReader As XmlTextReader
+        Dim objReader As XmlTextReader = Nothing
         Try
             objReader = New XmlTextReader(strGivenPath)
             ' With no resolver, external DTDs and entities referenced by the template are not
@@ -285,11 +286,17 @@ Partial Public Class frmReport_General
                     Return False
                 End If
             End If
+            If aReturnList.Count = 0 Then
+                MessageBox.Show("System saved field matching template is invalid." & vbCrLf & strGivenPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return False
+            End If
 
             Return True
         Catch exp As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
 
     End Function

@@ -6,7 +6,7 @@ Partial Public Class ValiTestTests
 
     ' The general report on a new tData (ID 2 changed, ID 4 new) whose target database holds the
     ' original three rows; the field matching of the import lists the fields it converted.
-    Private Shared Function NewGeneralReport(ByRef strTarget As String) As ValiTest.frmReport_General
+    Private Shared Function NewGeneralReport(ByRef strTarget As String, Optional ByVal strDescription As String = "Converted Field") As ValiTest.frmReport_General
         Dim strNew As String = NewDataset("NewRows")
         strTarget = NewDataset("Target")
         Scalar(strNew, "UPDATE tData SET Parameter = 'Xylene' WHERE ID = 2; INSERT INTO tData (ID, Parameter) VALUES (4, 'Ethylbenzene')")
@@ -17,8 +17,8 @@ Partial Public Class ValiTestTests
         For Each strColumn As String In New String() {"FieldTableName", "FieldName", "FieldDataFormat", "FieldValidValue", "FieldDescription", "FieldFlag"}
             dtbFields.Columns.Add(strColumn)
         Next
-        dtbFields.Rows.Add("tData", "ID", "System.Int32", "ID", "Converted Field", "False")
-        dtbFields.Rows.Add("tData", "Parameter", "System.String", "Chemical", "Converted Field", "False")
+        dtbFields.Rows.Add("tData", "ID", "System.Int32", "ID", strDescription, "False")
+        dtbFields.Rows.Add("tData", "Parameter", "System.String", "Chemical", strDescription, "False")
         Dim strFields As String = Path.ChangeExtension(strNew, ".xml")
         Dim ds As New DataSet("Fields")
         ds.Tables.Add(dtbFields)
@@ -58,6 +58,28 @@ Partial Public Class ValiTestTests
         Assert.Equal(0L, Scalar(strTarget, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'tblShouldRemove%'"))
         Assert.Equal(1, lstMessages.Count)
         Assert.Contains("Records appended successfully", lstMessages(0))
+        frm.Dispose()
+    End Sub
+
+    ''' <summary>A field matching without converted fields stops replace by rows before any target row is deleted.</summary>
+    <Fact>
+    Public Sub GeneralReportKeepsTheTargetWhenNoFieldWasConverted()
+        Dim strTarget As String = Nothing
+        Dim frm As ValiTest.frmReport_General = NewGeneralReport(strTarget, "Original Field")
+        Find(Of RadioButton)(frm, "optReplaceByRows").Checked = True
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> "Warning" Then Return False
+                        f.DialogResult = DialogResult.OK
+                        Return True
+                    End Function
+        CallPrivate(frm, "btnAppend_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+
+        Assert.Equal(3L, Scalar(strTarget, "SELECT COUNT(*) FROM tData"))
+        Assert.Equal("Benzene", Scalar(strTarget, "SELECT Parameter FROM tData WHERE ID = 2"))
+        Assert.Equal(0L, Scalar(strTarget, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'tblShouldRemove%'"))
+        Assert.Equal(1, lstMessages.Count)
+        Assert.Contains("template is invalid", lstMessages(0))
         frm.Dispose()
     End Sub
 
