@@ -640,6 +640,8 @@ Partial Public Class frmReport_General
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            xmlReader.Close()
         End Try
 
     End Function
