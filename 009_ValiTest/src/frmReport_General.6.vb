@@ -250,7 +250,7 @@ Partial Public Class frmReport_General
                 ForceRefreshWhenDatabaseChanged()
             End If
         ElseIf strName = tabLocationGroup.Name Then      'tab with location group 
-            If tabNew.Tag <> CStr(datTimeStampWhenDataFromDBChanged) Then
+            If tabLocationGroup.Tag <> CStr(datTimeStampWhenDataFromDBChanged) Then
                 ForceRefreshWhenDatabaseChanged()
             End If
         ElseIf strName = tabDataChecker.Name Then  'Datachecker tab handling
@@ -357,6 +357,7 @@ Partial Public Class frmReport_General
             datTblVVL = DatSetAllValueList.Tables("FieldsValidValueList")
             objFRX.Close()
         Catch exp As Exception
+            If objFRX IsNot Nothing Then objFRX.Close()
 
             MessageBox.Show("XML file handler failed." & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
@@ -510,6 +511,7 @@ Partial Public Class frmReport_General
             Next
             Clipboard.SetDataObject(strAll)
         Catch exp As Exception
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
