@@ -309,7 +309,7 @@ Partial Public Class frmReport_General
                 End If
             End If
 
-            Dim strTameOfTable As String = InputDataTableName
+            Dim strTameOfTable As String = "[" & InputDataTableName & "]"
             Dim strSql As String
             Dim strFinalReport As String
             If blnWithoutFilters Then
@@ -360,7 +360,9 @@ br_Exit_btnAssignFieldValue_Click:
             Dim frmConfirmDel As New frmConfirmDelete
             frmConfirmDel.ShowDialog()
             chkAsk.Checked = frmConfirmDel.AskAgain
-            If Not frmConfirmDel.ConfirmedDelete Then Exit Sub
+            Dim blnConfirmed As Boolean = frmConfirmDel.ConfirmedDelete
+            frmConfirmDel.Dispose()
+            If Not blnConfirmed Then Exit Sub
         End If
 
         Dim strWhere As String
@@ -405,7 +407,7 @@ br_Exit_btnAssignFieldValue_Click:
     Private Sub cmunShowRecordsVVL_Click(ByVal sender As Object,  _
             ByVal e As System.EventArgs) Handles cmunShowRecordsVVL.Click
 
-        If cboSelectedFieldFromDB.SelectedIndex = -1 Then
+        If cboSelectedFieldFromDB.SelectedIndex = -1 OrElse lstAllValuesFromDB.SelectedIndex = -1 Then
             InsertMessage("please select a valid Field", True)
             Exit Sub
         End If
@@ -430,10 +432,12 @@ br_Exit_btnAssignFieldValue_Click:
 
             If Not GetSQL_InConditionPhase(cboSelectedFieldFromDB.SelectedItem, strValue, _
                                                    strWhere, SelectedDataset.ConnectionTypeIndex) Then
+                frmNew.Dispose()
                 Exit Sub
             Else
                 strSql = "SELECT * FROM " & strTameOfTable & " WHERE " & strWhere
             End If
+            g_objDbConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, strSql)
             frmNew.SQL_Statement = strSql
             g_objDbConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, frmNew.SQL_Statement)
             frmNew.DataIsReadOnly = Me.chkReadonly.Checked
@@ -445,6 +449,7 @@ br_Exit_btnAssignFieldValue_Click:
                                 & " - Table was opened and changed manually (opened with field - value : " & strField & " - " & strValue & ")."
                 InsertMessage(" - Table was opened and changed manually (opened with field - value : " & strField & " - " & strValue & ").", False)
             End If
+            frmNew.Dispose()
         Catch ex As Exception
             InsertMessage(Err.Description, True)
         End Try
