@@ -73,7 +73,7 @@ Partial Public Class frmReport_General
 
                     iFrontSpaceTrimmed = 0
                     strTempValue = strFieldValue
-                    Do Until Mid(strTempValue, Len(strTempValue), 1) <> " "
+                    Do Until Len(strTempValue) = 0 OrElse Mid(strTempValue, Len(strTempValue), 1) <> " "
                         iFrontSpaceTrimmed = iFrontSpaceTrimmed + 1
                         If iFrontSpaceTrimmed > iRearSpaceCount Then
                             iRearSpaceCount = iFrontSpaceTrimmed

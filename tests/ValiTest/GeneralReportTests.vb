@@ -83,6 +83,26 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Truncate strips the spaces of a text field whose listed values include one made only of spaces.</summary>
+    <Fact>
+    Public Sub GeneralReportTruncatesAValueOfSpacesOnly()
+        Dim strDB As String = NewDataset("Spaces")
+        Scalar(strDB, "UPDATE tData SET Parameter = '  ' WHERE ID = 1; UPDATE tData SET Parameter = 'Benzene ' WHERE ID = 2")
+        SetUpAsEpiphiny(strDB)
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim frm As New ValiTest.frmReport_General With {.ReportTypeIndex = 3, .CurrentWorkingOnDatabasePath = strDB, .InputDataTableName = "tData", .FieldAsPrimaryKey = "ID"}
+        frm.Show()
+        Application.DoEvents()
+        Dim cbo As ComboBox = Find(Of ComboBox)(frm, "cboSelectedFieldFromDB")
+        cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) CStr(o.FieldValidValue) = "Parameter")
+        CallPrivate(frm, "cmnuTruncate_Field_Click", Nothing, EventArgs.Empty)
+
+        Assert.Equal("Benzene", Scalar(strDB, "SELECT Parameter FROM tData WHERE ID = 2"))
+        Assert.Equal("", Scalar(strDB, "SELECT Parameter FROM tData WHERE ID = 1"))
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
     ''' <summary>Primary-key check lists the keys held by more than one row; remove duplicates deletes their rows.</summary>
     <Fact>
     Public Sub GeneralReportChecksAndRemovesDuplicatedKeys()
