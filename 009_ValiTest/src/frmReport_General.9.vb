@@ -247,6 +247,8 @@ Partial Public Class frmReport_General
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             InsertMessage(Err.Description, True)
+        Finally
+            If frmASFR IsNot Nothing Then frmASFR.Dispose()
         End Try
     End Sub
 
@@ -312,6 +314,8 @@ Partial Public Class frmReport_General
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             InsertMessage(Err.Description, True)
+        Finally
+            If frmRPK IsNot Nothing Then frmRPK.Dispose()
         End Try
     End Sub
 
