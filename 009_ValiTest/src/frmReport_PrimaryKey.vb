@@ -118,6 +118,7 @@ Public Class frmReport_PrimaryKey
             'If we can get the primary keys
             If GetAllPKs() = False Then
                 Me.Close()
+                Exit Sub
             End If
             ' With no duplicate keys there is nothing to merge, so the lists are disabled.
             If aCompleteListOfPK.Count = 0 Then
@@ -126,6 +127,7 @@ Public Class frmReport_PrimaryKey
             'If we can get all the fields
             If GetAllFields() = False Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' From here on, closing the form asks for confirmation unless Cancel sets UserCanceled
@@ -270,7 +272,7 @@ Public Class frmReport_PrimaryKey
                 ' Put the string into the ListBox at the selected field.
                 lstFinalValue.Items(intSelectedIndex) = strDraggedValue
                 ' Add the dragged value to the clipboard
-                Clipboard.SetDataObject(sender.Text)
+                Clipboard.SetDataObject(strDraggedValue)
             End If
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
