@@ -89,8 +89,8 @@ Public Class frmSaveTemplate
     Private Function UserInputValidation() As Boolean
         Try
 
-            ' Either path box being non-empty is enough, whichever option is checked.
-            If Len(txtAppendTo.Text) = 0 AndAlso Len(txtSaveAsPath.Text) = 0 Then
+            ' The path box that goes with the checked option must be non-empty.
+            If (optAppend.Checked = True AndAlso Len(txtAppendTo.Text) = 0) OrElse (optAppend.Checked = False AndAlso Len(txtSaveAsPath.Text) = 0) Then
                 MessageBox.Show("File path is invalid.", "User input Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return False
             End If
@@ -105,21 +105,21 @@ Public Class frmSaveTemplate
                 Return False
             End If
 
-            ' The space and duplicate checks only run when the meta file gave at least one entry.
+            Dim strGivenGroupName As String = Me.txtGroupName.Text
+            Dim strGivenActionName As String = Me.txtActionName.Text
+            Dim blnDuplicateFound As Boolean = False
+            ' Len is at least 1 here, so Mid(s, Len(s), 1) is the last character. For example,
+            ' "Load " fails and "Load" passes.
+            If Mid(strGivenGroupName, 1, 1) = " " OrElse Mid(strGivenGroupName, Len(strGivenGroupName), 1) = " " Then
+                MessageBox.Show("Group Name is invalid: ->" & strGivenGroupName & "<- " & vbNewLine & "Please remove any empty spaces at the end or the front of the value you have entered.", "User input Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
+            If Mid(strGivenActionName, 1, 1) = " " OrElse Mid(strGivenActionName, Len(strGivenActionName), 1) = " " Then
+                MessageBox.Show("Action Name is invalid: ->" & strGivenActionName & "<- " & vbNewLine & "Please remove any empty spaces at the end or the front of the value you have entered.", "User input Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
+            ' The duplicate check only runs when the meta file gave at least one entry.
             If aReadFromFile.Count > 0 Then
-                Dim strGivenGroupName As String = Me.txtGroupName.Text
-                Dim strGivenActionName As String = Me.txtActionName.Text
-                Dim blnDuplicateFound As Boolean = False
-                ' Len is at least 1 here, so Mid(s, Len(s), 1) is the last character. For example,
-                ' "Load " fails and "Load" passes.
-                If Mid(strGivenGroupName, 1, 1) = " " OrElse Mid(strGivenGroupName, Len(strGivenGroupName), 1) = " " Then
-                    MessageBox.Show("Group Name is invalid: ->" & strGivenGroupName & "<- " & vbNewLine & "Please remove any empty spaces at the end or the front of the value you have entered.", "User input Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Return False
-                End If
-                If Mid(strGivenActionName, 1, 1) = " " OrElse Mid(strGivenActionName, Len(strGivenActionName), 1) = " " Then
-                    MessageBox.Show("Action Name is invalid: ->" & strGivenActionName & "<- " & vbNewLine & "Please remove any empty spaces at the end or the front of the value you have entered.", "User input Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Return False
-                End If
                 ' The pair is compared without regard to case against every entry loaded from the
                 ' meta file, whatever template path the entry records.
                 For i As Integer = 0 To aReadFromFile.Count - 1
@@ -345,6 +345,12 @@ Public Class frmSaveTemplate
 
             txtMetaFile.Text = tmpForm.UserSetMetaFilePath
             g_strINIOriginals(6) = tmpForm.UserSetMetaFilePath
+            tmpForm.Dispose()
+            ' The names typed so far stay; only the entries the duplicate check uses are reloaded.
+            Dim strGroupName As String = txtGroupName.Text, strActionName As String = txtActionName.Text
+            populateAutoCompleteListAndRefreshTextbox()
+            txtGroupName.Text = strGroupName
+            txtActionName.Text = strActionName
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
