@@ -176,6 +176,8 @@ Public Class frmSetFieldRange
                 Exit Sub
             End If
 
+            UserCanceled = False
+
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
