@@ -155,6 +155,7 @@ Partial Public Class frmShowTable
         Catch ex As Exception
             MessageBox.Show(Err.Description + vbCrLf + vbCrLf + "Can't open the table.", _
                             "Error: " & (Err.Number).ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
             Me.Close()
         Finally
             ' This is in Finally so it always pairs with SuspendLayout, even when the fill fails.
