@@ -224,13 +224,14 @@ Public Class frmShowTableCalculate
 
         Try
 
-            Dim reader As New System.Xml.XmlTextReader(strGivenPath)
-            ' Keeps the reader from resolving external references named in the file.
-            reader.XmlResolver = Nothing
-            dstCalculationSetup.Clear()
-            dstCalculationSetup.ReadXml(reader)
-            dttParameters = dstCalculationSetup.Tables("FieldsValidValueList")
-            reader.Close()
+            Using reader As New System.Xml.XmlTextReader(strGivenPath)
+                ' Keeps the reader from resolving external references named in the file.
+                reader.XmlResolver = Nothing
+                dstCalculationSetup.Clear()
+                dstCalculationSetup.ReadXml(reader)
+                dttParameters = dstCalculationSetup.Tables("FieldsValidValueList")
+                reader.Close()
+            End Using
 
             ' An empty list leaves every control unmarked.
             If dttParameters.Rows.Count = 0 Then Exit Sub
@@ -338,12 +339,14 @@ Public Class frmShowTableCalculate
                         " SET " & Me.InputDataTableName & ".Parameter = @Parameter,  " & _
                         Me.InputDataTableName & ".TextResult = @TextResult,  " & _
                         Me.InputDataTableName & ".NumericResult = @NumericResult,  " & _
-                        Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(9) & " = @GraphicResult WHERE " & Me.InputDataTableName & ".ID = @ID", cnnDb)
+                        Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(9) & " = @GraphicResult,  " & _
+                        Me.InputDataTableName & ".QAFlag = @QAFlag WHERE " & Me.InputDataTableName & ".ID = @ID", cnnDb)
 
                     Me.adpCurrentTable.UpdateCommand.Parameters.Add("@Parameter", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(3))
                     Me.adpCurrentTable.UpdateCommand.Parameters.Add("@TextResult", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(4))
                     Me.adpCurrentTable.UpdateCommand.Parameters.Add("@NumericResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(10))
                     Me.adpCurrentTable.UpdateCommand.Parameters.Add("@GraphicResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(9))
+                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@QAFlag", OleDb.OleDbType.VarChar, 0, "QAFlag")
 
                     cmd = Me.adpCurrentTable.UpdateCommand.Parameters.Add("@ID", OleDb.OleDbType.UnsignedInt, 0, "ID")
                     ' Original version, so the WHERE finds the row by the ID it was loaded with.
@@ -588,7 +591,7 @@ Public Class frmShowTableCalculate
                 ' column, e.g. "[X] * [Cl]" becomes "[X] * [MaxOfCl]". String.Replace is
                 ' case-sensitive, so the field must be typed in the list's spelling for this to
                 ' apply.
-                strLocalJoinedField = strLocalJoinedField.Replace(lstCalFields.Items.Item(i).ToString, "MaxOf" & vtVariableToFind)
+                strLocalJoinedField = strLocalJoinedField.Replace("[" & lstCalFields.Items.Item(i).ToString & "]", "[MaxOf" & vtVariableToFind & "]")
             Next
             ' Builds a make-table query in the current database: one row per join key from the
             ' external table, with MAX of each calculation field. Grouping by the join field means
@@ -615,6 +618,7 @@ Public Class frmShowTableCalculate
                 adpCurrentTable.Update(dttWork)
                 slqCon.Close()
             Catch ex As Exception
+                slqCon.Close()
                 MessageBox.Show("Unable to open the database file." & vbNewLine & Err.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End Try
@@ -772,7 +776,7 @@ Public Class frmShowTableCalculate
             ' columns.
             Me.dstShowResult.Clear()
             Me.dstShowResult.Tables.Clear()
-            Me.adpCurrentTable.FillSchema(Me.dstShowResult, SchemaType.Source) 'entire schema is missing otherwise
+            Me.adpCurrentTable.FillSchema(Me.dstShowResult, SchemaType.Source, "CurrentTable") 'entire schema is missing otherwise
             Me.adpCurrentTable.Fill(Me.dstShowResult, "CurrentTable")
             ' Makes string comparisons in the table and its views ignore case.
             Me.dstShowResult.CaseSensitive = False
@@ -789,6 +793,7 @@ Public Class frmShowTableCalculate
             cnnDb.Close()
             FillOutDatagrid = True
         Catch ex As Exception
+            If cnnDb IsNot Nothing Then cnnDb.Close()
             MessageBox.Show(Err.Description & vbNewLine & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             FillOutDatagrid = False
         End Try

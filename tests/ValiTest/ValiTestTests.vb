@@ -545,6 +545,44 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Make new parameter with two calculation fields, one name inside the other (Fac, Factor):
+    ''' the rows of the location with no joined values are flagged, and the save on close stores
+    ''' the flags with the new values.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculateSavesTheFlagsOfTheRowsItCouldNotCompute()
+        Dim strOther As String = NewDataset("Factors")
+        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strOther), "Calc.mdb")
+        File.Copy(Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "template.mdb"), strDB)
+        Scalar(strDB, "ATTACH '" & strOther & "' AS o; INSERT INTO tData (ID, SampleDate, SampleLocation, Parameter, TextResult, NumericResult) SELECT ID, SampleDate, SampleLocation, Parameter, TextResult, 12.5 FROM o.tData")
+        Scalar(strOther, "CREATE TABLE tFactor (ID INTEGER PRIMARY KEY, Location TEXT, Fac DOUBLE, Factor DOUBLE); INSERT INTO tFactor (Location, Fac, Factor) VALUES ('MW-1', 3, 2)")
+        SetUpAsEpiphiny(strDB)
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
+        Dim frm As New ValiTest.frmShowTableCalculate
+        frm.CurrentDatabasePath = strDB
+        frm.InputDataTableName = "tData"
+        frm.aFiledNamesListFromDB = FieldsOf(strDB)
+        PickOtherTable(frm, strOther, "tFactor")                    ' joined on Location, Fac to calculate with
+        Find(Of ListBox)(frm, "lstAllFieldsFromOtherTable").SelectedIndex = 3
+        Find(Of Button)(frm, "btnAddCal").PerformClick()            ' and Factor
+        Dim lstSource As ListBox = Find(Of ListBox)(frm, "lstSourceFields")
+        lstSource.SelectedIndex = lstSource.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "SampleLocation")
+        Find(Of Button)(frm, "btnJoinSource").PerformClick()
+        Find(Of TextBox)(frm, "txtNewFieldName").Text = "Benzene adjusted"
+        Find(Of TextBox)(frm, "txtFormular").Text = "[X] * [Factor]"
+        Find(Of Button)(frm, "btnCreate").PerformClick()
+        AnswerYes(CStr(GetGlobal("EPI_ProductName_VT")))
+        frm.Close()
+        actOnForm = Nothing
+
+        Assert.Empty(lstMessages)
+        Assert.Equal(25.0, CDbl(Scalar(strDB, "SELECT NumericResult FROM tData WHERE ID = 1")))
+        Assert.Equal("|vtSysError0|vtSysError0", Scalar(strDB, "SELECT group_concat(IFNULL(QAFlag, ''), '|') FROM (SELECT QAFlag FROM tData ORDER BY ID)"))
+        frm.Dispose()
+    End Sub
+
     ' About shows the licence and installation ID. This machine holds no registration, so the
     ' activation check fails: About says so, and Activate neither opens EltaTix's activation
     ' dialog nor activates.
