@@ -139,6 +139,7 @@ Public Class frmShowTableDup
 				ElseIf resDialog = DialogResult.No Then
 					UpdatedChanges = False
 				End If
+				If Not e.Cancel Then cnnDb.Close()
 			Else
 				If FinalScanDatagrid(Me.DataGridView1, dstShowResult.Tables("CurrentTable"), blnChanged) = False Then Exit Sub
 				' The flag BLNCHANGED is set to true when the editing is started.
@@ -423,6 +424,7 @@ Public Class frmShowTableDup
 		Dim k As Integer
 		Dim m As Integer
 		Dim n As Integer
+		Dim blnKeptOne As Boolean
 		Try
 			intTotalRecord = dstShowResult.Tables("CurrentTable").Rows.Count
 			Me.DeletedRowsDescription = "Total duplications: " & intTotalRecord
@@ -435,6 +437,7 @@ Public Class frmShowTableDup
 				For n = 0 To DupCheckingFields.Count - 1
 					colPreviousFieldsValue(n) = ""
 				Next n
+				blnKeptOne = False
 
 				'Do the scan and delete from the bottom up. (i is the row number with index start 0)
 				intOddRecordNumber = 0
@@ -460,7 +463,7 @@ Public Class frmShowTableDup
 							colCurrentFieldsValue(n) = dstShowResult.Tables("CurrentTable").Rows(i).Item(n).ToString()
 						Next n
 						'If the dup is found, delete the row, else save the value for the future compare to be used
-						If CheckDups(colCurrentFieldsValue, colPreviousFieldsValue, DupCheckingFields.Count) Then
+						If blnKeptOne AndAlso CheckDups(colCurrentFieldsValue, colPreviousFieldsValue, DupCheckingFields.Count) Then
 							'Another duplicates.
 							dstShowResult.Tables("CurrentTable").Rows(i).Delete()
 							intOddRecordNumber += 1
@@ -469,6 +472,7 @@ Public Class frmShowTableDup
 							For n = 0 To DupCheckingFields.Count - 1
 								colPreviousFieldsValue(n) = colCurrentFieldsValue(n)
 							Next n
+							blnKeptOne = True
 						End If
 					End If
 					If i = m * k Then
@@ -764,6 +768,7 @@ Public Class frmShowTableDup
 					strID = ""
 					For j = intTotalRecord - 1 To 0 Step -1
 						If objSelectedRecs.Count = 0 Then Exit For
+						If dstShowResult.Tables("CurrentTable").Rows(j).RowState = DataRowState.Deleted Then Continue For
 						blnFoundMatch = False
 						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(0)).ToString
 						Call ScanAndRemoveUniqueValueFromTextArrayList(strID, True, objSelectedRecs, blnFoundMatch)
@@ -819,6 +824,7 @@ Public Class frmShowTableDup
 					DataGridView1.SuspendLayout()
 					strID = ""
 					For j = intTotalRecord - 1 To 0 Step -1
+						If dstShowResult.Tables("CurrentTable").Rows(j).RowState = DataRowState.Deleted Then Continue For
 						blnFoundMatch = False
 						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(0)).ToString
 						Call ScanAndRemoveUniqueValueFromTextArrayList(strID, False, objSelectedRecs, blnFoundMatch)
