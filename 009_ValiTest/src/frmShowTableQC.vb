@@ -301,6 +301,7 @@ Public Class frmShowTableQC
             cnnDb.Close()
         Catch ex As Exception
             MessageBox.Show(Err.Description & vbCrLf & CurrentSQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
         End Try
     End Sub
 
@@ -1078,6 +1079,7 @@ Public Class frmShowTableQC
                 strCurrentQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
                 strNewDetectionLimit = DefaultDetectionLimit
+                intPosition = -1
 
                 If Not OnlyOneQualifierSet Then
                     If InReservedArrayList(strCurrentQualifier, QualifierList, intPosition) Then
