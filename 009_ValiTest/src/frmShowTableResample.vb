@@ -191,6 +191,8 @@ Public Class frmShowTableResample
                 Catch ex As Exception
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Me.UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
             ElseIf resDialogResult = DialogResult.Cancel Then
                 e.Cancel = True
