@@ -245,6 +245,10 @@ Public Class frmShowTableUnit
         ' IsNumeric accepts decimals, so "2.5" becomes 2. Math.Round accepts only 0 to 15 digits.
         ' For example, 3.14159 at precision 2 gives 3.14.
         Dim intPercision As Integer = CInt(txtPrecision.Text)
+        If intPercision < 0 OrElse intPercision > 15 Then
+            MessageBox.Show("Plase enter a valid precision value", "User Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         Dim astrFieldNameNeedCalculation() As String = Nothing
         Dim astrFieldValueNeedCalculation() As String = Nothing
 
@@ -330,10 +334,17 @@ Public Class frmShowTableUnit
             Next
 
             ' The SELECT stays extended for later runs until GenerateSQL rebuilds it.
+            Dim strPreviousSelectPhase As String = SQL_Statement_SelectPhase
             SQL_Statement_SelectPhase = strSQLWithFieldName
             SQL_Statement = SQL_Statement_SelectPhase & SQL_Statement_TheRestPhase
             Me.DataGridView1.DataSource = Nothing
-            FillOutDatagrid()
+            If FillOutDatagrid() = False Then
+                SQL_Statement_SelectPhase = strPreviousSelectPhase
+                SQL_Statement = SQL_Statement_SelectPhase & SQL_Statement_TheRestPhase
+                FillOutDatagrid()
+                Me.DataGridView1.Refresh()
+                Exit Sub
+            End If
             Me.DataGridView1.Refresh()
         End If
 
@@ -415,6 +426,8 @@ Public Class frmShowTableUnit
                             rowfound("QAFlag") = "vtSysError0"
                         End If
                     Catch ex As Exception
+                        rowfound("QAFlag") = "vtSysError0"
+                        GoTo NextRecord
                     End Try
 ProcessNonDetectGraphResult:
 
@@ -469,6 +482,7 @@ ConvertOtherColumns:
                                     End If
                                 End If
                             Catch ex As Exception
+                                rowfound("QAFlag") = "vtSysError0"
                             End Try
                         Next
                     End If
@@ -585,6 +599,7 @@ NextRecord:
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description & vbNewLine & SQL_Statement, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            cnnDb.Close()
             Return False
         End Try
 
@@ -737,12 +752,15 @@ NextRecord:
             Dim dstOpenValidLists As DataSet = New DataSet()
             Dim tblOpenValidListTable As DataTable = New DataTable
             Dim ReaderShortcut As XmlTextReader = New XmlTextReader(strFileName)
-            ' With no resolver, external resources referenced by the file are not fetched.
-            ReaderShortcut.XmlResolver = Nothing
-            dstOpenValidLists.Clear()
-            dstOpenValidLists.ReadXml(ReaderShortcut)
-            tblOpenValidListTable = dstOpenValidLists.Tables("FieldsValidValueList")
-            ReaderShortcut.Close()
+            Try
+                ' With no resolver, external resources referenced by the file are not fetched.
+                ReaderShortcut.XmlResolver = Nothing
+                dstOpenValidLists.Clear()
+                dstOpenValidLists.ReadXml(ReaderShortcut)
+                tblOpenValidListTable = dstOpenValidLists.Tables("FieldsValidValueList")
+            Finally
+                ReaderShortcut.Close()
+            End Try
 
             If tblOpenValidListTable Is Nothing OrElse tblOpenValidListTable.Rows.Count = 0 Then
                 MessageBox.Show("Format error." & vbNewLine & strFileName, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

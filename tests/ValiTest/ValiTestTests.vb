@@ -474,6 +474,30 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>A formula naming a column the table lacks fails its query; the grid and the query stay as they were, so the next formula converts.</summary>
+    <Fact>
+    Public Sub UnitConversionWithAMissingColumnKeepsTheGrid()
+        Dim strDB As String = NewDataset("Units")
+        Scalar(strDB, "UPDATE tData SET NumericResult = 12.5 WHERE ID = 1")
+        SetUpAsEpiphiny(strDB)
+        Dim objDataset As New EltaTix.clsEpiphinyDataset With {.ConnectionTypeIndex = 0}
+        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
+        Dim frm As New ValiTest.frmShowTableUnit With {.SelectedDataset = objDataset, .CurrentDatabasePath = strDB, .InputDataTableName = "tData", .aFiledNamesListFromDB = New ArrayList, .SelectUnitFieldName = "Units", .UnitFrom = "ug/L", .UnitTo = "mg/L", .DefaultGraphicResultValue = "0.001"}
+        frm.aSelectedNumericFileds = New ArrayList From {New EltaTix.clsValidValueList With {.FieldName = "NumericResult", .FieldValidValue = "NumericResult"}}
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] * [NoSuchFactor]"
+        CallPrivate(frm, "btnConvert_Click", Nothing, EventArgs.Empty)
+        Assert.Single(lstMessages)                                  ' the failed query
+        Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] / 1000"
+        CallPrivate(frm, "btnConvert_Click", Nothing, EventArgs.Empty)
+
+        Dim ds As DataSet = CType(frm.GetType().GetField("dstShowResult", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), DataSet)
+        Assert.Equal(0.0125, CDbl(ds.Tables("CurrentTable").Select("ID = 1")(0)("NumericResult")), 6)
+        Assert.Single(lstMessages)
+        frm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub ConditionSqlIsSpelledPerDatabase()
         StartWatch()
