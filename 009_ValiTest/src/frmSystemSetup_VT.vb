@@ -392,14 +392,15 @@ Public Class frmSystemSetup_VT
     End Sub
 
     ''' <summary>
-    ''' Empty text is allowed. IsNumeric also accepts values such as "1.5" or "-2", so those pass
-    ''' despite the message. Clearing the box raises this event again, which then passes on the
+    ''' Empty text is allowed. Values that are not a whole number of zero or more, such as "1.5"
+    ''' or "-2", are refused. Clearing the box raises this event again, which then passes on the
     ''' empty text. Load fills this box from the INI, so a non-numeric stored value triggers the
     ''' warning as the form opens. MaxLength 6 caps typed input at 999999.
     ''' </summary>
     Private Sub txtBinSize_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBinSize.TextChanged
         If Len(txtBinSize.Text) > 0 Then
-            If Not IsNumeric(txtBinSize.Text) Then
+            Dim intBinSize As Integer
+            If Not Integer.TryParse(txtBinSize.Text, intBinSize) OrElse intBinSize < 0 Then
                 MessageBox.Show("Only integer is allowed.", "User Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtBinSize.Text = ""
                 Exit Sub
@@ -457,6 +458,7 @@ Public Class frmSystemSetup_VT
 
             'pack up
             ReadAutopilot(strOldAutopilotPath)
+            If Not g_RunAutoPilot.Enabled Then Exit Sub
             If Len(g_RunAutoPilot.AutoPilotName) <> 0 Then
                 strNewAutopilotName = g_RunAutoPilot.AutoPilotName
             Else
@@ -492,11 +494,11 @@ Public Class frmSystemSetup_VT
     ''' FieldsValidValueList table.
     ''' </summary>
     Private Sub ReadAutopilot(ByVal strGivenAutopilotPath As String)
+        Dim xWork As System.Xml.XmlTextReader = Nothing
         Try
             Dim ds As New DataSet
             Dim dtAutoPilot As New DataTable
             Dim drAutoPilot As DataRow
-            Dim xWork As System.Xml.XmlTextReader
 
             xWork = New System.Xml.XmlTextReader(strGivenAutopilotPath)
             ' Stops the reader from resolving external references in the file.
@@ -550,6 +552,9 @@ Public Class frmSystemSetup_VT
             g_RunAutoPilot.AutoPilotPath = strGivenAutopilotPath
         Catch exp As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            g_RunAutoPilot.Enabled = False
+        Finally
+            If xWork IsNot Nothing Then xWork.Close()
         End Try
     End Sub
     ''' <summary>
@@ -564,14 +569,17 @@ Public Class frmSystemSetup_VT
         Dim drAutoPilot As DataRow
         Dim xWork As System.Xml.XmlTextReader
 
-        ' This read is outside the Try, so a load failure goes up to the handler in btnPack_Click
+        ' This read has no Catch, so a load failure goes up to the handler in btnPack_Click
         ' instead of returning False.
         xWork = New System.Xml.XmlTextReader(strGivenOldAutopilotPath)
-        xWork.XmlResolver = Nothing
-        ds.Clear()
-        ds.ReadXml(xWork)
-        dtAutoPilot = ds.Tables("FieldsValidValueList")
-        xWork.Close()
+        Try
+            xWork.XmlResolver = Nothing
+            ds.Clear()
+            ds.ReadXml(xWork)
+            dtAutoPilot = ds.Tables("FieldsValidValueList")
+        Finally
+            xWork.Close()
+        End Try
         If dtAutoPilot.Rows.Count = 0 Then
             MessageBox.Show("Your Autopilot Template is empty", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
             g_RunAutoPilot.Enabled = False
@@ -585,10 +593,10 @@ Public Class frmSystemSetup_VT
                 drAutoPilot = dtAutoPilot.Rows(intRowWork)
                 'determines whether the field is an Autopilot storage or a generic one to copy.
                 With drAutoPilot
-                    ' Unlike ReadAutopilot, FieldFlag is not tested here. The source paths come
-                    ' from the globals set by ReadAutopilot, not from the row itself.
+                    ' As in ReadAutopilot, sub-template rows are copied only with FieldFlag on. The
+                    ' source paths come from the globals set by ReadAutopilot, not from the row itself.
                     If .Item("FieldTableName") IsNot DBNull.Value AndAlso Len(.Item("FieldTableName")) <> 0 AndAlso .Item("FieldTableName").ToUpper = "Autopilot".ToUpper AndAlso Len(.Item("FieldDataFormat")) <> 0 Then
-                        If .Item("FieldDataFormat").ToUpper = "Range".ToUpper AndAlso File.Exists(g_RangeAutoPilot.AutoPilotPath) Then
+                        If .Item("FieldDataFormat").ToUpper = "Range".ToUpper AndAlso CBool(.Item("FieldFlag")) AndAlso File.Exists(g_RangeAutoPilot.AutoPilotPath) Then
                             ' Copies go by file name only, so two sources with the same name leave
                             ' one file, the later copy. A source file that does not exist keeps
                             ' its old path in the row.
@@ -596,17 +604,17 @@ Public Class frmSystemSetup_VT
                             File.Copy(g_RangeAutoPilot.AutoPilotPath, strPathWork, True)
                             .Item("FieldValidValue") = strPathWork
                         End If
-                        If .Item("FieldDataFormat").ToUpper = "Header".ToUpper AndAlso File.Exists(g_HeaderAutoPilot.AutoPilotPath) Then
+                        If .Item("FieldDataFormat").ToUpper = "Header".ToUpper AndAlso CBool(.Item("FieldFlag")) AndAlso File.Exists(g_HeaderAutoPilot.AutoPilotPath) Then
                             strPathWork = strGivenNewAutopilotFolder & "\" & Path.GetFileName(g_HeaderAutoPilot.AutoPilotPath)
                             File.Copy(g_HeaderAutoPilot.AutoPilotPath, strPathWork, True)
                             .Item("FieldValidValue") = strPathWork
                         End If
-                        If .Item("FieldDataFormat").ToUpper = "Field".ToUpper AndAlso File.Exists(g_FieldAutoPilot.AutoPilotPath) Then
+                        If .Item("FieldDataFormat").ToUpper = "Field".ToUpper AndAlso CBool(.Item("FieldFlag")) AndAlso File.Exists(g_FieldAutoPilot.AutoPilotPath) Then
                             strPathWork = strGivenNewAutopilotFolder & "\" & Path.GetFileName(g_FieldAutoPilot.AutoPilotPath)
                             File.Copy(g_FieldAutoPilot.AutoPilotPath, strPathWork, True)
                             .Item("FieldValidValue") = strPathWork
                         End If
-                        If .Item("FieldDataFormat").ToUpper = "Calculation".ToUpper AndAlso File.Exists(g_CalculationAutoPilot.AutoPilotPath) Then
+                        If .Item("FieldDataFormat").ToUpper = "Calculation".ToUpper AndAlso CBool(.Item("FieldFlag")) AndAlso File.Exists(g_CalculationAutoPilot.AutoPilotPath) Then
                             strPathWork = strGivenNewAutopilotFolder & "\" & Path.GetFileName(g_CalculationAutoPilot.AutoPilotPath)
                             File.Copy(g_CalculationAutoPilot.AutoPilotPath, strPathWork, True)
                             .Item("FieldValidValue") = strPathWork

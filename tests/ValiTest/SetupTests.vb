@@ -87,4 +87,43 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>
+    ''' Pack It Up copies a sub-template only for a row whose flag is on: a Field row turned off
+    ''' keeps its own path, and the field template an earlier autopilot left in the global is not
+    ''' copied into the package.
+    ''' </summary>
+    <Fact>
+    Public Sub PackItUpLeavesARowWhoseFlagIsOff()
+        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Pack"))
+        SetUpAsEpiphiny(Path.Combine(strFolder, "Pack.mdb"))
+        Dim strEarlier As String = Path.Combine(strFolder, "Earlier_Fields.xml")
+        File.WriteAllText(strEarlier, "<x/>")
+        Dim tAutoPilot As Type = GetGlobal("g_FieldAutoPilot").GetType()
+        Dim objField As ValueType = CType(Activator.CreateInstance(tAutoPilot), ValueType)
+        tAutoPilot.GetField("AutoPilotPath").SetValue(objField, strEarlier)
+        SetGlobal("g_FieldAutoPilot", objField)
+
+        Dim dtbVat As New DataTable("FieldsValidValueList")
+        For Each strColumn As String In New String() {"FieldTableName", "FieldName", "FieldDataFormat", "FieldValidValue", "FieldDescription", "FieldFlag"}
+            dtbVat.Columns.Add(strColumn)
+        Next
+        dtbVat.Rows.Add("Autopilot", "Lab", "Field", "Lab_Fields.xml", "Lab_Fields", "False")
+        Dim dsVat As New DataSet("Autopilot")
+        dsVat.Tables.Add(dtbVat)
+        Dim strVat As String = Path.Combine(strFolder, "Lab.vat")
+        dsVat.WriteXml(strVat)
+        Dim strOut As String = Path.Combine(strFolder, "Lab")
+        Directory.CreateDirectory(strOut)
+
+        Dim frm As New ValiTest.frmSystemSetup_VT
+        Assert.True(CBool(CallPrivate(frm, "WrapAutopilot", strVat, strOut, Path.Combine(strOut, "Lab.vat"))))
+        SetGlobal("g_FieldAutoPilot", Activator.CreateInstance(tAutoPilot))
+        frm.Dispose()
+        Assert.False(File.Exists(Path.Combine(strOut, "Earlier_Fields.xml")))
+        Dim dsPacked As New DataSet
+        dsPacked.ReadXml(Path.Combine(strOut, "Lab.vat"))
+        Assert.Equal("Lab_Fields.xml", dsPacked.Tables("FieldsValidValueList").Rows(0)("FieldValidValue").ToString)
+        Assert.Empty(lstMessages)
+    End Sub
+
 End Class
