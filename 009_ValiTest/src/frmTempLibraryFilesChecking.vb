@@ -3,6 +3,7 @@ Imports System.IO
 Public Class frmTempLibraryFilesChecking
     Private m_strFolder As String
     Private m_strExternsion As String
+    Private m_clrResultForeColor As Drawing.Color
     ''' <summary>
     ''' Stays False unless every listed file was read, so a caller sees failure on any early close.
     ''' </summary>
@@ -41,6 +42,7 @@ Public Class frmTempLibraryFilesChecking
     Private Sub frmTempLibraryFilesChecking_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.lnkTest.Enabled = False
+            m_clrResultForeColor = Me.lblResult.ForeColor
             Dim files() As String = Nothing
             ' Searches subfolders too. The file type is used as the search pattern. A missing
             ' folder or empty path throws and is handled below by closing the form.
@@ -90,13 +92,14 @@ Public Class frmTempLibraryFilesChecking
                     Me.lblFilePath.Text = strFileWithFullPath
                     Try
                         'Read the whole file line by line to confirm it can be accessed.
-                        Dim oTextStreamReader As StreamReader = File.OpenText(strFileWithFullPath)
+                        Using oTextStreamReader As StreamReader = File.OpenText(strFileWithFullPath)
                         ' Peek returns -1 at end of stream. Reading every line forces the whole
                         ' file to be read; only the last line is kept.
                         Do While oTextStreamReader.Peek <> -1
                             strFileExistAndAccessable = oTextStreamReader.ReadLine
                         Loop
                         oTextStreamReader.Close()
+                        End Using
 
                     Catch ex As Exception
                         Me.lblResult.ForeColor = Drawing.Color.Red
@@ -110,6 +113,7 @@ Public Class frmTempLibraryFilesChecking
                         Exit Sub
 
                     End Try
+                    Me.lblResult.ForeColor = m_clrResultForeColor
                     Me.lblResult.Text = "PASS"
                 Next
                 Me.UserPassChecking = True
