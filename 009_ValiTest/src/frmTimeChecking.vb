@@ -425,6 +425,11 @@ Public Class frmTimeChecking
                     optDateAction4_GeneralChecking.Checked = True
                 End If
 
+                If lstDate.Items(lstDate.SelectedIndex).FieldDataFormat = "DateAction5" Then
+                    optDateAction5_DoNothing.Checked = True
+                    dtpDateAndTime.Value = CType(lstDate.Items(lstDate.SelectedIndex).FieldDescription, Date)
+                End If
+
             End If
 
         Catch ex As Exception
@@ -618,9 +623,11 @@ Public Class frmTimeChecking
                 End If
 
                 ResetCurrentDirectory_AfterFileReturned(OpenFileDialog1.FileName, False)
-                ' OpenFormatSetup empties both lists only on a successful load. RefreshListBox
-                ' must follow so they show the new entries.
+                ' OpenFormatSetup empties both lists only on a successful load, so they are
+                ' emptied here as well before RefreshListBox appends the entries again.
                 OpenFormatSetup(strFile)
+                lstDate.Items.Clear()
+                lstTime.Items.Clear()
                 RefreshListBox()
             End If
 

@@ -246,4 +246,22 @@ Partial Public Class ValiTestTests
         frmMatch.Close()
     End Sub
 
+    ''' <summary>Date/time checking: a date entry set to "No checking" shows that option when selected, so Set keeps it.</summary>
+    <Fact>
+    Public Sub TimeCheckingKeepsNoCheckingOfASelectedDate()
+        StartWatch()
+        Dim objYear As New EltaTix.clsValidValueList With {.FieldName = "Date", .FieldValidValue = "SampleDate", .FieldDataFormat = "DateAction1", .FieldDescription = "2020"}
+        Dim objAsIs As New EltaTix.clsValidValueList With {.FieldName = "Date", .FieldValidValue = "AnalysisDate", .FieldDataFormat = "DateAction5", .FieldDescription = New Date(2020, 3, 4, 5, 6, 0).ToString}
+        Dim frm As New ValiTest.frmTimeChecking With {.DateTimeAction = New ArrayList From {objYear, objAsIs}, .SelectedDateTimeItem = objYear}
+        frm.Show()
+        Application.DoEvents()
+        Find(Of ListBox)(frm, "lstDate").SelectedIndex = 1
+        CallPrivate(frm, "btnSetDate_Click", Nothing, EventArgs.Empty)
+
+        Assert.Equal("DateAction5", objAsIs.FieldDataFormat)
+        Assert.Equal("DateAction1", objYear.FieldDataFormat)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
 End Class
