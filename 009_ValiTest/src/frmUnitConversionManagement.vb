@@ -174,6 +174,9 @@ Public Class frmUnitConversionManagement
       If loDialogResult = DialogResult.No Then Exit Sub
 
       intDeleteIndex = lstAll.SelectedIndex
+      blnEditingNow = False
+      TurnControlOff()
+      btnEdit.Enabled = True
       ' Removes the first entry in the ArrayList that Equals the list item, then the list item by
       ' index.
       aUCF_AllList.Remove(lstAll.Items(intDeleteIndex))
@@ -203,6 +206,7 @@ Public Class frmUnitConversionManagement
       If blnEditingNow Then
         lstAll.Items.Item(intLastSelectedIndex).FieldValidValue = txtName.Text
         lstAll.Items.Item(intLastSelectedIndex).FieldDescription = txtUnitUserFormula.Text
+        WorkingOnGroupHasBeenChanged = True
         intLastSelectedIndex = lstAll.SelectedIndex
 
         blnEditingNow = False

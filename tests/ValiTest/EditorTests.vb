@@ -36,6 +36,36 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>Unit editor: removing the entry being edited leaves the entry after it as it was.</summary>
+    <Fact>
+    Public Sub UnitEditorRemovesTheEntryBeingEdited()
+        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Units"))
+        SetUpAsEpiphiny(Path.Combine(strFolder, "Units.mdb"))
+        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
+        Dim strUnits As String = Path.Combine(strFolder, "Units.xml")
+        Dim aUnits As New ArrayList
+        For Each astrUnit As String() In New String()() {New String() {"ug/L to mg/L", "[X] / 1000"}, New String() {"mg/L to ug/L", "[X] * 1000"}}
+            aUnits.Add(New EltaTix.clsValidValueList With {.FieldTableName = "Unit", .FieldName = "Unit", .FieldDataFormat = "System.String", .FieldValidValue = astrUnit(0), .FieldDescription = astrUnit(1)})
+        Next
+        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {aUnits, True, strUnits})))
+
+        Dim frm As New ValiTest.frmUnitConversionManagement With {.SelectedTemplatePath = strUnits}
+        frm.Show()
+        Application.DoEvents()
+        CallPrivate(frm, "btnEdit_Click", Nothing, EventArgs.Empty)
+        Find(Of TextBox)(frm, "txtName").Text = "ug/L to g/L"
+        Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] / 1000000"
+        AnswerYes("Unit Conversion")
+        CallPrivate(frm, "btnRemove_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+
+        Assert.Equal(New String() {"mg/L to ug/L=[X] * 1000"}, Find(Of ListBox)(frm, "lstAll").Items.Cast(Of EltaTix.clsValidValueList).Select(Function(v) v.FieldValidValue & "=" & v.FieldDescription).ToArray())
+        Assert.Equal("[X] * 1000", Find(Of TextBox)(frm, "txtUnitUserFormula").Text)
+        Assert.Empty(lstMessages)
+        frm.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Dictionary editor: a user name added to a field's matching names is saved in the dictionary,
     ''' and stays after going to another table and back; Cancel's roll-back restores the file as opened.
