@@ -414,6 +414,7 @@ Module modAction
                 Return True
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If objConnection IsNot Nothing Then objConnection.Close()
                 Return False
             End Try
         Finally
@@ -468,6 +469,7 @@ Module modAction
                 Return True
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If objConnection IsNot Nothing Then objConnection.Close()
                 Return False
             End Try
         Finally
@@ -816,20 +818,23 @@ Module modAction
             Return True
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            ' The edits could not all be ended, so the caller is told there may be changes to save.
+            blnReturnChanged = True
             Return True
         End Try
     End Function
 
     Public Function IsNumericField(ByVal objGivenField As clsTableField) As Boolean
         Try
-            If objGivenField.FieldDataType.ToUpper = "DOUBLE" _
-               OrElse objGivenField.FieldDataType.ToUpper = "SINGLE" _
-               OrElse objGivenField.FieldDataType.ToUpper = "INTEGER" _
-               OrElse objGivenField.FieldDataType.ToUpper = "FLOAT" _
-               OrElse objGivenField.FieldDataType.ToUpper = "INT16" _
-               OrElse objGivenField.FieldDataType.ToUpper = "INT32" _
-               OrElse objGivenField.FieldDataType.ToUpper = "INT64" _
-               OrElse objGivenField.FieldDataType.ToUpper = "Decimal".ToUpper Then
+            Dim strType As String = objGivenField.FieldDataType.ToUpper.Replace("SYSTEM.", "")
+            If strType = "DOUBLE" _
+               OrElse strType = "SINGLE" _
+               OrElse strType = "INTEGER" _
+               OrElse strType = "FLOAT" _
+               OrElse strType = "INT16" _
+               OrElse strType = "INT32" _
+               OrElse strType = "INT64" _
+               OrElse strType = "Decimal".ToUpper Then
                 Return True
             End If
 
@@ -965,7 +970,7 @@ Module modAction
             strReturnSuffix = ""
             blnNumericAlltogether = True
             blnPureNumericValue = True
-            If Len(strGivenString) = Len(CInt(strGivenString).ToString) Then
+            If Len(strGivenString) = Len(Fix(CDbl(strGivenString)).ToString) Then
                 blnReturnIsInteger = True
             Else
                 blnReturnIsInteger = False
@@ -1705,6 +1710,8 @@ Top:        blnFound = False
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        Finally
+            objConnection.Close()
         End Try
     End Function
 

@@ -635,4 +635,21 @@ Partial Public Class ValiTestTests
         frm.Dispose()
     End Sub
 
+    ' Closing a shown table first ends the pending edits. An edit that cannot be ended (here a
+    ' required cell left empty) still counts as a change, so the caller asks whether to save.
+    <Fact>
+    Public Sub ClosingScanCountsAnEditThatCannotBeEnded()
+        StartWatch()
+        Dim dtb As New DataTable("CurrentTable")
+        dtb.Columns.Add("Parameter").AllowDBNull = False
+        dtb.Rows.Add("Benzene")
+        dtb.AcceptChanges()
+        dtb.Rows(0).BeginEdit()
+        dtb.Rows(0)("Parameter") = DBNull.Value
+        Dim aobjArgs As Object() = {New DataGridView, dtb, False}
+        Assert.True(CBool(GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modAction").GetMethod("FinalScanDatagrid").Invoke(Nothing, aobjArgs)))
+        Assert.True(CBool(aobjArgs(2)))
+        Assert.Single(lstMessages)
+    End Sub
+
 End Class
