@@ -371,6 +371,8 @@ Module modLibrary
 
         Catch ex As Exception
 
+            thisXmlTextReader.Close()
+
             Windows.Forms.MessageBox.Show("Error @ [F_SaveParameterGroupSingle]" & vbCrLf & Err.Description, _
                                                  "Error: " & Err.Number.ToString, _
                                                  Windows.Forms.MessageBoxButtons.OK, _
@@ -2014,9 +2016,10 @@ PossibleVVL:
                     strTemp2 = (strTemp2.Replace(" """, """"))
                     strTemp2 = (strTemp2.Replace("""" & " ", """"))
 
-                    ' Under And both Mid calls are evaluated, not only the first. The outer quotes
-                    ' are removed only when the value both starts and ends with a double quote.
-                    If Mid(strTemp2, 1, 1) = """" And Mid(strTemp2, Len(strTemp2)) = """" Then
+                    ' For values of two or more characters, both Mid calls are evaluated under And,
+                    ' not only the first. The outer quotes are removed only when the value both
+                    ' starts and ends with a double quote.
+                    If Len(strTemp2) >= 2 AndAlso (Mid(strTemp2, 1, 1) = """" And Mid(strTemp2, Len(strTemp2)) = """") Then
                         strTemp2 = Mid(strTemp2, 2, Len(strTemp2) - 2)
                     End If
 
