@@ -68,6 +68,7 @@ Module modPreReadXML
         Catch ex As Exception
             MessageBox.Show("Parameter list XML reader failed." & vbCrLf & Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             ProofReadingParametersGroup = False
+            xmlRead.Close()
         End Try
 
     End Function
@@ -374,6 +375,7 @@ UnantipicatedExit:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             ProofReadingValidValueList = False
+            xmlRead.Close()
         End Try
 
     End Function
@@ -534,6 +536,7 @@ UnantipicatedExit:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             ProofReadingValidValueListAsActFileFormat = False
+            If xmlRead IsNot Nothing Then xmlRead.Close()
 
         End Try
 
@@ -660,6 +663,7 @@ UnantipicatedExit:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             ProofReadingValidValueListAsSimpleActionFile = False
+            If xmlRead IsNot Nothing Then xmlRead.Close()
         End Try
 
 
@@ -728,6 +732,7 @@ UnantipicatedExit:
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
             ProofReadingTemplateFileAsVVLOrTFD = False
+            xmlRead.Close()
         End Try
 
     End Function
