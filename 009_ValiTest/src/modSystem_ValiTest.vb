@@ -450,7 +450,7 @@ Module modSystem_ValiTest
                     Catch Excpt As Exception
                         'Threre is validation here as of Nov 19, 2008 to see is the given log within the write permition area in vista
                         'after all, this will not cause a big deal if it is not here
-                        strParsingSysLogPath = g_strApplPath ' don't need to check, there must have one to call this sub
+                        g_strINIOriginals(2) = g_strApplPath ' don't need to check, there must have one to call this sub
                     End Try
                 End If
                 g_strINIOriginals(3) = g_strMyDocumentFolder & "\OBVIRO\System\ValiTest.dic"
@@ -565,7 +565,7 @@ Module modSystem_ValiTest
                             Catch Excpt As Exception
                                 'Threre is validation here as of Nov 19, 2008 to see is the given log within the write permition area in vista
                                 'after all, this will not cause a big deal if it is not here
-                                strParsingSysLogPath = g_strApplPath ' don't need to check, there must have one to call this sub
+                                g_strINIOriginals(2) = g_strApplPath ' don't need to check, there must have one to call this sub
                             End Try
                         End If
                     Else
