@@ -111,11 +111,11 @@ Partial Public Class frmReport
             intCount = aQualifierListFromLib.Count
             If intCount = 0 Then Exit Sub
             Me.SuspendLayout()
-            lstQualifierFromLib.Items.Clear()
-            intNewSelectedIndex = -1
-
             strName = ""
             If lstQualifierFromLib.SelectedIndex <> -1 Then strName = lstQualifierFromLib.Items(lstQualifierFromLib.SelectedIndex).ToString
+
+            lstQualifierFromLib.Items.Clear()
+            intNewSelectedIndex = -1
 
             n = 0
             If optShowAllQ_Lib.Checked = True Then
@@ -275,7 +275,7 @@ Partial Public Class frmReport
             End Select
 
             objValidValueList = New EltaTix.clsValidValueList _
-            ("SystemTable", " & astrReservedFieldTranslated_tData(8) & ", "Text", strItem, strCaption, False)
+            ("SystemTable", astrReservedFieldTranslated_tData(8), "Text", strItem, strCaption, False)
 
             ' Any earlier preset with the same value is removed first, so each qualifier appears
             ' in lstPresetQDL at most once. The new entry goes to the end. Exit For stops the loop
@@ -351,7 +351,7 @@ Partial Public Class frmReport
         Dim objDataRow As DataRow
         Dim i As Int32
         Dim objValidValueList As EltaTix.clsValidValueList
-        Dim objXmlTextReader As XmlTextReader
+        Dim objXmlTextReader As XmlTextReader = Nothing
 
         Try
             objDataSet = New DataSet
