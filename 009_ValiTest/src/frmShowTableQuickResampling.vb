@@ -120,8 +120,9 @@ End Property
 Private Sub frmShowTableQuickResampling_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     Try
         ' Cancel is disabled once rows are flagged but not yet deleted, so closing from the
-        ' title bar also asks whether to delete. FinalStep re-enables Cancel after a
-        ' successful delete, so closing after OK does not ask twice.
+        ' title bar also asks whether to delete. Cancel is enabled again after OK has asked
+        ' (by FinalStep on a successful delete, by OK when the delete is declined or fails), so
+        ' closing after OK does not ask twice.
         If Me.btnCancel.Enabled = False Then
             If Me.FinalStep Then
                 Me.UserCanceled = False
@@ -224,6 +225,7 @@ Private Function FillOutDatagrid() As Boolean
         Return False
     Finally
         Me.Cursor = Cursors.Default
+        Me.cnnDb.Close()
     End Try
 End Function
 
@@ -249,6 +251,7 @@ Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventAr
                 Me.UserCanceled = False
             Else
                 Me.UserCanceled = True
+                Me.btnCancel.Enabled = True
             End If
             Me.Close()
         End If
@@ -498,6 +501,7 @@ Private Function QuickResampleByCount() As Boolean
         Return False
     Finally
         Me.ProgressBar1.Visible = False
+        Me.Cursor = Cursors.Default
     End Try
 
 End Function
@@ -785,9 +789,9 @@ Private Sub ResetParameter(ByVal strPath As String)
         g_xmlDocReader.Close()
 
         ' The current list is cleared only after the file yields a non-empty Parameter table,
-        ' so an invalid file leaves the existing choice intact. A missing ParameterName column
-        ' throws and is reported by the handler below.
-        If g_dtbParameterFromXML Is Nothing OrElse g_dtbParameterFromXML.Rows.Count < 1 Then
+        ' so an invalid file leaves the existing choice intact. A table without a ParameterName
+        ' column is rejected the same way.
+        If g_dtbParameterFromXML Is Nothing OrElse g_dtbParameterFromXML.Rows.Count < 1 OrElse Not g_dtbParameterFromXML.Columns.Contains("ParameterName") Then
             MessageBox.Show("Parameter group format is invalid." & vbNewLine & strRealPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -811,6 +815,8 @@ Private Sub ResetParameter(ByVal strPath As String)
 
     Catch excpt As Exception
         MessageBox.Show("Parameter group reader failed." & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    Finally
+        g_xmlDocReader.Close()
     End Try
 End Sub
 Private Sub ResetLocation(ByVal strPath As String)
@@ -836,9 +842,9 @@ Private Sub ResetLocation(ByVal strPath As String)
         g_dtbLocationFromXML = g_dstFromXML.Tables("Location")
         g_xmlDocReader.Close()
 
-        ' The same rule applies here: an invalid file leaves the current location list
-        ' untouched, and a missing LocationName column is reported by the handler below.
-        If g_dtbLocationFromXML Is Nothing OrElse g_dtbLocationFromXML.Rows.Count < 1 Then
+        ' The same rule applies here: an invalid file, including one without a LocationName
+        ' column, leaves the current location list untouched.
+        If g_dtbLocationFromXML Is Nothing OrElse g_dtbLocationFromXML.Rows.Count < 1 OrElse Not g_dtbLocationFromXML.Columns.Contains("LocationName") Then
             MessageBox.Show("Location group format is invalid." & vbNewLine & strRealPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -860,6 +866,8 @@ Private Sub ResetLocation(ByVal strPath As String)
 
     Catch excpt As Exception
         MessageBox.Show("Location group reader failed." & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+    Finally
+        g_xmlDocReader.Close()
     End Try
 End Sub
 End Class

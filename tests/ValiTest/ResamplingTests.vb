@@ -55,6 +55,33 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Quick resampling: No at the save prompt of Close keeps every row, and the close does not ask again.</summary>
+    <Fact>
+    Public Sub QuickResamplingDeclinedAtCloseKeepsEveryRow()
+        Dim strDB As String = NewSeries()
+        Dim frm As New ValiTest.frmShowTableQuickResampling With {.SelectedDataset = AccessDataset(strDB), .CurrentDatabasePath = strDB, .InputDataTableName = "tData", .aFiledNamesListFromDB = FieldsOf(strDB)}
+        frm.LocationList = New ArrayList From {New EltaTix.clsLocation("MW-1")}
+        frm.ParameterList = New ArrayList From {New EltaTix.clsParameter("Benzene")}
+        frm.Show()
+        Application.DoEvents()
+        Find(Of TextBox)(frm, "txtCount").Text = "2"
+        CallPrivate(frm, "btnOK_Click", Nothing, EventArgs.Empty)
+        Dim intAsked As Integer = 0
+        actOnForm = Function(f As Form)
+                        If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> CStr(GetGlobal("EPI_ProductName_VT")) Then Return False
+                        intAsked += 1
+                        f.DialogResult = If(intAsked = 1, DialogResult.No, DialogResult.Yes)   ' a second question would be answered Yes
+                        Return True
+                    End Function
+        CallPrivate(frm, "btnOK_Click", Nothing, EventArgs.Empty)
+        actOnForm = Nothing
+
+        Assert.Equal(1, intAsked)
+        Assert.True(frm.UserCanceled)
+        Assert.Equal(7L, Scalar(strDB, "SELECT COUNT(*) FROM tData"))
+        Assert.Empty(lstMessages)
+    End Sub
+
     ''' <summary>Resampling one location and parameter by count keeps every 2nd row and saves on
     ''' close; the dates are kept as text 'yyyy-MM-dd' (as imports store them).</summary>
     <Fact>
