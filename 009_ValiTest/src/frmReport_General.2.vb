@@ -485,9 +485,9 @@ Partial Public Class frmReport_General
     Private Sub LocationGruopTxt3Fields_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) _
         Handles txtSiteID.DragEnter, txtEastAsX.DragEnter, txtNorthAsY.DragEnter _
         , txtCoordinatesName.DragEnter, txtDescription.DragEnter
-        ' Every box accepts the drag as a move. Its DragDrop handler then replaces the box text
-        ' with the dropped field name.
-        e.Effect = DragDropEffects.Move
+        ' A drag holding text is accepted as a move. Its DragDrop handler then replaces the box
+        ' text with the dropped field name.
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
     Private Sub txtSiteID_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtSiteID.DragDrop
         txtSiteID.Text = e.Data.GetData(DataFormats.Text).ToString
