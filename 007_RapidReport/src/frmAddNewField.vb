@@ -573,7 +573,7 @@ Public Class frmAddNewField
     End Sub
 
     Private Sub txtNewFieldCalculation_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtNewFieldCalculation.DragEnter
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
 
     Private Sub txtNewFieldCalculation_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtNewFieldCalculation.DragDrop
