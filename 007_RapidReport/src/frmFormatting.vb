@@ -427,7 +427,7 @@ Public Class frmFormatting
     End Sub
 
     Private Sub txtBox_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtCondition1.DragEnter, txtCondition2.DragEnter, txtCondition3.DragEnter, txtCondition4.DragEnter, txtCondition5.DragEnter, txtCondition6.DragEnter
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
 
     Private Sub txtCondition1_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtCondition1.DragDrop
