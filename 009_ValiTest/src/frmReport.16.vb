@@ -419,7 +419,7 @@ Partial Public Class frmReport
         Dim strWhereConditionAdd As String
 
         '<--- Jan.29, 2010 Add validation to avoid no condition run.
-        If Me.cboSelectedFieldFromDB.SelectedIndex = -1 Then
+        If Me.cboSelectedFieldFromDB.SelectedIndex = -1 OrElse Me.lstAllValuesFromDB.SelectedIndex = -1 Then
             InsertMessage("please select a valid Field", True)
             Exit Sub
         End If
@@ -440,6 +440,7 @@ Partial Public Class frmReport
                 Exit Sub
             Else
                 frmFrmShowTable.SQL_Statement = "SELECT * FROM " & strSQL & " WHERE " & strWhereConditionAdd
+                g_objDbConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, frmFrmShowTable.SQL_Statement)
                 g_objDbConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, frmFrmShowTable.SQL_Statement)
             End If
 
