@@ -462,6 +462,7 @@ Partial Public Class frmReport
             System.Windows.Forms.Clipboard.SetDataObject(strTotal)
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
