@@ -301,6 +301,7 @@ Partial Public Class frmGenericDataChecker
             strConditionExp = ""
             If Not objValiTestActions.ValiTest_GetSQL_InConditionPhase(cboSelectedFieldFromDB.SelectedItem, strFieldValue, strConditionExp, SelectedDataset.ConnectionTypeIndex) Then Exit Sub
             frmTableView.SQL_Statement = "SELECT * FROM " & strDBTableName & " WHERE " & strConditionExp
+            g_objConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, frmTableView.SQL_Statement)
             g_objConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, frmTableView.SQL_Statement)
             ' The grid is opened editable, so changes made there go straight to the table.
             frmTableView.DataIsReadOnly = False
