@@ -415,6 +415,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
             If objValiTestActions.ValiTest_GetSQL_InConditionPhase(cboSelectedFieldFromDB.SelectedItem, strFieldValue, strPhaseForGroupByFieldValue, SelectedDataset.ConnectionTypeIndex) = False Then Exit Sub
 
             form2.SQL_Statement = "SELECT * FROM " & strInputDBTable & " WHERE " & strPhaseForGroupByFieldValue
+            g_objConnString.DateTimeFormatHandler(SelectedDataset.ConnectionTypeIndex, form2.SQL_Statement)
             g_objConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, form2.SQL_Statement)
 
             ' The records open in an editable grid, so the table can change while the dialog is
