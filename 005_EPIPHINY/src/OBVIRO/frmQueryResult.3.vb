@@ -347,6 +347,7 @@ Partial Public Class frmQueryResult
                     myFile.Close()
 
                 Catch ex As Exception
+                    If myFile IsNot Nothing Then myFile.Close()
                     MessageBox.Show("File: " & strFilePath & " is not accessable." & vbCrLf & _
                        Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Clipboard.SetDataObject(strFilePath)
