@@ -1169,7 +1169,9 @@ Module modSystem_TDFL
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' Returns True on exception as well. Only a missing table gives False, so the return
-            ' value does not signal failure.
+            ' value does not signal failure. The edits could not all be ended, so the caller is
+            ' told there may be changes to save.
+            blnReturnChanged = True
             Return True
         End Try
     End Function
