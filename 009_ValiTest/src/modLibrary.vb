@@ -539,6 +539,8 @@ Module modLibrary
 
         Catch ex As Exception
 
+            thisXmlTextReader.Close()
+
             Windows.Forms.MessageBox.Show("Error @ [SaveLocationGroupSingle]" & vbCrLf & Err.Description, _
                                           "System error", _
                                           Windows.Forms.MessageBoxButtons.OK, _
@@ -653,6 +655,8 @@ Module modLibrary
             Return True
 
         Catch ex As Exception
+
+            If thisXmlTextReader IsNot Nothing Then thisXmlTextReader.Close()
 
             Windows.Forms.MessageBox.Show("Write XML file failed (Function_SaveValidValueListCollection)." & vbCrLf & Err.Description, _
                                             "Error: " & Err.Number.ToString, _
@@ -1475,6 +1479,8 @@ PossibleVVL:
 
         Catch ex As Exception
 
+            If thisXmlTextReader IsNot Nothing Then thisXmlTextReader.Close()
+
             Windows.Forms.MessageBox.Show("Write XML file failed (Function_SaveTableFieldCollection)." & vbCrLf & Err.Description, _
                                             "Error: " & Err.Number.ToString, _
                                             Windows.Forms.MessageBoxButtons.OK, _
@@ -1943,6 +1949,8 @@ PossibleVVL:
             thisXmlTextReader.Close()
 
         Catch ex As Exception
+
+            If thisXmlTextReader IsNot Nothing Then thisXmlTextReader.Close()
 
             System.Windows.Forms.MessageBox.Show("XML file handler failed." & vbCrLf & _
                                                   Err.Description, _
