@@ -509,7 +509,7 @@ Public Class frmPreOpen
         Dim O_DataTable As New DataTable            ' data table to browse
         Dim strRow As DataRow                       ' current row
         Dim clsVVL As clsValidValueList
-        Dim MyReader As System.Xml.XmlTextReader
+        Dim MyReader As System.Xml.XmlTextReader = Nothing
         Try
 
             MyReader = New System.Xml.XmlTextReader(strGivenPath)
@@ -572,6 +572,7 @@ Public Class frmPreOpen
 
             Next
         Catch eX As Exception
+            If MyReader IsNot Nothing Then MyReader.Close()
             MessageBox.Show("Could not open the file" & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
