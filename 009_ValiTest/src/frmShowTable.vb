@@ -198,6 +198,8 @@ Partial Public Class frmShowTable
                         MessageBox.Show(Err.Description + vbCrLf + vbCrLf + "The change you made is not saved", _
                                         "Error Number: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Me.UpdatedChanges = False
+                        e.Cancel = True
+                        Exit Sub
                     End Try
                 ElseIf mrResponse = DialogResult.Cancel Then
                     ' Cancel keeps the form open and keeps the unsaved edits in the grid.
