@@ -232,7 +232,7 @@ Public Class frmShowTableQC
 
             Dim msgBoxResult As DialogResult
 
-            ' Cancel is the only answer that keeps the form open.
+            ' Cancel keeps the form open, and so does a failed save.
             msgBoxResult = MessageBox.Show("Do you want to save the change?" & vbCrLf & "If you make any changes to the data, please click the refresh button to refresh the user interface.", EPI_ProductName_VT, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
             'DialogResult.Yes or DialogResult.No
             If msgBoxResult = DialogResult.Yes Then
@@ -242,9 +242,10 @@ Public Class frmShowTableQC
                     UpdatedChanges = True
                 Catch ex As Exception
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", "Error Number: " & CStr(Err.Number), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    ' A failed save does not cancel the close. The edits held in the data set
-                    ' close with the form, and UpdatedChanges reports False.
+                    ' A failed save keeps the form open with the edits, as Cancel does.
                     UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
 
             ElseIf msgBoxResult = DialogResult.Cancel Then
