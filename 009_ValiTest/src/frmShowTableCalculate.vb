@@ -374,6 +374,8 @@ Public Class frmShowTableCalculate
                 Catch ex As Exception
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Stop)
                     UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
 
             ElseIf UserAnswer = Windows.Forms.DialogResult.Cancel Then
