@@ -133,6 +133,7 @@ Public Class frmShowTableDup
 						UpdatedChanges = True
 					Else
 						UpdatedChanges = False
+						e.Cancel = True
 					End If
 				ElseIf resDialog = DialogResult.Cancel Then
 					e.Cancel = True
@@ -159,7 +160,10 @@ Public Class frmShowTableDup
 					Call InsertMessage("Please be patient while system is updating your data ......", False)
 					' The command builder turns each Deleted or changed row into a DELETE or
 					' UPDATE against the table of SQL_Statement.
+					' Set until the update succeeds, so a failed save keeps the form open.
+					e.Cancel = True
 					adpCurrentTable.Update(dstShowResult.Tables("CurrentTable"))
+					e.Cancel = False
 					UpdatedChanges = True
 				ElseIf resDialog = DialogResult.Cancel Then
 					' Leaves the connection open, because the form stays up and can still save
