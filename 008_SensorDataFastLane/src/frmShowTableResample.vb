@@ -115,7 +115,8 @@ Public Class frmShowTableResample
     End Sub
 
     ''' <summary>
-    ''' The outer empty Catch lets the form close even if saving or closing the connection throws.
+    ''' The outer empty Catch lets the form close even if closing the connection throws. A failed
+    ''' save keeps the form open.
     ''' </summary>
     Private Sub frmShowTableQC_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
@@ -139,6 +140,8 @@ Public Class frmShowTableResample
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", _
                                     "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
 
             ElseIf ret1 = DialogResult.Cancel Then
