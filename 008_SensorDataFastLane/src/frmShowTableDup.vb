@@ -115,6 +115,8 @@ Public Class frmShowTableDup
                 Catch ex As Exception
                     MessageBox.Show(Err.Description & vbCrLf & vbCrLf & "The change you made is not saved", "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
 
             ElseIf Answer = DialogResult.Cancel Then
