@@ -205,6 +205,8 @@ Public Class frmShowTableUnit
                 Catch ex As Exception
                     MessageBox.Show(Err.Description + vbNewLine + vbNewLine + "The change you made is not saved", "Error Number: " & Err.Number, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     UpdatedChanges = False
+                    e.Cancel = True
+                    Exit Sub
                 End Try
             ElseIf dlrResult = DialogResult.Cancel Then
                 ' Cancel keeps the form open with its edits still pending.
