@@ -467,6 +467,10 @@ Public Class frmShowTableCalculate
             Dim blnAllCalFiledsWereFound As Boolean
             Dim dblAverage As Double
             Dim intPrecision As Integer = CInt(txtPrecision.Text)
+            If intPrecision < 0 OrElse intPrecision > 15 Then
+                MessageBox.Show("Plase enter a valid precision value.", "User Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
 
             ' The same normalised formula feeds the checks and, as strLocalJoinedField, the
             ' per-row template that gets the MaxOf renames.
@@ -702,9 +706,7 @@ Public Class frmShowTableCalculate
                                 strNewFormular = strNewFormular.Replace("[x]", strCalculationFormular)
                                 If p.Evaluate(strNewFormular) Then
                                     ' Math.Round rounds halves to even, so 2.5 at 0 digits gives
-                                    ' 2. Digits outside 0 to 15 make it throw, and the inner Catch
-                                    ' then skips the row. A negative precision therefore leaves
-                                    ' every value unchanged.
+                                    ' 2. Digits outside 0 to 15 are refused before the run.
                                     dblAverage = Math.Round(p.Result, intPrecision)
                                     ' The same rounded result goes to NumericResult, to column 9
                                     ' (bound to @GraphicResult on save) and, as text, to
