@@ -1293,7 +1293,7 @@ Public Class frmShowTableCalculate
     End Sub
 
     Private Sub txtFormular_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFormular.DragEnter
-        e.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(DataFormats.Text) Then e.Effect = DragDropEffects.Move Else e.Effect = DragDropEffects.None
     End Sub
 
     Private Sub txtFormular_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txtFormular.DragDrop
