@@ -4,6 +4,31 @@ Imports Xunit
 
 Partial Public Class ValiTestTests
 
+    ''' <summary>The data checker's last operation, set to strSQL, is saved through frmSaveTemplate as a template of its own at strPath, in group Cleanup; True when that dialog was answered.</summary>
+    Private Shared Function SaveLastOperation(ByVal frm As ValiTest.frmReport, ByVal strSQL As String, ByVal strDescription As String, ByVal strPath As String, ByVal strAction As String) As Boolean
+        Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
+        objOperation.FieldValidValue = strSQL
+        objOperation.FieldDescription = strDescription
+        Dim blnAsked As Boolean
+        actOnForm = Function(f As Form)
+                        If f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                            f.DialogResult = DialogResult.Yes
+                        ElseIf TypeOf f Is ValiTest.frmSaveTemplate AndAlso f.Visible AndAlso Not blnAsked Then
+                            blnAsked = True
+                            Find(Of TextBox)(f, "txtSaveAsPath").Text = strPath
+                            Find(Of TextBox)(f, "txtGroupName").Text = "Cleanup"
+                            Find(Of TextBox)(f, "txtActionName").Text = strAction
+                            Find(Of Button)(f, "btnOK").PerformClick()
+                        Else
+                            Return False
+                        End If
+                        Return True
+                    End Function
+        CallPrivate(frm, "lnkSaveOperation_LinkClicked", Nothing, Nothing)
+        actOnForm = Nothing
+        Return blnAsked
+    End Function
+
     ''' <summary>
     ''' Saved actions: the actions editor shows a group template (.act) and saves it as another;
     ''' the report's data checker opens that template and runs the action it picks on its table.
@@ -68,26 +93,7 @@ Partial Public Class ValiTestTests
         Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
         CType(GetGlobal("g_strINIOriginals"), String())(6) = Nothing
         Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
-        Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
-        objOperation.FieldValidValue = "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'"
-        objOperation.FieldDescription = "Water to GW"
-        Dim blnAsked As Boolean
-        actOnForm = Function(f As Form)
-                        If f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
-                            f.DialogResult = DialogResult.Yes
-                        ElseIf TypeOf f Is ValiTest.frmSaveTemplate AndAlso f.Visible AndAlso Not blnAsked Then
-                            blnAsked = True
-                            Find(Of TextBox)(f, "txtSaveAsPath").Text = Path.Combine(strFolder, "Medium.xml")
-                            Find(Of TextBox)(f, "txtGroupName").Text = "Cleanup"
-                            Find(Of TextBox)(f, "txtActionName").Text = "Medium to GW"
-                            Find(Of Button)(f, "btnOK").PerformClick()
-                        Else
-                            Return False
-                        End If
-                        Return True
-                    End Function
-        CallPrivate(frm, "lnkSaveOperation_LinkClicked", Nothing, Nothing)
-        actOnForm = Nothing
+        Dim blnAsked As Boolean = SaveLastOperation(frm, "UPDATE tData SET Medium = 'GW' WHERE Medium = 'Water'", "Water to GW", Path.Combine(strFolder, "Medium.xml"), "Medium to GW")
         Assert.Empty(lstMessages)
         Assert.True(blnAsked)
         Assert.Contains("Medium to GW", File.ReadAllText(Path.Combine(strFolder, "OBVIRO", "System", "Test.act")))
@@ -118,26 +124,7 @@ Partial Public Class ValiTestTests
         CallPrivate(frm, "btnOpenSavedActionTemplate_Click", Nothing, EventArgs.Empty)
         Assert.Equal(New Object() {"Unknown group name"}, Find(Of ComboBox)(frm, "cboActionGroup").Items.Cast(Of Object).ToArray())
 
-        Dim objOperation As EltaTix.clsValidValueList = CType(frm.GetType().GetField("objOperationAsVVL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), EltaTix.clsValidValueList)
-        objOperation.FieldValidValue = "UPDATE tData SET Units = 'mg/L' WHERE Units = 'ug/L'"
-        objOperation.FieldDescription = "ug/L to mg/L"
-        Dim blnAsked As Boolean
-        actOnForm = Function(f As Form)
-                        If f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
-                            f.DialogResult = DialogResult.Yes
-                        ElseIf TypeOf f Is ValiTest.frmSaveTemplate AndAlso f.Visible AndAlso Not blnAsked Then
-                            blnAsked = True
-                            Find(Of TextBox)(f, "txtSaveAsPath").Text = Path.Combine(strFolder, "Units.xml")
-                            Find(Of TextBox)(f, "txtGroupName").Text = "Cleanup"
-                            Find(Of TextBox)(f, "txtActionName").Text = "Units to mg/L"
-                            Find(Of Button)(f, "btnOK").PerformClick()
-                        Else
-                            Return False
-                        End If
-                        Return True
-                    End Function
-        CallPrivate(frm, "lnkSaveOperation_LinkClicked", Nothing, Nothing)
-        actOnForm = Nothing
+        Dim blnAsked As Boolean = SaveLastOperation(frm, "UPDATE tData SET Units = 'mg/L' WHERE Units = 'ug/L'", "ug/L to mg/L", Path.Combine(strFolder, "Units.xml"), "Units to mg/L")
         Assert.True(blnAsked)
         Find(Of TabControl)(frm, "TabControl_dataChecker_savedActions").SelectedIndex = 1
         Assert.Empty(lstMessages)

@@ -4,20 +4,30 @@ Imports Xunit
 
 Partial Public Class ValiTestTests
 
-    ''' <summary>Unit editor: a conversion inserted before the selected one is saved, in the order shown, as a new template.</summary>
-    <Fact>
-    Public Sub UnitEditorSavesAnInsertedConversion()
-        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Units"))
+    ''' <summary>The unit editor on a template, in a new folder, of these conversions (name, formula).</summary>
+    Private Shared Function ShowUnitEditor(ByRef strFolder As String, ByVal ParamArray aastrUnits As String()()) As ValiTest.frmUnitConversionManagement
+        strFolder = Path.GetDirectoryName(NewDataset("Units"))
         SetUpAsEpiphiny(Path.Combine(strFolder, "Units.mdb"))
         Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
-        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
         Dim strUnits As String = Path.Combine(strFolder, "Units.xml")
-        Dim objUgToMg As New EltaTix.clsValidValueList With {.FieldTableName = "Unit", .FieldName = "Unit", .FieldDataFormat = "System.String", .FieldValidValue = "ug/L to mg/L", .FieldDescription = "[X] / 1000"}
-        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {New ArrayList From {objUgToMg}, True, strUnits})))
+        Dim aUnits As New ArrayList
+        For Each astrUnit As String() In aastrUnits
+            aUnits.Add(New EltaTix.clsValidValueList With {.FieldTableName = "Unit", .FieldName = "Unit", .FieldDataFormat = "System.String", .FieldValidValue = astrUnit(0), .FieldDescription = astrUnit(1)})
+        Next
+        Assert.True(CBool(GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary").GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {aUnits, True, strUnits})))
 
         Dim frm As New ValiTest.frmUnitConversionManagement With {.SelectedTemplatePath = strUnits}
         frm.Show()
         Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>Unit editor: a conversion inserted before the selected one is saved, in the order shown, as a new template.</summary>
+    <Fact>
+    Public Sub UnitEditorSavesAnInsertedConversion()
+        Dim strFolder As String = Nothing
+        Dim frm As ValiTest.frmUnitConversionManagement = ShowUnitEditor(strFolder, {"ug/L to mg/L", "[X] / 1000"})
+        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
         Assert.Equal("[X] / 1000", Find(Of TextBox)(frm, "txtUnitUserFormula").Text)
         Find(Of TextBox)(frm, "txtName").Text = "mg/L to ug/L"
         Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] * 1000"
@@ -39,20 +49,7 @@ Partial Public Class ValiTestTests
     ''' <summary>Unit editor: removing the entry being edited leaves the entry after it as it was.</summary>
     <Fact>
     Public Sub UnitEditorRemovesTheEntryBeingEdited()
-        Dim strFolder As String = Path.GetDirectoryName(NewDataset("Units"))
-        SetUpAsEpiphiny(Path.Combine(strFolder, "Units.mdb"))
-        Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
-        Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
-        Dim strUnits As String = Path.Combine(strFolder, "Units.xml")
-        Dim aUnits As New ArrayList
-        For Each astrUnit As String() In New String()() {New String() {"ug/L to mg/L", "[X] / 1000"}, New String() {"mg/L to ug/L", "[X] * 1000"}}
-            aUnits.Add(New EltaTix.clsValidValueList With {.FieldTableName = "Unit", .FieldName = "Unit", .FieldDataFormat = "System.String", .FieldValidValue = astrUnit(0), .FieldDescription = astrUnit(1)})
-        Next
-        Assert.True(CBool(tLibrary.GetMethod("SaveValidValueListCollection").Invoke(Nothing, New Object() {aUnits, True, strUnits})))
-
-        Dim frm As New ValiTest.frmUnitConversionManagement With {.SelectedTemplatePath = strUnits}
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmUnitConversionManagement = ShowUnitEditor(Nothing, {"ug/L to mg/L", "[X] / 1000"}, {"mg/L to ug/L", "[X] * 1000"})
         CallPrivate(frm, "btnEdit_Click", Nothing, EventArgs.Empty)
         Find(Of TextBox)(frm, "txtName").Text = "ug/L to g/L"
         Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] / 1000000"

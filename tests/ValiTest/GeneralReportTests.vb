@@ -35,14 +35,8 @@ Partial Public Class ValiTestTests
         Return frm
     End Function
 
-    ''' <summary>Append new records only, replace by rows, update by columns into the target.</summary>
-    <Theory>
-    <InlineData("optAppendNewRecordsOnly", "Benzene")>
-    <InlineData("optReplaceByRows", "Xylene")>
-    <InlineData("optUpdateByColumns", "Xylene")>
-    Public Sub GeneralReportMergesTheNewRecordsIntoTheTarget(ByVal strOption As String, ByVal strID2 As String)
-        Dim strTarget As String = Nothing
-        Dim frm As ValiTest.frmReport_General = NewGeneralReport(strTarget)
+    ' Merges into the target with the option strOption, answering its warnings with OK.
+    Private Shared Sub MergeInto(ByVal frm As ValiTest.frmReport_General, ByVal strOption As String)
         Find(Of RadioButton)(frm, strOption).Checked = True
         actOnForm = Function(f As Form)
                         If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> "Warning" Then Return False
@@ -51,6 +45,17 @@ Partial Public Class ValiTestTests
                     End Function
         CallPrivate(frm, "btnAppend_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
+    End Sub
+
+    ''' <summary>Append new records only, replace by rows, update by columns into the target.</summary>
+    <Theory>
+    <InlineData("optAppendNewRecordsOnly", "Benzene")>
+    <InlineData("optReplaceByRows", "Xylene")>
+    <InlineData("optUpdateByColumns", "Xylene")>
+    Public Sub GeneralReportMergesTheNewRecordsIntoTheTarget(ByVal strOption As String, ByVal strID2 As String)
+        Dim strTarget As String = Nothing
+        Dim frm As ValiTest.frmReport_General = NewGeneralReport(strTarget)
+        MergeInto(frm, strOption)
 
         Assert.True(4L = CLng(Scalar(strTarget, "SELECT COUNT(*) FROM tData")), String.Join(" | ", lstMessages))
         Assert.Equal(strID2, Scalar(strTarget, "SELECT Parameter FROM tData WHERE ID = 2"))
@@ -66,14 +71,7 @@ Partial Public Class ValiTestTests
     Public Sub GeneralReportKeepsTheTargetWhenNoFieldWasConverted()
         Dim strTarget As String = Nothing
         Dim frm As ValiTest.frmReport_General = NewGeneralReport(strTarget, "Original Field")
-        Find(Of RadioButton)(frm, "optReplaceByRows").Checked = True
-        actOnForm = Function(f As Form)
-                        If Not f.GetType().Name.Contains("MessageBox") OrElse f.Text <> "Warning" Then Return False
-                        f.DialogResult = DialogResult.OK
-                        Return True
-                    End Function
-        CallPrivate(frm, "btnAppend_Click", Nothing, EventArgs.Empty)
-        actOnForm = Nothing
+        MergeInto(frm, "optReplaceByRows")
 
         Assert.Equal(3L, Scalar(strTarget, "SELECT COUNT(*) FROM tData"))
         Assert.Equal("Benzene", Scalar(strTarget, "SELECT Parameter FROM tData WHERE ID = 2"))

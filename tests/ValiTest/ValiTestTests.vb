@@ -205,6 +205,25 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ''' <summary>Answers frmAskAboutField with the field strField, and the confirmation that follows with Yes.</summary>
+    Private Shared Function PickField(ByVal strField As String) As Func(Of Form, Boolean)
+        Dim blnPicked As Boolean = False
+        Return Function(f As Form)
+                   If TypeOf f Is ValiTest.frmAskAboutField AndAlso f.Visible AndAlso Not blnPicked Then
+                       Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboFieldCollections")
+                       cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = strField)
+                       ' Clicked after this tick, as OK asks for confirmation in a message box.
+                       f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnClose").PerformClick))
+                       blnPicked = True
+                   ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
+                       f.DialogResult = DialogResult.Yes
+                   Else
+                       Return False
+                   End If
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>Parameter tab: the CAS numbers are read from the CAS field the user picks, here one with a space in its name.</summary>
     <Fact>
     Public Sub ReportReadsTheCasFieldTheUserPicks()
@@ -212,21 +231,7 @@ Partial Public Class ValiTestTests
         Scalar(strDB, "ALTER TABLE tData ADD COLUMN ""CAS No"" TEXT; UPDATE tData SET ""CAS No"" = 'X' || CAS")
         SetUpAsEpiphiny(strDB)
         Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
-        Dim blnPicked As Boolean = False
-        actOnForm = Function(f As Form)
-                        If TypeOf f Is ValiTest.frmAskAboutField AndAlso f.Visible AndAlso Not blnPicked Then
-                            Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboFieldCollections")
-                            cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "CAS No")
-                            ' Clicked after this tick, as OK asks for confirmation in a message box.
-                            f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnClose").PerformClick))
-                            blnPicked = True
-                        ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
-                            f.DialogResult = DialogResult.Yes
-                        Else
-                            Return False
-                        End If
-                        Return True
-                    End Function
+        actOnForm = PickField("CAS No")
         CallPrivate(frm, "cmnuResetField_CAS_Click", Nothing, EventArgs.Empty)
         actOnForm = Nothing
         Assert.Empty(lstMessages)
@@ -284,20 +289,7 @@ Partial Public Class ValiTestTests
         Scalar(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter) VALUES ('2020-03-04 00:00:00', 'MW-1', 'Benzene'); ALTER TABLE tData ADD COLUMN ""Sample Day"" DATETIME; UPDATE tData SET ""Sample Day"" = replace(SampleDate, '00:00:00', '09:30:00')")
         SetUpAsEpiphiny(strDB)
         Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
-        Dim blnPicked As Boolean = False
-        actOnForm = Function(f As Form)
-                        If TypeOf f Is ValiTest.frmAskAboutField AndAlso f.Visible AndAlso Not blnPicked Then
-                            Dim cbo As ComboBox = Find(Of ComboBox)(f, "cboFieldCollections")
-                            cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = "Sample Day")
-                            f.BeginInvoke(New Action(AddressOf Find(Of Button)(f, "btnClose").PerformClick))
-                            blnPicked = True
-                        ElseIf f.GetType().Name.Contains("MessageBox") AndAlso f.Text = CStr(GetGlobal("EPI_ProductName_VT")) Then
-                            f.DialogResult = DialogResult.Yes
-                        Else
-                            Return False
-                        End If
-                        Return True
-                    End Function
+        actOnForm = PickField("Sample Day")
         CallPrivate(frm, "cmnuResetField_SampleDate_Click", Nothing, EventArgs.Empty)
         Dim lst As ListBox = Find(Of ListBox)(frm, "lstSampleDateFromDB")
         Assert.Equal(3, lst.Items.Count)
@@ -442,9 +434,8 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
-    <Fact>
-    Public Sub UnitConversionAppliesTheUserFormula()
-        Dim strDB As String = NewDataset("Units")
+    ''' <summary>The unit conversion of NumericResult from ug/L to mg/L on tData of strDB, whose row 1 holds 12.5.</summary>
+    Private Shared Function ShowUnitConversion(ByVal strDB As String) As ValiTest.frmShowTableUnit
         Scalar(strDB, "UPDATE tData SET NumericResult = 12.5 WHERE ID = 1")
         SetUpAsEpiphiny(strDB)
         Dim objDataset As New EltaTix.clsEpiphinyDataset
@@ -462,6 +453,13 @@ Partial Public Class ValiTestTests
         frm.DefaultGraphicResultValue = "0.001"
         frm.Show()
         Application.DoEvents()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub UnitConversionAppliesTheUserFormula()
+        Dim strDB As String = NewDataset("Units")
+        Dim frm As ValiTest.frmShowTableUnit = ShowUnitConversion(strDB)
         Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] / 1000"
         CallPrivate(frm, "btnConvert_Click", Nothing, EventArgs.Empty)
 
@@ -478,14 +476,7 @@ Partial Public Class ValiTestTests
     <Fact>
     Public Sub UnitConversionWithAMissingColumnKeepsTheGrid()
         Dim strDB As String = NewDataset("Units")
-        Scalar(strDB, "UPDATE tData SET NumericResult = 12.5 WHERE ID = 1")
-        SetUpAsEpiphiny(strDB)
-        Dim objDataset As New EltaTix.clsEpiphinyDataset With {.ConnectionTypeIndex = 0}
-        objDataset.EpiAccessDatabase.ConnectionFilePath = strDB
-        Dim frm As New ValiTest.frmShowTableUnit With {.SelectedDataset = objDataset, .CurrentDatabasePath = strDB, .InputDataTableName = "tData", .aFiledNamesListFromDB = New ArrayList, .SelectUnitFieldName = "Units", .UnitFrom = "ug/L", .UnitTo = "mg/L", .DefaultGraphicResultValue = "0.001"}
-        frm.aSelectedNumericFileds = New ArrayList From {New EltaTix.clsValidValueList With {.FieldName = "NumericResult", .FieldValidValue = "NumericResult"}}
-        frm.Show()
-        Application.DoEvents()
+        Dim frm As ValiTest.frmShowTableUnit = ShowUnitConversion(strDB)
         Find(Of TextBox)(frm, "txtUnitUserFormula").Text = "[X] * [NoSuchFactor]"
         CallPrivate(frm, "btnConvert_Click", Nothing, EventArgs.Empty)
         Assert.Single(lstMessages)                                  ' the failed query
@@ -528,6 +519,14 @@ Partial Public Class ValiTestTests
         Assert.Equal("MW-9 2.0 4.0 JD", CStr(Scalar(strDB, "SELECT SampleLocation || ' ' || SampBegDepth || ' ' || SampEndDepth || ' ' || SampledBy FROM tImport")))
     End Sub
 
+    ''' <summary>The tData of the shipped template (as the imports make it) beside strOther, holding the rows of strOther's tData with NumericResult 12.5.</summary>
+    Private Shared Function NewCalculationDatabase(ByVal strOther As String) As String
+        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strOther), "Calc.mdb")
+        File.Copy(Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "template.mdb"), strDB)
+        Scalar(strDB, "ATTACH '" & strOther & "' AS o; INSERT INTO tData (ID, SampleDate, SampleLocation, Parameter, TextResult, NumericResult) SELECT ID, SampleDate, SampleLocation, Parameter, TextResult, 12.5 FROM o.tData")
+        Return strDB
+    End Function
+
     ''' <summary>
     ''' Make new parameter on the tData of the shipped template (as the imports make it): the
     ''' results are joined by location to a table of another Access file and the formula is
@@ -536,9 +535,7 @@ Partial Public Class ValiTestTests
     <Fact>
     Public Sub CalculateMakesANewParameterFromAJoinedTable()
         Dim strOther As String = NewDataset("Factors")
-        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strOther), "Calc.mdb")
-        File.Copy(Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "template.mdb"), strDB)
-        Scalar(strDB, "ATTACH '" & strOther & "' AS o; INSERT INTO tData (ID, SampleDate, SampleLocation, Parameter, TextResult, NumericResult) SELECT ID, SampleDate, SampleLocation, Parameter, TextResult, 12.5 FROM o.tData")
+        Dim strDB As String = NewCalculationDatabase(strOther)
         Scalar(strOther, "CREATE TABLE tFactor (ID INTEGER PRIMARY KEY, Location TEXT, Factor DOUBLE); INSERT INTO tFactor (Location, Factor) VALUES ('MW-1', 2), ('MW-2', 4)")
         SetUpAsEpiphiny(strDB)
         Call New ValiTest.clsValiTestActions().OutSideCallToInitializeAll("")
@@ -577,9 +574,7 @@ Partial Public Class ValiTestTests
     <Fact>
     Public Sub CalculateSavesTheFlagsOfTheRowsItCouldNotCompute()
         Dim strOther As String = NewDataset("Factors")
-        Dim strDB As String = Path.Combine(Path.GetDirectoryName(strOther), "Calc.mdb")
-        File.Copy(Path.Combine(Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath), "Templates", "template.mdb"), strDB)
-        Scalar(strDB, "ATTACH '" & strOther & "' AS o; INSERT INTO tData (ID, SampleDate, SampleLocation, Parameter, TextResult, NumericResult) SELECT ID, SampleDate, SampleLocation, Parameter, TextResult, 12.5 FROM o.tData")
+        Dim strDB As String = NewCalculationDatabase(strOther)
         Scalar(strOther, "CREATE TABLE tFactor (ID INTEGER PRIMARY KEY, Location TEXT, Fac DOUBLE, Factor DOUBLE); INSERT INTO tFactor (Location, Fac, Factor) VALUES ('MW-1', 3, 2)")
         SetUpAsEpiphiny(strDB)
         Dim objPV As New ValiTest.clsPublicVariables With {.ApplicationPath = Path.GetDirectoryName(New Uri(GetType(ValiTest.frmReport).Assembly.CodeBase).LocalPath)}
