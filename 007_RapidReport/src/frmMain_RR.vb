@@ -65,17 +65,17 @@ Partial Public Class frmMain_RR
             strGivenTableName = Value
         End Set
     End Property
-    Private m_strVATPatg As String = ""
+    Private m_strPreSelectedRATPath As String = ""
     ''' <summary>
     ''' Read only in DLL mode, and only when the host process was started with at least one
     ''' argument.
     ''' </summary>
     Public Property PreSelectedRATPath() As String
         Get
-            Return m_strVATPatg
+            Return m_strPreSelectedRATPath
         End Get
         Set(ByVal Value As String)
-            m_strVATPatg = Value
+            m_strPreSelectedRATPath = Value
         End Set
     End Property
 #End Region
