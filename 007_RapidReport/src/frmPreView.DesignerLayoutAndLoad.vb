@@ -594,7 +594,7 @@ Partial Public Class frmPreView
         Catch eX As Exception
             ' Err reflects the exception just caught, so its description and number are shown; the
             ' form stays open after the error.
-            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             btnFinish.Enabled = False
         End Try
     End Sub
