@@ -1,4 +1,0 @@
-Partial Public Class frmActionCrossTabRange
-    Inherits System.Windows.Forms.Form
-
-End Class
