@@ -1,4 +1,0 @@
-Partial Class frmJoinUpdate
-    Inherits System.Windows.Forms.Form
-
-End Class
