@@ -207,7 +207,7 @@ Partial Public Class frmJoinUpdate
                 ' so the ALTER must run before it.
                 If Me.chkAppend.Checked = True Then
                     'here is a delete all record on source file and use the amended temp file's column set to repopulate into original input file.
-                    strSQLWhenFormIsClosing_FinalAppend = "ALTER TABLE [" & strTempUpdatingFieldAtLocal & "]  DROP COLUMN " & strAliasHiddenJoinField & ", " & strNewFieldNameAtLocal & ", " & astrReservedFieldTranslated_tData(0)
+                    strSQLWhenFormIsClosing_FinalAppend = "ALTER TABLE [" & strTempUpdatingFieldAtLocal & "]  DROP COLUMN " & strAliasHiddenJoinField & ", " & strNewFieldNameAtLocal & ", " & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)
                     strSQLWhenFormIsClosing_FinalUpdate = "INSERT INTO [" & InputDataTableName & "]  SELECT [" & strTempUpdatingFieldAtLocal & "].*  FROM [" & strTempUpdatingFieldAtLocal & "] "
                 Else
                     ' In update mode the same SET list runs against the input table joined to the
