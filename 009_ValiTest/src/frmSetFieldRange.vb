@@ -204,7 +204,7 @@ Public Class frmSetFieldRange
             For i = 0 To UserAllFieldList.Count - 1
                 ' The reserved field is skipped. Combo indices can therefore differ from
                 ' UserAllFieldList indices, and UserFieldSelectedIndex must index the combo.
-                If UserAllFieldList(i).FieldValidValue.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
+                If UserAllFieldList(i).FieldValidValue.ToUpper = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
                     Continue For
                 Else
                     cboSelectedFieldFromDB.Items.Add(UserAllFieldList(i))
