@@ -339,13 +339,13 @@ Public Class frmShowTableCalculate
                         " SET " & Me.InputDataTableName & ".Parameter = @Parameter,  " & _
                         Me.InputDataTableName & ".TextResult = @TextResult,  " & _
                         Me.InputDataTableName & ".NumericResult = @NumericResult,  " & _
-                        Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(9) & " = @GraphicResult,  " & _
+                        Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult) & " = @GraphicResult,  " & _
                         Me.InputDataTableName & ".QAFlag = @QAFlag WHERE " & Me.InputDataTableName & ".ID = @ID", cnnDb)
 
-                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@Parameter", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(3))
-                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@TextResult", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(4))
-                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@NumericResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(10))
-                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@GraphicResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(9))
+                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@Parameter", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter))
+                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@TextResult", OleDb.OleDbType.VarChar, 75, astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult))
+                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@NumericResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult))
+                    Me.adpCurrentTable.UpdateCommand.Parameters.Add("@GraphicResult", OleDb.OleDbType.Double, 0, astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult))
                     Me.adpCurrentTable.UpdateCommand.Parameters.Add("@QAFlag", OleDb.OleDbType.VarChar, 0, "QAFlag")
 
                     cmd = Me.adpCurrentTable.UpdateCommand.Parameters.Add("@ID", OleDb.OleDbType.UnsignedInt, 0, "ID")
@@ -632,7 +632,7 @@ Public Class frmShowTableCalculate
             ' Reloads the working set with the fixed reserved columns plus the MaxOf columns. The
             ' LEFT JOIN keeps source rows that have no matching key, with Null MaxOf values, and
             ' the row loop flags those rows. The ORDER BY is the same as in GenerateSQL.
-            strOverAllSQLEach = "SELECT " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(3) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(1) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(2) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(6) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(5) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(10) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(9) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(4) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(8) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(14) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(0) & ", " & Me.InputDataTableName & ".QAFlag "
+            strOverAllSQLEach = "SELECT " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Medium) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Modifier) & ", " & Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & ", " & Me.InputDataTableName & ".QAFlag "
             strSqlStatement = strOverAllSQLEach & ", " & strMAXFieldsList & " FROM " & Me.InputDataTableName & " LEFT JOIN " & strTempTableName & " ON [" & Me.InputDataTableName & "]." & strSourceDBTableField & " = [" & strTempTableName & "]." & strOtherDBTableField & " ORDER BY " & Me.InputDataTableName & ".QAFlag, " & Me.InputDataTableName & ".ID "
             SQL_Statement = strSqlStatement
 
@@ -659,7 +659,7 @@ Public Class frmShowTableCalculate
                 ' Drops the enclosing brackets SimpleCheckInput added: "[Temp_F]" becomes
                 ' "Temp_F", the value written to the Parameter column.
                 strNewFieldName = Mid(strNewFieldName, 2, Len(strNewFieldName) - 2)
-                Dim strDBTableFieldName As String = astrReservedFieldTranslated_tData(10)
+                Dim strDBTableFieldName As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)
                 For i = 0 To intRowCount - 1
                     Try
                         dr = dstShowResult.Tables("CurrentTable").Rows(i)
@@ -684,7 +684,7 @@ Public Class frmShowTableCalculate
                         End If
                         ' Every row that gets this far is renamed. That includes rows whose
                         ' NumericResult is Null, empty or 0 and so is left uncalculated.
-                        dr.Item(astrReservedFieldTranslated_tData(3)) = strNewFieldName
+                        dr.Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter)) = strNewFieldName
                         Try
                             ' A Null or empty NumericResult skips the row without a flag. Continue
                             ' For from inside the Try still runs the outer Finally.
@@ -712,8 +712,8 @@ Public Class frmShowTableCalculate
                                     ' (bound to @GraphicResult on save) and, as text, to
                                     ' TextResult.
                                     dr.Item(strDBTableFieldName) = dblAverage
-                                    dr.Item(astrReservedFieldTranslated_tData(9)) = dblAverage
-                                    dr.Item(astrReservedFieldTranslated_tData(4)) = CStr(dblAverage)
+                                    dr.Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = dblAverage
+                                    dr.Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = CStr(dblAverage)
                                     intTotalChangedRecords = intTotalChangedRecords + 1
                                 Else
                                     dr.Item("QAFlag") = "vtSysError0"
@@ -791,7 +791,7 @@ Public Class frmShowTableCalculate
             ' Rows(0) throws when the query returns no rows, so an empty table ends in the Catch
             ' with False. The name shown is the first row's Parameter (index 3), used as the old
             ' name in formulas.
-            lblOldName.Text = Me.dstShowResult.Tables("CurrentTable").Rows(0).Item(astrReservedFieldTranslated_tData(3)).ToString
+            lblOldName.Text = Me.dstShowResult.Tables("CurrentTable").Rows(0).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter)).ToString
             InsertMessage(" Showing Records: " & CStr(intTotalRows), False)
             StatusBar1.Refresh()
             cnnDb.Close()
