@@ -291,7 +291,7 @@ Public Class frmShowTableDup
 			End If
 			' Item 0 of DupCheckingFields is never listed by name. The first column is always
 			' astrReservedFieldTranslated_tData(1), and items 1 onward follow it.
-			strSQL = "SELECT [" & astrReservedFieldTranslated_tData(1) & "]"
+			strSQL = "SELECT [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "]"
 			For i = 1 To DupCheckingFields.Count - 1
 				strSQL = strSQL & ", [" & DupCheckingFields.Item(i).ToString & "]"
 			Next i
@@ -324,7 +324,7 @@ Public Class frmShowTableDup
 			End If
 			System.Threading.Thread.Sleep(1200)
 			strDescriptin = "Step X1: Sleep (1200) " & Now.ToString()
-			strWork = " [" & astrReservedFieldTranslated_tData(1) & "]"
+			strWork = " [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "]"
 			For i = 1 To DupCheckingFields.Count - 1
 				strWork = strWork & ", [" & DupCheckingFields.Item(i).ToString & "]"
 			Next i
@@ -774,7 +774,7 @@ Public Class frmShowTableDup
 						If objSelectedRecs.Count = 0 Then Exit For
 						If dstShowResult.Tables("CurrentTable").Rows(j).RowState = DataRowState.Deleted Then Continue For
 						blnFoundMatch = False
-						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(0)).ToString
+						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).ToString
 						Call ScanAndRemoveUniqueValueFromTextArrayList(strID, True, objSelectedRecs, blnFoundMatch)
 
 						If blnFoundMatch Then
@@ -830,7 +830,7 @@ Public Class frmShowTableDup
 					For j = intTotalRecord - 1 To 0 Step -1
 						If dstShowResult.Tables("CurrentTable").Rows(j).RowState = DataRowState.Deleted Then Continue For
 						blnFoundMatch = False
-						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(0)).ToString
+						strID = dstShowResult.Tables("CurrentTable").Rows(j).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).ToString
 						Call ScanAndRemoveUniqueValueFromTextArrayList(strID, False, objSelectedRecs, blnFoundMatch)
 						If Not blnFoundMatch Then
 							' Every row whose ID is not in the list is deleted, including rows
@@ -909,7 +909,7 @@ Public Class frmShowTableDup
 		Try
 			intReturnRowIndex = -1
 			For i = 0 To DataGridView1.Rows.Count - 1
-				If DataGridView1.Rows(i).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString = strGivenValue Then
+				If DataGridView1.Rows(i).Cells(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).Value.ToString = strGivenValue Then
 					intReturnRowIndex = i
 					Exit For
 				End If
@@ -969,14 +969,14 @@ Public Class frmShowTableDup
 			For i = 0 To DataGridView1.RowCount - 1
 				If DataGridView1.Rows(i).Selected Then
 					If i = intRowIndex Then blnFoundClicked = True
-					strWork = DataGridView1.Rows(i).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
+					strWork = DataGridView1.Rows(i).Cells(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).Value.ToString
 					Call AddNewIDToListBox(strWork)
 				End If
 			Next i
 
 			' The right-clicked row is added even when it was not part of the selection.
 			If Not blnFoundClicked Then
-				strWork = DataGridView1.Rows(intRowIndex).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
+				strWork = DataGridView1.Rows(intRowIndex).Cells(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).Value.ToString
 				Call AddNewIDToListBox(strWork)
 				DataGridView1.Rows(intRowIndex).Selected = True
 			End If
@@ -1012,7 +1012,7 @@ Public Class frmShowTableDup
 			' is the flag for "selecting".
 			If cmnuStartSelection.Enabled Then Exit Sub
 			Dim strWork As String = ""
-			strWork = DataGridView1.Rows(e.RowIndex).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
+			strWork = DataGridView1.Rows(e.RowIndex).Cells(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)).Value.ToString
 			Call AddNewIDToListBox(strWork)
 			DataGridView1.Rows(e.RowIndex).Selected = True
 		Catch excThrown As Exception
