@@ -467,18 +467,18 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)).ToString()
+                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
 
                 ' The graphic value and qualifier are set before parsing, so skipped rows also get
                 ' the defaults. If DefaultGraphicResultValue doesn't parse, CDbl throws on the
                 ' first row and ends the loop.
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strDefaultGraphicResultValue)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = strDefaultQualifier
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strDefaultGraphicResultValue)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = strDefaultQualifier
 
                 If IsNumeric(strTextResult) Then
                     strNewTextResult = strDefaultQualifierSymbol & " " & strTextResult 'Add Qualifier to TextResult, and update all the rest of the fields
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strTextResult)
                     ' DefaultDetectionLimit holds a column name, not a value. The number is
                     ' written into the column it names.
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strDefaultDL) = CDbl(strTextResult)
@@ -490,7 +490,7 @@ Public Class frmShowTableQC
                     If ExtractNumericalValueFromTextString(strTextResult, strNewDetectionLimit) Then 'Extract the numeric value from TextResult, update the rest of the fields accordingly
                         If Len(strNewDetectionLimit) > 0 Then
                             strNewTextResult = strDefaultQualifierSymbol & " " & strNewDetectionLimit       'Add Qualifier to TextResult, and update all the rest of the fields
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strNewDetectionLimit)
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strNewDetectionLimit)
                             Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strDefaultDL) = CDbl(strNewDetectionLimit)
                             Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                         Else
@@ -504,7 +504,7 @@ Public Class frmShowTableQC
                         Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Unsolved)
                     End If
                 End If
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strNewTextResult
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strNewTextResult
                 ProgressBar1.Value = intCounter
                 ProgressBar1.PerformStep()
             Next
@@ -565,20 +565,20 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)).ToString()
+                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
                 ' This is reset per row because a qualifier match below swaps in another column
                 ' name. Without the reset, a later row would write into the previous row's column.
                 strNewDetectionLimit = DefaultDetectionLimit
 
                 If IsNumeric(strTextResult) Then
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strTextResult)
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strTextResult)
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                 Else
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strDefaultGraphicResultValue)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strDefaultGraphicResultValue)
                     If ExtractNumericalValueFromTextString(strTextResult, strNewNumValue) AndAlso Len(strNewNumValue) > 0 Then
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strNewNumValue)
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strNewNumValue)
                         strNewQualifier = strTextResult
                         ' For example, text "x 0.5" with the extracted value "0.5" leaves "x".
                         ' Replace removes every copy of the number and every space, not only the
@@ -591,10 +591,10 @@ Public Class frmShowTableQC
                         ' unchanged, and the default DL column is used.
                         If InReservedArrayList(strNewQualifier, Me.QualifierList, intPosition) Then
                             strNewDetectionLimit = Me.QualifierList(intPosition).FieldDescription.ToString
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = DefaultQualifier
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = DefaultQualifier
                         Else
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = strNewQualifier
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = strNewQualifier
                         End If
                         Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strNewDetectionLimit) = CDbl(strNewNumValue)
                         Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
@@ -658,31 +658,31 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)).ToString()
+                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
-                strDataGridQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)).ToString()
+                strDataGridQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)).ToString()
                 strNewDetectionLimit = DefaultDetectionLimit
 
                 If IsNumeric(strTextResult) Then
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strTextResult)
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strTextResult)
                     ' Removes DefaultQualifier from the stored qualifier. A qualifier equal to it
                     ' becomes empty, which matches a plain numeric result.
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = strDataGridQualifier.Replace(DefaultQualifier, "")
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = strDataGridQualifier.Replace(DefaultQualifier, "")
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                 Else
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strDefaultGraphicResultValue)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strDefaultGraphicResultValue)
                     If ExtractNumericalValueFromTextString(strTextResult, strNewNumValue) AndAlso Len(strNewNumValue) > 0 Then
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strNewNumValue)
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strNewNumValue)
                         strNewQualifier = strTextResult
                         strNewQualifier = strNewQualifier.Replace(strNewNumValue, "")
                         strNewQualifier = strNewQualifier.Replace(" ", "")
                         If Not OnlyOneQualifierSet AndAlso InReservedArrayList(strDataGridQualifier, QualifierList, intPosition) Then
                             strNewDetectionLimit = Me.QualifierList(intPosition).FieldDescription.ToString
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
                         ElseIf InReservedArrayList(strNewQualifier, QualifierList, intPosition) Then
                             strNewDetectionLimit = QualifierList.Item(intPosition).FieldDescription.ToString
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strTextResult.Replace(strNewQualifier, DefaultQualifierSymbol)
                         End If
                         ' When neither qualifier is known, the text and qualifier stay as they
                         ' are, and the number still goes to the default DL column.
@@ -743,12 +743,12 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)).ToString()
+                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
 
                 If IsNumeric(strTextResult) Then
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strTextResult)
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strTextResult)
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                 Else
                     intError += 1
@@ -808,9 +808,9 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strDataGridQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)).ToString()
+                strDataGridQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
-                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)).ToString()
+                strTextResult = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)).ToString()
                 strNewDetectionLimit = DefaultDetectionLimit
 
                 ' This is reset to -1 before each lookup, so a match on an earlier row can't send
@@ -825,24 +825,24 @@ Public Class frmShowTableQC
                 If IsNumeric(strTextResult) Then
                     If intPosition = -1 Then        'Qualifier is undefined
                         ' For example, qualifier "x" and text "0.5" give "x 0.5".
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strDataGridQualifier & " " & strTextResult
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strDataGridQualifier & " " & strTextResult
                     Else
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strDataGridQualifierSymbol & " " & strTextResult
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strDataGridQualifierSymbol & " " & strTextResult
                     End If
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strTextResult)
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strDefaultGraphicResultValue)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strTextResult)
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strDefaultGraphicResultValue)
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strNewDetectionLimit) = CDbl(strTextResult)
                     Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                 Else
                     If ExtractNumericalValueFromTextString(strTextResult, strNewTextResult) AndAlso Len(strNewTextResult) > 0 Then
                         If intPosition = -1 Then        'Qualifier is empty; add back Qualifier and numerical value
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strDataGridQualifier & " " & strNewTextResult
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strDataGridQualifier & " " & strNewTextResult
                         Else
-                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strDataGridQualifierSymbol & " " & strNewTextResult
+                            Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strDataGridQualifierSymbol & " " & strNewTextResult
                         End If
 
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strNewTextResult)
-                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(strDefaultGraphicResultValue)
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strNewTextResult)
+                        Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(strDefaultGraphicResultValue)
                         Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strNewDetectionLimit) = CDbl(strNewTextResult)
                         Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol, strGivenErrorSymbol_Post)
                     Else        'Not fixed, due to both Qualifier and DL are not empty
@@ -958,10 +958,10 @@ Public Class frmShowTableQC
                 ' DL does not parse, the exception ends the loop with that row already partly
                 ' rewritten.
                 Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol2, strGivenErrorSymbol3)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = DefaultQualifier
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = DefaultQualifierSymbol & " " & strDefaultDL
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strDefaultDL)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(DefaultGraphicResultValue)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = DefaultQualifier
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = DefaultQualifierSymbol & " " & strDefaultDL
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strDefaultDL)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(DefaultGraphicResultValue)
                 ProgressBar1.Value = intCounter
                 ProgressBar1.PerformStep()
             Next
@@ -1003,7 +1003,7 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strCurrentQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)).ToString()
+                strCurrentQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)).ToString()
                 strNewDetectionLimit = DefaultDetectionLimit
                 If Not OnlyOneQualifierSet Then
                     If InReservedArrayList(strCurrentQualifier, QualifierList, intPosition) Then
@@ -1013,10 +1013,10 @@ Public Class frmShowTableQC
                 strDefaultDL = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strNewDetectionLimit).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
                 Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol2, strGivenErrorSymbol3)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)) = DefaultQualifier
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = DefaultQualifierSymbol & " " & strDefaultDL
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strDefaultDL)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(DefaultGraphicResultValue)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)) = DefaultQualifier
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = DefaultQualifierSymbol & " " & strDefaultDL
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strDefaultDL)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(DefaultGraphicResultValue)
                 ProgressBar1.Value = intCounter
                 ProgressBar1.PerformStep()
             Next
@@ -1077,7 +1077,7 @@ Public Class frmShowTableQC
             GetProgressBarReady(CInt(intRecordCount * 1.2), 4, 1)
 
             For intCounter = 0 To intRecordCount - 1
-                strCurrentQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(8)).ToString()
+                strCurrentQualifier = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)).ToString()
                 strQAFlag = Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag").ToString()
                 strNewDetectionLimit = DefaultDetectionLimit
                 intPosition = -1
@@ -1089,12 +1089,12 @@ Public Class frmShowTableQC
                 End If
                 strNewTextResult = dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(strNewDetectionLimit)
                 If intPosition = -1 Then
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = strCurrentQualifier & " " & strNewTextResult
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = strCurrentQualifier & " " & strNewTextResult
                 Else
-                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(4)) = DefaultQualifierSymbol & " " & strNewTextResult
+                    Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)) = DefaultQualifierSymbol & " " & strNewTextResult
                 End If
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(10)) = CDbl(strNewTextResult)
-                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(9)) = CDbl(DefaultGraphicResultValue)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) = CDbl(strNewTextResult)
+                Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)) = CDbl(DefaultGraphicResultValue)
 
                 Me.dstShowResult.Tables("CurrentTable").Rows(intCounter).Item("QAFlag") = strQAFlag.Replace(strGivenErrorSymbol2, strGivenErrorSymbol3)
                 ProgressBar1.Value = intCounter
