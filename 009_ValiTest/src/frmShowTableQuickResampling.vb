@@ -189,8 +189,8 @@ Private Function FillOutDatagrid() As Boolean
     Dim dvwCurrentTable As DataView
 
     'Build SQL
-    strSQL = "SELECT * FROM " & Me.InputDataTableName & " ORDER BY [" & astrReservedFieldTranslated_tData(2) & "], [" & _
-                astrReservedFieldTranslated_tData(3) & "], [" & astrReservedFieldTranslated_tData(1) & "]"
+    strSQL = "SELECT * FROM " & Me.InputDataTableName & " ORDER BY [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location) & "], [" & _
+                astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter) & "], [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "]"
     Me.InsertMessage(strSQL, False)
 
     'Execute
@@ -357,9 +357,9 @@ Private Function QuickResampleByCount() As Boolean
                         ' LocationName or ParameterName. Single quotes are doubled so that a
                         ' name containing an apostrophe stays inside the string literal.
                         aAllPossibleTableNames(chosenLocationNumbers) = " WHERE " & _
-                                                                        astrReservedFieldTranslated_tData(2) & " = '" & Replace(CStr(Me.chklstLocation.Items(IChosenLocations_Loop).LocationName), "'", "''") & "' AND " & _
-                                                                        astrReservedFieldTranslated_tData(3) & " = '" & Replace(CStr(Me.chklstParameter.Items(IChosenParameters_Loop).ParameterName), "'", "''") & "'" & _
-                                                                        " ORDER BY " & astrReservedFieldTranslated_tData(1)
+                                                                        astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location) & " = '" & Replace(CStr(Me.chklstLocation.Items(IChosenLocations_Loop).LocationName), "'", "''") & "' AND " & _
+                                                                        astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter) & " = '" & Replace(CStr(Me.chklstParameter.Items(IChosenParameters_Loop).ParameterName), "'", "''") & "'" & _
+                                                                        " ORDER BY " & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate)
                         chosenLocationNumbers = chosenLocationNumbers + 1
                     End If
                 Next
@@ -414,7 +414,7 @@ Private Function QuickResampleByCount() As Boolean
             ' The WHERE fragment ends in ORDER BY on the sort field, so AutoID follows that
             ' order and the kept rows are evenly spaced along it.
             strBottomSQL_Insert = "INSERT INTO [" & strSQL_ResamplingTableName & "] (oldID) " & _
-                                  " Select [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(0) & "] " & _
+                                  " Select [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "] " & _
                                   " FROM [" & Me.InputDataTableName & "] " & aAllPossibleTableNames(Iloopindex)
             System.Threading.Thread.Sleep(600)
             If RunQueryGeneral(strBottomSQL_Insert, g_objDbConnString.ConnectionString, "") = False Then
@@ -446,7 +446,7 @@ Private Function QuickResampleByCount() As Boolean
             ' This join update copies each scratch row's flag onto the source row whose ID
             ' field equals oldID. Rows outside the pair are not touched.
             strBottomSQL_Insert = "UPDATE [" & Me.InputDataTableName & "] INNER JOIN [" & strSQL_ResamplingTableName & "] ON " & _
-                    " [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(0) & "] = [" & strSQL_ResamplingTableName & "].[oldID] " & _
+                    " [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "] = [" & strSQL_ResamplingTableName & "].[oldID] " & _
                     " SET QAFlag = [" & strSQL_ResamplingTableName & "].[QuickFlag] "
             System.Threading.Thread.Sleep(600)
             If RunQueryGeneral(strBottomSQL_Insert, g_objDbConnString.ConnectionString, "") = False Then
@@ -466,8 +466,8 @@ Private Function QuickResampleByCount() As Boolean
         System.Threading.Thread.Sleep(600)
         strBottomSQL_Insert = "SELECT * FROM [" & Me.InputDataTableName & "] " & _
             " WHERE QAFLAG = 'EPI' " & _
-            " ORDER BY [" & astrReservedFieldTranslated_tData(2) & "], [" & _
-            astrReservedFieldTranslated_tData(3) & "], [" & astrReservedFieldTranslated_tData(1) & "]"
+            " ORDER BY [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location) & "], [" & _
+            astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter) & "], [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "]"
         ' cnnDb is closed at this point; Fill opens and closes it itself.
         Me.adpCurrentTable.SelectCommand = New OleDbCommand(strBottomSQL_Insert, Me.cnnDb)
         Me.adpCurrentTable.Fill(Me.dstShowResult, "ResampledTable")
@@ -479,7 +479,7 @@ Private Function QuickResampleByCount() As Boolean
         CountOfResultedID = Me.dstShowResult.Tables("ResampledTable").Rows.Count
         ' If there is no 'Del' group, HAVING leaves no row, ExecuteScalar returns Nothing and
         ' the assignment yields 0. This happens when every chosen pair has at most one row.
-        strSQL = "SELECT Count(" & astrReservedFieldTranslated_tData(0) & ") AS CountOfID FROM [" & Me.InputDataTableName & "] " & _
+        strSQL = "SELECT Count(" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & ") AS CountOfID FROM [" & Me.InputDataTableName & "] " & _
             " GROUP BY QAFLAG" & _
             " HAVING QAFLAG = 'Del' "
         cmmCountRecords.Connection = Me.cnnDb
