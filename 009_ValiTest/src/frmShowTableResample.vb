@@ -415,10 +415,10 @@ Public Class frmShowTableResample
             For intRow = 0 To intTotalCount - 1
                 Try
 
-                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(1)) Is System.DBNull.Value Then Exit Try
-                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(1))) = 0 Then Exit Try
+                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate)) Is System.DBNull.Value Then Exit Try
+                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate))) = 0 Then Exit Try
 
-                    datSample = CDate(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(1)))
+                    datSample = CDate(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate)))
 
                     If intRow > 0 Then
                         If IsDate(datHolder) Then
@@ -511,11 +511,11 @@ Public Class frmShowTableResample
             For intRow = 0 To intTotalCount - 1
                 Try
 
-                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)) Is System.DBNull.Value Then Exit Try
-                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10))) = 0 Then Exit Try
-                    If Not (IsNumeric(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)))) Then Exit Try
+                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) Is System.DBNull.Value Then Exit Try
+                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult))) = 0 Then Exit Try
+                    If Not (IsNumeric(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)))) Then Exit Try
 
-                    dblValue = CDbl(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)))
+                    dblValue = CDbl(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)))
 
                     If intRow > 0 Then
                         If IsNumeric(dblValueHolder) Then
@@ -611,11 +611,11 @@ Public Class frmShowTableResample
             For intRow = 0 To intTotalCount - 1
                 Try
 
-                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)) Is System.DBNull.Value Then Exit Try
-                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10))) = 0 Then Exit Try
-                    If Not (IsNumeric(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)))) Then Exit Try
+                    If Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)) Is System.DBNull.Value Then Exit Try
+                    If Len(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult))) = 0 Then Exit Try
+                    If Not (IsNumeric(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)))) Then Exit Try
 
-                    dblValue = CDbl(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(10)))
+                    dblValue = CDbl(Me.dstShowResult.Tables("CurrentTable").Rows(intRow).Item(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)))
 
                     If intRow > 0 Then
                         If IsNumeric(dblValueHolder) Then
@@ -728,8 +728,8 @@ Public Class frmShowTableResample
             Me.StatusBarPanel2.Style = StatusBarPanelStyle.Text
 
 
-            strWherePart = " WHERE [" & astrReservedFieldTranslated_tData(3) & "] = " & Me.SelectedParameter & " AND [" & astrReservedFieldTranslated_tData(2) & "] = " & Me.SelectedLocation
-            strOrderPart = " ORDER BY [" & astrReservedFieldTranslated_tData(1) & "], [QAFlag], [" & astrReservedFieldTranslated_tData(0) & "]"
+            strWherePart = " WHERE [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter) & "] = " & Me.SelectedParameter & " AND [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location) & "] = " & Me.SelectedLocation
+            strOrderPart = " ORDER BY [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "], [QAFlag], [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "]"
 
             strSQL = strSQL & strWherePart & strOrderPart
             Me.SQL_Statement = strSQL
