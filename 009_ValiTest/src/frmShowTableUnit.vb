@@ -138,13 +138,13 @@ Public Class frmShowTableUnit
 
             ' An empty UnitFrom matches rows whose unit is either an empty string or NULL.
             If Len(UnitFrom) = 0 Then
-                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(6) + "] = '' OR [" + astrReservedFieldTranslated_tData(6) + "] IS NULL "
+                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit) + "] = '' OR [" + astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit) + "] IS NULL "
             ElseIf InStr(UnitFrom, "'") = 0 Then
-                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(6) + "] = '" + UnitFrom + "'"
+                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit) + "] = '" + UnitFrom + "'"
             Else
                 ' Single quotes are doubled so the unit can sit inside a SQL string literal, e.g.
                 ' O'Brien becomes O''Brien.
-                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(6) + "] = '" + UnitFrom.Replace("'", "''") + "'"
+                strUnitFromInSQL = "[" + astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit) + "] = '" + UnitFrom.Replace("'", "''") + "'"
             End If
 
             aNumericalFieldsNeedConversionExceptGR.Clear()
@@ -153,7 +153,7 @@ Public Class frmShowTableUnit
                     ' The graphic result column is kept out of the general list because the
                     ' conversion skips values equal to DefaultGraphicResultValue in that column
                     ' only.
-                    If aSelectedNumericFileds(i).ToString.ToLower = astrReservedFieldTranslated_tData(9).ToLower Then
+                    If aSelectedNumericFileds(i).ToString.ToLower = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult).ToLower Then
                         blnGraphicResultIsSelected = True
                     Else
                         aNumericalFieldsNeedConversionExceptGR.Add(aSelectedNumericFileds(i))
@@ -397,7 +397,7 @@ Public Class frmShowTableUnit
                     ' part is evaluated, and the rounded result replaces every occurrence of that
                     ' part in the text. If the extracted part of "<5" is "5", [X]/1000 gives
                     ' "<0.005".
-                    strfieldnm = astrReservedFieldTranslated_tData(4) 'always put the result from nondetected in column 4
+                    strfieldnm = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult) 'always put the result from nondetected in column 4
                     Try
                         If rowfound(strfieldnm) Is DBNull.Value OrElse Len(rowfound(strfieldnm)) = 0 Then
                             ' An empty value here still lets the row go on to the other columns.
@@ -435,7 +435,7 @@ ProcessNonDetectGraphResult:
 
                     strReplacedFiledNames = strOriginalFormula
                     If blnGraphicResultIsSelected Then
-                        strfieldnm = astrReservedFieldTranslated_tData(9)
+                        strfieldnm = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)
                         Try
                             If rowfound(strfieldnm) IsNot DBNull.Value Then
                                 If Len(rowfound(strfieldnm)) = 0 Then
@@ -489,7 +489,7 @@ ConvertOtherColumns:
                         Next
                     End If
                     ' The new unit is written even when some fields of the row were flagged.
-                    rowfound(astrReservedFieldTranslated_tData(6)) = strNewPUnit
+                    rowfound(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Unit)) = strNewPUnit
                     k = k + 1
                 Catch ex As Exception
                     rowfound("QAFlag") = "vtSysError0"
