@@ -1608,7 +1608,7 @@ Top:        blnFound = False
             objDataSet = New DataSet
 
             If blnUsingAutoID Then
-                strSQL = "SELECT * FROM [" & strGivenTableName & "]" & " WHERE [" & astrReservedFieldTranslated_tData(0) & "] < 0 "
+                strSQL = "SELECT * FROM [" & strGivenTableName & "]" & " WHERE [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "] < 0 "
 
                 ' use first column, because it's defaultly used as auto increase number
             Else
