@@ -303,7 +303,7 @@ Partial Public Class frmActionCrossTabRange
                     strReturnSymbol = CStr(Chr(Asc(strFirstPart) + 1)) & CStr(Chr(65 + Asc(strSecondPart) + intGivenValue - 91))
                 End If
             Else
-                strReturnSymbol = CStr(strFirstPart & Chr(Asc(strSecondPart) + intGivenValue))
+                strReturnSymbol = strFirstPart & Chr(Asc(strSecondPart) + intGivenValue)
             End If
         End If
         ' Currently only supports the first two symbol Coniditons
