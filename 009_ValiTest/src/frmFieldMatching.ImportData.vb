@@ -392,7 +392,7 @@ Partial Public Class frmFieldMatching
                 ' Controls whose text is empty or "Null" in any case are skipped.
                 If pnlText.Controls.Item(i).Text.ToUpper <> "Null".ToUpper AndAlso Len(pnlText.Controls.Item(i).Text) > 0 Then
                     strInputItem = pnlText.Controls.Item(i).Tag.ToString
-                    strOutputItem = pnlText.Controls.Item(i).Text.ToString
+                    strOutputItem = pnlText.Controls.Item(i).Text
                     ' pnlText controls and aFieldsNameInOutputFormat are read by the same index,
                     ' so the list must hold at least as many items as the panel has controls, in
                     ' the same order.

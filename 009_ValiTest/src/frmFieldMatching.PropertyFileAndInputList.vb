@@ -119,7 +119,7 @@ Partial Public Class frmFieldMatching
 
                 ' A reserved name only raises a warning; the field is still loaded as usual.
                 If strFieldName.ToUpper() = "systemFlag".ToUpper() Or strFieldName.ToUpper() = "QAFlag".ToUpper() Then
-                    MessageBox.Show("[" & strFieldName.ToString & "] is a system reserved field, please change your field name to other name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    MessageBox.Show("[" & strFieldName & "] is a system reserved field, please change your field name to other name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
 
                 ' The label and text box for row i are found by position i in pnlLabel and
@@ -218,7 +218,7 @@ Partial Public Class frmFieldMatching
                     aField.FieldName = strFieldName
 
                     If strFieldName.ToUpper() = "systemFlag".ToUpper() Or strFieldName.ToUpper() = "QAFlag".ToUpper() Then
-                        MessageBox.Show("[" & strFieldName.ToString & "] is a system reserved field, please change your field name to other name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        MessageBox.Show("[" & strFieldName & "] is a system reserved field, please change your field name to other name.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End If
 
                     'here will be a lots line of setup up the textbox and label
