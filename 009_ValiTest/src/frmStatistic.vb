@@ -73,9 +73,7 @@ Public Class frmStatistic
 
 
     Private Function CheckFieldEmpty(ByVal strGivenField As String) As Boolean
-        Dim bFLag As Boolean = False
-
-        Return bFLag
+        Return False
     End Function
 
     Private Sub frmStatistic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
