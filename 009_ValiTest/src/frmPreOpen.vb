@@ -507,7 +507,7 @@ Public Class frmPreOpen
     Private Sub CompareToLastSetup(ByVal strGivenPath As String)
         Dim O_DataSet As New DataSet                ' data set to store data
         Dim O_DataTable As New DataTable            ' data table to browse
-        Dim strRow As DataRow                       ' current row
+        Dim aDataRow As DataRow                       ' current row
         Dim clsVVL As clsValidValueList
         Dim MyReader As System.Xml.XmlTextReader = Nothing
         Try
@@ -526,14 +526,14 @@ Public Class frmPreOpen
             End If
 
             For iRow As Integer = 0 To O_DataTable.Rows.Count - 1               ' scan each row
-                strRow = O_DataTable.Rows(iRow)
+                aDataRow = O_DataTable.Rows(iRow)
                 clsVVL = New clsValidValueList
                 ' CStr of a missing or DBNull column throws, which also ends in the catch below.
-                clsVVL.FieldTableName = CStr(strRow("FieldTableName"))
-                clsVVL.FieldName = CStr(strRow("FieldName"))
-                clsVVL.FieldDataFormat = CStr(strRow("FieldDataFormat"))
-                clsVVL.FieldValidValue = CStr(strRow("FieldValidValue"))
-                clsVVL.FieldDescription = CStr(strRow("FieldDescription"))
+                clsVVL.FieldTableName = CStr(aDataRow("FieldTableName"))
+                clsVVL.FieldName = CStr(aDataRow("FieldName"))
+                clsVVL.FieldDataFormat = CStr(aDataRow("FieldDataFormat"))
+                clsVVL.FieldValidValue = CStr(aDataRow("FieldValidValue"))
+                clsVVL.FieldDescription = CStr(aDataRow("FieldDescription"))
 
                 If clsVVL.FieldDescription.ToUpper = "Range1".ToUpper AndAlso Me.txtRange1.Text.ToUpper <> clsVVL.FieldValidValue.ToUpper Then
                     ErrorProvider1.SetError(Me.txtRange1, "The value is changed since last time.")
