@@ -206,13 +206,13 @@ Partial Public Class frmReport
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
-    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal strGivenSelectedItem As clsValidValueList) As Boolean
+    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal objGivenSelectedItem As clsValidValueList) As Boolean
         Try
             Dim Z As New frmValidValueListManagement
             Z.UserOpenAsSingle = True
 
             Z.UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
-            Z.SelectedValidValueListItem = strGivenSelectedItem
+            Z.SelectedValidValueListItem = objGivenSelectedItem
             Z.SelectedDialogueTitle = EPI_ProductName_VT
             Z.SelectedLocalAiFolder = g_objAiFolder
             Z.ShowDialog()
