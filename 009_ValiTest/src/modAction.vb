@@ -1283,13 +1283,13 @@ Module modAction
 
     ' error 2141
     ' Date: 10/11/06 .
-    Public Function GetExcelPositionByOffset(ByVal strGivenRange As String, ByVal strGivenValue As Integer) As String
+    Public Function GetExcelPositionByOffset(ByVal strGivenRange As String, ByVal intGivenValue As Integer) As String
         Dim strReturn As String = strGivenRange
         Try
             Dim intPosition As Integer
             For intPosition = 0 To 255
                 If aExcelAbsolutePosition(intPosition).ToUpper = strGivenRange.ToUpper Then
-                    strReturn = aExcelAbsolutePosition(intPosition + strGivenValue)
+                    strReturn = aExcelAbsolutePosition(intPosition + intGivenValue)
                     Exit For
                 End If
             Next
