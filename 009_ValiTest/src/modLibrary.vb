@@ -992,7 +992,7 @@ PossibleVVL:
     ''' on each. The field name must be non-empty; the table name is not checked here.
     ''' </summary>
     Public Function PopulateVVLArrayListFromDB(ByVal strGivenConnectionString As String, _
-                                   ByVal strGivenConnectionTypeIndex As Integer, _
+                                   ByVal intGivenConnectionTypeIndex As Integer, _
                                    ByVal strGivenTableName As String, _
                                    ByVal strGivenFieldName As String, _
                                    ByRef aReturnArrayList As ArrayList) As Boolean
@@ -1030,7 +1030,7 @@ PossibleVVL:
 
         ' The query is finished before this call, which receives it together with the connection
         ' type index.
-        g_objDbConnString.TableAndFieldNameHandler(strGivenConnectionTypeIndex, strQuery)
+        g_objDbConnString.TableAndFieldNameHandler(intGivenConnectionTypeIndex, strQuery)
 
         Try
 
