@@ -15,8 +15,8 @@ Partial Public Class frmReport
                 Exit Sub
             End If
 
-            Dim X As New frmLibraryParameter
-            X.WorkingOnGroupPath = lblPath_P.Text
+            Dim frmParameterEditor As New frmLibraryParameter
+            frmParameterEditor.WorkingOnGroupPath = lblPath_P.Text
             Dim intChangeIndex As Integer = 0, i As Integer = 0
             Dim strSelectedItemName As String = ""
             ' In the matched or unmatched views the list shows only part of the library, so its
@@ -35,12 +35,12 @@ Partial Public Class frmReport
                 ' is used as it is.
                 intChangeIndex = lstParameterFromLib.SelectedIndex
             End If
-            X.SelectedItemIndex = intChangeIndex
-            X.ShowDialog()
+            frmParameterEditor.SelectedItemIndex = intChangeIndex
+            frmParameterEditor.ShowDialog()
 
             ' Reload from the file first, then mark matches against the reloaded list, then redraw
             ' the library and database lists.
-            If X.RequestRefreshWhenClose = True Then
+            If frmParameterEditor.RequestRefreshWhenClose = True Then
                 FindAllParametersFromLib(lblPath_P.Text, aParameterListFromLib, True)
                 MarkMatchedParameter()
                 ShowParametersFromLib()
@@ -60,8 +60,8 @@ Partial Public Class frmReport
                 Exit Sub
             End If
 
-            Dim X As New frmLibraryLocation
-            X.WorkingOnGroupPath = lblPath_L.Text
+            Dim frmLocationEditor As New frmLibraryLocation
+            frmLocationEditor.WorkingOnGroupPath = lblPath_L.Text
             Dim intChangeIndex As Integer = 0, i As Integer = 0
             Dim strSelectedItemName As String = ""
             ' In the matched or unmatched views the list holds only part of the library. The entry
@@ -77,11 +77,11 @@ Partial Public Class frmReport
             Else
                 intChangeIndex = lstLocationFromLib.SelectedIndex
             End If
-            X.SelectedItemIndex = intChangeIndex
-            X.ShowDialog()
+            frmLocationEditor.SelectedItemIndex = intChangeIndex
+            frmLocationEditor.ShowDialog()
 
             ' Reload, re-mark and redraw in the same order as the parameter library.
-            If X.RequestRefreshWhenClose = True Then
+            If frmLocationEditor.RequestRefreshWhenClose = True Then
                 FindAllLocationsFromLib(lblPath_L.Text, aLocationListFromLib, True)
                 MarkMatchedLocation()
                 ShowLocationsFromLib()
@@ -111,13 +111,13 @@ Partial Public Class frmReport
                 Exit Sub
             End If
             If Len(strSelectedFilePath) > 0 AndAlso File.Exists(strSelectedFilePath) = True Then
-                Dim Y As New clsValidValueList
+                Dim objQualifierItem As New clsValidValueList
                 ' With nothing selected, a new empty list item is passed, so the editor opens
                 ' without a preselected entry.
                 If lstQualifierFromLib.SelectedIndex <> -1 Then
-                    Y = lstQualifierFromLib.Items(lstQualifierFromLib.SelectedIndex)
+                    objQualifierItem = lstQualifierFromLib.Items(lstQualifierFromLib.SelectedIndex)
                 End If
-                If EditSelectedLibraryAsVVL(strSelectedFilePath, Y) Then
+                If EditSelectedLibraryAsVVL(strSelectedFilePath, objQualifierItem) Then
                     OpenFileAndRefreshUI_Q(strSelectedFilePath)
                 End If
             End If
@@ -135,11 +135,11 @@ Partial Public Class frmReport
                 Exit Sub
             End If
             If Len(strSelectedFilePath) > 0 AndAlso File.Exists(strSelectedFilePath) = True Then
-                Dim Z As New clsValidValueList
+                Dim objUnitItem As New clsValidValueList
                 If lstUnitsFromLib.SelectedIndex <> -1 Then
-                    Z = lstUnitsFromLib.Items(lstUnitsFromLib.SelectedIndex)
+                    objUnitItem = lstUnitsFromLib.Items(lstUnitsFromLib.SelectedIndex)
                 End If
-                If EditSelectedLibraryAsVVL(strSelectedFilePath, Z) Then
+                If EditSelectedLibraryAsVVL(strSelectedFilePath, objUnitItem) Then
                     OpenFileAndRefreshUI_U(strSelectedFilePath)
                 End If
             End If
@@ -159,9 +159,9 @@ Partial Public Class frmReport
             End If
 
             If Len(strSelectedFilePath) > 0 AndAlso File.Exists(strSelectedFilePath) = True Then
-                Dim Z As New clsValidValueList
+                Dim objVVLItem As New clsValidValueList
                 If lstFieldValueFromVVLLib.SelectedIndex <> -1 Then
-                    Z = lstFieldValueFromVVLLib.Items(lstFieldValueFromVVLLib.SelectedIndex)
+                    objVVLItem = lstFieldValueFromVVLLib.Items(lstFieldValueFromVVLLib.SelectedIndex)
                 End If
                 Dim blnIsTemplateFile As Boolean = False
                 ' A false result stops here. blnIsTemplateFile, as it comes back from this call,
@@ -173,11 +173,11 @@ Partial Public Class frmReport
                     ' With a template but no field chosen, there is no single list to open, so the
                     ' field editor is shown read-only instead.
                     If cboFieldNameFromLib.Items.Count = 0 OrElse cboFieldNameFromLib.SelectedIndex = -1 Then
-                        Dim X As New frmFieldEditor
-                        X.WorkingTemplatePath = strSelectedFilePath
-                        X.OpenAsReadOnly = True
-                        X.ShowDialog()
-                        If X.UpdatedChanges Then
+                        Dim frmTemplateEditor As New frmFieldEditor
+                        frmTemplateEditor.WorkingTemplatePath = strSelectedFilePath
+                        frmTemplateEditor.OpenAsReadOnly = True
+                        frmTemplateEditor.ShowDialog()
+                        If frmTemplateEditor.UpdatedChanges Then
                             OpenFileAndRefreshUI_VVL(strSelectedFilePath)
                         End If
                     Else
@@ -186,18 +186,18 @@ Partial Public Class frmReport
                         ' C:\a.xml", "].[" is at 4, so the table is Mid(s, 2, 2) = "T1". "]: " is
                         ' at 9, so the field is Mid(s, 7, 2) = "F1", and the rest from 12 is
                         ' "C:\a.xml".
-                        Z.FieldTableName = Mid(strTextPhase, 2, InStr(strTextPhase, "].[", CompareMethod.Text) - 2)
-                        Z.FieldName = Mid(strTextPhase, InStr(strTextPhase, "].[", CompareMethod.Text) + 3, InStr(strTextPhase, "]: ", CompareMethod.Text) - InStr(strTextPhase, "].[", CompareMethod.Text) - 3)
+                        objVVLItem.FieldTableName = Mid(strTextPhase, 2, InStr(strTextPhase, "].[", CompareMethod.Text) - 2)
+                        objVVLItem.FieldName = Mid(strTextPhase, InStr(strTextPhase, "].[", CompareMethod.Text) + 3, InStr(strTextPhase, "]: ", CompareMethod.Text) - InStr(strTextPhase, "].[", CompareMethod.Text) - 3)
                         strTextPhase = Mid(strTextPhase, InStr(strTextPhase, "]: ", CompareMethod.Text) + 3)
 
                         ' Only the path cut from the field entry goes to the editor. The refresh
                         ' that follows still reloads the template file.
-                        If EditSelectedLibraryAsVVL(strTextPhase, Z) Then
+                        If EditSelectedLibraryAsVVL(strTextPhase, objVVLItem) Then
                             OpenFileAndRefreshUI_VVL(strSelectedFilePath)
                         End If
                     End If
                 Else
-                    If EditSelectedLibraryAsVVL(strSelectedFilePath, Z) Then
+                    If EditSelectedLibraryAsVVL(strSelectedFilePath, objVVLItem) Then
                         OpenFileAndRefreshUI_VVL(strSelectedFilePath)
                     End If
                 End If
@@ -208,17 +208,17 @@ Partial Public Class frmReport
     End Sub
     Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal objGivenSelectedItem As clsValidValueList) As Boolean
         Try
-            Dim Z As New frmValidValueListManagement
-            Z.UserOpenAsSingle = True
+            Dim frmVVLManagement As New frmValidValueListManagement
+            frmVVLManagement.UserOpenAsSingle = True
 
-            Z.UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
-            Z.SelectedValidValueListItem = objGivenSelectedItem
-            Z.SelectedDialogueTitle = EPI_ProductName_VT
-            Z.SelectedLocalAiFolder = g_objAiFolder
-            Z.ShowDialog()
+            frmVVLManagement.UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
+            frmVVLManagement.SelectedValidValueListItem = objGivenSelectedItem
+            frmVVLManagement.SelectedDialogueTitle = EPI_ProductName_VT
+            frmVVLManagement.SelectedLocalAiFolder = g_objAiFolder
+            frmVVLManagement.ShowDialog()
             ' True only when the dialog reports a change. Callers reload and redraw only then, and
             ' an exception also returns False.
-            If Z.UserUpdatedInfoAndNeedRefresh = True Then
+            If frmVVLManagement.UserUpdatedInfoAndNeedRefresh = True Then
                 Return True
             Else
                 Return False
@@ -273,21 +273,21 @@ Partial Public Class frmReport
     End Sub
     Private Sub cmnuSetUpRange_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSetUpRange.Click
         Try
-            Dim X As New frmSetFieldRange
-            X.UserAllFieldList = aFiledNamesListFromDB
-            X.UserFieldSelectedIndex = cboSelectedFieldFromDB.SelectedIndex
-            X.UserPresetFieldValueVVLFromDB = aFieldValueVVLFromDB
-            X.UserFieldValueSelectedIndex = lstAllValuesFromDB.SelectedIndex
+            Dim frmFieldRange As New frmSetFieldRange
+            frmFieldRange.UserAllFieldList = aFiledNamesListFromDB
+            frmFieldRange.UserFieldSelectedIndex = cboSelectedFieldFromDB.SelectedIndex
+            frmFieldRange.UserPresetFieldValueVVLFromDB = aFieldValueVVLFromDB
+            frmFieldRange.UserFieldValueSelectedIndex = lstAllValuesFromDB.SelectedIndex
 
-            X.InputDataTableName = InputDataTableName
-            X.ConnectionString = SelectedDataset.ConnectionString
-            X.ConnectionTypeIndex = SelectedDataset.ConnectionTypeIndex
+            frmFieldRange.InputDataTableName = InputDataTableName
+            frmFieldRange.ConnectionString = SelectedDataset.ConnectionString
+            frmFieldRange.ConnectionTypeIndex = SelectedDataset.ConnectionTypeIndex
 
-            Call X.ShowDialog()
+            Call frmFieldRange.ShowDialog()
             ' A cancelled dialog adds no filter.
-            If X.UserCanceled = True Then Exit Sub
+            If frmFieldRange.UserCanceled = True Then Exit Sub
             Dim c As New clsValidValueList
-            c.CopyFrom(X.UserSelectedFilterSavedAsVVL)
+            c.CopyFrom(frmFieldRange.UserSelectedFilterSavedAsVVL)
             Dim bSetNewID As Boolean = True, i As Integer
             For i = 0 To aFieldValueFilters.Count - 1
                 ' Range filters also compare FieldDescription, so two ranges on the same field and
