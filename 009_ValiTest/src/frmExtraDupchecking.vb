@@ -394,8 +394,8 @@ Public Class frmExtraDupchecking
             If Not CreateUniqueTableName(strTempTableName, aRestrictedFields) Then
                 Exit Sub
             End If
-            'Bug #182: if the same DB is selected as source and targeet, table creation fails with the warning msg of no data copied. 
-            '          those two databases are assumed to be different files 
+            'If the same DB is selected as source and targeet, table creation fails with the warning msg of no data copied. 
+            'those two databases are assumed to be different files 
             If UserTargetDataset.EpiDatasetPath = UserSourceDataset.EpiDatasetPath Then
                 strSQL_EqualOfPKs = "SELECT * INTO [" & strTempTableName & "] FROM [" & Me.InputDataTableName & "]"
             Else
