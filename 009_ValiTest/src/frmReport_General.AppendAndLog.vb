@@ -19,10 +19,10 @@ Partial Public Class frmReport_General
             Dim strConnString As String
             Dim strSQL As String
             Dim strTempTableName As String
-            Dim strZWARE As String = ""
+            Dim strNoPrimaryKeyWarning As String = ""
             Dim dlgrReturn As DialogResult
             ' Without a primary key, only ReportTypeIndex 3 and above with append-only is allowed.
-            ' In that case every record is added and strZWARE extends the confirmation text.
+            ' In that case every record is added and strNoPrimaryKeyWarning extends the confirmation text.
             If Len(FieldAsPrimaryKey) = 0 Then
                 If ReportTypeIndex < 3 Then
                     MessageBox.Show("Invalid primary key.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -32,11 +32,11 @@ Partial Public Class frmReport_General
                         MessageBox.Show("Invalid primary key.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        strZWARE = "As there is no defined Primary Keys, all records are about to be added to the selected database."
+                        strNoPrimaryKeyWarning = "As there is no defined Primary Keys, all records are about to be added to the selected database."
                     End If
                 End If
             End If
-            dlgrReturn = MessageBox.Show("The append action is NOT undoable, please click OK to continue, click Cancel to withdraw now." & vbCrLf & strZWARE, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
+            dlgrReturn = MessageBox.Show("The append action is NOT undoable, please click OK to continue, click Cancel to withdraw now." & vbCrLf & strNoPrimaryKeyWarning, "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
             If dlgrReturn = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             Else
@@ -143,7 +143,7 @@ Partial Public Class frmReport_General
                                 ' stays whole and every row is inserted.
                                 If Len(FieldAsPrimaryKey) = 0 AndAlso ReportTypeIndex >= 3 Then
                                     'By pass the process, no need to delete any old rows as we have none, simply append the new records is all we need to do
-                                    InsertMessage(strZWARE, False)
+                                    InsertMessage(strNoPrimaryKeyWarning, False)
                                 Else
                                     ' Append-only keeps existing rows as they are. Rows in the
                                     ' temp copy whose key already exists in the output table are

@@ -119,14 +119,14 @@ Partial Public Class frmReport_General
         intDBIndexMost = aFieldValueVVLFromDB.Count - 1
         intVVLIndexMost = aFieldValueVVLFromLib.Count - 1
         Try
-            Dim objFra_Old As Epi.clsValidValueList                  'Instance of a validvalue object of database Fields File
-            Dim objFra_Aha As Epi.clsValidValueList                  'Instance of a validvalue object of VVL Lib File
+            Dim objValidValueFromDB As Epi.clsValidValueList                  'Instance of a validvalue object of database Fields File
+            Dim objValidValueFromLib As Epi.clsValidValueList                  'Instance of a validvalue object of VVL Lib File
             Dim strDBFieldValue_Old As String                'Temp var stores item from DB list while looping
-            Dim strVVLFieldValue_Aha As String               'Temp var stores item from VVL Lib while looping
-            objFra_Aha = New EltaTix.clsValidValueList
-            objFra_Old = New EltaTix.clsValidValueList
-            objFra_Aha.FieldFlag = False
-            objFra_Old.FieldFlag = False
+            Dim strVVLFieldValue As String               'Temp var stores item from VVL Lib while looping
+            objValidValueFromLib = New EltaTix.clsValidValueList
+            objValidValueFromDB = New EltaTix.clsValidValueList
+            objValidValueFromLib.FieldFlag = False
+            objValidValueFromDB.FieldFlag = False
             Me.Cursor = Cursors.WaitCursor
             ' OwnerDraw makes StatusBar1 raise DrawItem for this panel, where the progress bar is
             ' laid over it. Resetting the style to Text in Finally ends that.
@@ -149,14 +149,14 @@ Partial Public Class frmReport_General
             For intIndexOfFieldDB = 0 To intDBIndexMost
                 strDBFieldValue_Old = aFieldValueVVLFromDB.Item(intIndexOfFieldDB).FieldValidValue 'Get item from DB ValidValue List
                 aFieldValueVVLFromDB.Item(intIndexOfFieldDB).FieldFlag = False                     'set the FieldFlag (Matched) of this DB ValidValue list to False
-                objFra_Old.CopyFrom(aFieldValueVVLFromDB.Item(intIndexOfFieldDB))                  'This ValidValue of DB will be compared with counter part in VVL Lib list
+                objValidValueFromDB.CopyFrom(aFieldValueVVLFromDB.Item(intIndexOfFieldDB))                  'This ValidValue of DB will be compared with counter part in VVL Lib list
                 ProgressBar1.Value = intIndexOfFieldDB + 2
                 ProgressBar1.PerformStep()
                 For intIndexOfFieldLib = 0 To intVVLIndexMost  'Loop through each Item in VVL list from Library
                     If aFieldValueVVLFromLib.Item(intIndexOfFieldLib).FieldFlag = False Then 'Only check when this value is not marked Matched
-                        strVVLFieldValue_Aha = aFieldValueVVLFromLib.Item(intIndexOfFieldLib).FieldValidValue 'Get item from VVL list in library
-                        objFra_Aha.CopyFrom(aFieldValueVVLFromLib.Item(intIndexOfFieldLib))
-                        If strDBFieldValue_Old.ToUpper = strVVLFieldValue_Aha.ToUpper Then
+                        strVVLFieldValue = aFieldValueVVLFromLib.Item(intIndexOfFieldLib).FieldValidValue 'Get item from VVL list in library
+                        objValidValueFromLib.CopyFrom(aFieldValueVVLFromLib.Item(intIndexOfFieldLib))
+                        If strDBFieldValue_Old.ToUpper = strVVLFieldValue.ToUpper Then
                             aFieldValueVVLFromDB.Item(intIndexOfFieldDB).FieldFlag = True
                             aFieldValueVVLFromLib.Item(intIndexOfFieldLib).FieldFlag = True
                             Exit For
@@ -335,7 +335,7 @@ Partial Public Class frmReport_General
         Dim DatSetAllValueList As DataSet = New DataSet
         Dim datTblVVL As DataTable = New DataTable
         Dim objRow As DataRow
-        Dim objFRX As System.Xml.XmlTextReader
+        Dim objXmlReader As System.Xml.XmlTextReader
         Dim strSourceFile As String = ""
 
         If Not IO.File.Exists(strGivenPath) Then
@@ -346,18 +346,18 @@ Partial Public Class frmReport_General
         strSourceFile = strGivenPath    'ValueListtemplatePath
 
         Try
-            objFRX = New System.Xml.XmlTextReader(strSourceFile)
+            objXmlReader = New System.Xml.XmlTextReader(strSourceFile)
             ' With no resolver, external entities or DTDs named in the file are not fetched while
             ' reading.
-            objFRX.XmlResolver = Nothing
+            objXmlReader.XmlResolver = Nothing
             DatSetAllValueList.Clear()   'Clear the dataset
-            DatSetAllValueList.ReadXml(objFRX)
+            DatSetAllValueList.ReadXml(objXmlReader)
             ' If the file has no FieldsValidValueList table this is Nothing, and the next Try
             ' reports the error and returns False.
             datTblVVL = DatSetAllValueList.Tables("FieldsValidValueList")
-            objFRX.Close()
+            objXmlReader.Close()
         Catch exp As Exception
-            If objFRX IsNot Nothing Then objFRX.Close()
+            If objXmlReader IsNot Nothing Then objXmlReader.Close()
 
             MessageBox.Show("XML file handler failed." & vbNewLine & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False
