@@ -27,8 +27,8 @@ Partial Public Class frmReport
 
         Dim strOldQAFlag As String
         Dim strTemp As String
-        Dim strQACheckedLoc As String
-        Dim strQACheckedDate As String
+        Dim strQACheckedTextResult As String
+        Dim strQACheckedQualifier As String
         Dim strResultAtDefaultDL As String
 
         Dim strEnquiredDL As String
@@ -83,8 +83,8 @@ Partial Public Class frmReport
             For DBRowIndex = 0 To NumDBRows - 1
                 'Populate variables with data fields from the current dataset
                 CurrentRow = CurrentDataSet.Tables("CurrentTable1").Rows(DBRowIndex)
-                strQACheckedLoc = CurrentRow(astrReservedFieldTranslated_tData(4)).ToString
-                strQACheckedDate = CurrentRow(astrReservedFieldTranslated_tData(8)).ToString
+                strQACheckedTextResult = CurrentRow(astrReservedFieldTranslated_tData(4)).ToString
+                strQACheckedQualifier = CurrentRow(astrReservedFieldTranslated_tData(8)).ToString
 
                 strOldQAFlag = CurrentRow("QAFlag").ToString 'QA Flag
                 strTemp = CurrentRow(strResultAtDefaultDL).ToString
@@ -101,7 +101,7 @@ Partial Public Class frmReport
                 'If not, enquire the default detection limit, result at the detection limit
                 'Otherwise, enquire parameter-specific detection limit
                 'Modify the warning result accordingly as well
-                If aReservedList.Count > 0 AndAlso Len(strQACheckedDate) > 0 AndAlso InReservedArrayList(strQACheckedDate, aReservedList, IntCounter) Then
+                If aReservedList.Count > 0 AndAlso Len(strQACheckedQualifier) > 0 AndAlso InReservedArrayList(strQACheckedQualifier, aReservedList, IntCounter) Then
                     ' FieldDescription is read late-bound from the list item, so a list item
                     ' without that member fails only at run time.
                     strEnquiredDL = CStr(aReservedList.Item(IntCounter).FieldDescription)
@@ -126,7 +126,7 @@ Partial Public Class frmReport
                     CurrentRow("QAFlag") = ""
                 End If
 
-                If Len(strQACheckedLoc) = 0 And Len(strQACheckedDate) = 0 And Len(strTemp) = 0 Then
+                If Len(strQACheckedTextResult) = 0 And Len(strQACheckedQualifier) = 0 And Len(strTemp) = 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError1.1"
                     Else
@@ -146,7 +146,7 @@ Partial Public Class frmReport
                         End If
                     End If
 
-                ElseIf Len(strQACheckedLoc) = 0 And Len(strQACheckedDate) = 0 And Len(strTemp) <> 0 Then
+                ElseIf Len(strQACheckedTextResult) = 0 And Len(strQACheckedQualifier) = 0 And Len(strTemp) <> 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError1.2"
                     Else
@@ -158,7 +158,7 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedLoc) = 0 And Len(strQACheckedDate) <> 0 And Len(strTemp) = 0 Then
+                ElseIf Len(strQACheckedTextResult) = 0 And Len(strQACheckedQualifier) <> 0 And Len(strTemp) = 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError1.3"
                     Else
@@ -170,7 +170,7 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedLoc) = 0 And Len(strQACheckedDate) <> 0 And Len(strTemp) <> 0 Then
+                ElseIf Len(strQACheckedTextResult) = 0 And Len(strQACheckedQualifier) <> 0 And Len(strTemp) <> 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError1.4"
                     Else
@@ -182,7 +182,7 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedDate) = 0 And Len(strTemp) = 0 Then
+                ElseIf Len(strQACheckedQualifier) = 0 And Len(strTemp) = 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError2.1"
                     Else
@@ -194,10 +194,10 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedDate) = 0 And Len(strTemp) <> 0 Then
+                ElseIf Len(strQACheckedQualifier) = 0 And Len(strTemp) <> 0 Then
                     ' A False return gives vtSysError0.1. On a True return, CheckSucceed chooses
                     ' between the limit comparison and the unconditional flag.
-                    If ExtractPureNumerical(strQACheckedLoc, tempResult, CheckSucceed) Then
+                    If ExtractPureNumerical(strQACheckedTextResult, tempResult, CheckSucceed) Then
                         If CheckSucceed Then
                             ' vtSysError2.2 is set here only when the extracted value is at or
                             ' below the limit value in strTemp.
@@ -240,7 +240,7 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedDate) <> 0 And Len(strTemp) = 0 Then
+                ElseIf Len(strQACheckedQualifier) <> 0 And Len(strTemp) = 0 Then
                     If Me.chkFlushAll.Checked Then
                         CurrentRow("QAFlag") = "vtSysError2.3"
                     Else
@@ -252,8 +252,8 @@ Partial Public Class frmReport
                             End If
                         End If
                     End If
-                ElseIf Len(strQACheckedDate) <> 0 And Len(strTemp) <> 0 Then
-                    If ExtractPureNumerical(strQACheckedLoc, tempResult, CheckSucceed) Then
+                ElseIf Len(strQACheckedQualifier) <> 0 And Len(strTemp) <> 0 Then
+                    If ExtractPureNumerical(strQACheckedTextResult, tempResult, CheckSucceed) Then
                         ' When CheckSucceed is True the row always gets vtSysError2.4. Otherwise
                         ' it gets 2.4 only when the extracted value is empty or differs from the
                         ' limit, and OrElse stops CDbl from seeing an empty string.
