@@ -153,7 +153,7 @@ Partial Public Class frmReport
             ' index stays -1 and the selection is cleared.
             If Len(strName) <> 0 Then
                 For i = 0 To lstQualifierFromLib.Items.Count - 1
-                    If strName.ToLower = CStr(lstQualifierFromLib.Items(i).ToString.ToLower) Then intNewSelectedIndex = i : Exit For
+                    If strName.ToLower = lstQualifierFromLib.Items(i).ToString.ToLower Then intNewSelectedIndex = i : Exit For
                 Next
             End If
             lstQualifierFromLib.SelectedIndex = intNewSelectedIndex
