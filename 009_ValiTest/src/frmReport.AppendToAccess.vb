@@ -567,7 +567,7 @@ Partial Public Class frmReport
             If lstSelectedFields.SelectedIndex <= 3 Then Exit Sub
 
             ' The reserved field always goes back to the top of the other list.
-            If (lstSelectedFields.SelectedItem.ToString.ToUpper() = astrReservedFieldTranslated_tData(0).ToUpper) Then
+            If (lstSelectedFields.SelectedItem.ToString.ToUpper() = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToUpper) Then
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
                 Exit Sub
@@ -593,9 +593,9 @@ Partial Public Class frmReport
 
             ' Adding the reserved field needs a Yes, since it is meant to be unique and adding it
             ' to the selected fields is confirmed first.
-            If (strFieldName.ToUpper() = astrReservedFieldTranslated_tData(0).ToUpper) Then
+            If (strFieldName.ToUpper() = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToUpper) Then
                 Dim response As Windows.Forms.DialogResult
-                response = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(0) & "] is supposed to be unique." _
+                response = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "] is supposed to be unique." _
                                    & vbNewLine & "Do you want to add it?", EPI_ProductName_VT, _
                                    MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If response = DialogResult.No Then Exit Sub
@@ -617,7 +617,7 @@ Partial Public Class frmReport
             'Do not allow people removing fields RowIndex and Rowcolor from the selectedfield list.
             If lstSelectedFields.SelectedIndex <= 3 Then Exit Sub
 
-            If (lstSelectedFields.SelectedItem.ToString.ToUpper() = astrReservedFieldTranslated_tData(0).ToUpper) Then
+            If (lstSelectedFields.SelectedItem.ToString.ToUpper() = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToUpper) Then
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
                 Exit Sub
@@ -639,9 +639,9 @@ Partial Public Class frmReport
             Dim strFieldName As String
             strFieldName = lstAllFieldsForDupsChecking.SelectedItem.ToString()
 
-            If (strFieldName.ToUpper() = astrReservedFieldTranslated_tData(0).ToUpper) Then
+            If (strFieldName.ToUpper() = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToUpper) Then
                 Dim response As Windows.Forms.DialogResult
-                response = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(0) & "] is supposed to be unique." _
+                response = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "] is supposed to be unique." _
                                    & vbNewLine & "Do you want to add it?", EPI_ProductName_VT, _
                                    MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If response = DialogResult.No Then Exit Sub

@@ -54,9 +54,9 @@ Partial Public Class frmReport
                 ' A tab is flagged when the changed field matches either its translated reserved
                 ' name (index 3, 2 or 1) or the logic field name. The four tabs after these are
                 ' flagged for any field.
-                If strSelectedFieldName = astrReservedFieldTranslated_tData(3) Or strSelectedFieldName = strLogicField_Parameter Then tabParameter.Tag = "Need Refresh"
-                If strSelectedFieldName = astrReservedFieldTranslated_tData(2) Or strSelectedFieldName = strLogicField_Location Then tabLocation.Tag = "Need Refresh"
-                If strSelectedFieldName = astrReservedFieldTranslated_tData(1) Or strSelectedFieldName = strLogicField_SampleDate Then tabDate.Tag = "Need Refresh"
+                If strSelectedFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) Or strSelectedFieldName = strLogicField_Parameter Then tabParameter.Tag = "Need Refresh"
+                If strSelectedFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) Or strSelectedFieldName = strLogicField_Location Then tabLocation.Tag = "Need Refresh"
+                If strSelectedFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) Or strSelectedFieldName = strLogicField_SampleDate Then tabDate.Tag = "Need Refresh"
                 tabQualifier.Tag = "Need Refresh"
                 tabUnit.Tag = "Need Refresh"
                 tabResult.Tag = "Need Refresh"
@@ -220,9 +220,9 @@ Partial Public Class frmReport
             Me.Cursor = Cursors.WaitCursor
             Dim strError As String = ""
             If RunQueryGeneral(strSQL, SelectedDataset.ConnectionString, strError) = True Then
-                If strUpdateField = astrReservedFieldTranslated_tData(3) Or strUpdateField = strLogicField_Parameter Then tabParameter.Tag = "Need Refresh"
-                If strUpdateField = astrReservedFieldTranslated_tData(2) Or strUpdateField = strLogicField_Location Then tabLocation.Tag = "Need Refresh"
-                If strUpdateField = astrReservedFieldTranslated_tData(1) Or strUpdateField = strLogicField_SampleDate Then tabDate.Tag = "Need Refresh"
+                If strUpdateField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) Or strUpdateField = strLogicField_Parameter Then tabParameter.Tag = "Need Refresh"
+                If strUpdateField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) Or strUpdateField = strLogicField_Location Then tabLocation.Tag = "Need Refresh"
+                If strUpdateField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) Or strUpdateField = strLogicField_SampleDate Then tabDate.Tag = "Need Refresh"
                 tabQualifier.Tag = "Need Refresh"
                 tabUnit.Tag = "Need Refresh"
                 tabResult.Tag = "Need Refresh"
@@ -467,11 +467,11 @@ Partial Public Class frmReport
             ' other index, including -1, stops before the review form is created.
             Select Case cboDefaultDL.SelectedIndex
                 Case 0
-                    strDetectionLimitField = astrReservedFieldTranslated_tData(11)
+                    strDetectionLimitField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit)
                 Case 1
-                    strDetectionLimitField = astrReservedFieldTranslated_tData(12)
+                    strDetectionLimitField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL)
                 Case 2
-                    strDetectionLimitField = astrReservedFieldTranslated_tData(13)
+                    strDetectionLimitField = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL)
                 Case Else
                     MessageBox.Show("Default Detection Limit is invalid", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -496,7 +496,7 @@ Partial Public Class frmReport
             With frmViewQuickQA
                 .SQL_StatementSelectPhase = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] "
                 ' The review only loads rows where reserved field 4 is not Null.
-                .SQL_StatementWherePhase = "WHERE Not([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(4) & "] is Null) "
+                .SQL_StatementWherePhase = "WHERE Not([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "] is Null) "
             End With
             frmViewQuickQA.OpenAsQuickFix = True
             frmViewQuickQA.QuickFixLevelIndex = 1

@@ -159,11 +159,11 @@ Partial Public Class frmReport
                 ' Parameter, location and date tabs are flagged only when the changed field
                 ' matches their reserved or logic field name. The remaining tabs are always
                 ' flagged. The "Need Refresh" text must match whatever reads these tags.
-                If strFieldName = astrReservedFieldTranslated_tData(3) OrElse strFieldName = strLogicField_Parameter _
+                If strFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) OrElse strFieldName = strLogicField_Parameter _
                     Then tabParameter.Tag = "Need Refresh"
-                If strFieldName = astrReservedFieldTranslated_tData(2) OrElse strFieldName = strLogicField_Location _
+                If strFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) OrElse strFieldName = strLogicField_Location _
                     Then tabLocation.Tag = "Need Refresh"
-                If strFieldName = astrReservedFieldTranslated_tData(1) OrElse strFieldName = strLogicField_SampleDate _
+                If strFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) OrElse strFieldName = strLogicField_SampleDate _
                     Then tabDate.Tag = "Need Refresh"
                 tabQualifier.Tag = "Need Refresh"
                 tabUnit.Tag = "Need Refresh"

@@ -47,14 +47,14 @@ Partial Public Class frmReport
                 'Ambiguous
                 Using frmNull As New frmAskAboutNull
                     frmNull.ShowDialog()
-                    If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] =''"
-                    If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is NULL"
-                    If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] Is Null OR [" & astrReservedFieldTranslated_tData(8) & "] =''"
+                    If frmNull.UserChoiceIndex = 0 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] =''"
+                    If frmNull.UserChoiceIndex = 1 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] Is NULL"
+                    If frmNull.UserChoiceIndex = 2 Then strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] Is Null OR [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] =''"
                 End Using
             ElseIf InStr(strQualifierValueInWhere, "'") = 0 Then
-                strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] = '" & strQualifierValueInWhere & "'"
+                strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = '" & strQualifierValueInWhere & "'"
             Else
-                strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] = """ & Replace(strQualifierValueInWhere, """", """""") & """"
+                strWHERE = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = """ & Replace(strQualifierValueInWhere, """", """""") & """"
             End If
 
             strSQL = strSQL & strWHERE

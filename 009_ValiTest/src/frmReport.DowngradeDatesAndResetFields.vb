@@ -407,7 +407,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_SampleDate
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(1)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate)
             frmA.UserDefaultFieldType = "SYSTEM.DATETIME"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub
@@ -440,7 +440,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_Location
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(2)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub
@@ -466,7 +466,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_Parameter
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(3)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub
@@ -496,7 +496,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_CAS
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(7)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.CAS)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub
@@ -524,7 +524,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_Unit
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(6)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Unit)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub
@@ -553,7 +553,7 @@ Partial Public Class frmReport
             Dim frmA As New frmAskAboutField
             frmA.UserAllFieldsCollection = aFiledNamesListFromDB
             frmA.UserSelectedFieldName_Pre = strLogicField_Medium
-            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(5)
+            frmA.DefaultLogicFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Medium)
             frmA.UserDefaultFieldType = "SYSTEM.STRING"
             frmA.ShowDialog()
             If frmA.UserCanceled Then Exit Sub

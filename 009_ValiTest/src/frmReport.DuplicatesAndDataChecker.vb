@@ -41,14 +41,14 @@ Partial Public Class frmReport
 
             ' FindNullRecords tags fields in this array order, so NULL0 to NULL3 stand for
             ' tData(4), tData(2), tData(3) and tData(1).
-            astrReservedFieldArray(0) = astrReservedFieldTranslated_tData(4)
-            astrReservedFieldArray(3) = astrReservedFieldTranslated_tData(1)
-            astrReservedFieldArray(1) = astrReservedFieldTranslated_tData(2)
-            astrReservedFieldArray(2) = astrReservedFieldTranslated_tData(3)
-            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(1))
-            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(2))
-            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(3))
-            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(4))
+            astrReservedFieldArray(0) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult)
+            astrReservedFieldArray(3) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate)
+            astrReservedFieldArray(1) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location)
+            astrReservedFieldArray(2) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter)
+            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate))
+            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location))
+            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter))
+            aDupCheckingFieldsName.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult))
 
             strReturnError = ""
             Me.Cursor = Cursors.WaitCursor
@@ -64,26 +64,26 @@ Partial Public Class frmReport
             End If
 
             'Prepare list of the original system fields
-            strReservedFieldNameList = Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(1) & ", " & _
-            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(2) & ", " & _
-            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(3) & ", " & _
-            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(4) & ""
+            strReservedFieldNameList = Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & ", " & _
+            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & ", " & _
+            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & ", " & _
+            Me.InputDataTableName & "." & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & ""
 
-            strReservedFieldNameListWithPreFix = "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(1) & "], " & _
-            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(2) & "], " & _
-            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(3) & "], " & _
-            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(4) & "]"
+            strReservedFieldNameListWithPreFix = "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "], " & _
+            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "], " & _
+            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & "], " & _
+            "[" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "]"
 
-            strReservedFieldSQL = "[" & astrReservedFieldTranslated_tData(1) & "], " & _
-            "[" & astrReservedFieldTranslated_tData(2) & "], " & _
-            "[" & astrReservedFieldTranslated_tData(3) & "], " & _
-            "[" & astrReservedFieldTranslated_tData(4) & "]"
+            strReservedFieldSQL = "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "], " & _
+            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "], " & _
+            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & "], " & _
+            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "]"
 
             ' Used in the HAVING clause, not in ORDER BY. It ties each group of the Tmp subquery
             ' to the outer row on fields 2 to 4, while field 1 is matched through IN.
-            strReservedFieldOrderByClause = "[" & astrReservedFieldTranslated_tData(2) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(2) & "] And " & _
-            "[" & astrReservedFieldTranslated_tData(3) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(3) & "] And " & _
-            "[" & astrReservedFieldTranslated_tData(4) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(4) & "]"
+            strReservedFieldOrderByClause = "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "] And " & _
+            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & "] And " & _
+            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "] = [" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "]"
             ' End - Preparation
 
             'The rest of the fields (only the duplicated records)
@@ -122,16 +122,16 @@ Partial Public Class frmReport
             ' each duplicate set together, and the tData(0) sort below decides which row of a set
             ' comes first.
             strSelectSQL = "SELECT " & strReservedFieldNameList & strAllFieldNameList & _
-            " FROM [" & Me.InputDataTableName & "]  WHERE ((([" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(1) & "]) In (SELECT [" & astrReservedFieldTranslated_tData(1) & "] FROM [" & Me.InputDataTableName & "] As Tmp GROUP BY " & strReservedFieldSQL & " HAVING Count(*)>1 " & " And " & strReservedFieldOrderByClause & ")))  ORDER BY " & strReservedFieldNameList
+            " FROM [" & Me.InputDataTableName & "]  WHERE ((([" & Me.InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "]) In (SELECT [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "] FROM [" & Me.InputDataTableName & "] As Tmp GROUP BY " & strReservedFieldSQL & " HAVING Count(*)>1 " & " And " & strReservedFieldOrderByClause & ")))  ORDER BY " & strReservedFieldNameList
 
             ' This sort direction and UserSelectKeepLower below both come from chkKeepNewer and
             ' have to stay in step.
             If Me.chkKeepNewer.Checked = True Then
                 'keep newer
-                strSelectSQL &= ", " & astrReservedFieldTranslated_tData(0)
+                strSelectSQL &= ", " & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID)
             Else
                 'keep older
-                strSelectSQL &= ", " & astrReservedFieldTranslated_tData(0) & " DESC"
+                strSelectSQL &= ", " & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & " DESC"
             End If
 
             ' FindNullRecords resets the cursor in its Finally block, so the wait cursor is set
@@ -253,7 +253,7 @@ Partial Public Class frmReport
                 ' Both combo boxes get the same filtered items, which keeps their indexes aligned.
                 ' The tData(0) field is left out. Items are Object, so each must expose
                 ' FieldValidValue.
-                If aFiledNamesListFromDB(h).FieldValidValue.ToUpper <> astrReservedFieldTranslated_tData(0).ToUpper Then
+                If aFiledNamesListFromDB(h).FieldValidValue.ToUpper <> astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToUpper Then
                     cboSelectedFieldFromDB.Items.Add(aFiledNamesListFromDB(h))
                     cboSelectedFieldFromDB2.Items.Add(aFiledNamesListFromDB(h)) 'New for RawDataEdit page
                 End If

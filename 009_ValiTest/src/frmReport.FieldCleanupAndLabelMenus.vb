@@ -145,15 +145,15 @@ Partial Public Class frmReport
 
             If bUpdateSuccessful Then
                 ' Option Compare Text makes these name comparisons case-insensitive.
-                If strActualFieldName = astrReservedFieldTranslated_tData(3) OrElse strActualFieldName = strLogicField_Parameter Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) OrElse strActualFieldName = strLogicField_Parameter Then
                     tabParameter.Tag = "Need Refresh"
                 End If
 
-                If strActualFieldName = astrReservedFieldTranslated_tData(2) OrElse strActualFieldName = strLogicField_Location Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) OrElse strActualFieldName = strLogicField_Location Then
                     tabLocation.Tag = "Need Refresh"
                 End If
 
-                If strActualFieldName = astrReservedFieldTranslated_tData(1) OrElse strActualFieldName = strLogicField_SampleDate Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) OrElse strActualFieldName = strLogicField_SampleDate Then
                     tabDate.Tag = "Need Refresh"
                 End If
 
@@ -248,15 +248,15 @@ Partial Public Class frmReport
             Next iItemCounter
             'NOW< NEED TO REFRESH EXISTING VALUE, SO RUN SEARCH
             If bUpdateSuccessful Then
-                If strActualFieldName = astrReservedFieldTranslated_tData(3) OrElse strActualFieldName = strLogicField_Parameter Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) OrElse strActualFieldName = strLogicField_Parameter Then
                     tabParameter.Tag = "Need Refresh"
                 End If
 
-                If strActualFieldName = astrReservedFieldTranslated_tData(2) OrElse strActualFieldName = strLogicField_Location Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) OrElse strActualFieldName = strLogicField_Location Then
                     tabLocation.Tag = "Need Refresh"
                 End If
 
-                If strActualFieldName = astrReservedFieldTranslated_tData(1) OrElse strActualFieldName = strLogicField_SampleDate Then
+                If strActualFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) OrElse strActualFieldName = strLogicField_SampleDate Then
                     tabDate.Tag = "Need Refresh"
                 End If
 

@@ -388,7 +388,7 @@ Partial Public Class frmReport
 
                 ' GROUP BY has already removed duplicates, so each qualifier value becomes exactly
                 ' one entry.
-                aValidValue = New clsValidValueList("SystemTable", astrReservedFieldTranslated_tData(8), "Text", strQualifierName, "", False)
+                aValidValue = New clsValidValueList("SystemTable", astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier), "Text", strQualifierName, "", False)
 
                 aQualifierListFromDB.Add(aValidValue)
 

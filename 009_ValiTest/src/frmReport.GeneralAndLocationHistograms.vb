@@ -254,14 +254,14 @@ Partial Public Class frmReport
 
             ' Null dates are excluded here, so they are left out of the grouped counts for a
             ' location.
-            str_WHERE_SQL = " WHERE ( [" & astrReservedFieldTranslated_tData(2) _
+            str_WHERE_SQL = " WHERE ( [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) _
                 & "] = ? ) AND (Not ([" & strLogicField_SampleDate & "] Is Null)) "
 
             ' A placeholder cannot match NULL, so an empty location selects rows whose location is
             ' either '' or NULL. In VB, Nothing compares equal to "", so a Nothing location also
             ' takes this branch.
             If strGivenLocation = "" Then
-                str_WHERE_SQL = " WHERE (( [" & astrReservedFieldTranslated_tData(2) & "] ='') OR ( [" & astrReservedFieldTranslated_tData(2) & "] Is Null )) AND (Not ([" & strLogicField_SampleDate & "] Is Null)) "
+                str_WHERE_SQL = " WHERE (( [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "] ='') OR ( [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "] Is Null )) AND (Not ([" & strLogicField_SampleDate & "] Is Null)) "
             End If
 
             If optShowDateOnly.Checked = True Then
@@ -365,7 +365,7 @@ Partial Public Class frmReport
                     'Building str_sql based on users' inputs and selection box data inputs
                     str_sql = "SELECT [" & InputDataTableName & "].[" & strLogicField_SampleDate & "] " & _
                     "FROM [" & InputDataTableName & "] " & _
-                    " WHERE ((([" & InputDataTableName & "].[" & strLogicField_SampleDate & "]) Is Null) AND (([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(2) & "])=?))"
+                    " WHERE ((([" & InputDataTableName & "].[" & strLogicField_SampleDate & "]) Is Null) AND (([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "])=?))"
 
                     'Replace database special field names, etc..
                     g_objDbConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, str_sql)

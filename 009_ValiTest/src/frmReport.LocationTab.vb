@@ -26,7 +26,7 @@ Partial Public Class frmReport
                 ' call fails at run time and the message box appears.
                 strSubValidValue = aFiledNamesListFromDB.Item(i).FieldValidValue.ToString
                 ' Both sides are upper-cased, so the reserved name is skipped whatever its case.
-                If strSubValidValue.ToUpper = (modSystem_ValiTest.astrReservedFieldTranslated_tData(0)).ToUpper Then
+                If strSubValidValue.ToUpper = (modSystem_ValiTest.astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID)).ToUpper Then
                 Else
                     cboDepthField.Items.Add(strSubValidValue)
                 End If

@@ -153,7 +153,7 @@ Partial Public Class frmReport
                     strSelectAllRowsWhereBlank = "SELECT [" & InputDataTableName & "].[" & strLogicField_SampleDate & "] " & _
                                                  "FROM [" & InputDataTableName & "] " & _
                                                  " WHERE ((([" & InputDataTableName & "].[" & strLogicField_SampleDate & "]) Is Null) " & _
-                                                 " AND (([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(3) & "]) = ?))"
+                                                 " AND (([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) & "]) = ?))"
 
                     myOleDbDataAdapter.SelectCommand = New System.Data.OleDb.OleDbCommand(strSelectAllRowsWhereBlank, myConnection)
                     ' Nothing becomes an empty string so the parameter always carries a value.
@@ -219,16 +219,16 @@ Partial Public Class frmReport
 
             cboSelectField.Items.Clear()
 
-            blnEmpty = CheckFieldEmpty(astrReservedFieldTranslated_tData(10))
+            blnEmpty = CheckFieldEmpty(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.NumericResult))
             If blnEmpty = False Then
                 '//Result
-                cboSelectField.Items.Add(astrReservedFieldTranslated_tData(10))
+                cboSelectField.Items.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.NumericResult))
             End If
 
-            blnEmpty = CheckFieldEmpty(astrReservedFieldTranslated_tData(9))
+            blnEmpty = CheckFieldEmpty(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.GraphicResult))
             If blnEmpty = False Then
                 'errValue
-                cboSelectField.Items.Add(astrReservedFieldTranslated_tData(9))
+                cboSelectField.Items.Add(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.GraphicResult))
 
             End If
 
@@ -417,17 +417,17 @@ Partial Public Class frmReport
 
             ' The loop reads columns by position: Item(0) is treated as the sample date and
             ' Item(1) as the chosen result field. Reordering this list changes what is plotted.
-            strSelectField = "SELECT [" & astrReservedFieldTranslated_tData(1) & "], [" & strUserInput_SelectField & "], " & _
-                            "[" & astrReservedFieldTranslated_tData(2) & "], " & _
+            strSelectField = "SELECT [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "], [" & strUserInput_SelectField & "], " & _
+                            "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "], " & _
                             "[" & strLogicField_Parameter & "] "
-            strSelectFieldWhere = " [" & astrReservedFieldTranslated_tData(2) & "] = ?"
+            strSelectFieldWhere = " [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) & "] = ?"
 
             strParamFieldWhere = " [" & strLogicField_Parameter & "] = ?"
 
             ' OLE DB binds "?" placeholders by position, not by name. The parameter is compared
             ' first and the location second, so the AddWithValue calls below must stay in that
             ' order.
-            strSQLString = strSelectField & " FROM [" & InputDataTableName & "] " & " WHERE " & strParamFieldWhere & " AND " & strSelectFieldWhere & " ORDER BY [" & astrReservedFieldTranslated_tData(1) & "]"
+            strSQLString = strSelectField & " FROM [" & InputDataTableName & "] " & " WHERE " & strParamFieldWhere & " AND " & strSelectFieldWhere & " ORDER BY [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) & "]"
 
             g_objDbConnString.TableAndFieldNameHandler(SelectedDataset.ConnectionTypeIndex, strSQLString)
 

@@ -313,7 +313,7 @@ Partial Public Class frmReport
             For intCount = 0 To aFiledNamesListFromDB.Count - 1
                 ' The field whose name matches reserved entry 0 is left out of the statistics
                 ' list. The match ignores case.
-                If aFiledNamesListFromDB(intCount).FieldValidValue.ToLower = astrReservedFieldTranslated_tData(0).ToLower Then
+                If aFiledNamesListFromDB(intCount).FieldValidValue.ToLower = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToLower Then
                     Continue For
                 End If
                 If IsNumericField(aFiledNamesListFromDB(intCount)) Then

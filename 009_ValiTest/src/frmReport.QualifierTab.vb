@@ -210,13 +210,13 @@ Partial Public Class frmReport
                 ' Reserved entries 11, 12 and 13 map to combo indices 0, 1 and 2 (MDL, RL, PQL).
                 ' btnInsertQualifier_Click relies on the same mapping, so the combo item order
                 ' must not change. Option Compare Text makes these comparisons case-insensitive.
-                If strDescription = astrReservedFieldTranslated_tData(11) Then
+                If strDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit) Then
                     cboSelectDetectionLimit.SelectedIndex = 0
                     strText = "Selected item " & strItem & " is associated with" & " MDL" & " (Method Detection Limits)"
-                ElseIf strDescription = astrReservedFieldTranslated_tData(12) Then
+                ElseIf strDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL) Then
                     cboSelectDetectionLimit.SelectedIndex = 1
                     strText = "Selected item " & strItem & " is associated with" & " RL" & " (Reporting Limits)"
-                ElseIf strDescription = astrReservedFieldTranslated_tData(13) Then
+                ElseIf strDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL) Then
                     cboSelectDetectionLimit.SelectedIndex = 2
                     strText = "Selected item " & strItem & " is associated with" & " PQL" & " (Practical Quantitation Limits)"
                 Else
@@ -265,17 +265,17 @@ Partial Public Class frmReport
             strItem = txtQualifierAssigned.Text
             Select Case cboSelectDetectionLimit.SelectedIndex
                 Case 0
-                    strCaption = astrReservedFieldTranslated_tData(11)
+                    strCaption = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit)
                 Case 1
-                    strCaption = astrReservedFieldTranslated_tData(12)
+                    strCaption = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL)
                 Case 2
-                    strCaption = astrReservedFieldTranslated_tData(13)
+                    strCaption = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL)
                 Case Else
                     Exit Sub
             End Select
 
             objValidValueList = New EltaTix.clsValidValueList _
-            ("SystemTable", astrReservedFieldTranslated_tData(8), "Text", strItem, strCaption, False)
+            ("SystemTable", astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier), "Text", strItem, strCaption, False)
 
             ' Any earlier preset with the same value is removed first, so each qualifier appears
             ' in lstPresetQDL at most once. The new entry goes to the end. Exit For stops the loop

@@ -39,11 +39,11 @@ Partial Public Class frmReport
             ' fields 11, 12 and 13. No selection (-1) or any extra item falls into Case Else.
             Select Case cboDefaultDL.SelectedIndex
                 Case 0
-                    strDetectionLimit = astrReservedFieldTranslated_tData(11) '(DetectionLimit)
+                    strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit)
                 Case 1
-                    strDetectionLimit = astrReservedFieldTranslated_tData(12) '(PQL)
+                    strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL)
                 Case 2
-                    strDetectionLimit = astrReservedFieldTranslated_tData(13) '(MDL)
+                    strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL)
                 Case Else
                     MessageBox.Show("Default Detection Limit is invalid", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Sub
@@ -90,7 +90,7 @@ Partial Public Class frmReport
             ' column list.
             ofrmShowTable.SQL_StatementSelectPhase = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] "
             ' Rows with a null value in translated field 4 are left out of the quick fix.
-            ofrmShowTable.SQL_StatementWherePhase = "WHERE Not([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(4) & "] is Null) "
+            ofrmShowTable.SQL_StatementWherePhase = "WHERE Not([" & InputDataTableName & "].[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult) & "] is Null) "
             ofrmShowTable.OpenAsQuickFix = True
             ofrmShowTable.QuickFixLevelIndex = 2
 
@@ -215,12 +215,12 @@ Partial Public Class frmReport
         ' The qualifier symbol must be non-empty and must not be numeric; for example "U" passes
         ' and "0" is rejected.
         If Len(txtDefaultNDSymbolUsedInQuaifier.Text) = 0 Then
-            MessageBox.Show("Default Qaulifier symbol to present Non_Detected in column [" & astrReservedFieldTranslated_tData(8) & "] is empty.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            MessageBox.Show("Default Qaulifier symbol to present Non_Detected in column [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] is empty.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         Else
             strNonDetectedSymbolUsedInQuaifier = txtDefaultNDSymbolUsedInQuaifier.Text
             If IsNumeric(strNonDetectedSymbolUsedInQuaifier) = True Then
-                MessageBox.Show("Default Qaulifier symbol to present Non_Detected in column [" & astrReservedFieldTranslated_tData(8) & "] is invalid.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                MessageBox.Show("Default Qaulifier symbol to present Non_Detected in column [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] is invalid.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
         End If
@@ -229,11 +229,11 @@ Partial Public Class frmReport
 
         Select Case cboDefaultDL.SelectedIndex
             Case 0
-                strDetectionLimit = astrReservedFieldTranslated_tData(11) '(DetectionLimit)
+                strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit)
             Case 1
-                strDetectionLimit = astrReservedFieldTranslated_tData(12) '(PQL)
+                strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL)
             Case 2
-                strDetectionLimit = astrReservedFieldTranslated_tData(13) '(MDL)
+                strDetectionLimit = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL)
             Case Else
                 MessageBox.Show("Default Detection Limit is invalid", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
@@ -286,7 +286,7 @@ Partial Public Class frmReport
             xfrmShowTableQC_3.SQL_StatementSelectPhase = strQueryPhase
             ' Only rows whose QAFlag contains vtSysError3 are listed, grouped by flag and then by
             ' translated field 0.
-            xfrmShowTableQC_3.SQL_StatementWherePhase = "WHERE ([QAFlag] like '%vtSysError3%') ORDER BY [QAFlag], [" & astrReservedFieldTranslated_tData(0) & "]"
+            xfrmShowTableQC_3.SQL_StatementWherePhase = "WHERE ([QAFlag] like '%vtSysError3%') ORDER BY [QAFlag], [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "]"
 
             ' Not a quick fix, so QuickFixLevelIndex is not set for this dialog.
             xfrmShowTableQC_3.OpenAsQuickFix = False

@@ -143,7 +143,7 @@ Partial Public Class frmReport
                     strQualifierOldName_Show = "NULL"
                 End If
                 If frmNullNot.UserChoiceIndex = 2 Then
-                    strQualifierOldName = " is null OR [" & astrReservedFieldTranslated_tData(8) & "] = ''"
+                    strQualifierOldName = " is null OR [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = ''"
                     strQualifierOldName_Show = "NULL OR ''"
                 End If
             Else
@@ -158,7 +158,7 @@ Partial Public Class frmReport
             If msgResult = Windows.Forms.DialogResult.No Then
                 Exit Sub
             End If
-            Dim strUpdateQuery As String = "Update [" & Me.InputDataTableName & "]  SET [" & astrReservedFieldTranslated_tData(8) & "] = " & strQualifierNewName & " WHERE [" & astrReservedFieldTranslated_tData(8) & "]" & strQualifierOldName
+            Dim strUpdateQuery As String = "Update [" & Me.InputDataTableName & "]  SET [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = " & strQualifierNewName & " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "]" & strQualifierOldName
             g_objDbConnString.DateTimeFormatHandler(Me.SelectedDataset.ConnectionTypeIndex, strUpdateQuery)
             g_objDbConnString.TableAndFieldNameHandler(Me.SelectedDataset.ConnectionTypeIndex, strUpdateQuery)
             Cursor = Cursors.WaitCursor

@@ -44,11 +44,11 @@ Partial Public Class frmReport
         ' any database work.
         Select Case Me.cboDefaultDL.SelectedIndex
             Case 0
-                strResultAtDefaultDL = astrReservedFieldTranslated_tData(11) 'result at detection limit
+                strResultAtDefaultDL = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit) 'result at detection limit
             Case 1
-                strResultAtDefaultDL = astrReservedFieldTranslated_tData(12) 'result at reporting detection limit
+                strResultAtDefaultDL = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL) 'result at reporting detection limit
             Case 2
-                strResultAtDefaultDL = astrReservedFieldTranslated_tData(13) 'result at practical quantitation limit
+                strResultAtDefaultDL = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL) 'result at practical quantitation limit
             Case Else
                 MessageBox.Show("Default Detection Limit is invalid", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
@@ -66,7 +66,7 @@ Partial Public Class frmReport
         Try
             ' ReservedFields must include QAFlag and fields 0, 4, 8, 11, 12 and 13, or the row
             ' lookups below throw. Field 0 is also the key used by the update.
-            SQLString = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] ORDER BY [" & astrReservedFieldTranslated_tData(0) & "]"
+            SQLString = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] ORDER BY [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "]"
             CurrentDBConnection.Open()
 
             CurrentDataAdapter.SelectCommand = New OleDbCommand(SQLString, CurrentDBConnection)
@@ -83,8 +83,8 @@ Partial Public Class frmReport
             For DBRowIndex = 0 To NumDBRows - 1
                 'Populate variables with data fields from the current dataset
                 CurrentRow = CurrentDataSet.Tables("CurrentTable1").Rows(DBRowIndex)
-                strQACheckedTextResult = CurrentRow(astrReservedFieldTranslated_tData(4)).ToString
-                strQACheckedQualifier = CurrentRow(astrReservedFieldTranslated_tData(8)).ToString
+                strQACheckedTextResult = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult)).ToString
+                strQACheckedQualifier = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier)).ToString
 
                 strOldQAFlag = CurrentRow("QAFlag").ToString 'QA Flag
                 strTemp = CurrentRow(strResultAtDefaultDL).ToString
@@ -112,12 +112,12 @@ Partial Public Class frmReport
                 ' Option Compare Text makes these Case labels match regardless of case. The
                 ' literal names are accepted alongside the translated field names.
                 Select Case strEnquiredDL
-                    Case astrReservedFieldTranslated_tData(11), "MDL", "DetectionLimit"
-                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(11)).ToString
-                    Case astrReservedFieldTranslated_tData(12), "RDL"
-                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(12)).ToString
-                    Case astrReservedFieldTranslated_tData(13), "PQL"
-                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(13)).ToString
+                    Case astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit), "MDL", "DetectionLimit"
+                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.DetectionLimit)).ToString
+                    Case astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL), "RDL"
+                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.RDL)).ToString
+                    Case astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL), "PQL"
+                        strTemp = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.PQL)).ToString
                 End Select
 
                 ' Clearing first means the flag is rebuilt from this run only. A row that matches
@@ -307,11 +307,11 @@ Partial Public Class frmReport
 
             ' Setting UpdateCommand here means the command builder created above does not supply
             ' the update, so only QAFlag is written back, keyed by field 0.
-            CurrentDataAdapter.UpdateCommand = New OleDbCommand("Update [" & InputDataTableName & "] SET [QAFlag] = @N1 WHERE [" & astrReservedFieldTranslated_tData(0) & "] = @ID", CurrentDBConnection)
+            CurrentDataAdapter.UpdateCommand = New OleDbCommand("Update [" & InputDataTableName & "] SET [QAFlag] = @N1 WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "] = @ID", CurrentDBConnection)
             ' OleDb binds parameters by position, not by name, so @N1 must be added before @ID to
             ' match their order in the SQL text.
             CurrentDataAdapter.UpdateCommand.Parameters.Add("@N1", OleDbType.VarChar, 50, "QAFlag")
-            ParKeys = CurrentDataAdapter.UpdateCommand.Parameters.Add("@ID", OleDbType.UnsignedInt, 0, astrReservedFieldTranslated_tData(0))
+            ParKeys = CurrentDataAdapter.UpdateCommand.Parameters.Add("@ID", OleDbType.UnsignedInt, 0, astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID))
             ' Original version makes the WHERE match the key as it was loaded, even if the key
             ' column was edited in the DataSet.
             ParKeys.SourceVersion = DataRowVersion.Original
@@ -367,7 +367,7 @@ Partial Public Class frmReport
             ' Rows already flagged vtSysError1.x or 2.x by the text check are left out. NULL fails
             ' both Not Like tests in SQL, so the Is Null clause is needed to keep rows that have
             ' never been flagged.
-            SQLString = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] WHERE (([QAFlag] Not Like 'vtSysError1.%') And ([QAFlag] Not Like 'vtSysError2.%')) OR ([QAFlag] Is Null) ORDER BY [" & astrReservedFieldTranslated_tData(0) & "]"
+            SQLString = "SELECT " & ReservedFields & " FROM [" & InputDataTableName & "] WHERE (([QAFlag] Not Like 'vtSysError1.%') And ([QAFlag] Not Like 'vtSysError2.%')) OR ([QAFlag] Is Null) ORDER BY [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "]"
             CurrentDBConnection.Open()
 
             CurrentDataAdapter.SelectCommand = New OleDbCommand(SQLString, CurrentDBConnection)
@@ -382,8 +382,8 @@ Partial Public Class frmReport
             For DBRowIndex = 0 To NumDBRows - 1
 
                 CurrentRow = CurrentDataSet.Tables("CurrentTableTNG").Rows(DBRowIndex)
-                strGraphicResult = CurrentRow(astrReservedFieldTranslated_tData(4)).ToString
-                strResultEnquiredFinal = CurrentRow(astrReservedFieldTranslated_tData(10)).ToString
+                strGraphicResult = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult)).ToString
+                strResultEnquiredFinal = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.NumericResult)).ToString
                 ProgressBar1.Value = DBRowIndex + 2
                 ProgressBar1.PerformStep()
                 ' Empty or non-numeric values become "0" so the CDbl calls below do not throw on
@@ -392,12 +392,12 @@ Partial Public Class frmReport
                     strResultEnquiredFinal = "0"
                 End If
 
-                strDefaultDL = CurrentRow(astrReservedFieldTranslated_tData(9)).ToString
+                strDefaultDL = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.GraphicResult)).ToString
                 If Len(strDefaultDL) = 0 OrElse Not IsNumeric(strDefaultDL) Then
                     strDefaultDL = "0"
                 End If
 
-                tempResult = CurrentRow(astrReservedFieldTranslated_tData(8)).ToString
+                tempResult = CurrentRow(astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier)).ToString
                 strOldQAFlag = CurrentRow("QAFlag").ToString
 
                 If Me.chkFlushAll.Checked Then
@@ -461,9 +461,9 @@ Partial Public Class frmReport
             ProgressBar1.Value = DBRowIndex + 10
             ProgressBar1.PerformStep()
 
-            CurrentDataAdapter.UpdateCommand = New OleDbCommand("Update [" & InputDataTableName & "] SET [QAFlag] = @N1 WHERE [" & astrReservedFieldTranslated_tData(0) & "] = @ID", CurrentDBConnection)
+            CurrentDataAdapter.UpdateCommand = New OleDbCommand("Update [" & InputDataTableName & "] SET [QAFlag] = @N1 WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID) & "] = @ID", CurrentDBConnection)
             CurrentDataAdapter.UpdateCommand.Parameters.Add("@N1", OleDbType.VarChar, 50, "QAFlag")
-            ParKeys = CurrentDataAdapter.UpdateCommand.Parameters.Add("@ID", OleDbType.UnsignedInt, 0, astrReservedFieldTranslated_tData(0))
+            ParKeys = CurrentDataAdapter.UpdateCommand.Parameters.Add("@ID", OleDbType.UnsignedInt, 0, astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID))
             ParKeys.SourceVersion = DataRowVersion.Original
 
             ProgressBar1.Value = DBRowIndex + 20

@@ -578,13 +578,13 @@ Partial Public Class frmReport
             ' leaves every tab tag unchanged.
             If modAction.RunQueryGeneral(strOperationTemp_FullStatement, SelectedDataset.ConnectionString, "") = True Then
                 '3.Modify Parameter, Location, & Date flags to mark them as tags to be updated
-                If strActionShortDescription = astrReservedFieldTranslated_tData(3) Then tabParameter.Tag = "Need Refresh"
+                If strActionShortDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter) Then tabParameter.Tag = "Need Refresh"
                 If strActionShortDescription = strLogicField_Parameter Then tabParameter.Tag = "Need Refresh"
 
-                If strActionShortDescription = astrReservedFieldTranslated_tData(2) Then tabLocation.Tag = "Need Refresh"
+                If strActionShortDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location) Then tabLocation.Tag = "Need Refresh"
                 If strActionShortDescription = strLogicField_Location Then tabLocation.Tag = "Need Refresh"
 
-                If strActionShortDescription = astrReservedFieldTranslated_tData(1) Then tabDate.Tag = "Need Refresh"
+                If strActionShortDescription = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate) Then tabDate.Tag = "Need Refresh"
                 If strActionShortDescription = strLogicField_SampleDate Then tabDate.Tag = "Need Refresh"
 
                 '4. Tag the rest of fields as need refreshing

@@ -229,27 +229,27 @@ Partial Public Class frmReport
                 frmFrmAskAboutNull.ShowDialog()
                 If frmFrmAskAboutNull.UserChoiceIndex = 0 Then
 
-                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] = '' "
+                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = '' "
 
                 End If
 
                 If frmFrmAskAboutNull.UserChoiceIndex = 1 Then
 
-                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] " & "Is Null"
+                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] " & "Is Null"
 
                 End If
 
                 If frmFrmAskAboutNull.UserChoiceIndex = 2 Then
 
-                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] " & "Is Null" & " or " _
-                        & "[" & astrReservedFieldTranslated_tData(8) & "] = '' "
+                    strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] " & "Is Null" & " or " _
+                        & "[" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] = '' "
                 End If
 
 
             Else
                 g_objDbConnString.SingleQuoteHandlderWithEqualSymbol(SelectedDataset.ConnectionTypeIndex, strSelectedQ)
 
-                strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(8) & "] " & strSelectedQ
+                strWHEREClause = " WHERE [" & astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Qualifier) & "] " & strSelectedQ
             End If
 
             strSQL = strSQL & strWHEREClause
@@ -571,12 +571,12 @@ Partial Public Class frmReport
             '*Variable name      Variable description
             '*astrImportantFieldsToCheck            It is a String Array used to store Reserved Fields
             '*strFieldNeedToCheck                               Use to check the differenes between those cases.Note It is different with boolean checking. Each of them was defined as specific error message.
-            astrImportantFieldsToCheck(0) = astrReservedFieldTranslated_tData(1)
-            astrImportantFieldsToCheck(1) = astrReservedFieldTranslated_tData(2)
-            astrImportantFieldsToCheck(2) = astrReservedFieldTranslated_tData(3)
-            astrImportantFieldsToCheck(3) = astrReservedFieldTranslated_tData(4)
-            astrImportantFieldsToCheck(4) = astrReservedFieldTranslated_tData(5)
-            astrImportantFieldsToCheck(5) = astrReservedFieldTranslated_tData(6)
+            astrImportantFieldsToCheck(0) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.SampleDate)
+            astrImportantFieldsToCheck(1) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Location)
+            astrImportantFieldsToCheck(2) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Parameter)
+            astrImportantFieldsToCheck(3) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.TextResult)
+            astrImportantFieldsToCheck(4) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Medium)
+            astrImportantFieldsToCheck(5) = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Unit)
 
             strFieldNeedToCheck = astrImportantFieldsToCheck
             strLackedFielddDefined = ""
@@ -594,7 +594,7 @@ Partial Public Class frmReport
             arrayNumericFieldsList.Clear()
             '***********************************************
             For intI = 0 To Me.aFiledNamesListFromDB.Count - 1
-                If Me.aFiledNamesListFromDB(intI).FieldValidValue.ToLower = astrReservedFieldTranslated_tData(0).ToLower Then GoTo skip1
+                If Me.aFiledNamesListFromDB(intI).FieldValidValue.ToLower = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.ID).ToLower Then GoTo skip1
 
                 If (modAction.IsNumericField(aFiledNamesListFromDB(intI))) Then
 
@@ -620,7 +620,7 @@ skip1:
             frmfrmShowTableUnit.InputDataTableName = Me.InputDataTableName
             frmfrmShowTableUnit.aFiledNamesListFromDB = Me.aFiledNamesListFromDB
             frmfrmShowTableUnit.aSelectedNumericFileds = objSelectedFields
-            frmfrmShowTableUnit.SelectUnitFieldName = astrReservedFieldTranslated_tData(6)
+            frmfrmShowTableUnit.SelectUnitFieldName = astrReservedFieldTranslated_tData(enuReportReservedFieldName_tData.Unit)
             frmfrmShowTableUnit.UnitFrom = Me.lblSelectedUnitFrom.Text
             frmfrmShowTableUnit.UnitTo = Me.txtSelectedUnitTo.Text
             frmfrmShowTableUnit.DefaultGraphicResultValue = Me.txtDefaultGraphicResultValue.Text
