@@ -11,17 +11,17 @@ Partial Public Class frmQueryResult
         Try
             Me.Cursor = Cursors.WaitCursor
             GetProgressBarReady(20, 1, 1)
-            Dim todoMedium As String = ""
-            Dim todoUnit As String = ""
+            Dim strMedium As String = ""
+            Dim strUnit As String = ""
             Dim dtrEach As System.Data.DataRow
             ' Medium and unit come from the first result row only. An empty result throws here and
             ' the Catch shows the error instead of opening the summary.
             dtrEach = dtbResult.Rows(0)
-            todoMedium = dtrEach(astrReservedFieldTranslated_tData(5)).ToString
-            todoUnit = dtrEach(astrReservedFieldTranslated_tData(6)).ToString
+            strMedium = dtrEach(astrReservedFieldTranslated_tData(5)).ToString
+            strUnit = dtrEach(astrReservedFieldTranslated_tData(6)).ToString
             Dim myfrmSummarySampleLocation As New frmSummarySampleLocation(Me)
-            myfrmSummarySampleLocation.MediumName = todoMedium
-            myfrmSummarySampleLocation.UnitName = todoUnit
+            myfrmSummarySampleLocation.MediumName = strMedium
+            myfrmSummarySampleLocation.UnitName = strUnit
             myfrmSummarySampleLocation.AllFieldsListArray = MyLocalDataTable.FieldsArrayList
             myfrmSummarySampleLocation.QueryCurrent = QueryCurrent
             myfrmSummarySampleLocation.SelectedDataset = SelectedDataset
@@ -57,12 +57,12 @@ Partial Public Class frmQueryResult
                 ' The summary window reports through this box: a number moves the progress bar,
                 ' zero or less hides it, and any other text becomes a status message.
                 If IsNumeric(txtTodo1.Text) Then
-                    Dim todoValue As Integer = CInt(txtTodo1.Text)
-                    If todoValue > 0 Then
+                    Dim intValue As Integer = CInt(txtTodo1.Text)
+                    If intValue > 0 Then
                         ' Value is set and then stepped once, so the bar shows one step past the
                         ' reported number. A number above Maximum makes the setter throw, and the
                         ' Catch below hides the bar.
-                        Me.ProgressBar1.Value = todoValue
+                        Me.ProgressBar1.Value = intValue
                         ProgressBar1.PerformStep()
                     Else
                         Call TurnOffProgressbar()
@@ -86,9 +86,9 @@ Partial Public Class frmQueryResult
     End Sub
     Private Sub cmnuOpenFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuOpenFolder.Click
         Try
-            Dim todoOpenFolder As String
-            todoOpenFolder = SelectedDataset.EpiDatasetFolder
-            System.Diagnostics.Process.Start(todoOpenFolder)
+            Dim strFolder As String
+            strFolder = SelectedDataset.EpiDatasetFolder
+            System.Diagnostics.Process.Start(strFolder)
         Catch ex As Exception
 
         End Try
@@ -98,23 +98,23 @@ Partial Public Class frmQueryResult
             ' Index 0 opens the dataset path with its associated program; 1 or 2 open an OLE DB
             ' connection and a table browser; any other index does nothing.
             If SelectedDataset.ConnectionTypeIndex = 0 Then
-                Dim todoFile As String = SelectedDataset.EpiDatasetPath
-                System.Diagnostics.Process.Start(todoFile)
+                Dim strFile As String = SelectedDataset.EpiDatasetPath
+                System.Diagnostics.Process.Start(strFile)
             ElseIf SelectedDataset.ConnectionTypeIndex = 1 Or SelectedDataset.ConnectionTypeIndex = 2 Then
-                Dim todoConn As String = SelectedDataset.ConnectionString
-                Using mySQLConn As New OleDbConnection(todoConn)
+                Dim strConnection As String = SelectedDataset.ConnectionString
+                Using mySQLConn As New OleDbConnection(strConnection)
                 mySQLConn.Open()
                 ' The restriction array is catalog, schema, table name and type, so only user
                 ' tables of type "TABLE" are listed.
-                Dim todoSchema As DataTable = mySQLConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                Dim dtbSchema As DataTable = mySQLConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
                 ' With no tables the browser is not opened and no message is shown.
-                If todoSchema Is Nothing Then Exit Sub
-                If todoSchema.Rows.Count = 0 Then Exit Sub
-                Dim todoFrm As New ValiTest.frmOpenSQLAndSelectTable
-                todoFrm.SQLConnection = todoConn
-                todoFrm.NeedPickTableWhenLeave = False
-                todoFrm.ConnectionTypeIndex = SelectedDataset.ConnectionTypeIndex
-                todoFrm.ShowDialog()
+                If dtbSchema Is Nothing Then Exit Sub
+                If dtbSchema.Rows.Count = 0 Then Exit Sub
+                Dim frmSQLDatabases As New ValiTest.frmOpenSQLAndSelectTable
+                frmSQLDatabases.SQLConnection = strConnection
+                frmSQLDatabases.NeedPickTableWhenLeave = False
+                frmSQLDatabases.ConnectionTypeIndex = SelectedDataset.ConnectionTypeIndex
+                frmSQLDatabases.ShowDialog()
                 End Using
             End If
         Catch ex As Exception
@@ -124,16 +124,16 @@ Partial Public Class frmQueryResult
     Private Sub cmnuCopyAllMsgToClipBoard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuCopyAllMsgToClipBoard.Click
         Try
             Dim i As Integer
-            Dim strTodo As String
-            strTodo = ""
+            Dim strAllText As String
+            strAllText = ""
             ' Non-empty messages are joined, each after a line break, so the copied text begins
             ' with a blank line.
             For i = 0 To UBound(strAllMsgs)
                 If Len(strAllMsgs(i)) > 0 Then
-                    strTodo = strTodo & vbCrLf & strAllMsgs(i)
+                    strAllText = strAllText & vbCrLf & strAllMsgs(i)
                 End If
             Next i
-            Clipboard.SetDataObject(strTodo)
+            Clipboard.SetDataObject(strAllText)
         Catch ex As Exception
 
         End Try
@@ -178,7 +178,7 @@ Partial Public Class frmQueryResult
     End Sub
     Private Sub StatusBar1_PanelClick(ByVal sender As Object, ByVal e As System.Windows.Forms.StatusBarPanelClickEventArgs) Handles StatusBar1.PanelClick
         Dim i As Integer
-        Dim strTodo As String
+        Dim strAllText As String
         Try
             ' Back and next browse the message history, the front and end panels open the status
             ' menu, and a double click on the message copies all messages.
@@ -196,13 +196,13 @@ Partial Public Class frmQueryResult
             End If
             If e.StatusBarPanel Is stpMessage Then
                 If e.Clicks = 2 Then
-                    strTodo = ""
+                    strAllText = ""
                     For i = 0 To UBound(strAllMsgs)
                         If Len(strAllMsgs(i)) > 0 Then
-                            strTodo = strTodo & vbCrLf & strAllMsgs(i)
+                            strAllText = strAllText & vbCrLf & strAllMsgs(i)
                         End If
                     Next i
-                    Clipboard.SetDataObject(strTodo)
+                    Clipboard.SetDataObject(strAllText)
                 End If
                 Exit Sub
             End If
@@ -380,9 +380,9 @@ Partial Public Class frmQueryResult
         Dim i As Integer
         Dim j As Integer
         Dim intrecord As Integer
-        Dim todoCriteriaString As String
-        Dim todoSQLSelectString As String
-        Dim todoTableFields As EltaTix.clsTableField
+        Dim strCriteria As String
+        Dim strSQLSelect As String
+        Dim objTableField As EltaTix.clsTableField
         Dim arrayNeedTransforPopup As ArrayList
         Try
             intrecord = DataGridView1.SelectedRows.Count
@@ -391,44 +391,44 @@ Partial Public Class frmQueryResult
             ' Key values are appended as text without quotes; rows with keys 12 and 15 give "
             ' <field> =  12 OR <field> = 15", where <field> is
             ' astrReservedFieldTranslated_tData(0).
-            todoCriteriaString = " " & astrReservedFieldTranslated_tData(0) & " = "
+            strCriteria = " " & astrReservedFieldTranslated_tData(0) & " = "
             For i = 0 To intrecord - 1
                 ' j is the grid row index of the selected row, not its position in the selection.
                 j = DataGridView1.SelectedRows(i).Index
                 If i = 0 Then
-                    todoCriteriaString = todoCriteriaString & " " & DataGridView1.Rows(j).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
+                    strCriteria = strCriteria & " " & DataGridView1.Rows(j).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
                 Else
-                    todoCriteriaString = todoCriteriaString & " OR " & astrReservedFieldTranslated_tData(0) & " = " & DataGridView1.Rows(j).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
+                    strCriteria = strCriteria & " OR " & astrReservedFieldTranslated_tData(0) & " = " & DataGridView1.Rows(j).Cells(astrReservedFieldTranslated_tData(0)).Value.ToString
                 End If
             Next
-            todoSQLSelectString = "SELECT * FROM " & gTDATA & " WHERE " & todoCriteriaString
+            strSQLSelect = "SELECT * FROM " & gTDATA & " WHERE " & strCriteria
             ' The generated statement is added to the status history, where it can be browsed and
             ' copied.
-            Call InsertMessage(todoSQLSelectString, False)
+            Call InsertMessage(strSQLSelect, False)
             'need make this list ready for the popupt form consumption
             arrayNeedTransforPopup = New ArrayList
             For i = 0 To chklstFields.Items.Count - 1
-                todoTableFields = New EltaTix.clsTableField
-                todoTableFields.CopyFrom(chklstFields.Items(i))
+                objTableField = New EltaTix.clsTableField
+                objTableField.CopyFrom(chklstFields.Items(i))
                 ' Only fields of the gTDATA table are passed to the pop-up; the table name match
                 ' ignores case.
-                If todoTableFields.TableName.ToLower = gTDATA.ToLower Then
-                    arrayNeedTransforPopup.Add(todoTableFields)
+                If objTableField.TableName.ToLower = gTDATA.ToLower Then
+                    arrayNeedTransforPopup.Add(objTableField)
                 End If
             Next i
 
             If blnUserAskEditRecords Then
-                Dim todoFrm As New frmPopupRecord
-                todoFrm.OpenAsFloatingSingleWindow = False
-                todoFrm.OpenAsReadOnly = False
-                todoFrm.QueryCurrent.SQL_Statement = todoSQLSelectString
-                todoFrm.OpenWithPresetFieldSelection = True
-                todoFrm.UserPresetFieldSelectionAsTFDs = arrayNeedTransforPopup
-                todoFrm.SelectedDataset = SelectedDataset
-                todoFrm.RefreshEverything()
-                todoFrm.ShowDialog()
+                Dim frmPopup As New frmPopupRecord
+                frmPopup.OpenAsFloatingSingleWindow = False
+                frmPopup.OpenAsReadOnly = False
+                frmPopup.QueryCurrent.SQL_Statement = strSQLSelect
+                frmPopup.OpenWithPresetFieldSelection = True
+                frmPopup.UserPresetFieldSelectionAsTFDs = arrayNeedTransforPopup
+                frmPopup.SelectedDataset = SelectedDataset
+                frmPopup.RefreshEverything()
+                frmPopup.ShowDialog()
                 ' A cancelled edit leaves the result window as it was.
-                If todoFrm.UserCanceled Then Exit Sub
+                If frmPopup.UserCanceled Then Exit Sub
                 ' The results are re-queried only when the current query reads gTDATA alone;
                 ' otherwise the user is told the grid may not show the edits.
                 If QueryCurrent.SQL_SingleFromSource.ToLower = gTDATA.ToLower Then
@@ -441,7 +441,7 @@ Partial Public Class frmQueryResult
                 ' usable while it is open.
                 frmFloatingPopUpDataPoint.OpenAsFloatingSingleWindow = True
                 frmFloatingPopUpDataPoint.OpenAsReadOnly = True
-                frmFloatingPopUpDataPoint.QueryCurrent.SQL_Statement = todoSQLSelectString
+                frmFloatingPopUpDataPoint.QueryCurrent.SQL_Statement = strSQLSelect
                 frmFloatingPopUpDataPoint.RefreshEverything()
                 frmFloatingPopUpDataPoint.Show()
             End If
