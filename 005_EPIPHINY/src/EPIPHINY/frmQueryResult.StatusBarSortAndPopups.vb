@@ -17,8 +17,8 @@ Partial Public Class frmQueryResult
             ' Medium and unit come from the first result row only. An empty result throws here and
             ' the Catch shows the error instead of opening the summary.
             dtrEach = dtbResult.Rows(0)
-            strMedium = dtrEach(astrReservedFieldTranslated_tData(5)).ToString
-            strUnit = dtrEach(astrReservedFieldTranslated_tData(6)).ToString
+            strMedium = dtrEach(astrReservedFieldTranslated_tData(DATA_ENUM.DATA_MEDIUMNAME)).ToString
+            strUnit = dtrEach(astrReservedFieldTranslated_tData(DATA_ENUM.DATA_UNIT)).ToString
             Dim myfrmSummarySampleLocation As New frmSummarySampleLocation(Me)
             myfrmSummarySampleLocation.MediumName = strMedium
             myfrmSummarySampleLocation.UnitName = strUnit
