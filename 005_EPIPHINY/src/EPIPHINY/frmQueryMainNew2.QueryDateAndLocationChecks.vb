@@ -200,8 +200,8 @@ Partial Public Class frmQueryMainNew2
             Dim strSQL_Start As String
             Dim strSQL_End As String
             Dim blnTemp As Boolean
-            Dim datXXXX As Date
-            Dim datYYYY As Date
+            Dim datTypedStart As Date
+            Dim datTypedEnd As Date
 
 
             'pre-processing
@@ -218,39 +218,39 @@ Partial Public Class frmQueryMainNew2
 
             'refresh if formats available
             If IsDate(txtStartDate.Text) Then
-                datXXXX = CDate(txtStartDate.Text)
+                datTypedStart = CDate(txtStartDate.Text)
                 ' Compare returns a nonzero Integer whenever the dates differ, and If treats
                 ' nonzero as True. So the pickers are refreshed when the typed date is either
                 ' earlier or later than the picker value.
-                If DateTime.Compare(datXXXX, dtpStart.Value) Then
+                If DateTime.Compare(datTypedStart, dtpStart.Value) Then
                     'different dateTime is found, start refreshing
 
                     'disable the inside dateTimePicker changes
                     blnDateTimePickerReactNow = False
                     ' The flag is held False only while the pickers and combos are rewritten. The
                     ' value recorded before these blocks is put back after both are done.
-                    dtpStart.Value = datXXXX
-                    Call SetYearSelectIndex(cboYear, datXXXX.Year)
-                    cboMonth.SelectedIndex = datXXXX.Month - 1
-                    Call SetDayBasedOnYearAndMonth(datXXXX.Year, datXXXX.Month, cboDay)
-                    cboDay.SelectedIndex = datXXXX.Day - 1
+                    dtpStart.Value = datTypedStart
+                    Call SetYearSelectIndex(cboYear, datTypedStart.Year)
+                    cboMonth.SelectedIndex = datTypedStart.Month - 1
+                    Call SetDayBasedOnYearAndMonth(datTypedStart.Year, datTypedStart.Month, cboDay)
+                    cboDay.SelectedIndex = datTypedStart.Day - 1
 
                     'set to other format
                     cboDateSelect.SelectedIndex = 0
                 End If
             End If
             If IsDate(txtEndDate.Text) Then
-                datYYYY = CDate(txtEndDate.Text)
-                If DateTime.Compare(datYYYY, dtpEnd.Value) Then
+                datTypedEnd = CDate(txtEndDate.Text)
+                If DateTime.Compare(datTypedEnd, dtpEnd.Value) Then
                     'different dateTime is found, start refreshing
 
                     'disable the inside dateTimePicker changes
                     blnDateTimePickerReactNow = False
-                    dtpEnd.Value = datYYYY
-                    Call SetYearSelectIndex(cboYear2, datYYYY.Year)
-                    cboMonth2.SelectedIndex = datYYYY.Month - 1
-                    Call SetDayBasedOnYearAndMonth(datYYYY.Year, datYYYY.Month, cboDay2)
-                    cboDay2.SelectedIndex = datYYYY.Day - 1
+                    dtpEnd.Value = datTypedEnd
+                    Call SetYearSelectIndex(cboYear2, datTypedEnd.Year)
+                    cboMonth2.SelectedIndex = datTypedEnd.Month - 1
+                    Call SetDayBasedOnYearAndMonth(datTypedEnd.Year, datTypedEnd.Month, cboDay2)
+                    cboDay2.SelectedIndex = datTypedEnd.Day - 1
 
 
                     'set to other format

@@ -442,13 +442,13 @@ Partial Public Class frmQueryMainNew2
                 End If
             Else
                 Dim strConnection As String
-                Dim frmxx As New frmOpenSQLAndSelectTable
+                Dim frmSQLDatabases As New frmOpenSQLAndSelectTable
 
                 strConnection = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
-                frmxx.SQLConnection = strConnection
-                frmxx.NeedPickTableWhenLeave = False
-                frmxx.ConnectionTypeIndex = MyProject.ProjectCurrentSelectedDBTypeIndex
-                frmxx.ShowDialog()
+                frmSQLDatabases.SQLConnection = strConnection
+                frmSQLDatabases.NeedPickTableWhenLeave = False
+                frmSQLDatabases.ConnectionTypeIndex = MyProject.ProjectCurrentSelectedDBTypeIndex
+                frmSQLDatabases.ShowDialog()
 
             End If
 
