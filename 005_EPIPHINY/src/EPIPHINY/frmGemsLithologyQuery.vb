@@ -869,49 +869,49 @@ Public Class frmGemsLithologyQuery
                 Exit Try
             End If
 
-            Dim ddd As New frmQueryAdvancedFilterFlag
+            Dim frmNewFilterForm As New frmQueryAdvancedFilterFlag
             '---set up----------------------
-            ddd.SelectedTableName = "tBoringLog"
-            ddd.SelectedFieldName = strGivenFieldName
-            ddd.SelectedFieldFormat = strGivenFieldFormat
-            ddd.UserPrepopulatedValidValueListCollection = aGivenFieldValueList
+            frmNewFilterForm.SelectedTableName = "tBoringLog"
+            frmNewFilterForm.SelectedFieldName = strGivenFieldName
+            frmNewFilterForm.SelectedFieldFormat = strGivenFieldFormat
+            frmNewFilterForm.UserPrepopulatedValidValueListCollection = aGivenFieldValueList
             Select Case intGivenLinkIndex
                 Case 1
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed1
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed1
                 Case 2
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed2
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed2
                 Case 3
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed3
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed3
                 Case 4
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed4
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed4
                 Case 5
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed5
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed5
                 Case 6
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed6
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed6
                 Case 7
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed7
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed7
                 Case Else
-                    ddd.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed8
+                    frmNewFilterForm.UserPreSelectedValidValueListCollection = aPreviousSelectionFixed8
             End Select
             '---------------------------------
-            ddd.ShowDialog()
+            frmNewFilterForm.ShowDialog()
             '--------------------------------------------
             'after the user selects the value
             '-----------------------------------------
-            If (ddd.UserCanceled = True) Then
+            If (frmNewFilterForm.UserCanceled = True) Then
                 Exit Try
             End If
 
             '--------add the field ----
 
-            If ddd.SelectedMutipleValuesTotalNumbers > 0 Then
-                If (ddd.SelectedMutipleValuesTotalNumbers = 1) Then
+            If frmNewFilterForm.SelectedMutipleValuesTotalNumbers > 0 Then
+                If (frmNewFilterForm.SelectedMutipleValuesTotalNumbers = 1) Then
                     'the total selected value is only ONE
                     Dim intJ As Integer = 0
                     ' If the single chosen value is not in the list, the current selection is left
                     ' unchanged.
                     For intJ = 0 To intTotalItemNumber - 1
-                        If (ddd.SelectedSingleFieldValue = objGivenFieldValueComboBox.Items(intJ).ToString) Then
+                        If (frmNewFilterForm.SelectedSingleFieldValue = objGivenFieldValueComboBox.Items(intJ).ToString) Then
                             objGivenFieldValueComboBox.SelectedIndex = intJ
                             Exit Try
                         End If
@@ -921,7 +921,7 @@ Public Class frmGemsLithologyQuery
                     'the total selected value is more than ONE
                     If objGivenFieldValueComboBox.Items(0).ToString = "Multiple Selection" Then
                         ' The pseudo-items are already present, so only the stored SQL changes.
-                        objGivenFieldValueComboBox.Tag = ddd.SelectedFieldSQL.ToString
+                        objGivenFieldValueComboBox.Tag = frmNewFilterForm.SelectedFieldSQL.ToString
                         objGivenFieldValueComboBox.SelectedIndex = 0
                     Else
                         ' Inserting at 0 twice leaves "Multiple Selection" at index 0 and "----"
@@ -929,7 +929,7 @@ Public Class frmGemsLithologyQuery
                         ' expect them. Selecting index 0 then applies the SQL stored in Tag.
                         objGivenFieldValueComboBox.Items.Insert(0, "----")
                         objGivenFieldValueComboBox.Items.Insert(0, "Multiple Selection")
-                        objGivenFieldValueComboBox.Tag = ddd.SelectedFieldSQL.ToString
+                        objGivenFieldValueComboBox.Tag = frmNewFilterForm.SelectedFieldSQL.ToString
                         objGivenFieldValueComboBox.SelectedIndex = 0
                     End If
                     '-------------------------------------------
@@ -938,21 +938,21 @@ Public Class frmGemsLithologyQuery
                             ' The final selection is remembered only for multiple selections. It
                             ' is passed back as the pre-selection the next time this field's link
                             ' is clicked.
-                            aPreviousSelectionFixed1 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed1 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 2
-                            aPreviousSelectionFixed2 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed2 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 3
-                            aPreviousSelectionFixed3 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed3 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 4
-                            aPreviousSelectionFixed4 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed4 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 5
-                            aPreviousSelectionFixed5 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed5 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 6
-                            aPreviousSelectionFixed6 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed6 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case 7
-                            aPreviousSelectionFixed7 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed7 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                         Case Else
-                            aPreviousSelectionFixed8 = ddd.UserFinalSelectedValidValueListCollection
+                            aPreviousSelectionFixed8 = frmNewFilterForm.UserFinalSelectedValidValueListCollection
                     End Select
                     '-------------------------------------------
                 End If
@@ -1321,24 +1321,24 @@ Public Class frmGemsLithologyQuery
                 End If
 
             Next intIndex
-            Dim mydblgroup As New EltaTix.clsGeneralGroup
+            Dim objGroup As New EltaTix.clsGeneralGroup
 
-            mydblgroup.GroupListName = strNewGroupName
-            mydblgroup.GroupListPath = strNewGroupPath
-            mydblgroup.GroupListCalibrated = False
-            mydblgroup.GroupListAsDefault = False
-            mydblgroup.GroupListAsLibrary = False
-            mydblgroup.GroupListAsShared = False
-            mydblgroup.DataSetPath = MyProject.ProjectCurrentSelectedDB
-            mydblgroup.GroupDescription = "Based on table tBoringLog"
-            mydblgroup.CreatedBy = g_objEpiphinyConfig.DefaultUserName
-            mydblgroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
+            objGroup.GroupListName = strNewGroupName
+            objGroup.GroupListPath = strNewGroupPath
+            objGroup.GroupListCalibrated = False
+            objGroup.GroupListAsDefault = False
+            objGroup.GroupListAsLibrary = False
+            objGroup.GroupListAsShared = False
+            objGroup.DataSetPath = MyProject.ProjectCurrentSelectedDB
+            objGroup.GroupDescription = "Based on table tBoringLog"
+            objGroup.CreatedBy = g_objEpiphinyConfig.DefaultUserName
+            objGroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
 
             ' The group is added to the meta list and the change is signalled only after the file
             ' itself has been saved.
-            If SaveLocationGroupSingle(arrayTempAddLocation, True, strNewGroupPath, mydblgroup, False) = True Then
+            If SaveLocationGroupSingle(arrayTempAddLocation, True, strNewGroupPath, objGroup, False) = True Then
                 'save it into the meta
-                If InsertAndSaveSingleGroupListToMeta("LocationListMeta", mydblgroup, MyProject.MetaLocationTemplate) = True Then
+                If InsertAndSaveSingleGroupListToMeta("LocationListMeta", objGroup, MyProject.MetaLocationTemplate) = True Then
                     'show the message
                     Call InsertMessage("New Location Group is saved as: " & strNewGroupPath, False)
                     '-----------------------------------------------------
