@@ -1277,11 +1277,11 @@ Public Class clsEpiphinyProject
     Public Function CheckIfProjectIsOpenedAlready(ByVal strGivenEpiPath As String) As Boolean
 
         Try
-            Dim pckp As Process
+            Dim objProcess As Process
             Dim intCounter As Integer = 0
-            For Each pckp In Process.GetProcesses
+            For Each objProcess In Process.GetProcesses
                 ' The count includes this copy, so more than one means another copy is running.
-                If IsProgramProcess(pckp, "OBVIRO") Then
+                If IsProgramProcess(objProcess, "OBVIRO") Then
                     intCounter += 1
                 End If
             Next
@@ -1371,7 +1371,7 @@ Public Class clsEpiphinyProject
     ''' </summary>
     Public Function RemoveEpiFromLockList(ByVal strGivenEpiPath As String) As Boolean
         Try
-            Dim pckp As Process
+            Dim objProcess As Process
             Dim strFilePath As String
             strFilePath = g_objEpiphinyConfig.DefaultUserEpiphinyDirectoryRoot & "\Projects\Epiphiny.loc"
 
@@ -1380,8 +1380,8 @@ Public Class clsEpiphinyProject
             End If
 
             Dim intCounter As Integer = 0
-            For Each pckp In Process.GetProcesses
-                If IsProgramProcess(pckp, "OBVIRO") Then
+            For Each objProcess In Process.GetProcesses
+                If IsProgramProcess(objProcess, "OBVIRO") Then
                     intCounter += 1
                 End If
 
