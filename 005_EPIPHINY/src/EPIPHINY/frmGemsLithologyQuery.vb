@@ -802,7 +802,7 @@ Public Class frmGemsLithologyQuery
             Dim aValidValueList As New ArrayList
             Dim intcounter As Integer
             Dim objValidValueList As EltaTix.clsValidValueList
-            Dim strFieldName As String = CType(sender, Object).tag.ToString
+            Dim strFieldName As String = sender.tag.ToString
             Dim cboTargetCombo As ComboBox
             cboTargetCombo = cboLayerValues
             Dim intLinkIndex As Integer = -1
