@@ -373,7 +373,6 @@ Partial Public Class frmQueryResult
 
     Private Function TempDebugLibraryChecking() As Boolean
         Dim frmTempLibraryChecking As ValiTest.frmTempLibraryFilesChecking
-        Dim blnPassLibraryChecking As Boolean
         Try
 
             frmTempLibraryChecking = New ValiTest.frmTempLibraryFilesChecking
@@ -384,9 +383,7 @@ Partial Public Class frmQueryResult
             frmTempLibraryChecking.ShowDialog()
 
             '''Receiving the reply from the above form which is only about the java path and the obviro folder, not data or mis folder
-            blnPassLibraryChecking = frmTempLibraryChecking.UserPassChecking
-
-            Return blnPassLibraryChecking
+            Return frmTempLibraryChecking.UserPassChecking
 
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
