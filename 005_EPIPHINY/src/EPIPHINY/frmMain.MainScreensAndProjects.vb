@@ -89,7 +89,7 @@ Partial Public Class frmMain
             Dim aLinks() As LinkLabel = {lnkTask1, lnkTask2, lnkTask3, lnkTask4, lnkTask5, lnkTask6, lnkTask7}
             Dim objItem As EltaTix.clsValidValueList
 
-            NoReasonWhy()
+            AssignDefaultButtonAndTaskTags()
             If Not PopulateUISelectionArrayList(g_objEpiphinyConfig.DefaultUserInterfaceTemplate, aUIList) Then Exit Sub
 
             aButtonList.Clear()

@@ -53,7 +53,7 @@ Partial Public Class frmMain
     ''' Assigns the fixed keys that the two dispatchers switch on. Button Tags must match
     ''' SendCommendToMainButtonsPool exactly, including case.
     ''' </summary>
-    Public Sub NoReasonWhy()
+    Public Sub AssignDefaultButtonAndTaskTags()
         btnAction0.Tag = "Project"
         btnAction1.Tag = "Import"
         btnAction2.Tag = "Data"
