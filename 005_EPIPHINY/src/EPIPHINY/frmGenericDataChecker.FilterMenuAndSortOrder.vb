@@ -227,7 +227,7 @@ Partial Public Class frmGenericDataChecker
         Try
             ' The previous label text is kept in Tag before clearing, so it can still be read
             ' after the label is blanked.
-            lblGivenLable.Tag = lblGivenLable.Text '#4560,'12.22.08
+            lblGivenLable.Tag = lblGivenLable.Text
             lblGivenLable.Text = ""
             txtGivenTextBox.Text = ""
         Catch objException As Exception
@@ -255,7 +255,6 @@ Partial Public Class frmGenericDataChecker
             ' associated program. Other types open the SQL table dialog instead.
             If Me.SelectedDataset.ConnectionTypeIndex = 0 Then
                 If Len(Me.CurrentWorkingOnDatabasePath) > 0 Then
-                    '#3083 ,82704
                     If System.IO.File.Exists(Me.CurrentWorkingOnDatabasePath) Then
                         System.Diagnostics.Process.Start(Me.CurrentWorkingOnDatabasePath)
                     End If
@@ -271,7 +270,6 @@ Partial Public Class frmGenericDataChecker
             End If
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            '#3083
         End Try
 
     End Sub
@@ -283,7 +281,6 @@ Partial Public Class frmGenericDataChecker
             ' For type 0 the folder containing the database file is opened.
             If Me.SelectedDataset.ConnectionTypeIndex = 0 Then
                 If Len(Me.CurrentWorkingOnDatabasePath) > 0 Then
-                    '#3083 ,82704
                     strFolderNameToOpen = System.IO.Path.GetDirectoryName(Me.CurrentWorkingOnDatabasePath)
                     If System.IO.Directory.Exists(strFolderNameToOpen) Then
                         System.Diagnostics.Process.Start(strFolderNameToOpen)
@@ -310,7 +307,6 @@ Partial Public Class frmGenericDataChecker
             End If
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            '#3083
         End Try
 
     End Sub
@@ -335,7 +331,6 @@ Partial Public Class frmGenericDataChecker
             System.Windows.Forms.Clipboard.SetDataObject(strAllMsg)
         Catch objException As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            '#3083
         End Try
     End Sub
 
