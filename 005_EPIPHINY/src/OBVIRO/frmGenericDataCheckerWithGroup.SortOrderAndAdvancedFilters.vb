@@ -366,7 +366,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
             ' The menu's Tag carries the source combo's Tag, so later menu actions can tell which
             ' filter row opened it.
-            ctxSelectFFField.Tag = CType(cboSourceControl.Tag.ToString, String)
+            ctxSelectFFField.Tag = cboSourceControl.Tag.ToString
 
             If cboSourceControl.SelectedIndex = -1 Then
 
@@ -586,7 +586,7 @@ Partial Public Class frmGenericDataCheckerWithGroup
 
                             ' The value combo's Tag holds the SQL condition for the partial pick.
                             ' Only this branch sets it.
-                            cboFieldValue.Tag = CType(frmNewFilterForm.SelectedFieldSQL.ToString, String)
+                            cboFieldValue.Tag = frmNewFilterForm.SelectedFieldSQL.ToString
 
                             cboFieldValue.SelectedIndex = 2
 
