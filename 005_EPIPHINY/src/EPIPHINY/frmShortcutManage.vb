@@ -192,9 +192,9 @@ Public Class frmShortcutManage
                     GoTo Skip
                 End If
 
-                strSessionName = CType(nR("ModuleSessionName").ToString(), String)
-                strName = CType(nR("ModuleName").ToString(), String)
-                strDisplayName = CType(nR("ModuleDisplayName").ToString(), String)
+                strSessionName = nR("ModuleSessionName").ToString()
+                strName = nR("ModuleName").ToString()
+                strDisplayName = nR("ModuleDisplayName").ToString()
                 ' A missing field arrives as DBNull, not Nothing, and ToString turns it into "".
                 ' This check is what drops rows that have no session name or no module name.
                 If Len(strSessionName) = 0 Or Len(strName) = 0 Then
@@ -217,7 +217,7 @@ Public Class frmShortcutManage
                 If Not dt.Columns.Contains("ModuleDescription") OrElse nR("ModuleDescription") Is Nothing Then
                     strDescription = ""
                 Else
-                    strDescription = CType(nR("ModuleDescription").ToString(), String)
+                    strDescription = nR("ModuleDescription").ToString()
                 End If
 
                 objModuleSelection = New clsModuleSelection(strSessionName, strName, strDisplayName, strDescription, blnModuleSelected, True)
