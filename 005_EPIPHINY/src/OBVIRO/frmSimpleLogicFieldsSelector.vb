@@ -222,8 +222,8 @@ Partial Public Class frmSimpleLogicFieldsSelector
             Dim dr As DataRow
             For i = 0 To tb.Rows.Count - 1
                 dr = tb.Rows(i)
-                strTableName = CType(dr("TableName").ToString, String)
-                strFieldName = CType(dr("FieldName").ToString, String)
+                strTableName = dr("TableName").ToString
+                strFieldName = dr("FieldName").ToString
 
                 'It can not be a null string
                 If Len(strTableName) <> 0 AndAlso Len(strFieldName) <> 0 AndAlso _
