@@ -338,7 +338,7 @@ Public Class frmSummarySampleLocation
             If blnFeedBack Then
 
                 'objParentTodoControl should be already setup when this form_load
-                objParentTodoControl.Text = CStr(strGivenValue)
+                objParentTodoControl.Text = strGivenValue
 
 
             End If
