@@ -592,7 +592,7 @@ Public Class frmTrendsAnalysis
     ''' </summary>
     Private Sub cmsOptions_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsOptions.Opening
         Try
-            Dim i As Integer = CInt(CStr(Me.TabControl1.SelectedTab.Tag.ToString))
+            Dim i As Integer = CInt(Me.TabControl1.SelectedTab.Tag.ToString)
 
 
             If Me.blnLinkHasBeenClicked(i) = True Then
@@ -614,7 +614,7 @@ Public Class frmTrendsAnalysis
     ''' </summary>
     Private Sub ResetTrendsAnalysisResultToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetTrendsAnalysisResultToolStripMenuItem.Click
         Try
-            Dim i As Integer = CInt(CStr(Me.TabControl1.SelectedTab.Tag.ToString))
+            Dim i As Integer = CInt(Me.TabControl1.SelectedTab.Tag.ToString)
             If Me.blnLinkHasBeenClicked(i) = True Then
                 Dim dgv As DataGridView = aDatagridViewCollection(i)
                 Dim dtbl As DataTable = dgv.DataSource
@@ -638,7 +638,7 @@ Public Class frmTrendsAnalysis
                 Me.ExamSampleDateSet()
             End If
             Dim frmThis As New frmTrendsAnalysisSetDateGroup
-            Dim i As Integer = CInt(CStr(Me.TabControl1.SelectedTab.Tag.ToString))
+            Dim i As Integer = CInt(Me.TabControl1.SelectedTab.Tag.ToString)
             If Me.blnAllSampleDateAreSame = True Then
                 frmThis.UserPredefinedValidValueListCollection = Me.aSampleDateAll(0)
             Else
