@@ -355,10 +355,10 @@ Public Class frmSummarySampleDate
         Dim myData As System.Data.DataSet
         Dim myTable As System.Data.DataTable
         Dim objRow As DataRow
-        Dim M0 As Integer
-        Dim M1 As Integer
-        Dim Mh As Integer
-        Dim M2 As Integer
+        Dim intThisCount As Integer
+        Dim intLastCount As Integer
+        Dim intRowIndex As Integer
+        Dim intMismatchedRowIndex As Integer
         Dim strQuery As String
         Dim strTargetTable As String
         Dim strLastLocationId As String
@@ -441,24 +441,24 @@ Public Class frmSummarySampleDate
             DataGridView2.Refresh()
             DataGridView2.DataSource = myTable
             blnFistDateRangeNotMatch = False
-            M2 = 0
+            intMismatchedRowIndex = 0
             objRow = myTable.Rows(0)
             strThisLocationId = ""
             strProblemLocationList = ""
             strCurrentLocation = ""
-            M0 = 0
+            intThisCount = 0
             strLastLocationId = objRow(0).ToString
-            M1 = CInt(objRow(3).ToString)
+            intLastCount = CInt(objRow(3).ToString)
             strSQLNext = ""
-            For Mh = 0 To myTable.Rows.Count - 1
-                objRow = myTable.Rows(Mh)
+            For intRowIndex = 0 To myTable.Rows.Count - 1
+                objRow = myTable.Rows(intRowIndex)
                 strThisLocationId = objRow(0).ToString
-                M0 = CInt(objRow(3).ToString)
+                intThisCount = CInt(objRow(3).ToString)
 
                 If strThisLocationId.ToLower = strLastLocationId.ToLower Then
-                    If M0 <> M1 Then
+                    If intThisCount <> intLastCount Then
                         blnFistDateRangeNotMatch = True
-                        M2 = Mh
+                        intMismatchedRowIndex = intRowIndex
 
                         If strCurrentLocation.ToLower <> strThisLocationId.ToLower Then
                             strCurrentLocation = strThisLocationId
@@ -472,15 +472,15 @@ Public Class frmSummarySampleDate
                     End If
                 Else
                     strLastLocationId = strThisLocationId
-                    M1 = M0
+                    intLastCount = intThisCount
                 End If
             Next
             InsertMessage("Total records: " & myTable.Rows.Count, False)
             If blnFistDateRangeNotMatch Then
                 MessageBox.Show("You may have to refine your query as the query result has different total sample date count per location/parameter." & vbCrLf & "Please check location: " & strProblemLocationList, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 InsertMessage("Please check location: " & strProblemLocationList, False)
-                DataGridView2.Rows(M2).Selected = True
-                DataGridView2.FirstDisplayedScrollingRowIndex = M2
+                DataGridView2.Rows(intMismatchedRowIndex).Selected = True
+                DataGridView2.FirstDisplayedScrollingRowIndex = intMismatchedRowIndex
             End If
             PopulateSummaryTableGrid = True
         Catch ex As Exception
@@ -512,7 +512,7 @@ Public Class frmSummarySampleDate
         Dim objConn_location As System.Data.OleDb.OleDbConnection = Nothing
         Dim myData As System.Data.DataSet
         Dim myTable As System.Data.DataTable
-        Dim M0 As Integer
+        Dim intGroupByIndex As Integer
         Dim strQuery As String
         Dim strEvent1 As String
         Dim strEvent2 As String
@@ -585,18 +585,18 @@ Public Class frmSummarySampleDate
             strEvent2 = ""
             strEvent1 = ""
             If AdditionalGroupByFields.Count > 0 Then
-                For M0 = 0 To AdditionalGroupByFields.Count - 1
+                For intGroupByIndex = 0 To AdditionalGroupByFields.Count - 1
                     If Len(strEvent1) = 0 Then
-                        strEvent1 = ", [" & AdditionalGroupByFields(M0).ToString & "]"
-                        strEvent2 = " AND ([" & gTDATA & "].[" & AdditionalGroupByFields(M0).ToString _
+                        strEvent1 = ", [" & AdditionalGroupByFields(intGroupByIndex).ToString & "]"
+                        strEvent2 = " AND ([" & gTDATA & "].[" & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "] = [" & strGroupByLPTableName & "].[" _
-                        & AdditionalGroupByFields(M0).ToString _
+                        & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "])"
                     Else
-                        strEvent1 = strEvent1 & ", [" & AdditionalGroupByFields(M0).ToString & "]"
-                        strEvent2 = strEvent2 & " AND ([" & gTDATA & "].[" & AdditionalGroupByFields(M0).ToString _
+                        strEvent1 = strEvent1 & ", [" & AdditionalGroupByFields(intGroupByIndex).ToString & "]"
+                        strEvent2 = strEvent2 & " AND ([" & gTDATA & "].[" & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "] = [" & strGroupByLPTableName & "].[" _
-                        & AdditionalGroupByFields(M0).ToString _
+                        & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "])"
                     End If
                 Next
@@ -681,7 +681,7 @@ Public Class frmSummarySampleDate
 
     Private Function MakeNewSummaryParameter() As Boolean
 
-        Dim M0 As Integer
+        Dim intGroupByIndex As Integer
         Dim strQuery As String
         Dim strEvent1 As String
         Dim strEvent2 As String
@@ -732,16 +732,16 @@ Public Class frmSummarySampleDate
             strEvent2 = ""
             strEvent3 = ""
             If AdditionalGroupByFields.Count > 0 Then
-                For M0 = 0 To AdditionalGroupByFields.Count - 1
+                For intGroupByIndex = 0 To AdditionalGroupByFields.Count - 1
                     If Len(strEvent2) = 0 Then
-                        strEvent2 = ", [" & AdditionalGroupByFields(M0).ToString & "]"
+                        strEvent2 = ", [" & AdditionalGroupByFields(intGroupByIndex).ToString & "]"
                         strEvent3 = ", [" & strTargetTable3 & "].[" _
-                        & AdditionalGroupByFields(M0).ToString _
+                        & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "]"
                     Else
-                        strEvent2 = strEvent2 & ", [" & AdditionalGroupByFields(M0).ToString & "]"
+                        strEvent2 = strEvent2 & ", [" & AdditionalGroupByFields(intGroupByIndex).ToString & "]"
                         strEvent3 = strEvent3 & ", [" & strTargetTable3 & "].[" _
-                        & AdditionalGroupByFields(M0).ToString _
+                        & AdditionalGroupByFields(intGroupByIndex).ToString _
                         & "]"
                     End If
                 Next
