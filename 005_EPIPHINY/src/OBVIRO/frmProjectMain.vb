@@ -120,9 +120,9 @@ Public Class frmProjectMain
         Try
             Dim bolIsTheProjectChanged As Boolean = False
             If bolIsTheProjectChanged Then
-                Dim wtfResp As DialogResult = MessageBox.Show("The project properties has been changed, do you want to save the change?", _
+                Dim dlgResponse As DialogResult = MessageBox.Show("The project properties has been changed, do you want to save the change?", _
                         g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-                If wtfResp = DialogResult.Yes Then
+                If dlgResponse = DialogResult.Yes Then
                     MessageBox.Show("Setups has been updated.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     'Don't save
