@@ -191,7 +191,7 @@ Partial Public Class frmSimpleLogicFieldsSelector
         Dim tb As New DataTable
         Dim i As Integer
 
-        Dim ffb As Boolean          ' field selected default value 
+        Dim blnFieldSelected As Boolean          ' field selected default value 
         Dim gtf As clsTableField    ' temp outside tf
         Dim tf As clsTableField     ' temp inside tf
         Dim strFieldName As String
@@ -230,19 +230,19 @@ Partial Public Class frmSimpleLogicFieldsSelector
                     strTableName.ToLower = gTDATA.ToLower Then
                     'Table FieldSelected
                     If Len(dr("FieldSelected").ToString) = 0 Then
-                        ffb = False ' default
+                        blnFieldSelected = False ' default
                     Else
                         ' "True"/"False" and numeric text convert (any non-zero number is True).
                         ' Any other text throws, is caught below, and the load returns False.
-                        ffb = CType(dr("FieldSelected").ToString, Boolean)
+                        blnFieldSelected = CType(dr("FieldSelected").ToString, Boolean)
                     End If
 
                     '------------------------------------
                     'Save to the array
-                    gtf = New clsTableField(strTableName, strFieldName, ffb)
+                    gtf = New clsTableField(strTableName, strFieldName, blnFieldSelected)
                     gtf.OptionalSepertor = ""
 
-                    tf = New clsTableField(strTableName, strFieldName, ffb)
+                    tf = New clsTableField(strTableName, strFieldName, blnFieldSelected)
                     tf.OptionalSepertor = ""
                     ' These objects are the ones shown in the list box, in file order.
                     aOriginalFieldList.Add(tf)
