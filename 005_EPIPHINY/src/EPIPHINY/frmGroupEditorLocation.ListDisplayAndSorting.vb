@@ -227,7 +227,7 @@ Partial Public Class frmGroupEditorLocation
 
 #Region "Source Location Group Combobox"
 
-    Private Sub cboOtherSourceGrouL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboOtherSourceGroup.SelectedIndexChanged
+    Private Sub cboOtherSourceGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboOtherSourceGroup.SelectedIndexChanged
         Try
             ' With no source group chosen only the list is cleared. aLocationSource keeps its
             ' previous contents.
@@ -251,7 +251,7 @@ Partial Public Class frmGroupEditorLocation
 #End Region
 
 #Region "Location Group Combobox"
-    Private Sub cboWorkingOnLocationGrouL_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWorkingOnLocationGroup.SelectedIndexChanged
+    Private Sub cboWorkingOnLocationGroup_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWorkingOnLocationGroup.SelectedIndexChanged
         Try
             If blnStartSyn = False Then Exit Sub
 
@@ -349,7 +349,7 @@ Partial Public Class frmGroupEditorLocation
 #End Region
 
 #Region "Sorting Options Button"
-    Private Sub btnUL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
+    Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Try
             Dim i As Integer
             Dim objTemp As New EltaTix.clsLocation

@@ -43,7 +43,7 @@ Partial Public Class frmGroupEditorLocation
 
     End Sub
 
-    Private Sub cmnuSaveAsNewGrouL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuSaveAsNewGroup.Click
+    Private Sub cmnuSaveAsNewGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuSaveAsNewGroup.Click
 
         Try
             Dim strSavePath, strSaveName As String
