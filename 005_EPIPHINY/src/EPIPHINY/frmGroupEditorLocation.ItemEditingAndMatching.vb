@@ -428,22 +428,22 @@ Partial Public Class frmGroupEditorLocation
             Dim WorkingOnItem_Out As Integer
             Dim WorkingOnItemIndex_current As Integer
             Dim SourceGroupIndex_current As Integer
-            Dim ODBCdlg As New frmConfirmDelete
+            Dim objfrmDelete As New frmConfirmDelete
 
 
             ' ConfirmedDelete starts as True so that when the dialog is not shown, the delete goes
             ' ahead with the remembered AskAgain and DeleteAsFile choices.
-            ODBCdlg.ConfirmedDelete = True
-            ODBCdlg.WorkingOn = "Delete Location group: " & WorkingOnGroupPath
-            ODBCdlg.Source = " from list: " & modSystem.MyProject.MetaLocationTemplate
+            objfrmDelete.ConfirmedDelete = True
+            objfrmDelete.WorkingOn = "Delete Location group: " & WorkingOnGroupPath
+            objfrmDelete.Source = " from list: " & modSystem.MyProject.MetaLocationTemplate
 
-            ODBCdlg.DeleteAsFile = blnDeleteAsFile
+            objfrmDelete.DeleteAsFile = blnDeleteAsFile
             If blnAskBeforeDelete_Group Then
-                ODBCdlg.ShowDialog()
+                objfrmDelete.ShowDialog()
             End If
-            If ODBCdlg.ConfirmedDelete Then
-                blnAskBeforeDelete_Group = ODBCdlg.AskAgain
-                blnDeleteAsFile = ODBCdlg.DeleteAsFile
+            If objfrmDelete.ConfirmedDelete Then
+                blnAskBeforeDelete_Group = objfrmDelete.AskAgain
+                blnDeleteAsFile = objfrmDelete.DeleteAsFile
             Else
                 Exit Sub
             End If
