@@ -90,12 +90,12 @@ Partial Public Class frmGenericDataChecker
 
    End Sub
 
-   Private Function SetMultipleFieldsWithConditions(ByRef intGivenComboxBoxAsFieldName As ComboBox, _
-                                                  ByRef intGivenComboxBoxAsFieldValue As ComboBox) As Boolean
+   Private Function SetMultipleFieldsWithConditions(ByRef cboGivenFieldName As ComboBox, _
+                                                  ByRef cboGivenFieldValue As ComboBox) As Boolean
       Try
          ' With no field selected, SelectedIndex is -1 and this indexing throws. The Catch reports
          ' it and returns False.
-         Dim strFieldName As String = intGivenComboxBoxAsFieldName.Items(intGivenComboxBoxAsFieldName.SelectedIndex).FieldValidValue.ToString()
+         Dim strFieldName As String = cboGivenFieldName.Items(cboGivenFieldName.SelectedIndex).FieldValidValue.ToString()
          Dim frmAskForUserTextInputv As New frmAskForUserTextInput
          ' The dialog is prefilled with the bracketed field name so the user only types the rest
          ' of the condition.
@@ -125,14 +125,14 @@ Partial Public Class frmGenericDataChecker
             ' Position 2 of the value combo is reserved for the "Multiple Selection" entry, which
             ' is inserted only once. Items(2) needs at least three entries; with fewer, this
             ' throws and the Catch returns False.
-            If intGivenComboxBoxAsFieldValue.Items(2).ToString <> "Multiple Selection" Then
-               intGivenComboxBoxAsFieldValue.Items.Insert(2, "Multiple Selection")
+            If cboGivenFieldValue.Items(2).ToString <> "Multiple Selection" Then
+               cboGivenFieldValue.Items.Insert(2, "Multiple Selection")
             End If
 
             ' The typed condition travels in the value combo's Tag. The visible entry only shows
             ' that a condition is active.
-            intGivenComboxBoxAsFieldValue.Tag = strWhereClause
-            intGivenComboxBoxAsFieldValue.SelectedIndex = 2
+            cboGivenFieldValue.Tag = strWhereClause
+            cboGivenFieldValue.SelectedIndex = 2
          End If
          Return True
       Catch Excep As Exception
