@@ -192,10 +192,10 @@ Partial Public Class frmGenericDataCheckerWithGroup
         End Try
     End Sub
 
-    'Set selected ComboBox intGivenComboxBoxAsFieldName tag to Multiple Selectio and mark the selected field on the GUI
-    Private Function SetMultipleFieldsWithConditions(ByRef intGivenComboxBoxAsFieldName As ComboBox, ByRef intGivenComboxBoxAsFieldValue As ComboBox) As Boolean
+    'Set selected ComboBox cboGivenFieldName tag to Multiple Selectio and mark the selected field on the GUI
+    Private Function SetMultipleFieldsWithConditions(ByRef cboGivenFieldName As ComboBox, ByRef cboGivenFieldValue As ComboBox) As Boolean
         Try
-            Dim strSelectedItemFieldName As String = intGivenComboxBoxAsFieldName.Items(intGivenComboxBoxAsFieldName.SelectedIndex).FieldValidValue.ToString
+            Dim strSelectedItemFieldName As String = cboGivenFieldName.Items(cboGivenFieldName.SelectedIndex).FieldValidValue.ToString
             Dim fNewFieldValueCondition As New frmAskForUserTextInput
             With fNewFieldValueCondition
                 ' The field name is prefilled in brackets, so the user only types the operator and
@@ -219,11 +219,11 @@ Partial Public Class frmGenericDataCheckerWithGroup
             ' Slot 2 of the value box holds the "Multiple Selection" entry. It is inserted only
             ' when not already there, so setting a condition again reuses the entry and adds no
             ' duplicate.
-            If intGivenComboxBoxAsFieldValue.Items.Item(2).ToString <> "Multiple Selection" Then intGivenComboxBoxAsFieldValue.Items.Insert(2, "Multiple Selection")
+            If cboGivenFieldValue.Items.Item(2).ToString <> "Multiple Selection" Then cboGivenFieldValue.Items.Insert(2, "Multiple Selection")
             ' The condition text is kept in the value box's Tag, not in its items. The visible
             ' entry only says that a condition applies.
-            intGivenComboxBoxAsFieldValue.Tag = strFinalFieldConditionExpression
-            intGivenComboxBoxAsFieldValue.SelectedIndex = 2
+            cboGivenFieldValue.Tag = strFinalFieldConditionExpression
+            cboGivenFieldValue.SelectedIndex = 2
 
             Return True
         Catch ex As Exception
