@@ -43,24 +43,24 @@ Public Class frmSummaryParameter
         Get
             Return m_aObjAllFields
         End Get
-        Set(ByVal strNewValue As ArrayList)
-            m_aObjAllFields = strNewValue
+        Set(ByVal aNewValue As ArrayList)
+            m_aObjAllFields = aNewValue
         End Set
     End Property
     Public Property AdditionalGroupByFields() As ArrayList
         Get
             Return m_objAdditionalGroupByFields
         End Get
-        Set(ByVal strNewValue As ArrayList)
-            m_objAdditionalGroupByFields = strNewValue
+        Set(ByVal aNewValue As ArrayList)
+            m_objAdditionalGroupByFields = aNewValue
         End Set
     End Property
     Public Property SelectedParameterGroupItemCount() As Integer
         Get
             Return m_intSelectedParameterGroupItemCount
         End Get
-        Set(ByVal strNewValue As Integer)
-            m_intSelectedParameterGroupItemCount = strNewValue
+        Set(ByVal intNewValue As Integer)
+            m_intSelectedParameterGroupItemCount = intNewValue
         End Set
     End Property
 
