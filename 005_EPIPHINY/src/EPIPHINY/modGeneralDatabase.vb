@@ -153,7 +153,7 @@ Module modGeneralDatabase
     ''' that matches any column without regard to case. intReturnArrayIndex is left untouched when
     ''' nothing matches.
     ''' </summary>
-    Public Function FieldExistsInArrayListGeneral(ByVal strGivenDbTypeIndex As Integer, _
+    Public Function FieldExistsInArrayListGeneral(ByVal intGivenDbTypeIndex As Integer, _
                                               ByVal strGivenDbConnection As String, _
                                      ByVal strGivenTableName As String, _
                                      ByVal aObjGivenFields As ArrayList, _
@@ -168,7 +168,7 @@ Module modGeneralDatabase
             End If
 
             Dim aTdf As New ArrayList
-            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(strGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
+            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(intGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
                 Return False
             End If
 
@@ -192,13 +192,13 @@ Module modGeneralDatabase
 
     '''************************************************************************************************
     ''' <summary>Check if a field is in a given table of a database. </summary>
-    ''' <param name="strGivenDbTypeIndex">Index of connection type </param>
+    ''' <param name="intGivenDbTypeIndex">Index of connection type </param>
     ''' <param name="strGivenDbConnection">Connection string </param>
     ''' <param name="strGivenTableName">Name of the table </param>
     ''' <param name="strGivenFieldName">Name of the field</param>
     ''' <returns>True= field exist or false= field not exist </returns>
     '''************************************************************************************************
-    Public Function FieldExistsGeneral(ByVal strGivenDbTypeIndex As Integer, _
+    Public Function FieldExistsGeneral(ByVal intGivenDbTypeIndex As Integer, _
                                        ByVal strGivenDbConnection As String, _
                                        ByVal strGivenTableName As String, _
                                        ByVal strGivenFieldName As String) As Boolean
@@ -212,7 +212,7 @@ Module modGeneralDatabase
             End If
 
             Dim aTdf As New ArrayList
-            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(strGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
+            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(intGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
                 Return False
             End If
 
@@ -296,14 +296,14 @@ Module modGeneralDatabase
 
     '''************************************************************************************************
     ''' <summary>This sub checks if a field exists in a given table, if not add it to the given table and return a valid field name, if yes return the result or the error message. </summary>
-    ''' <param name="strGivenDbTypeIndex">Connection type index </param>
+    ''' <param name="intGivenDbTypeIndex">Connection type index </param>
     ''' <param name="strGivenDbConnection">Connection string </param>
     ''' <param name="strGivenTableName">Name of the given table. </param>
     ''' <param name="strGivenFieldName">Name of the given field. </param>
     ''' <param name="strGivenSpecification">Data type specification. </param>
     ''' <param name="aReturnFieldListAsCollectionOfTableFieldClass">It includes all fields in the table in TableFieldClass. </param>
     '''************************************************************************************************
-    Public Sub FieldExistsInTableWithActionGeneral(ByVal strGivenDbTypeIndex As Integer, _
+    Public Sub FieldExistsInTableWithActionGeneral(ByVal intGivenDbTypeIndex As Integer, _
                                                    ByVal strGivenDbConnection As String, _
                                                    ByVal strGivenTableName As String, _
                                                    ByVal strGivenFieldName As String, _
@@ -326,14 +326,14 @@ Module modGeneralDatabase
             ' Oracle keeps unquoted identifiers in upper case, so both names are uppercased before
             ' the schema lookup and the ALTER statement. The match below compares in lower case,
             ' so case never decides whether the field counts as present.
-            If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+            If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                 strGivenTableName = strGivenTableName.ToUpper
                 strGivenFieldName = strGivenFieldName.ToUpper
             Else
             End If
 
             Dim aTdf As New ArrayList
-            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(strGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
+            If Not InitializeFieldsArrayListGeneralByReadingSchemaTable(intGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aTdf) Then
                 Exit Sub
             End If
 
@@ -360,21 +360,21 @@ Module modGeneralDatabase
                     ' The default text type differs by database: VARCHAR(50) in general and
                     ' VARCHAR2(50) for Oracle.
                     strGivenSpecification = "VARCHAR(50)"
-                    If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+                    If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                         strGivenSpecification = "VARCHAR2(50)"
                     End If
                 End If
 
                 strSQL = "ALTER TABLE [" & strGivenTableName & "]" & " ADD COLUMN " & "[" & strGivenFieldName & "] " & strGivenSpecification
-                If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+                If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                     ' Oracle takes ADD (column type) with no brackets and no COLUMN keyword. The
                     ' bracketed Access form above is replaced for that type only.
                     strSQL = "ALTER TABLE " & strGivenTableName & " ADD (" & strGivenFieldName & " " & strGivenSpecification & ")"
                 Else
                 End If
-                g_objConnString.TableAndFieldNameHandler(strGivenDbTypeIndex, strSQL)
+                g_objConnString.TableAndFieldNameHandler(intGivenDbTypeIndex, strSQL)
                 RunQueryGeneral(strSQL, strGivenDbConnection)
-                InitializeFieldsArrayListGeneralByReadingSchemaTable(strGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aReturnFieldListAsCollectionOfTableFieldClass)
+                InitializeFieldsArrayListGeneralByReadingSchemaTable(intGivenDbTypeIndex, strGivenDbConnection, strGivenTableName, aReturnFieldListAsCollectionOfTableFieldClass)
             End If
 
         Catch ex As Exception
@@ -385,7 +385,7 @@ Module modGeneralDatabase
     End Sub
 
 
-    Public Sub FieldExistsInTableWithActionGeneralSimple(ByVal strGivenDbTypeIndex As Integer, _
+    Public Sub FieldExistsInTableWithActionGeneralSimple(ByVal intGivenDbTypeIndex As Integer, _
                                                ByVal strGivenDbConnection As String, _
                                                ByVal strGivenTableName As String, _
                                                ByVal strGivenFieldName As String, _
@@ -413,7 +413,7 @@ Module modGeneralDatabase
                 Exit Sub
             End If
 
-            If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+            If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                 strGivenTableName = strGivenTableName.ToUpper
                 strGivenFieldName = strGivenFieldName.ToUpper
             Else
@@ -433,17 +433,17 @@ Module modGeneralDatabase
             If blnNoFieldMatched Then
                 If strGivenSpecification = "" Then
                     strGivenSpecification = "VARCHAR(50)"
-                    If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+                    If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                         strGivenSpecification = "VARCHAR2(50)"
                     End If
                 End If
 
                 strSQL = "ALTER TABLE [" & strGivenTableName & "]" & " ADD COLUMN " & "[" & strGivenFieldName & "] " & strGivenSpecification
-                If strGivenDbTypeIndex = meDatabaseType.OracleDB Then
+                If intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                     strSQL = "ALTER TABLE " & strGivenTableName & " ADD (" & strGivenFieldName & " " & strGivenSpecification & ")"
                 Else
                 End If
-                g_objConnString.TableAndFieldNameHandler(strGivenDbTypeIndex, strSQL)
+                g_objConnString.TableAndFieldNameHandler(intGivenDbTypeIndex, strSQL)
                 RunQueryGeneral(strSQL, strGivenDbConnection)
             End If
 
