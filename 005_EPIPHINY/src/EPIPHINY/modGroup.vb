@@ -259,9 +259,9 @@ Partial Module modGroup
     ''' <summary>
     ''' Writes the ON/OFF pair that cSpecialOnOffToBoolean reads back, so both must stay in step.
     ''' </summary>
-    Private Function cSpecialBooleanToOnOff(ByVal strGivenBoolean As Boolean) As String
+    Private Function cSpecialBooleanToOnOff(ByVal blnGivenValue As Boolean) As String
         ' Convert to ON/OFF if it is boolean value
-        If strGivenBoolean Then
+        If blnGivenValue Then
             Return "ON"
         Else
             Return "OFF"
