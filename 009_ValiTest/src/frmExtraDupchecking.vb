@@ -124,10 +124,10 @@ Public Class frmExtraDupchecking
             lstSelectedFields.Items.Clear()
             ' Reserved fields are added in the order 2, 3, 1, 4. The remove handlers treat indexes
             ' 0 to 3 as locked, so these four must stay first.
-            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(2))
-            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(3))
-            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(1))
-            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(4))
+            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Location))
+            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Parameter))
+            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate))
+            lstSelectedFields.Items.Add(astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult))
             lstAllFieldsForDupsChecking.Items.Clear()
             For i = 0 To aFiledNamesListFromDB.Count - 1
                 ' Each item of the field list must expose FieldValidValue, which is read
@@ -165,7 +165,7 @@ Public Class frmExtraDupchecking
             ' source table is counted on reserved field 0. Count on a column skips NULLs, so a
             ' record whose counted field is NULL is not included.
             strIDField = aFiledNamesListFromComparedDB(0).ToString
-            strSQL = "SELECT Count([" & astrReservedFieldTranslated_tData(0) & "]) AS CountOfID FROM [" & InputDataTableName & "]"
+            strSQL = "SELECT Count([" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "]) AS CountOfID FROM [" & InputDataTableName & "]"
 
             objOleDbConnection = New OleDbConnection
             objOleDbConnection.ConnectionString = UserSourceDataset.ConnectionString
@@ -243,8 +243,8 @@ Public Class frmExtraDupchecking
             strSelectedItem = lstAllFieldsForDupsChecking.SelectedItem.ToString
             ' The reserved field at index 0 is checked without regard to case, and adding it needs
             ' confirmation.
-            If strSelectedItem.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
-                objDialogResult = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(0) & "] is supposed to be unique." & vbCrLf & "Do you want to add it?", EPI_ProductName_VT, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If strSelectedItem.ToUpper = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
+                objDialogResult = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "] is supposed to be unique." & vbCrLf & "Do you want to add it?", EPI_ProductName_VT, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If objDialogResult = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
@@ -265,7 +265,7 @@ Public Class frmExtraDupchecking
             If lstSelectedFields.SelectedIndex <= 3 Then
                 Exit Sub
             End If
-            If lstSelectedFields.SelectedItem.ToString.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
+            If lstSelectedFields.SelectedItem.ToString.ToUpper = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
                 ' The reserved field at index 0 goes back to the top of the available list. Every
                 ' other field is inserted at position 1, below it, or first when the list is empty.
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
@@ -285,7 +285,7 @@ Public Class frmExtraDupchecking
             If lstSelectedFields.SelectedIndex <= 3 Then
                 Exit Sub
             End If
-            If lstSelectedFields.SelectedItem.ToString.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
+            If lstSelectedFields.SelectedItem.ToString.ToUpper = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
                 lstAllFieldsForDupsChecking.Items.Insert(0, lstSelectedFields.SelectedItem)
                 lstSelectedFields.Items.RemoveAt(lstSelectedFields.SelectedIndex)
             Else
@@ -305,8 +305,8 @@ Public Class frmExtraDupchecking
                 Exit Sub
             End If
             strSelectedItem = lstAllFieldsForDupsChecking.SelectedItem.ToString
-            If strSelectedItem.ToUpper = astrReservedFieldTranslated_tData(0).ToUpper Then
-                objDialogResult = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(0) & "] is supposed to be unique." & vbCrLf & "Do you want to add it?", EPI_ProductName_VT, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If strSelectedItem.ToUpper = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
+                objDialogResult = MessageBox.Show("Field [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID) & "] is supposed to be unique." & vbCrLf & "Do you want to add it?", EPI_ProductName_VT, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If objDialogResult = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If

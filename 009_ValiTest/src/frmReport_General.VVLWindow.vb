@@ -382,7 +382,7 @@ Partial Public Class frmReport_General
                 ' Both combo boxes receive the same items in the same order. Only the entry
                 ' matching the first translated reserved name is skipped, and case is ignored.
                 If aFiledNamesListFromDB.Item(iCount).FieldValidValue.ToUpper _
-                    <> astrReservedFieldTranslated_tData(0).ToUpper Then
+                    <> astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID).ToUpper Then
 
                     cboSelectedFieldFromDB.Items.Add(aFiledNamesListFromDB.Item(iCount))
                     cboSelectedFieldFromDB2.Items.Add(aFiledNamesListFromDB.Item(iCount))

@@ -32,9 +32,9 @@ Public Class frmShowTableDepth
                 g_objDbConnString.ConnectionFilePath = CurrentDatabasePath
                 strConn = g_objDbConnString.ConnectionString
             End If
-            Dim strID As String = astrReservedFieldTranslated_tData(0)
-            Dim strBeg As String = astrReservedFieldTranslated_tData(17)
-            Dim strEnd As String = astrReservedFieldTranslated_tData(18)
+            Dim strID As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.ID)
+            Dim strBeg As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampBegDepth)
+            Dim strEnd As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampEndDepth)
             Dim strSQL As String = "SELECT [" & strID & "], [" & SelectedField & "], [" & strBeg & "], [" & strEnd & "] FROM [" & InputDataTableName & "] ORDER BY [" & strID & "]"
 
             cnnDb = New OleDbConnection(strConn)

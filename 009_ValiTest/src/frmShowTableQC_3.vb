@@ -34,10 +34,10 @@ Public Class frmShowTableQC_3
         Dim intChanged As Integer = 0
         If Not dstShowResult.Tables.Contains("CurrentTable") Then Return 0
         Dim dtTable As DataTable = dstShowResult.Tables("CurrentTable")
-        Dim strText As String = astrReservedFieldTranslated_tData(4)
-        Dim strQualifier As String = astrReservedFieldTranslated_tData(8)
-        Dim strGraphic As String = astrReservedFieldTranslated_tData(9)
-        Dim strNumeric As String = astrReservedFieldTranslated_tData(10)
+        Dim strText As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.TextResult)
+        Dim strQualifier As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.Qualifier)
+        Dim strGraphic As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.GraphicResult)
+        Dim strNumeric As String = astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.NumericResult)
         If Not dtTable.Columns.Contains(strText) Then Return 0
 
         For Each dr As DataRow In dtTable.Rows
