@@ -318,7 +318,7 @@ Partial Public Class frmLibraryLocation
         End Try
     End Sub
 
-    Private Sub btnUL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
+    Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Try
             Dim clsSETInfo As New clsLocation
             Dim intSetIndex As Integer

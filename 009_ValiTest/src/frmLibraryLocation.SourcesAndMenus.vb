@@ -281,7 +281,7 @@ Partial Public Class frmLibraryLocation
         Call SaveCurrentGroupAs()
     End Sub
 
-    Private Sub cmnuSaveAsNewGrouL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSaveAsNewGroup.Click
+    Private Sub cmnuSaveAsNewGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmnuSaveAsNewGroup.Click
         Call SaveCurrentGroupAs()
     End Sub
 
