@@ -96,11 +96,11 @@ Partial Module modGroup
                 Dim strSQL As String = ""
                 ' The MySQL path passes 2 and the Oracle path passes 3 to the schema helpers. Keep
                 ' each value with its own database type.
-                Const iEPIPHINY_Version As Integer = 2
+                Const intDbTypeIndex As Integer = 2
 
                 ' This runs only when statistics are requested. On failure the early Return still
                 ' goes through Finally, which closes the connection.
-                If InitializeFieldsArrayListGeneralByReadingSchemaTable(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, objReturnStat.FieldsArrayListAsTfd, _
+                If InitializeFieldsArrayListGeneralByReadingSchemaTable(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, objReturnStat.FieldsArrayListAsTfd, _
                                                      True) = False Then
                     Return False
                 End If
@@ -118,10 +118,10 @@ Partial Module modGroup
 
                 ' The results of these two calls are not checked, so a missing systemFlag or
                 ' QaFlag column does not stop the statistics.
-                FieldExistsInTableWithActionGeneralSimple(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, "systemFlag", _
+                FieldExistsInTableWithActionGeneralSimple(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, "systemFlag", _
                                                          objReturnStat.FieldsArrayListAsTfd, "")
 
-                FieldExistsInTableWithActionGeneralSimple(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, "QaFlag", _
+                FieldExistsInTableWithActionGeneralSimple(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, "QaFlag", _
                  objReturnStat.FieldsArrayListAsTfd, "")
 
             End If
@@ -317,11 +317,11 @@ Partial Module modGroup
                 objReturnStat.InitializeAll()
 
                 Dim strSQL As String = ""
-                Const iEPIPHINY_Version As Integer = 3
+                Const intDbTypeIndex As Integer = 3
 
                 ' This is the same field-list step as on MySQL, run here before any statistic is
                 ' queried.
-                If InitializeFieldsArrayListGeneralByReadingSchemaTable(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, objReturnStat.FieldsArrayListAsTfd, _
+                If InitializeFieldsArrayListGeneralByReadingSchemaTable(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, objReturnStat.FieldsArrayListAsTfd, _
                                                      True) = False Then
                     Return False
                 End If
@@ -333,12 +333,12 @@ Partial Module modGroup
                     Return False
                 End If
 
-                FieldExistsInTableWithActionGeneralSimple(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, "systemFlag", _
+                FieldExistsInTableWithActionGeneralSimple(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, "systemFlag", _
                                                          objReturnStat.FieldsArrayListAsTfd, "")
 
 
                 ' As on MySQL, a missing flag column is not treated as an error.
-                FieldExistsInTableWithActionGeneralSimple(iEPIPHINY_Version, objSqlConn.ConnectionString, gTDATA, "QaFlag", _
+                FieldExistsInTableWithActionGeneralSimple(intDbTypeIndex, objSqlConn.ConnectionString, gTDATA, "QaFlag", _
                  objReturnStat.FieldsArrayListAsTfd, "")
 
             End If
