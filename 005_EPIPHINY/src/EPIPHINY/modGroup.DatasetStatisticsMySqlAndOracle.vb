@@ -96,7 +96,7 @@ Partial Module modGroup
                 Dim strSQL As String = ""
                 ' The MySQL path passes 2 and the Oracle path passes 3 to the schema helpers. Keep
                 ' each value with its own database type.
-                Const intDbTypeIndex As Integer = 2
+                Const intDbTypeIndex As Integer = meDatabaseType.MySqlDB
 
                 ' This runs only when statistics are requested. On failure the early Return still
                 ' goes through Finally, which closes the connection.
@@ -317,7 +317,7 @@ Partial Module modGroup
                 objReturnStat.InitializeAll()
 
                 Dim strSQL As String = ""
-                Const intDbTypeIndex As Integer = 3
+                Const intDbTypeIndex As Integer = meDatabaseType.OracleDB
 
                 ' This is the same field-list step as on MySQL, run here before any statistic is
                 ' queried.
