@@ -233,7 +233,7 @@ Partial Public Class frmPanelLocation
         End Try
     End Sub
 
-    Private Sub OpenGroupWithSelectedTableGeneral(ByVal strGivenDbTypeIndex As Integer, ByVal strGivenDbConnectionString As String, ByVal strGivenTableName As String, _
+    Private Sub OpenGroupWithSelectedTableGeneral(ByVal intGivenDbTypeIndex As Integer, ByVal strGivenDbConnectionString As String, ByVal strGivenTableName As String, _
                                                    ByVal strGivenPrimarykeyFieldName As String, _
                                                    ByVal aFieldListAsVVL As ArrayList)
         Try

@@ -182,14 +182,14 @@ Partial Module modGroup
     ''' An index of 0 means an Access file path. An index of 1 or more means a string holding "@".
     ''' Both outputs are cleared first, so every False return leaves them empty.
     ''' </summary>
-    Public Function GetDefaultAllGroupPath(ByVal strGivenDBPath As String, ByVal strGivenDdTypeIndex As Integer, ByVal strGivenGroupAsParameter As Boolean, ByRef strReturnPath As String, ByRef strReturnName As String) As Boolean
+    Public Function GetDefaultAllGroupPath(ByVal strGivenDBPath As String, ByVal intGivenDbTypeIndex As Integer, ByVal blnGivenGroupAsParameter As Boolean, ByRef strReturnPath As String, ByRef strReturnName As String) As Boolean
         Try
             strReturnPath = ""
             strReturnName = ""
 
             'Name: smaple "_AllParameterVST" or "_AllParameterEpiphinySQL"
             Dim strName1 As String
-            If strGivenGroupAsParameter = True Then
+            If blnGivenGroupAsParameter = True Then
                 strName1 = "_AllParameter"
             Else
                 strName1 = "_AllLocation"
@@ -197,7 +197,7 @@ Partial Module modGroup
 
             Dim strNameWithNoFileExtension As String = ""
 
-            If strGivenDdTypeIndex = 0 Then
+            If intGivenDbTypeIndex = 0 Then
                 If Not System.IO.File.Exists(strGivenDBPath) Then
                     MessageBox.Show("Access database path is invalid: " & vbCrLf & strGivenDBPath, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False
@@ -216,7 +216,7 @@ Partial Module modGroup
 
                     Return True
                 End If
-            ElseIf strGivenDdTypeIndex >= 1 Then
+            ElseIf intGivenDbTypeIndex >= 1 Then
                 ' Text before the first "@" is the symbol name, so "Mon@Server" gives "Mon".
                 ' Without an "@", InStr returns 0 and Mid$ gets a length of -1, which throws; the
                 ' catch then shows a message and returns False.
@@ -251,7 +251,7 @@ Partial Module modGroup
     ''' Makes sure strGivenSingleGroupFilePath is listed in the group meta file. If the group is not
     ''' listed, its details are read from the group file, appended, and the full list is saved back.
     ''' </summary>
-    Public Function SelfCheckAllGroupPath(ByVal strGivenDdTypeIndex As Integer, ByVal blnGivenGroupAsParameter As Boolean, ByVal strGivenSingleGroupFilePath As String, ByVal strGivenMetaGroupFile As String) As Boolean
+    Public Function SelfCheckAllGroupPath(ByVal intGivenDbTypeIndex As Integer, ByVal blnGivenGroupAsParameter As Boolean, ByVal strGivenSingleGroupFilePath As String, ByVal strGivenMetaGroupFile As String) As Boolean
         Dim objReturnGeneralGroupMeta As ArrayList
         Dim isNewGroupAdded As Boolean
         Dim objGroupMeta As EltaTix.clsGeneralGroup
@@ -264,7 +264,7 @@ Partial Module modGroup
             If Not System.IO.File.Exists(strGivenSingleGroupFilePath) Then
                 If blnGivenGroupAsParameter Then
                     ' The branch follows the project's current database type, not
-                    ' strGivenDdTypeIndex. Its result is returned at once, so a newly created
+                    ' intGivenDbTypeIndex. Its result is returned at once, so a newly created
                     ' group is never registered below. Any other index falls through to reading
                     ' the meta file.
                     If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then

@@ -479,13 +479,13 @@ Partial Module modGroup
     ''' Returns True at once when the file exists. Otherwise it shows a modal download dialog and
     ''' returns False when the dialog does not report success.
     ''' </summary>
-    Public Function CheckAndDownloadLatestTemplate_XSLT(ByVal intGivenFilePath As String) As Boolean
+    Public Function CheckAndDownloadLatestTemplate_XSLT(ByVal strGivenFilePath As String) As Boolean
         Try
-            If File.Exists(intGivenFilePath) = False Then
-                MessageBox.Show("XSLT template file is missing, " & vbCrLf & intGivenFilePath & vbCrLf & g_objPublic.EPI_PRODUCTNAME & " will download it.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If File.Exists(strGivenFilePath) = False Then
+                MessageBox.Show("XSLT template file is missing, " & vbCrLf & strGivenFilePath & vbCrLf & g_objPublic.EPI_PRODUCTNAME & " will download it.", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Dim frmDownloader As New EltaTix.frmDownload
                 Dim objDownloadItem As New EltaTix.clsDownloadItem
-                objDownloadItem.SetValuesByLocalPath(intGivenFilePath, "")
+                objDownloadItem.SetValuesByLocalPath(strGivenFilePath, "")
                 frmDownloader.UserSelectedDownloadItem = objDownloadItem
                 frmDownloader.StatusMessage = "XSLT template file is missing, please download it from our web site."
                 frmDownloader.UserURL = gObviroConst.WebUrl_ObviroWebSite
