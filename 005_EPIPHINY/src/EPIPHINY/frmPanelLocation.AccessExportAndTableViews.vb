@@ -167,7 +167,7 @@ Partial Public Class frmPanelLocation
                     ' working database. Any other choice keeps the group's own Access file as the
                     ' source.
                     If frmOption.UserOptionIndex = 2 Then
-                        If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                        If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                             strDataSetPath = modSystem.MyProject.ProjectCurrentSelectedDB.ToString
                         Else
                             ' For a non-Access working database, the path becomes a connection
@@ -183,7 +183,7 @@ Partial Public Class frmPanelLocation
             Else
                 'this database doesn't exist anymore
                 strDataSetPath = modSystem.MyProject.ProjectCurrentSelectedDB.ToString
-                bCurrentWorkingOnDatabase = (modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0)
+                bCurrentWorkingOnDatabase = (modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB)
             End If
 
             'Generating the list of field name as ValidValueList object
@@ -198,7 +198,7 @@ Partial Public Class frmPanelLocation
 
             ' When the project database type index is 0, the Access route is always taken, even if
             ' the flag was cleared above.
-            If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0 OrElse bCurrentWorkingOnDatabase Then
+            If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB OrElse bCurrentWorkingOnDatabase Then
                 Me.OpenGroupWithSelectedTableInAccess(strDataSetPath, strGivenTableName, strGivenPrimaryFieldName, aFieldList)
             Else
                 Me.OpenGroupWithSelectedTableGeneral(modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex, strDataSetPath, strGivenTableName, strGivenPrimaryFieldName, aFieldList)

@@ -37,7 +37,7 @@ Partial Public Class frmPanelLocation
                 ' Index 0 uses the Access database path, 1 the SQL Server connection and 2 the
                 ' MySQL connection. For any other index nothing is rebuilt and the function still
                 ' returns True.
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
 
                     'access
                     If AutoCreateLocationGroupFromTDataInAccess(MyProject.ProjectCurrentSelectedDB, _
@@ -45,14 +45,14 @@ Partial Public Class frmPanelLocation
                         Return False
                     End If
 
-                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = 1 Then
+                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.SqlServerDB Then
 
                     If AutoCreateLocationGroupFromTDataInSql(MyProject.ProjectCurrentSelectedSqlDB, _
                                    False, MyProject.MetaLocationTemplate) = False Then
                         Return False
                     End If
 
-                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = 2 Then
+                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.MySqlDB Then
 
                     If AutoCreateLocationGroupFromTDataInMySQL(MyProject.ProjectCurrentSelectedSqlDB, _
                                                        False, MyProject.MetaLocationTemplate) = False Then
@@ -117,7 +117,7 @@ Partial Public Class frmPanelLocation
             ' Indexes 1 and 2 are the SQL connections, so the default path is the database name.
             ' For Access it is the file path. This value is written into group files unless the
             ' user picks another path.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strTentativeDatasetPath = MyProject.ProjectCurrentSelectedSqlDB.DatabaseName
             Else
                 strTentativeDatasetPath = MyProject.ProjectCurrentSelectedDB

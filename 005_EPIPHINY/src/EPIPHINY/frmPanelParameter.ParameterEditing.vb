@@ -401,13 +401,13 @@ Partial Public Class frmPanelParameter
             If blnUserRequestRefreshInfoReadFromDB Then
                 ' Indexes 0, 1 and 2 choose the Access, Sql and MySQL builders; any other index
                 ' falls through and returns True without rebuilding.
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                     ' Access reads ProjectCurrentSelectedDB, while both server types read
                     ' ProjectCurrentSelectedSqlDB.
                     Return AutoCreateParameterGroupFromTDataInAccess(MyProject.ProjectCurrentSelectedDB, True, MyProject.MetaParameterTemplate)
-                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = 1 Then
+                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.SqlServerDB Then
                     Return AutoCreateParameterGroupFromTDataInSql(MyProject.ProjectCurrentSelectedSqlDB, True, MyProject.MetaParameterTemplate)
-                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = 2 Then
+                ElseIf MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.MySqlDB Then
                     Return AutoCreateParameterGroupFromTDataInMySQL(MyProject.ProjectCurrentSelectedSqlDB, True, MyProject.MetaParameterTemplate)
                 End If
             Else

@@ -310,17 +310,17 @@ Partial Public Class frmProjectPanelGeneral
 
             ' Type 0 is an Access file, and its connection string is built from the file path.
             ' Types 1 and above take the stored connection string of the current SQL connection.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strOldConnStr = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strOldConnStr = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
 
             ' While an Access file is current, every SQL connection is cleared of UseAsCurrent and
             ' the connection list is saved again.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 AndAlso aExistingSqlConnectionMeta.Count > 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB AndAlso aExistingSqlConnectionMeta.Count > 0 Then
                 For nArrayIndex = 0 To aExistingSqlConnectionMeta.Count - 1
                     aExistingSqlConnectionMeta(nArrayIndex).UseAsCurrent = False
                 Next
@@ -337,11 +337,11 @@ Partial Public Class frmProjectPanelGeneral
                     If aExistingDatasetMeta(nArrayIndex).DatasetAsDefault Then
                         If nArrayIndex = aExistingDatasetMeta.Count - 1 Then
                             aExistingDatasetMeta(nArrayIndex - 1).DatasetAsDefault = True
-                            MyProject.ProjectCurrentSelectedDBTypeIndex = 0
+                            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB
                             MyProject.ProjectCurrentSelectedDB = aExistingDatasetMeta(nArrayIndex - 1).DatasetPath.ToString
                         Else
                             aExistingDatasetMeta(nArrayIndex + 1).DatasetAsDefault = True
-                            MyProject.ProjectCurrentSelectedDBTypeIndex = 0
+                            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB
                             MyProject.ProjectCurrentSelectedDB = aExistingDatasetMeta(nArrayIndex + 1).DatasetPath.ToString
                         End If
 
@@ -399,12 +399,12 @@ Partial Public Class frmProjectPanelGeneral
                 strOldConnStr = ""
                 nOldDBIdx = MyProject.ProjectCurrentSelectedDBTypeIndex
 
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                     g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                     strOldConnStr = g_objConnString.ConnectionString
                 End If
 
-                If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                     strOldConnStr = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
                 End If
 
@@ -434,7 +434,7 @@ Partial Public Class frmProjectPanelGeneral
                 ' The project is saved before the data is loaded and the change is signalled, so
                 ' later steps see the new current database.
                 MyProject.ProjectCurrentSelectedDB = strSelectedFullPath
-                MyProject.ProjectCurrentSelectedDBTypeIndex = 0
+                MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB
                 MyProject.SaveEpiphinyProjectTemplate()
                 ExamDatasetAndLoadupData(True, True, True, True, GlobalCurrentDataTable, Me)
                 SendSignal_WhenCurrentDBChanged()

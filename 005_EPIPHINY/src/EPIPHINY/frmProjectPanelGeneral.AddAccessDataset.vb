@@ -135,7 +135,7 @@ Partial Public Class frmProjectPanelGeneral
 
             ' Type index 0 is what GetNewAccessDatasetIn records for Access, so when an Access
             ' dataset is already current the SQL connection list is left untouched.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then blnNeedToRefreshSqlDB = False
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then blnNeedToRefreshSqlDB = False
 
 
             ' The copy, not the source, is registered as the dataset. The log and the GEMS import
@@ -217,7 +217,7 @@ Partial Public Class frmProjectPanelGeneral
 
             ' Type index 0 is what GetNewAccessDatasetIn records for Access, so when an Access
             ' dataset is already current the SQL connection list is left untouched.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then blnNeedToRefreshSqlDB = False
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then blnNeedToRefreshSqlDB = False
 
 
             ' Linking registers the file where it is, with no copy, so the dataset depends on the
@@ -362,7 +362,7 @@ Partial Public Class frmProjectPanelGeneral
             ' Set only after the tree is repopulated, and before the project template is saved, so
             ' the saved template records the new dataset as current with type index 0.
             MyProject.ProjectCurrentSelectedDB = strGivenNewDBFilePath
-            MyProject.ProjectCurrentSelectedDBTypeIndex = 0
+            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB
 
             MyProject.SaveEpiphinyProjectTemplate()
 

@@ -482,12 +482,12 @@ Partial Public Class frmProjectPanelGeneral
 
             ' Index 0 means an Access file and 1 or above means SQL Server. Reading the Access
             ' connection string also sets the global connection object's file path.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 'Set connection to access database
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strOldPath = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strOldPath = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
 
@@ -537,7 +537,7 @@ Partial Public Class frmProjectPanelGeneral
             ' "Sales@SRV01".
             MyProject.ProjectCurrentSelectedDB = Me.objSelectedSql.DatabaseName & "@" & objSelectedSql.ServerName
             ' Type 1 matches the ConnectionTypeIndex required when searching above.
-            MyProject.ProjectCurrentSelectedDBTypeIndex = 1
+            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.SqlServerDB
             MyProject.ProjectCurrentSelectedSqlDB = objSelectedSql
             ' The project is saved before data is loaded and signals are sent.
             MyProject.SaveEpiphinyProjectTemplate()

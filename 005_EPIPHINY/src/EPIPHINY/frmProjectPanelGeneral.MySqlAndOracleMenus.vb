@@ -47,12 +47,12 @@ Partial Public Class frmProjectPanelGeneral
             iDeselectedDatabaseTypeIndex = MyProject.ProjectCurrentSelectedDBTypeIndex
 
             'Get the de-selected db information so that we can clean them out
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 'Get Access connection string
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strConnStringForDeselectedDatabase = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 'Get SQL Server connection string
                 strConnStringForDeselectedDatabase = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
@@ -123,7 +123,7 @@ Partial Public Class frmProjectPanelGeneral
             ' 2 is the MySQL type index used in the match above. ProjectCurrentSelectedDB reads
             ' like "sales@db01" for database sales on server db01. These three fields are set
             ' before the project template is saved and the data reloaded.
-            MyProject.ProjectCurrentSelectedDBTypeIndex = 2
+            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.MySqlDB
             MyProject.ProjectCurrentSelectedSqlDB = objSelectedSql
             'Save template
             MyProject.SaveEpiphinyProjectTemplate()
@@ -406,12 +406,12 @@ Partial Public Class frmProjectPanelGeneral
             iDeselectedDatabaseTypeIndex = MyProject.ProjectCurrentSelectedDBTypeIndex
 
             'Get the de-selected db information so that we can clean them out
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 'Get Access connection string
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strConnStringForDeselectedDatabase = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 'Get SQL Server connection string
                 strConnStringForDeselectedDatabase = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
@@ -512,12 +512,12 @@ Partial Public Class frmProjectPanelGeneral
             iDeselectedDatabaseTypeIndex = MyProject.ProjectCurrentSelectedDBTypeIndex
 
             'Get the de-selected db information so that we can clean them out
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 'Get Access connection string
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strConnStringForDeselectedDatabase = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 'Get SQL Server connection string
                 strConnStringForDeselectedDatabase = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
@@ -580,7 +580,7 @@ Partial Public Class frmProjectPanelGeneral
 
             MyProject.ProjectCurrentSelectedDB = objSelectedSql.DatabaseName & "@" & objSelectedSql.ServerName
             ' 3 is the Oracle type index matched above.
-            MyProject.ProjectCurrentSelectedDBTypeIndex = 3
+            MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.OracleDB
             MyProject.ProjectCurrentSelectedSqlDB = objSelectedSql
             'Save template
             MyProject.SaveEpiphinyProjectTemplate()

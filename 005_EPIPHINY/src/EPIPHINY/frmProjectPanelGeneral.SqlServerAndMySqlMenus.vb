@@ -16,11 +16,11 @@ Partial Public Class frmProjectPanelGeneral
             Dim iCurrentDBTypeIndex As Integer = MyProject.ProjectCurrentSelectedDBTypeIndex
             ' Type index 0 is resolved through g_objConnString from the stored path. Any index of
             ' 1 or more uses the current SQL connection's string.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strCurrentDBPathOrName = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strCurrentDBPathOrName = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
 
@@ -313,11 +313,11 @@ Partial Public Class frmProjectPanelGeneral
             ' Record which database is current before anything changes, for
             ' CheckAndCleanDeSelectedDatabase at the end.
             Dim iCurrentDBTypeIndex As Integer = MyProject.ProjectCurrentSelectedDBTypeIndex
-            If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
                 strCurrentDBPathOrName = g_objConnString.ConnectionString
             End If
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strCurrentDBPathOrName = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             End If
 

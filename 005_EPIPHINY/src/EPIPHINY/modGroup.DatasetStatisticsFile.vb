@@ -137,24 +137,24 @@ Partial Module modGroup
     Public Function ReadAllDatasetStatistics(ByVal intGivenDbTypeIndex As Integer, ByVal strGivenTemplateFilePath As String, ByRef objReturnStat As clsResultStatistics) As Boolean
         Try
             If Not IO.File.Exists(strGivenTemplateFilePath) Then
-                If intGivenDbTypeIndex = 0 Then
+                If intGivenDbTypeIndex = meDatabaseType.AccessDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_Access(MyProject.ProjectCurrentSelectedDB, True, False, objReturnStat) Then
                         Return False
                     End If
                     ' objReturnStat already holds the collected values, so the result of the save
                     ' is returned and the new file is not read back.
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 1 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.SqlServerDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_SQL(MyProject.ProjectCurrentSelectedSqlDB, True, False, objReturnStat) Then
                         Return False
                     End If
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 2 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.MySqlDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_MySQL(MyProject.ProjectCurrentSelectedSqlDB, True, False, objReturnStat) Then
                         Return False
                     End If
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 3 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_Oracle(MyProject.ProjectCurrentSelectedSqlDB, True, False, objReturnStat) Then
                         Return False
                     End If
@@ -314,22 +314,22 @@ Partial Module modGroup
                                                ByRef objReturnStat As clsResultStatistics) As Boolean
         Try
             If Not IO.File.Exists(strGivenTemplateFilePath) Then
-                If intGivenDbTypeIndex = 0 Then
+                If intGivenDbTypeIndex = meDatabaseType.AccessDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_Access(MyProject.ProjectCurrentSelectedDB, False, True, objReturnStat) Then
                         Return False
                     End If
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 1 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.SqlServerDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_SQL(MyProject.ProjectCurrentSelectedSqlDB, False, True, objReturnStat) Then
                         Return False
                     End If
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 2 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.MySqlDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_MySQL(MyProject.ProjectCurrentSelectedSqlDB, False, True, objReturnStat) Then
                         Return False
                     End If
                     Return SaveDatasetStatistics(objReturnStat, False, strGivenTemplateFilePath)
-                ElseIf intGivenDbTypeIndex = 3 Then
+                ElseIf intGivenDbTypeIndex = meDatabaseType.OracleDB Then
                     If Not CollectDatasetStatisticsAndFieldVVLs_Oracle(MyProject.ProjectCurrentSelectedSqlDB, False, True, objReturnStat) Then
                         Return False
                     End If

@@ -197,7 +197,7 @@ Partial Module modGroup
 
             Dim strNameWithNoFileExtension As String = ""
 
-            If intGivenDbTypeIndex = 0 Then
+            If intGivenDbTypeIndex = meDatabaseType.AccessDB Then
                 If Not System.IO.File.Exists(strGivenDBPath) Then
                     MessageBox.Show("Access database path is invalid: " & vbCrLf & strGivenDBPath, g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Return False
@@ -216,7 +216,7 @@ Partial Module modGroup
 
                     Return True
                 End If
-            ElseIf intGivenDbTypeIndex >= 1 Then
+            ElseIf intGivenDbTypeIndex >= meDatabaseType.SqlServerDB Then
                 ' Text before the first "@" is the symbol name, so "Mon@Server" gives "Mon".
                 ' Without an "@", InStr returns 0 and Mid$ gets a length of -1, which throws; the
                 ' catch then shows a message and returns False.
@@ -267,19 +267,19 @@ Partial Module modGroup
                     ' intGivenDbTypeIndex. Its result is returned at once, so a newly created
                     ' group is never registered below. Any other index falls through to reading
                     ' the meta file.
-                    If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                    If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                         Return AutoCreateParameterGroupFromTDataInAccess(modSystem.MyProject.ProjectCurrentSelectedDB, True, modSystem.MyProject.MetaParameterTemplate)
-                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 1 Then
+                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.SqlServerDB Then
                         Return AutoCreateParameterGroupFromTDataInSql(modSystem.MyProject.ProjectCurrentSelectedSqlDB, True, modSystem.MyProject.MetaParameterTemplate)
-                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 2 Then
+                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.MySqlDB Then
                         Return AutoCreateParameterGroupFromTDataInMySQL(modSystem.MyProject.ProjectCurrentSelectedSqlDB, True, modSystem.MyProject.MetaParameterTemplate)
                     End If
                 Else
-                    If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                    If modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                         Return AutoCreateLocationGroupFromTDataInAccess(modSystem.MyProject.ProjectCurrentSelectedDB, False, modSystem.MyProject.MetaLocationTemplate)
-                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 1 Then
+                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.SqlServerDB Then
                         Return AutoCreateLocationGroupFromTDataInSql(modSystem.MyProject.ProjectCurrentSelectedSqlDB, False, modSystem.MyProject.MetaLocationTemplate)
-                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = 2 Then
+                    ElseIf modSystem.MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.MySqlDB Then
                         Return AutoCreateLocationGroupFromTDataInMySQL(modSystem.MyProject.ProjectCurrentSelectedSqlDB, False, modSystem.MyProject.MetaLocationTemplate)
                     End If
                 End If
