@@ -68,7 +68,7 @@ Partial Class frmPanelLocation
             ' match the export silently does nothing.
             For i = 0 To Me.aGroupListMeta.Count - 1
                 If Me.aGroupListMeta(i).GroupListName.ToLower = strShapeGroup.ToLower Then
-                    If Me.aGroupListMeta(i).GroupListPath.ToLower = CStr(strSelectedNodeTag).ToLower Then
+                    If Me.aGroupListMeta(i).GroupListPath.ToLower = strSelectedNodeTag.ToLower Then
                         locationGroupIndex = i
                         Exit For
                     End If
@@ -200,7 +200,7 @@ Partial Class frmPanelLocation
             locationGroupIndex = -1
             For i = 0 To Me.aGroupListMeta.Count - 1
                 If Me.aGroupListMeta(i).GroupListName.ToLower = strShapeGroup.ToLower Then
-                    If Me.aGroupListMeta(i).GroupListPath.ToLower = CStr(strSelectedNodeTag).ToLower Then
+                    If Me.aGroupListMeta(i).GroupListPath.ToLower = strSelectedNodeTag.ToLower Then
                         locationGroupIndex = i
                         Exit For
                     End If

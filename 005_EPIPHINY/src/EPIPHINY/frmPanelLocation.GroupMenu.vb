@@ -62,7 +62,7 @@ Partial Public Class frmPanelLocation
                 strFolder = System.IO.Path.GetDirectoryName(strPath)
                 mnuFullPath = New MenuItem(strPath)
                 mnuFolder = New MenuItem(strFolder)
-                cmnuShowPath.Text = CStr(treShowAll.SelectedNode.Text & " Path")
+                cmnuShowPath.Text = treShowAll.SelectedNode.Text & " Path"
                 cmnuShowPath.MenuItems.Clear()
                 cmnuShowPath.MenuItems.Add(mnuFullPath)
                 cmnuShowPath.MenuItems.Add(mnuFolder)
