@@ -388,10 +388,10 @@ Partial Public Class frmPanelParameter
             ' case-insensitively. A Tag of Nothing makes ToLower throw, which is shown by the
             ' handler below.
             Select Case CType(lnkAddNewParameter.Tag, String).ToLower
-                Case CType("Create a new parameter", String).ToLower
+                Case "Create a new parameter".ToLower
                     Dim frmNewQueryCal As New frmQueryCalculation
                     frmNewQueryCal.ShowDialog()
-                Case CType("Open Group Editor", String).ToLower
+                Case "Open Group Editor".ToLower
                     ' With no groups in the tree there is nothing to edit, so only a message is
                     ' posted.
                     If treShowAll.Nodes(0).GetNodeCount(False) = 0 Then
