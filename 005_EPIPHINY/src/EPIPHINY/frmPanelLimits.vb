@@ -811,7 +811,7 @@ Public Class frmPanelLimits
             aNewParameterGroup.GroupListName = System.IO.Path.GetFileNameWithoutExtension(strSavePath)
             aNewParameterGroup.GroupListPath = strSavePath
             aNewParameterGroup.DataSetPath = MyProject.ProjectCurrentSelectedDB
-            aNewParameterGroup.GroupDescription = "Based on Limits file: " & CType(strFilePath, String)
+            aNewParameterGroup.GroupDescription = "Based on Limits file: " & strFilePath
             aNewParameterGroup.CreatedBy = g_objEpiphinyConfig.DefaultUserName
             aNewParameterGroup.LastModifiedBy = g_objEpiphinyConfig.DefaultUserName
             aNewParameterGroup.CreatedOn = Now()
