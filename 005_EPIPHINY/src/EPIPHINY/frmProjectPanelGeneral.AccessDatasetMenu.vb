@@ -86,7 +86,7 @@ Partial Public Class frmProjectPanelGeneral
                         ' The table browser is opened only for viewing, so leaving it does not
                         ' require a table to be picked.
                         frm.NeedPickTableWhenLeave = False
-                        frm.ConnectionTypeIndex = 1
+                        frm.ConnectionTypeIndex = meDatabaseType.SqlServerDB
                         frm.ShowDialog()
                     End If
 
@@ -122,7 +122,7 @@ Partial Public Class frmProjectPanelGeneral
                         frm = New frmOpenSQLAndSelectTable
                         frm.SQLConnection = strTestConnection
                         frm.NeedPickTableWhenLeave = False
-                        frm.ConnectionTypeIndex = 2
+                        frm.ConnectionTypeIndex = meDatabaseType.MySqlDB
                         frm.ShowDialog()
                     End If
 
@@ -159,7 +159,7 @@ Partial Public Class frmProjectPanelGeneral
                         frm = New frmOpenSQLAndSelectTable
                         frm.SQLConnection = strTestConnection
                         frm.NeedPickTableWhenLeave = False
-                        frm.ConnectionTypeIndex = 3
+                        frm.ConnectionTypeIndex = meDatabaseType.OracleDB
                         frm.ShowDialog()
                     End If
 

@@ -198,7 +198,7 @@ Partial Public Class frmProjectPanelGeneral
             Dim WiToolShedDialog As New ValiTest.frmOpenSQLAndSelectTable
             WiToolShedDialog.SQLConnection = strSqlConnStringTest
             WiToolShedDialog.NeedPickTableWhenLeave = False
-            WiToolShedDialog.ConnectionTypeIndex = 3 'ValiTest.frmOpenSQLAndSelectTable.eConnectionType.Oracle 
+            WiToolShedDialog.ConnectionTypeIndex = meDatabaseType.OracleDB
             WiToolShedDialog.ShowDialog()
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
