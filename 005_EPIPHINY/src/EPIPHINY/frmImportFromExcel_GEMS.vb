@@ -59,7 +59,7 @@ Public Class frmImportFromExcel_GEMS
     Private Function CheckExcelTemplatesFormats_GEMS(ByVal strGivenFilePath As String) As Boolean
 
         ' Only database type indexes 0 and 1 pass this check.
-        If MyProject.ProjectCurrentSelectedDBTypeIndex > 1 Then
+        If MyProject.ProjectCurrentSelectedDBTypeIndex > meDatabaseType.SqlServerDB Then
             MessageBox.Show("The current working on database is supposed to be a GEMS database in Access format.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
@@ -192,7 +192,7 @@ Public Class frmImportFromExcel_GEMS
                 .InputDataTableName = gTDATA
                 .KeeptDataExtraFields = False 'optional for now
                 'the caller needs to assume the responsibility to setup the Db type correctly.
-                If MyProject.ProjectCurrentSelectedDBTypeIndex > 0 Then InitializeEpiDatasetByEpiProject(.SelectedDataset, MyProject)
+                If MyProject.ProjectCurrentSelectedDBTypeIndex > meDatabaseType.AccessDB Then InitializeEpiDatasetByEpiProject(.SelectedDataset, MyProject)
                 .OutSideCallToInitializeAll("")
                 .Show()
             End With

@@ -84,7 +84,7 @@ Public Class frmModuleMain
                 Dim form As New frmGenericDataChecker
                 ' Database type index 0 passes the database path. Any other type passes the
                 ' prepared dataset instead.
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                     form.CurrentWorkingOnDatabasePath = MyProject.ProjectCurrentSelectedDB
                 Else
                     form.SelectedDataset = epidataset
@@ -96,7 +96,7 @@ Public Class frmModuleMain
                 Exit Sub
             ElseIf cboDataQA.SelectedIndex = 5 Then
                 Dim form As New frmGenericDataChecker
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                     form.CurrentWorkingOnDatabasePath = MyProject.ProjectCurrentSelectedDB
                 Else
                     form.SelectedDataset = epidataset
@@ -108,7 +108,7 @@ Public Class frmModuleMain
                 Exit Sub
             ElseIf cboDataQA.SelectedIndex = 6 Then
                 Dim form As New frmGenericDataChecker
-                If MyProject.ProjectCurrentSelectedDBTypeIndex = 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex = meDatabaseType.AccessDB Then
                     form.CurrentWorkingOnDatabasePath = MyProject.ProjectCurrentSelectedDB
                 Else
                     form.SelectedDataset = epidataset

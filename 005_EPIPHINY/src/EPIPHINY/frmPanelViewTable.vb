@@ -60,7 +60,7 @@ Public Class frmPanelViewTable
     ''' </summary>
     Private Sub InitializeDBconnection(ByRef strReturnCnn As String)
         Try
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then
                 strReturnCnn = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString
             Else
                 g_objConnString.ConnectionFilePath = MyProject.ProjectCurrentSelectedDB
@@ -119,7 +119,7 @@ Public Class frmPanelViewTable
 
             ' On this branch the clicked name is not passed; the dialog receives only the
             ' connection and type index.
-            If MyProject.ProjectCurrentSelectedDBTypeIndex >= 1 Then ' if in SQL serve database
+            If MyProject.ProjectCurrentSelectedDBTypeIndex >= meDatabaseType.SqlServerDB Then ' if in SQL serve database
                 ' http://www.codeproject.com/Articles/9773/Disconnected-Data-Access-Using-C-and-NET
                 Dim f1 As New frmOpenSQLAndSelectTable
                 f1.SQLConnection = MyProject.ProjectCurrentSelectedSqlDB.ConnectionString

@@ -96,7 +96,7 @@ Public Class frmReportMain
                     Exit Sub
 
                 End If
-                If MyProject.ProjectCurrentSelectedDBTypeIndex <> 0 Then
+                If MyProject.ProjectCurrentSelectedDBTypeIndex <> meDatabaseType.AccessDB Then
                     MessageBox.Show("This feature is only available on an Access database currently.", g_objPublic.EPI_PRODUCTNAME, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
