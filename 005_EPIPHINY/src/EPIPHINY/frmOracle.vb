@@ -85,7 +85,7 @@ Public Class frmOracle
             ' form is filtered and matched by.
             SelectedSQLConnection.InitializeAll()
             SelectedSQLConnection.SystemFlag = True
-            SelectedSQLConnection.ConnectionTypeIndex = 3
+            SelectedSQLConnection.ConnectionTypeIndex = meDatabaseType.OracleDB
             SelectedSQLConnection.ServerName = Me.txtInputOracle1.Text
             SelectedSQLConnection.PortNumber = CInt(Me.txtInputOracle2.Text)
             SelectedSQLConnection.DatabaseName = Me.txtInputOracle3.Text
@@ -217,7 +217,7 @@ Public Class frmOracle
             Dim objSql As New clsConnectionSQL
 
             objSql.ConnectionName = cboQuickLink_Oracle.Text
-            objSql.ConnectionTypeIndex = 3
+            objSql.ConnectionTypeIndex = meDatabaseType.OracleDB
             objSql.ConnectionDescription = "User defined Oracle Database connection"
 
             objSql.ServerName = Me.txtInputOracle1.Text
@@ -409,7 +409,7 @@ Public Class frmOracle
         Try
 
             Dim objSqlConnection As New clsConnectionSQL
-            objSqlConnection.ConnectionTypeIndex = 3
+            objSqlConnection.ConnectionTypeIndex = meDatabaseType.OracleDB
 
             ' ReadFromInput_Oracle stops at the first empty field, so all five inputs, password
             ' included, are required.
@@ -442,7 +442,7 @@ Public Class frmOracle
                     Dim objPreViewForm As New ValiTest.frmOpenSQLAndSelectTable
                     objPreViewForm.SQLConnection = objSqlConnection.ConnectionString
                     objPreViewForm.NeedPickTableWhenLeave = False
-                    objPreViewForm.ConnectionTypeIndex = 3
+                    objPreViewForm.ConnectionTypeIndex = meDatabaseType.OracleDB
 
                     Dim objArrayListJustTable As New ArrayList
 

@@ -91,7 +91,7 @@ Public Class frmSQLServer
             ' authentication UserName and Password are not copied from the boxes.
             SelectedSQLConnection.InitializeAll()
             SelectedSQLConnection.SystemFlag = True
-            SelectedSQLConnection.ConnectionTypeIndex = 1
+            SelectedSQLConnection.ConnectionTypeIndex = meDatabaseType.SqlServerDB
             SelectedSQLConnection.NetWorkName = txtInput1.Text
             SelectedSQLConnection.ServerName = txtInput2.Text
             SelectedSQLConnection.DatabaseName = txtInput3.Text
@@ -220,7 +220,7 @@ Public Class frmSQLServer
 
             Dim objSqlConnection As New clsConnectionSQL
             objSqlConnection.ConnectionName = cboQuickLink_SQL.Text
-            objSqlConnection.ConnectionTypeIndex = 1
+            objSqlConnection.ConnectionTypeIndex = meDatabaseType.SqlServerDB
             objSqlConnection.ConnectionDescription = "User defined SQL Server connection"
 
             objSqlConnection.NetWorkName = txtInput1.Text
@@ -427,7 +427,7 @@ Public Class frmSQLServer
 
         Try
             Dim objTempSqlConnection As New clsConnectionSQL
-            objTempSqlConnection.ConnectionTypeIndex = 1
+            objTempSqlConnection.ConnectionTypeIndex = meDatabaseType.SqlServerDB
 
             If Me.ReadFromInput_SQL(objTempSqlConnection) = False Then
                 Return False
@@ -472,7 +472,7 @@ Public Class frmSQLServer
                 Dim frmOpenSQLAndSelectTableTemp As New ValiTest.frmOpenSQLAndSelectTable
                 frmOpenSQLAndSelectTableTemp.SQLConnection = objTempSqlConnection.ConnectionString
                 frmOpenSQLAndSelectTableTemp.NeedPickTableWhenLeave = False
-                frmOpenSQLAndSelectTableTemp.ConnectionTypeIndex = 1
+                frmOpenSQLAndSelectTableTemp.ConnectionTypeIndex = meDatabaseType.SqlServerDB
                 frmOpenSQLAndSelectTableTemp.ShowDialog()
                 frmOpenSQLAndSelectTableTemp.Dispose()
                 ' The preview dialog's result is not checked, so a preview that opened always
