@@ -255,18 +255,18 @@ Partial Public Class frmProjectPanelGeneral
 
         'strReturnPath is to make sure that it returns a valid path if needed.
 
-        Dim strTemplatePathDialog As System.Windows.Forms.DialogResult
+        Dim dlgResult As System.Windows.Forms.DialogResult
 
         Try
             ' Cleared first so that on No, Cancel or an error the caller gets an empty path rather
             ' than whatever it passed in.
             strReturnPath = ""
 
-            strTemplatePathDialog = MessageBox.Show("Does this database have a configuration template?", "Database", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            dlgResult = MessageBox.Show("Does this database have a configuration template?", "Database", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
             ' Answering No leaves the result at its default False, which callers treat as "no
             ' template" and not as a failure.
-            If strTemplatePathDialog = Windows.Forms.DialogResult.Yes Then
+            If dlgResult = Windows.Forms.DialogResult.Yes Then
                 Dim objOpenFileDialog As OpenFileDialog
 
                 objOpenFileDialog = Me.OpenFileDialog1
