@@ -242,7 +242,7 @@ Public Class frmModule_OldGEMS_Step1
 #End Region
 
 #Region " Private Sub PrepareTheUI"
-    Private Sub PrepareTheUI(ByVal strGivenCNN As OleDbConnection)
+    Private Sub PrepareTheUI(ByVal cnnGivenDB As OleDbConnection)
         Dim i, intNumTable As Integer
         Dim sourceTable As DataTable
         Dim strBaseName As String
@@ -250,7 +250,7 @@ Public Class frmModule_OldGEMS_Step1
         Try
 
             ' Read Table names from GEMS
-            sourceTable = strGivenCNN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, _
+            sourceTable = cnnGivenDB.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, _
                                                             New Object() {Nothing, Nothing, Nothing, "TABLE"})
             OldDBTableNames.Clear()
             For i = 0 To (sourceTable.Rows.Count - 1)
