@@ -1,4 +1,4 @@
-#Region " Importsional Namesp"
+#Region " Imports "
 Imports System.IO
 Imports System.Windows.Forms
 Imports System.Drawing
