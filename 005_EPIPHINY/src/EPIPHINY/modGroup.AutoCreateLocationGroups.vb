@@ -4,7 +4,7 @@ Imports EltaTix
 Namespace EPIPHINY
 Partial Module modGroup
 
-#Region "Columns.Common"
+#Region "Location groups from tSystem and TData, limits from GEMS"
 
 
     ''' <summary>
