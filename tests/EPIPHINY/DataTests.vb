@@ -5,7 +5,7 @@ Imports EPIPHINY
 Imports Xunit
 
 ''' <summary>
-''' Area (b) of EPIPHINY: datasets, groups, valid values, limits, sample dates, the data checker,
+''' EPIPHINY's datasets, groups, valid values, limits, sample dates, the data checker,
 ''' connections, the GEMS templates and the job list, through the program's own code on datasets
 ''' and projects made for each test from the shipped templates (behind the licence check: each test
 ''' sets the globals the start would have set). The modules are Friend, so they are reached by name.

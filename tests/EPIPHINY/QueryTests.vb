@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The query, graph and record jobs of EPIPHINY (area c), run behind the licence check: each test
+''' The query, graph and record jobs of EPIPHINY, run behind the licence check: each test
 ''' sets the globals the start would have set (the project and its dataset) and drives the forms the
 ''' query window opens. The dataset is an "Access file" (a SQLite file read through the OleDb
 ''' stand-in) made here: two parameters at two locations, with two results on one date.

@@ -4,7 +4,7 @@ Imports EPIPHINY
 Imports Xunit
 
 ''' <summary>
-''' Area (a) of EPIPHINY: start, project, main window. The start stops at the licence machinery on
+''' EPIPHINY's start, project and main window. The start stops at the licence machinery on
 ''' this machine (see README), so each test begins behind it: it sets what the start would have set
 ''' (program folder with the shipped Templates, configuration) and works on a project made from the
 ''' templates.
