@@ -18,15 +18,15 @@ Public Class DataTests
     Private Shared Function NewProject() As clsEpiphinyProject
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "epi-b-" & Guid.NewGuid().ToString("N").Substring(0, 10))
         My.Computer.FileSystem.CopyDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Templates"), Path.Combine(strFolder, "Templates"))
-        SetG("modSystem", "g_strApplPath", strFolder)
-        M("modTableStructure", "InitializeReservedFields_tData")
+        SetGlobal("modSystem", "g_strApplPath", strFolder)
+        CallModule("modTableStructure", "InitializeReservedFields_tData")
         Dim objProject As New clsEpiphinyProject
         objProject.ProjectName = "Site"
         objProject.DirectoryOfProjectRoot = strFolder
         objProject.InitilizeDefaultDirectoryAndTemplateNames()
         objProject.CreatDirectoryStructure()
         File.WriteAllBytes(objProject.ProjectCurrentSelectedDB, New Byte() {})
-        SetG("modSystem", "MyProject", objProject)
+        SetGlobal("modSystem", "MyProject", objProject)
         Return objProject
     End Function
 
@@ -46,8 +46,8 @@ Public Class DataTests
     Private Shared Function NewDataset(ByVal ParamArray aRows()() As String) As String
         Dim strDB As String = NewProject().ProjectCurrentSelectedDB
         File.Delete(strDB)
-        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", strDB)))
-        Assert.True(CBool(M("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", strDB)))
+        Assert.True(CBool(CallModule("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
         For Each aRow() As String In aRows
             Exec(strDB, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES ('2020-01-01 00:00:00', @p0, @p1, @p2)", aRow)
         Next
@@ -133,10 +133,10 @@ Public Class DataTests
 #Region "Datasets"
     <Fact>
     Public Sub SharedEnumsIndexTheReservedFieldsTheCodeMeans()
-        M("modTableStructure", "InitializeReservedFields_tData")
-        M("modTableStructure", "InitializeReservedFields_tLocation")
-        Dim aData() As String = CType(G("modTableStructure", "astrReservedField_tData"), String())
-        Dim aLocation() As String = CType(G("modTableStructure", "astrReservedField_tblLocation"), String())
+        CallModule("modTableStructure", "InitializeReservedFields_tData")
+        CallModule("modTableStructure", "InitializeReservedFields_tLocation")
+        Dim aData() As String = CType(GetGlobal("modTableStructure", "astrReservedField_tData"), String())
+        Dim aLocation() As String = CType(GetGlobal("modTableStructure", "astrReservedField_tblLocation"), String())
         Assert.Equal("SampleDate", aData(tData.TIME))
         Assert.Equal("SampleLocation", aData(tData.eiSITE_ID))
         Assert.Equal("Parameter", aData(TDATA_fields.SubstanceName))
@@ -151,10 +151,10 @@ Public Class DataTests
     <Fact>
     Public Sub NormalisingAnAccessDatasetCopiesTheTablesFromDemoMdb()
         Dim strDB As String = NewProject().ProjectCurrentSelectedDB
-        Assert.True(CBool(M("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
-        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, "tData")))
-        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, G("modGroup", "gTLOCATION_Dynamic"))))
-        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strDB, G("modGroup", "gTPARAMETER_Dynamic"))))
+        Assert.True(CBool(CallModule("modGroup", "CheckEpiphinyTableFormat_Access", strDB)))
+        Assert.True(CBool(CallModule("modGeneralDatabase", "TableExistsInAccess", strDB, "tData")))
+        Assert.True(CBool(CallModule("modGeneralDatabase", "TableExistsInAccess", strDB, GetGlobal("modGroup", "gTLOCATION_Dynamic"))))
+        Assert.True(CBool(CallModule("modGeneralDatabase", "TableExistsInAccess", strDB, GetGlobal("modGroup", "gTPARAMETER_Dynamic"))))
         Exec(strDB, "INSERT INTO tData (SampleLocation) VALUES ('MW-1')")
         Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tData WHERE systemFlag IS NULL")))
     End Sub
@@ -189,7 +189,7 @@ Public Class DataTests
     <Fact>
     Public Sub JobListAddsALocationWithItsAliases()
         Dim strLocations As String = Path.Combine(NewProject().DirectoryOfMetaLocation, "Wells.xml")
-        Assert.True(CBool(M("modGroup", "SaveLocationGroupSingle", New ArrayList From {New EltaTix.clsLocation("MW-1")}, True, strLocations, New EltaTix.clsGeneralGroup, False)))
+        Assert.True(CBool(CallModule("modGroup", "SaveLocationGroupSingle", New ArrayList From {New EltaTix.clsLocation("MW-1")}, True, strLocations, New EltaTix.clsGeneralGroup, False)))
         Dim objInsert As New clsTaskList
         objInsert.TaskIndex = 10
         objInsert.NeededFilePath = strLocations
@@ -197,7 +197,7 @@ Public Class DataTests
         objInsert.NeededLocation.AddAliasLocationName("Well 2")
         Assert.True(New frmJobList().RunJob(objInsert, ""))
         Dim aRead() As Object = {strLocations, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
         Assert.Equal({"Well 2"}, CType(CType(aRead(1), ArrayList)(1), EltaTix.clsLocation).AltNames)
     End Sub
 
@@ -205,11 +205,11 @@ Public Class DataTests
     Public Sub AllGroupPathOfAnAccessDatasetSitsBesideIt()
         Dim strDB As String = NewProject().ProjectCurrentSelectedDB
         Dim aArgs() As Object = {strDB, DatabaseType.Access, True, "", ""}
-        Assert.True(CBool(M("modGroup", "GetDefaultAllGroupPath", aArgs)))
+        Assert.True(CBool(CallModule("modGroup", "GetDefaultAllGroupPath", aArgs)))
         Assert.Equal("_AllParameter_Site", aArgs(4))
         Assert.EndsWith("Site_AllParameter.xml", CStr(aArgs(3)))
         aArgs = New Object() {strDB, DatabaseType.Access, False, "", ""}
-        Assert.True(CBool(M("modGroup", "GetDefaultAllGroupPath", aArgs)))
+        Assert.True(CBool(CallModule("modGroup", "GetDefaultAllGroupPath", aArgs)))
         Assert.Equal("_AllLocation_Site", aArgs(4))
     End Sub
 
@@ -220,7 +220,7 @@ Public Class DataTests
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"}, {"MW-2", "Benzene", "2"}, {"MW-2", "Lead", "3"})
         Dim aArgs() As Object = {True, False, True, True, New clsResultStatistics, New Form}
         Using objWatcher As New DialogWatcher
-            M("modGroup", "ExamDatasetAndLoadupData", aArgs)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", aArgs)
             Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
         End Using
         Dim objStat As clsResultStatistics = CType(aArgs(4), clsResultStatistics)
@@ -229,12 +229,12 @@ Public Class DataTests
         Assert.Equal(2, objStat.SiteNumbers)
 
         Dim aPath() As Object = {strDB, DatabaseType.Access, True, "", ""}
-        M("modGroup", "GetDefaultAllGroupPath", aPath)
+        CallModule("modGroup", "GetDefaultAllGroupPath", aPath)
         Dim aRead() As Object = {aPath(3), New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
         Assert.Equal(2, CType(aRead(1), ArrayList).Count)
         aPath = New Object() {strDB, DatabaseType.Access, False, "", ""}
-        M("modGroup", "GetDefaultAllGroupPath", aPath)
+        CallModule("modGroup", "GetDefaultAllGroupPath", aPath)
         Assert.True(File.Exists(CStr(aPath(3))))
     End Sub
 
@@ -242,7 +242,7 @@ Public Class DataTests
     Public Sub MannWhitneyLookupTableLoads()
         NewProject()
         Dim aArgs() As Object = {New DataTable}
-        Assert.True(CBool(M("modGroup", "Read_StatisticsMWU", aArgs)))
+        Assert.True(CBool(CallModule("modGroup", "Read_StatisticsMWU", aArgs)))
         Dim rows() As DataRow = CType(aArgs(0), DataTable).Select("N1 = '8' AND N2 = '8' AND Alpha = '0.05'")
         Assert.Equal("13", rows(0)("UCritical").ToString)
     End Sub
@@ -270,12 +270,12 @@ Public Class DataTests
             Dim objGroup As New EltaTix.clsGeneralGroup
             objGroup.GroupListName = "Solvents"
             objGroup.GroupListPath = strGroup
-            Assert.True(CBool(M("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
-            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
+            Assert.True(CBool(CallModule("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
+            Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
         End Using
 
         Dim aArgs() As Object = {strGroup, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
         Assert.Equal(3, CType(aArgs(1), ArrayList).Count)
         Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
     End Sub
@@ -288,7 +288,7 @@ Public Class DataTests
         Dim aEvents As New ArrayList
         aEvents.Add(New clsEvent("Spring", "2", #3/1/2020#, #5/31/2020#, True, "", False))
         aEvents.Add(New clsEvent("Year 2020", "3", #1/1/2020#, #12/31/2020#, False, "", True))
-        Assert.True(CBool(M("modGroup", "SaveSampleDateMeta", aEvents, True, objProject.MetaSampleDateTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "SaveSampleDateMeta", aEvents, True, objProject.MetaSampleDateTemplate)))
 
         Using frm As New frmPanelDate
             Click(frm, "frmPanelDate_Load")
@@ -318,9 +318,9 @@ Public Class DataTests
         objItem.RegulationName = "Drinking"
         objItem.ParameterName = "Benzene"
         objItem.LimitsValue = "5"
-        Assert.True(CBool(M("modGroup", "SaveLimitsGroupSingle", New ArrayList({objItem}), True, strLimits)))
+        Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupSingle", New ArrayList({objItem}), True, strLimits)))
         Dim objFile As New EltaTix.clsLimitsFile("Drinking", strLimits)
-        Assert.True(CBool(M("modGroup", "SaveLimitsGroupMeta", New ArrayList({objFile}), True, objProject.MetaLimitsTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupMeta", New ArrayList({objFile}), True, objProject.MetaLimitsTemplate)))
 
         Using frm As New frmPanelLimits
             Click(frm, "frmPanelLimits_Load")
@@ -334,8 +334,8 @@ Public Class DataTests
     <Fact>
     Public Sub GemsGeologyTemplatesAreValidValueLists()
         NewProject()
-        Dim aArgs() As Object = {CStr(G("modSystem", "g_strApplPath")) & "\Templates\Geology\Geology_Major.xml", New ArrayList, False}
-        Assert.True(CBool(M("modGroup", "OpenValidValueListTemplate", aArgs)))
+        Dim aArgs() As Object = {CStr(GetGlobal("modSystem", "g_strApplPath")) & "\Templates\Geology\Geology_Major.xml", New ArrayList, False}
+        Assert.True(CBool(CallModule("modGroup", "OpenValidValueListTemplate", aArgs)))
         Dim aList As ArrayList = CType(aArgs(1), ArrayList)
         Assert.True(aList.Count > 0)
         Assert.Equal("Major", CType(aList(0), EltaTix.clsValidValueList).FieldName)
@@ -349,7 +349,7 @@ Public Class DataTests
         Exec(strDB, "CREATE TABLE tOldLog (SiteID TEXT, [Date] DATETIME)")
         Exec(strDB, "INSERT INTO tOldLog (SiteID, [Date]) VALUES ('B-1', '2020-01-01 00:00:00')")
         Using objWatcher As New DialogWatcher
-            Assert.True(CBool(M("modGeneralDatabase", "RenameTableColumnInAccess", strDB, "tOldLog", "Date", "SampleDate", "DATE")), String.Join(" / ", objWatcher.Messages))
+            Assert.True(CBool(CallModule("modGeneralDatabase", "RenameTableColumnInAccess", strDB, "tOldLog", "Date", "SampleDate", "DATE")), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(1L, CLng(Scalar(strDB, "SELECT Count(*) FROM tOldLog WHERE SampleDate IS NOT NULL")))
         Assert.Equal(0L, CLng(Scalar(strDB, "SELECT Count(*) FROM pragma_table_info('tOldLog') WHERE name = 'Date'")))
@@ -441,7 +441,7 @@ Public Class DataTests
         objSql.DatabaseName = "Results"
         Dim aArgs() As Object = {objSql, True, False, New clsResultStatistics}
         Using objWatcher As New DialogWatcher
-            Assert.True(CBool(M("modGroup", "CollectDatasetStatisticsAndFieldVVLs_SQL", aArgs)), String.Join(" / ", objWatcher.Messages))
+            Assert.True(CBool(CallModule("modGroup", "CollectDatasetStatisticsAndFieldVVLs_SQL", aArgs)), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Equal(2, CType(aArgs(3), clsResultStatistics).DateNumbers)
     End Sub
@@ -457,7 +457,7 @@ Public Class DataTests
 
         Using frm As New frmGemsLithologyQuery, objWatcher As New DialogWatcher
             ' The main window opens the dataset first (its field configuration and "_All" groups).
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmGemsLithologyQuery_Load")
             Dim grd As DataGridView = CType(Ctl(frm, "DataGridView1"), DataGridView)
             Assert.True(grd.DataSource IsNot Nothing AndAlso objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
@@ -551,7 +551,7 @@ Public Class DataTests
     <Fact>
     Public Sub GemsWizardCopiesTheDatabaseAndImportsItsGroups()
         Dim strGems As String = NewDataset({"MW-1", "Benzene", "1"})
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strSource As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Gems.mdb")
         File.Copy(strGems, strSource)
         Exec(strSource, "INSERT INTO tSystem (Category, Data, Qualifier) VALUES ('ParameterGroups', 'VOC', 'Benzene')")
@@ -620,7 +620,7 @@ Public Class DataTests
         objMySql.DatabaseName = "epitest"
         objMySql.UserName = "epitest"
         objMySql.Password = "epitest"
-        M("modGeneralDatabase", "RunQueryGeneral", "CREATE TABLE IF NOT EXISTS tData (ID INT PRIMARY KEY, Parameter VARCHAR(255))", objMySql.ConnectionString)
+        CallModule("modGeneralDatabase", "RunQueryGeneral", "CREATE TABLE IF NOT EXISTS tData (ID INT PRIMARY KEY, Parameter VARCHAR(255))", objMySql.ConnectionString)
         Using frm As New frmMySQL, objWatcher As New DialogWatcher
             Click(frm, "frmSQLServer_Load")
             Dim aBoxes() As String = {"127.0.0.1", "3306", "epitest", "epitest", "epitest"}
@@ -808,8 +808,8 @@ Public Class DataTests
         Dim objGroup As New EltaTix.clsGeneralGroup
         objGroup.GroupListName = "Solvents"
         objGroup.GroupListPath = strGroup
-        Assert.True(CBool(M("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
-        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "SaveParameterGroupSingle", aList, True, strGroup, objGroup, False)))
+        Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "ParameterListMeta", objGroup, objProject.MetaParameterTemplate)))
         Dim frm As New frmPanelParameter
         Using New DialogWatcher
             Click(frm, "frmPanelParameter_Load")
@@ -823,7 +823,7 @@ Public Class DataTests
     <Fact>
     Public Sub ParameterGroupGoesToAccessAndComesBack()
         NewDataset()
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Lib.mdb")
         Dim strBack As String = Path.Combine(objProject.DirectoryOfMetaParameter, "FromLib.xml")
         Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
@@ -837,7 +837,7 @@ Public Class DataTests
             Assert.True(objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
         End Using
         Dim aRead() As Object = {strBack, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
         Assert.Equal(2, CType(aRead(1), ArrayList).Count)
         Assert.Contains("FromLib", File.ReadAllText(objProject.MetaParameterTemplate))
     End Sub
@@ -847,7 +847,7 @@ Public Class DataTests
     <Fact>
     Public Sub ParameterGroupIsExportedToGems()
         Dim strGems As String = NewDataset()
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
             objWatcher.Files.Enqueue(strGems)
             Click(frm, "cmnuExportToGEMS_Click")
@@ -861,7 +861,7 @@ Public Class DataTests
     <Fact>
     Public Sub GroupPanelsShownAgainKeepOneRoot()
         NewDataset()
-        PanelWithSolvents(CType(G("modSystem", "MyProject"), clsEpiphinyProject)).Dispose()
+        PanelWithSolvents(CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)).Dispose()
         Using frmData As New frmDataMain, objWatcher As New DialogWatcher
             frmData.Show()
             For Each aLink() As String In New String()() {New String() {"lnkParameter", "Parameter Groups"},
@@ -879,7 +879,7 @@ Public Class DataTests
     <Fact>
     Public Sub LocationGroupGoesToAccessShapefileAndGems()
         Dim strGems As String = NewDataset()
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
         Dim aList As New ArrayList
         For Each aPoint() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}}
@@ -891,14 +891,14 @@ Public Class DataTests
         Dim objGroup As New EltaTix.clsGeneralGroup
         objGroup.GroupListName = "Wells"
         objGroup.GroupListPath = strGroup
-        Assert.True(CBool(M("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
-        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
+        Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
         Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Loc.mdb")
         Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
 
         Using frm As New frmPanelLocation, objWatcher As New DialogWatcher
             ' The main window opens the dataset first (its field configuration and "_All" groups).
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmPanelLocation_Load")
             Dim tre As TreeView = CType(Ctl(frm, "treShowAll"), TreeView)
             tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Wells")
@@ -922,7 +922,7 @@ Public Class DataTests
     <Fact>
     Public Sub SampleLocationPropertiesPanelAddsASetAndOpensAgain()
         Dim objProject As clsEpiphinyProject = NewProject()
-        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
         Dim strSet As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
         File.WriteAllText(strSet, "<NewDataSet><FieldsDefinationAndSelection><FieldName>SiteType</FieldName><FieldValue>Well</FieldValue></FieldsDefinationAndSelection></NewDataSet>")
         For intOpen As Integer = 1 To 2
@@ -950,10 +950,10 @@ Public Class DataTests
     Public Sub ViewPanelsListTablesAndSavedQueries()
         Dim strDB As String = NewDataset({"MW-1", "Benzene", "1"})
         Dim aSave() As Object = {"SELECT * FROM tData", "qAllData", strDB, ""}
-        Assert.True(CBool(M("modGeneralDatabase", "SaveSQLAsQuerySilentlyInAccess", aSave)), CStr(aSave(3)))
+        Assert.True(CBool(CallModule("modGeneralDatabase", "SaveSQLAsQuerySilentlyInAccess", aSave)), CStr(aSave(3)))
         Using frmTables As New frmPanelViewTable, objWatcher As New DialogWatcher
             ' The Data screen's View tab opens the queries panel by its link.
-            Dim frmData As Form = CType(G("modSystem", "frmMyDataMain"), Form)
+            Dim frmData As Form = CType(GetGlobal("modSystem", "frmMyDataMain"), Form)
             frmData.Show()
             Dim lnk As LinkLabel = CType(Ctl(frmData, "lnkViewQueries"), LinkLabel)
             GetType(LinkLabel).GetMethod("OnLinkClicked", Flags).Invoke(lnk, {New LinkLabelLinkClickedEventArgs(lnk.Links(0))})
@@ -994,7 +994,7 @@ Public Class DataTests
         objImport.UIName = "Lab import"
         objImport.UITemplatePath = "lab.vat"
         Dim strImport As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Import.xml")
-        Assert.True(CBool(M("modGroup", "SaveMetaImportUICollection", New ArrayList({objImport}), True, strImport)))
+        Assert.True(CBool(CallModule("modGroup", "SaveMetaImportUICollection", New ArrayList({objImport}), True, strImport)))
         Assert.Contains("Lab import", File.ReadAllText(strImport))
         Dim objQuery As New clsMetaQueryUITemplate
         objQuery.UIType = "User"
@@ -1002,7 +1002,7 @@ Public Class DataTests
         objQuery.UITemplatePath = "q.xml"
         Dim strQuery As String = Path.Combine(objProject.DirectoryOfProjectCurrent, "Query.xml")
         Using New DialogWatcher
-            Assert.True(CBool(M("modGroup", "SaveMetaQueryUICollection", New ArrayList({objQuery}), False, strQuery)))
+            Assert.True(CBool(CallModule("modGroup", "SaveMetaQueryUICollection", New ArrayList({objQuery}), False, strQuery)))
         End Using
         Assert.Contains("Benzene trend", File.ReadAllText(strQuery))
     End Sub
@@ -1051,7 +1051,7 @@ Public Class DataTests
     <Fact>
     Public Sub GroupPropertiesEditedFromTheParameterPanelAreSaved()
         NewDataset()
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Solvents.xml")
         Using frm As frmPanelParameter = PanelWithSolvents(objProject), objWatcher As New DialogWatcher
             objWatcher.Drive("frmEditGroupProperties") =
@@ -1080,7 +1080,7 @@ Public Class DataTests
         Dim objGroup As New EltaTix.clsGeneralGroup
         objGroup.GroupListName = "Units"
         objGroup.GroupListPath = strList
-        Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
 
         Using frm As New frmPanelValidValueList, objWatcher As New DialogWatcher("Yes")
             Click(frm, "frmPanelValidValueList_Load")
@@ -1127,7 +1127,7 @@ Public Class DataTests
             Dim objGroup As New EltaTix.clsGeneralGroup
             objGroup.GroupListName = strName
             objGroup.GroupListPath = strList
-            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
+            Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, objProject.MetaValidValueListTemplate)))
         Next
         Using frm As New frmPanelValidValueList, objWatcher As New DialogWatcher
             Click(frm, "frmPanelValidValueList_Load")
@@ -1149,10 +1149,10 @@ Public Class DataTests
         For Each strSite As String In {"MW-1", "MW-2", "MW-3"}
             Exec(strDB, "INSERT INTO tWell (SiteID) VALUES (@p0)", strSite)
         Next
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Picked.xml")
         Using New DialogWatcher
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
         End Using
         Using frm As New frmGenericDataChecker, objWatcher As New DialogWatcher
             frm.CurrentWorkingOnDatabasePath = strDB
@@ -1174,7 +1174,7 @@ Public Class DataTests
             Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Files.Count = 0, String.Join(" / ", objWatcher.Messages))
         End Using
         Dim aRead() As Object = {strGroup, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadLocationGroupAndPopulateArrayList", aRead)))
         Assert.Equal(2, CType(aRead(1), ArrayList).Count)
         Assert.Contains(strGroup, File.ReadAllText(objProject.MetaLocationTemplate))
     End Sub
@@ -1195,7 +1195,7 @@ Public Class DataTests
         End Using
         Dim strCopy As String = objProject.DirectoryOfMetaDataset & "\Field.mdb"
         Assert.Equal(strCopy, objProject.ProjectCurrentSelectedDB)
-        Assert.True(CBool(M("modGeneralDatabase", "TableExistsInAccess", strCopy, "tData")))
+        Assert.True(CBool(CallModule("modGeneralDatabase", "TableExistsInAccess", strCopy, "tData")))
         Assert.Contains(strCopy, File.ReadAllText(objProject.MetaDatasetTemplate))
     End Sub
 
@@ -1209,7 +1209,7 @@ Public Class DataTests
             Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
         Next
         Using New DialogWatcher
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
         End Using
         Return strDB
     End Function
@@ -1249,7 +1249,7 @@ Public Class DataTests
     <Fact>
     Public Sub DataCheckerExportsSelectedRowsAndWholeColumnAsShapefiles()
         Dim strDB As String = WellsDataset()
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
         Dim strAll As String = Path.Combine(objProject.DirectoryOfProjectRoot, "all.shp")
         ' The selected rows, then (in a new checker) the whole column, with all the fields (also
@@ -1290,7 +1290,7 @@ Public Class DataTests
         For Each strSite As String In {"MW-1", "MW-15", "MW-2", "MW-3"}
             aGroup.Add(New EltaTix.clsValidValueList("tWell", "SiteID", strSite))
         Next
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         For Each frm As Object In New Form() {New frmGenericDataChecker, New frmGenericDataCheckerWithGroup With {.UserGroupSelectionAsVVL = aGroup}}
             Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, If(TypeOf frm Is frmGenericDataChecker, "rightclickrows.shp", "rightclickgroup.shp"))
             ' A name over 8 characters, with the .DBF of an earlier export to it still there.
@@ -1331,11 +1331,11 @@ Public Class DataTests
     <Fact>
     Public Sub NewParameterGroupIsFilledInTheEditor()
         NewDataset({"MW-1", "Lead", "4"})
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaParameter, "Metals.xml")
         Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Lib.mdb")
         Using frm As New frmPanelParameter, objWatcher As New DialogWatcher("Yes")
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmPanelParameter_Load")
             objWatcher.Files.Enqueue(strGroup)
             Click(frm, "cmnuCreateNewGroup_Click")
@@ -1362,7 +1362,7 @@ Public Class DataTests
             Assert.True(objWatcher.Drive.Count = 0 AndAlso objWatcher.Messages.Count = 2, String.Join(" / ", objWatcher.Messages))
         End Using
         Dim aRead() As Object = {strGroup, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
         Assert.Equal("Lead", CType(aRead(1), ArrayList)(0).ParameterName)
         Assert.Contains("Heavy metals", File.ReadAllText(strGroup))
         Assert.Equal(1L, CLng(Scalar(strLibrary, "SELECT Count(*) FROM tblParameter WHERE ParameterName = 'Lead'")))
@@ -1372,9 +1372,9 @@ Public Class DataTests
     <Fact>
     Public Sub MergedParameterGoesInAtTheSelectedRow()
         NewDataset({"MW-1", "Lead", "4"}, {"MW-1", "Zinc", "5"})
-        Dim strGroup As String = Path.Combine(CType(G("modSystem", "MyProject"), clsEpiphinyProject).DirectoryOfMetaParameter, "Metals.xml")
+        Dim strGroup As String = Path.Combine(CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject).DirectoryOfMetaParameter, "Metals.xml")
         Using frm As New frmPanelParameter, objWatcher As New DialogWatcher("Yes")
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmPanelParameter_Load")
             objWatcher.Files.Enqueue(strGroup)
             Click(frm, "cmnuCreateNewGroup_Click")
@@ -1396,7 +1396,7 @@ Public Class DataTests
             Click(frm, "cmnuEdit_Click")
         End Using
         Dim aRead() As Object = {strGroup, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aRead)))
         Assert.Equal(New String() {"Lead", "Zinc"}, CType(aRead(1), ArrayList).Cast(Of Object).Select(Function(p) CStr(p.ParameterName)).ToArray())
     End Sub
     ''' <summary>A location group made with "New" is filled in the group editor from the dataset's
@@ -1407,11 +1407,11 @@ Public Class DataTests
         For Each aRow() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}}
             Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES (@p0, @p1, @p2)", aRow)
         Next
-        Dim objProject As clsEpiphinyProject = CType(G("modSystem", "MyProject"), clsEpiphinyProject)
+        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "NorthWells.xml")
         Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "north.shp")
         Using frm As New frmPanelLocation, objWatcher As New DialogWatcher("Yes")
-            M("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmPanelLocation_Load")
             objWatcher.Files.Enqueue(strGroup)
             Click(frm, "cmnuLocationNew_Click")
@@ -1444,7 +1444,7 @@ Public Class DataTests
         For Each strName As String In {"Benzene", "Toluene", "Xylene", "Lead"}
             aItems.Add(New EltaTix.clsLimitsItem("Drinking", strName, "", 5.0, "Water", "ug/L", "", "", ""))
         Next
-        Assert.True(CBool(M("modGroup", "SaveLimitsGroupSingle", aItems, True, strLoaded)))
+        Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupSingle", aItems, True, strLoaded)))
         Dim strNew As String = Path.Combine(objProject.DirectoryOfMetaLimits, "Soil.xml")
         Dim actEdit As Action(Of Form) =
             Sub(f)
@@ -1528,12 +1528,12 @@ Public Class DataTests
     <Fact>
     Public Sub RegulationListStaysReadableWhenTheProjectIsMoved()
         Dim objProject As clsEpiphinyProject = NewProject()
-        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_Project", objProject.ProjectTemplatePath)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromLatestTemplate_Project", objProject.ProjectTemplatePath)))
         Assert.True(objProject.SaveEpiphinyProjectTemplate())
         ' The group lists the new-project wizard copies from the shipped templates.
-        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate)))
-        Assert.True(CBool(M("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
-        Assert.True(CBool(M("modGroup", "MakeCopyFromTemplate_LimitsMeta", objProject.MetaLimitsTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromLatestTemplate_LocationGroupMeta", objProject.MetaLocationTemplate)))
+        Assert.True(CBool(CallModule("modGroup", "MakeCopyFromTemplate_LimitsMeta", objProject.MetaLimitsTemplate)))
         Dim strMoved As String = objProject.DirectoryOfProjectCurrent & "-moved"
         Directory.Move(objProject.DirectoryOfProjectCurrent, strMoved)
         Dim objOpened As New clsEpiphinyProject
@@ -1541,7 +1541,7 @@ Public Class DataTests
         Using objWatcher As New DialogWatcher("Yes"), frm As New frmPanelLimits
             ' The user agrees to update the project to its new folder.
             Assert.True(objOpened.ReadFromEpiFile(strEpi, 0))
-            SetG("modSystem", "MyProject", objOpened)
+            SetGlobal("modSystem", "MyProject", objOpened)
             Click(frm, "frmPanelLimits_Load")
             Assert.True(objWatcher.Messages.Count = 1, String.Join(" / ", objWatcher.Messages))
         End Using
@@ -1570,7 +1570,7 @@ Public Class DataTests
             Assert.True(CBool(CallForm(frm, "MakeNewParameterGroupFromQueryResult", "Aromatics", strGroup)), String.Join(" / ", objWatcher.Messages))
         End Using
         Dim aArgs() As Object = {strGroup, New ArrayList}
-        Assert.True(CBool(M("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
+        Assert.True(CBool(CallModule("modGroup", "ReadParameterGroupAndPopulateArrayList", aArgs)))
         Assert.Equal(New String() {"Benzene", "Toluene"}, CType(aArgs(1), ArrayList).Cast(Of EltaTix.clsParameter).Select(Function(o) o.ParameterName).ToArray())
         Assert.Contains(strGroup, File.ReadAllText(objProject.MetaParameterTemplate))
     End Sub

@@ -115,7 +115,7 @@ Public Class QueryTests
         objProject.ProjectCurrentSelectedDB = strPath
         objProject.MetaUIFieldsSelectorTemplate = Path.Combine(s_strRoot, strName & "_FieldsSelector.xml")
         File.Delete(objProject.MetaUIFieldsSelectorTemplate)
-        SetG("modSystem", "MyProject", objProject)
+        SetGlobal("modSystem", "MyProject", objProject)
         Return strPath
     End Function
 
@@ -152,7 +152,7 @@ Public Class QueryTests
         ' The main window examines the dataset when it opens: fields, statistics, all-parameter and
         ' all-location groups.
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
         Dim frmResult As New EPIPHINY.frmQueryResult
         frmResult.QueryCurrent.SQL_Select = "SELECT *"
@@ -161,14 +161,14 @@ Public Class QueryTests
         frmResult.QueryCurrent.SQL_SingleFromSource = "tData"
         frmResult.Tag = "tmpQuery_T" & Guid.NewGuid().ToString("N").Substring(0, 6)
         frmResult.Text = "Query_T (Query result view as a table)"
-        frmResult.MyLocalDataTable = G("modSystem", "GlobalCurrentDataTable")
+        frmResult.MyLocalDataTable = GetGlobal("modSystem", "GlobalCurrentDataTable")
         frmResult.Show()
         Return frmResult
     End Function
 
     ''' <summary>The program folder is the test's own (it holds the shipped Templates).</summary>
     Private Shared Sub SetProgramFolder()
-        SetG("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        SetGlobal("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
     End Sub
 
     Private Shared Function NewFile(ByVal strName As String) As String
@@ -275,7 +275,7 @@ Public Class QueryTests
     Public Sub QueryWindow_SeeResultsOpensTheResultWindow()
         MakeDataset("Flow")
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
         Using objWatcher As New DialogWatcher, frmQuery As New EPIPHINY.frmQueryMainNew2
             frmQuery.Show()
@@ -314,9 +314,9 @@ Public Class QueryTests
     ''' <summary>A query window of the project's dataset, shown as the main window's Query button shows it.</summary>
     Private Shared Function OpenQueryWindow() As EPIPHINY.frmQueryMainNew2
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
-        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
         Dim frmQuery As New EPIPHINY.frmQueryMainNew2
         frmQuery.Show()
         CType(Ctl(frmQuery, "dtpStart"), DateTimePicker).Value = New Date(2020, 1, 1)
@@ -326,14 +326,14 @@ Public Class QueryTests
 
     ''' <summary>The result windows opened since the test began, closed when the test ends.</summary>
     Private Shared Function ResultWindows() As EPIPHINY.frmQueryResult()
-        Return CType(G("modSystem", "g_aFrmResult"), ArrayList).OfType(Of EPIPHINY.frmQueryResult).ToArray()
+        Return CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).OfType(Of EPIPHINY.frmQueryResult).ToArray()
     End Function
 
     Private Shared Sub CloseResultWindows()
         For Each frmResult As EPIPHINY.frmQueryResult In ResultWindows()
             frmResult.Close()
         Next
-        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
     End Sub
 
     ''' <summary>
@@ -343,7 +343,7 @@ Public Class QueryTests
     Public Sub SqlView_EditedWhereRunsIntoResultWindow()
         MakeDataset("SqlView")
         Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
-            Dim frmSql As EPIPHINY.frmQuerySqlView = G("modSystem", "frmMyQuerySqlView")
+            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
             Try
                 Click(frmQuery, "cmnuReviewSQL_Click")
                 Dim rtfWhere As RichTextBox = Ctl(frmSql, "rtfSQLwhere")
@@ -363,7 +363,7 @@ Public Class QueryTests
     Public Sub CustomizedQuery_RunQueryShowsItsRows()
         MakeDataset("Customized")
         Using objWatcher As New DialogWatcher, frmQuery As EPIPHINY.frmQueryMainNew2 = OpenQueryWindow()
-            Dim frmSql As EPIPHINY.frmQuerySqlView = G("modSystem", "frmMyQuerySqlView")
+            Dim frmSql As EPIPHINY.frmQuerySqlView = GetGlobal("modSystem", "frmMyQuerySqlView")
             Try
                 Click(frmQuery, "cmnuReviewSQL_Click")
                 objWatcher.Answers.Add("frmQueryCustomized",
@@ -450,12 +450,12 @@ Public Class QueryTests
     <Fact>
     Public Sub ResultCombine_OverlapOfTwoResults()
         MakeDataset("Combine")
-        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = Path.GetDirectoryName(NewFile("x"))
-        CType(G("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = Path.GetDirectoryName(NewFile("x"))
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
         Using objWatcher As New DialogWatcher, frmCombine As New EPIPHINY.frmResultTableControl
             Try
                 For Each strWhere As String In {"Parameter = 'Benzene'", "SampleLocation = 'MW-1'"}
-                    CType(G("modSystem", "g_aFrmResult"), ArrayList).Add(OpenResultWindow("SELECT * FROM tData WHERE " & strWhere))
+                    CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Add(OpenResultWindow("SELECT * FROM tData WHERE " & strWhere))
                 Next
                 frmCombine.Show()
                 frmCombine.RefreshResultList()
@@ -852,7 +852,7 @@ Public Class QueryTests
     Public Sub Result_QaQcHandsTheResultToValiTest()
         Dim strPath As String = MakeDataset("QaQc")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
             frmResult.QueryCurrent.SQL_Where = " WHERE Parameter = 'Lead'"
             Click(frmResult, "cmnuRunQAQC_Click")
@@ -1089,7 +1089,7 @@ Public Class QueryTests
     <Fact>
     Public Sub Export_EnviroInsiteAsksForTheMissingProgram()
         MakeDataset("ExportEI")
-        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).ExeEnviroInsite = ""
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).ExeEnviroInsite = ""
         Dim strAsked As String = ""
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData")
             objWatcher.Answers.Add("frmAddon",
@@ -1110,7 +1110,7 @@ Public Class QueryTests
     Public Sub Report_CopiesResultAndOpensRapidReport()
         MakeDataset("Report")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using objWatcher As New DialogWatcher, frmResult As EPIPHINY.frmQueryResult = OpenResultWindow("SELECT * FROM tData WHERE Parameter = 'Lead'")
             Click(frmResult, "cmnuReport_Click")
             ' RapidReport opens as a DLL (it then calls itself "OBVIRO Report Generator"); where its
@@ -1151,11 +1151,11 @@ Public Class QueryTests
     Public Sub Report_ReportWindowReportsTheQueryWindowsQuery()
         MakeDataset("ReportQuery")
         Dim strTemp As String = Path.GetDirectoryName(NewFile("x"))
-        CType(G("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
+        CType(GetGlobal("modSystem", "g_objEpiphinyConfig"), EltaTix.clsEpiphinyConfigurations).DefaultTempFolder = strTemp
         Using frmMain As New Form
-            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, G("modSystem", "GlobalCurrentDataTable"), frmMain})
+            ModuleType("modGroup").GetMethod("ExamDatasetAndLoadupData", Flags).Invoke(Nothing, {True, False, True, True, GetGlobal("modSystem", "GlobalCurrentDataTable"), frmMain})
         End Using
-        Dim frmQuery As EPIPHINY.frmQueryMainNew2 = G("modSystem", "frmMyQueryCriteria")
+        Dim frmQuery As EPIPHINY.frmQueryMainNew2 = GetGlobal("modSystem", "frmMyQueryCriteria")
         Using objWatcher As New DialogWatcher, frmReport As New EPIPHINY.frmReportMain
             Try
                 ' What the main window's Query button does (frmMain.ShowModuleWindow).

@@ -15,18 +15,18 @@ Friend Module Reach
 
     ''' <summary>Calls a module member by name (the overload with as many parameters as given);
     ''' ByRef arguments are written back into aArgs.</summary>
-    Friend Function M(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
+    Friend Function CallModule(ByVal strModule As String, ByVal strName As String, ByVal ParamArray aArgs() As Object) As Object
         For Each mi As MethodInfo In ModuleType(strModule).GetMethods(Flags)
             If mi.Name = strName AndAlso mi.GetParameters().Length = aArgs.Length Then Return mi.Invoke(Nothing, aArgs)
         Next
         Throw New MissingMethodException(strModule, strName)
     End Function
 
-    Friend Function G(ByVal strModule As String, ByVal strName As String) As Object
+    Friend Function GetGlobal(ByVal strModule As String, ByVal strName As String) As Object
         Return ModuleType(strModule).GetField(strName, Flags).GetValue(Nothing)
     End Function
 
-    Friend Sub SetG(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
+    Friend Sub SetGlobal(ByVal strModule As String, ByVal strName As String, ByVal objValue As Object)
         ModuleType(strModule).GetField(strName, Flags).SetValue(Nothing, objValue)
     End Sub
 

@@ -12,7 +12,7 @@ Imports Xunit
 <Collection("EPIPHINY")>
 Public Class StartTests
     Private Shared Function Config() As EltaTix.clsEpiphinyConfigurations
-        Return G("modSystem", "g_objEpiphinyConfig")
+        Return GetGlobal("modSystem", "g_objEpiphinyConfig")
     End Function
 
     ''' <summary>Answers every modal window (message boxes, dialogs) the code opens and keeps its text,
@@ -59,7 +59,7 @@ Public Class StartTests
     End Class
 
     Public Sub New()
-        SetG("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        SetGlobal("modSystem", "g_strApplPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
         Config().DefaultUserInterfaceTemplate = Path.Combine(NewFolder(), "MainUITemplate.xml")
         Config().DefaultConfigTemplatePath = Path.Combine(NewFolder(), "Epiphiny.xml")
     End Sub
@@ -78,7 +78,7 @@ Public Class StartTests
         objProject.DirectoryOfProjectRoot = NewFolder()
         objProject.InitilizeDefaultDirectoryAndTemplateNames()
         Assert.True(objProject.CreatDirectoryStructure())
-        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_Project", objProject.ProjectTemplatePath))
+        Assert.True(CallModule("modGroup", "MakeCopyFromLatestTemplate_Project", objProject.ProjectTemplatePath))
         Assert.True(objProject.SaveEpiphinyProjectTemplate())
         Return objProject
     End Function
@@ -87,22 +87,22 @@ Public Class StartTests
     ''' project the way Sub main opens a .epi given on its command line.</summary>
     Private Shared Function OpenProjectWithDatabase(ByVal strName As String) As clsEpiphinyProject
         Dim objNew As clsEpiphinyProject = NewProject(strName)
-        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objNew.ProjectCurrentSelectedDB))
+        Assert.True(CallModule("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objNew.ProjectCurrentSelectedDB))
         Dim objProject As New clsEpiphinyProject
         Assert.True(objProject.ReadFromEpiFile(objNew.ProjectTemplatePath, 0))
-        SetG("modSystem", "MyProject", objProject)
+        SetGlobal("modSystem", "MyProject", objProject)
         Return objProject
     End Function
 
     ''' <summary>The main window shown on the current project, as after a .epi on the command line.</summary>
     Private Shared Function ShowMainWindow() As frmMain
         Config().HideInstantHelp = True
-        SetG("modSystem", "g_blnHideProjectInitilizeWindow", True)
+        SetGlobal("modSystem", "g_blnHideProjectInitilizeWindow", True)
         Dim frm As New frmMain
         Try
             frm.Show()
         Finally
-            SetG("modSystem", "g_blnHideProjectInitilizeWindow", False)
+            SetGlobal("modSystem", "g_blnHideProjectInitilizeWindow", False)
         End Try
         Return frm
     End Function
@@ -164,10 +164,10 @@ Public Class StartTests
         Config().ResetRecentProjectList()
         Config().AddNewRecentProject("C:\P\One.epi")
         Config().AskBeforeExit = False
-        Assert.True(M("modGroup", "WriteEpiphinyConfigurationTemplateFile"))
+        Assert.True(CallModule("modGroup", "WriteEpiphinyConfigurationTemplateFile"))
         Config().ResetRecentProjectList()
         Config().AskBeforeExit = True
-        Assert.True(M("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
+        Assert.True(CallModule("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
         Assert.Equal("C:\P\One.epi", Config().RecentProjectList(1))
         Assert.False(Config().AskBeforeExit)
     End Sub
@@ -203,7 +203,7 @@ Public Class StartTests
         ' its Load first shows frmInitial.
         OpenProjectWithDatabase("Sea")
         Config().HideInstantHelp = True
-        SetG("modSystem", "g_blnHideProjectInitilizeWindow", True)
+        SetGlobal("modSystem", "g_blnHideProjectInitilizeWindow", True)
         Try
             Using objWatcher As New DialogWatcher, frm As New frmMain
                 frm.Show()
@@ -215,14 +215,14 @@ Public Class StartTests
                 Assert.Contains(frm.MdiChildren, Function(f) TypeOf f Is frmExportMain)
             End Using
         Finally
-            SetG("modSystem", "g_blnHideProjectInitilizeWindow", False)
+            SetGlobal("modSystem", "g_blnHideProjectInitilizeWindow", False)
         End Try
     End Sub
 
     <Fact>
     Public Sub InitialWindowOpensARecentProject()
         Dim objProject As clsEpiphinyProject = NewProject("Pond")
-        SetG("modSystem", "MyProject", New clsEpiphinyProject)
+        SetGlobal("modSystem", "MyProject", New clsEpiphinyProject)
         Config().ResetRecentProjectList()
         Config().AddNewRecentProject(objProject.ProjectTemplatePath)
         Using objWatcher As New DialogWatcher, frm As New frmInitial
@@ -234,20 +234,20 @@ Public Class StartTests
             Assert.True(frm.IsDisposed, String.Join(" / ", objWatcher.Messages))
             Assert.False(frm.CreateNewProject Or frm.StartAsEmptyTempProject)
         End Using
-        Assert.Equal("Pond", CType(G("modSystem", "MyProject"), clsEpiphinyProject).ProjectName)
-        CType(G("modSystem", "MyProject"), clsEpiphinyProject).RemoveEpiFromLockList(objProject.ProjectTemplatePath)
+        Assert.Equal("Pond", CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject).ProjectName)
+        CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject).RemoveEpiFromLockList(objProject.ProjectTemplatePath)
     End Sub
 
     <Fact>
     Public Sub InitialWindowCancelStartsTheTemporaryProject()
-        SetG("modSystem", "MyProject", New clsEpiphinyProject)
+        SetGlobal("modSystem", "MyProject", New clsEpiphinyProject)
         Config().ResetRecentProjectList()
         Using objWatcher As New DialogWatcher, frm As New frmInitial
             frm.Show()
             CType(Ctl(frm, "btnCancel"), Button).PerformClick()
             Assert.True(frm.StartAsEmptyTempProject, String.Join(" / ", objWatcher.Messages))
         End Using
-        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
+        Dim objProject As clsEpiphinyProject = GetGlobal("modSystem", "MyProject")
         Assert.Equal("SysTempProject", objProject.ProjectName)
         Assert.True(File.Exists(objProject.ProjectTemplatePath))
         Assert.True(File.Exists(objProject.ProjectCurrentSelectedDB))
@@ -261,7 +261,7 @@ Public Class StartTests
     Public Sub RecentProjectsMenuOpensAnotherProject()
         Dim objFirst As clsEpiphinyProject = OpenProjectWithDatabase("Creek")
         Dim objOther As clsEpiphinyProject = NewProject("Delta")
-        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objOther.ProjectCurrentSelectedDB))
+        Assert.True(CallModule("modGroup", "MakeCopyFromLatestTemplate_DemoMDB", objOther.ProjectCurrentSelectedDB))
         Config().ResetRecentProjectList()
         Config().AddNewRecentProject(objOther.ProjectTemplatePath)
         Config().AddNewRecentProject(objFirst.ProjectTemplatePath)
@@ -271,7 +271,7 @@ Public Class StartTests
             ' The user is asked before the open project is closed.
             Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Creek is still open"))
         End Using
-        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
+        Dim objProject As clsEpiphinyProject = GetGlobal("modSystem", "MyProject")
         Assert.Equal("Delta", objProject.ProjectName)
         Assert.Equal(objOther.ProjectTemplatePath, Config().RecentProjectList(1))
         objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
@@ -287,13 +287,13 @@ Public Class StartTests
             CType(Ctl(frm, "btnApplyNow"), Button).PerformClick()
         End Using
         Config().AskBeforeExit = True
-        Assert.True(M("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
+        Assert.True(CallModule("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
         Assert.False(Config().AskBeforeExit)
     End Sub
 
     <Fact>
     Public Sub PreferencesSavedOnCloseKeepTheTalneLioStartOption()
-        SetG("modSystem", "MyProject", NewProject("Heath"))
+        SetGlobal("modSystem", "MyProject", NewProject("Heath"))
         Config().DefaultWorkingOnFolder = NewFolder()
         Config().DefaultWorklogFolder = NewFolder()
         Config().DefaultTempFolder = NewFolder()
@@ -305,7 +305,7 @@ Public Class StartTests
             frm.Close()
         End Using
         Config().RunTalneLioWhenEpiphinyStarts = False
-        Assert.True(M("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
+        Assert.True(CallModule("modGroup", "ReadEpiphinyConfigurationTemplateFile"))
         Assert.True(Config().PrintLogWhenExit)
         Assert.True(Config().RunTalneLioWhenEpiphinyStarts)
         Config().PrintLogWhenExit = False
@@ -316,12 +316,12 @@ Public Class StartTests
         ' A project's valid value list meta starts as a copy of the shipped template (frmInitial's
         ' temporary project), and the valid value list panel records its groups in it.
         Dim strMeta As String = Path.Combine(NewFolder(), "MetaValidValueList.xml")
-        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_ValiValueListMeta", strMeta))
+        Assert.True(CallModule("modGroup", "MakeCopyFromLatestTemplate_ValiValueListMeta", strMeta))
         Dim objGroup As New EltaTix.clsGeneralGroup
         objGroup.GroupListName = "Colors"
         objGroup.GroupListPath = Path.Combine(NewFolder(), "Colors.xml")
         Using objWatcher As New DialogWatcher
-            Assert.True(CBool(M("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, strMeta)), String.Join(" / ", objWatcher.Messages))
+            Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "ValidValueListMeta", objGroup, strMeta)), String.Join(" / ", objWatcher.Messages))
         End Using
         Assert.Contains(objGroup.GroupListPath, File.ReadAllText(strMeta))
     End Sub
@@ -347,7 +347,7 @@ Public Class StartTests
         objPerson.CompanyType = clsPerson.CompanyStyle.Lab
         objPerson.PersonEmail = "ann@lab.example"
         Dim aList As New ArrayList From {objPerson}
-        Assert.True(M("modGroup", "SaveContacts", aList, True, strFile))
+        Assert.True(CallModule("modGroup", "SaveContacts", aList, True, strFile))
         Dim ds As New DataSet
         ds.ReadXml(strFile)
         Dim dr As DataRow = ds.Tables("ContactPerson").Rows(0)
@@ -372,7 +372,7 @@ Public Class StartTests
         Dim objProject As clsEpiphinyProject = OpenProjectWithDatabase("Cove")
         Config().DefaultWorklogFolder = NewFolder()
         Dim objItem As New clsLogItem With {.LogType = "Test", .LogEvent = "Cove was looked at"}
-        M("modLog", "InsertLogItem", objItem)
+        CallModule("modLog", "InsertLogItem", objItem)
         Config().AskBeforeExit = True
         Config().PrintLogWhenExit = True
         Try
@@ -406,7 +406,7 @@ Public Class StartTests
     <Fact>
     Public Sub OpenProjectFolderMenuHandsTheProjectFolderToTheShell()
         ' The folder goes to the shell, which has no file manager here and refuses it.
-        SetG("modSystem", "MyProject", NewProject("Glen"))
+        SetGlobal("modSystem", "MyProject", NewProject("Glen"))
         Using objWatcher As New DialogWatcher, frm As New frmMain
             ClickMenu(frm, "cmnuOpenTempFolder")
             Assert.Contains(objWatcher.Messages, Function(m) m.Contains("Cannot find the specified file"))
@@ -418,7 +418,7 @@ Public Class StartTests
         Dim objProject As clsEpiphinyProject = NewProject("Fjord")
         Dim strTarget As String = objProject.ProjectTemplatePath
         File.Delete(strTarget)
-        SetG("modSystem", "MyProject", objProject)
+        SetGlobal("modSystem", "MyProject", objProject)
         Using objWatcher As New DialogWatcher, frm As New frmMain
             objWatcher.OnModal = Function(f) ChooseFile(f, strTarget)
             ClickMenu(frm, "cmnuSaveProject")
@@ -433,17 +433,17 @@ Public Class StartTests
     <Fact>
     Public Sub ShowInstantHelpMenuShowsHelpInsideTheMainWindow()
         OpenProjectWithDatabase("Loch")
-        Dim frmKept As Object = G("modSystem", "g_frmMyInstantHelp")
-        SetG("modSystem", "g_frmMyInstantHelp", New frmInstantHelp)
+        Dim frmKept As Object = GetGlobal("modSystem", "g_frmMyInstantHelp")
+        SetGlobal("modSystem", "g_frmMyInstantHelp", New frmInstantHelp)
         Try
             Using objWatcher As New DialogWatcher, frm As frmMain = ShowMainWindow()
                 ClickMenu(frm, "cmnuShowInstantHelp")
-                Dim frmHelp As Form = G("modSystem", "g_frmMyInstantHelp")
+                Dim frmHelp As Form = GetGlobal("modSystem", "g_frmMyInstantHelp")
                 Assert.Same(frm, frmHelp.MdiParent)
                 Assert.True(frmHelp.Visible, String.Join(" / ", objWatcher.Messages))
             End Using
         Finally
-            SetG("modSystem", "g_frmMyInstantHelp", frmKept)
+            SetGlobal("modSystem", "g_frmMyInstantHelp", frmKept)
         End Try
     End Sub
 
@@ -470,13 +470,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub OpenProjectMenuOpensTheChosenEpiFile()
-        SetG("modSystem", "MyProject", NewProject("Moor"))
+        SetGlobal("modSystem", "MyProject", NewProject("Moor"))
         Dim objOther As clsEpiphinyProject = NewProject("Tarn")
         Using objWatcher As New DialogWatcher("Yes"), frm As New frmMain
             objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath)
             ClickMenu(frm, "mnuOpenProject")
         End Using
-        Dim objProject As clsEpiphinyProject = G("modSystem", "MyProject")
+        Dim objProject As clsEpiphinyProject = GetGlobal("modSystem", "MyProject")
         Assert.Equal("Tarn", objProject.ProjectName)
         objProject.RemoveEpiFromLockList(objOther.ProjectTemplatePath)
     End Sub
@@ -489,8 +489,8 @@ Public Class StartTests
         Dim strLock As String = Path.Combine(Config().DefaultUserEpiphinyDirectoryRoot, "Projects", "Epiphiny.loc")
         Dim objOther As clsEpiphinyProject = NewProject("Kettle")
         Dim objSecond As clsEpiphinyProject = NewProject("Mere")
-        SetG("modSystem", "MyProject", objSecond)
-        Dim strProgram As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "OBVIRO.exe")
+        SetGlobal("modSystem", "MyProject", objSecond)
+        Dim strProgram As String = Path.Combine(CStr(GetGlobal("modSystem", "g_strApplPath")), "OBVIRO.exe")
         Dim dicRegistry As New Dictionary(Of String, String) From {{"MONO_REGISTRY_PATH", NewFolder()}}
         Dim strStart As String = NewFolder()
         Dim aCopies() As Process = {StartMono(strProgram, "", dicRegistry, strStart), StartMono(strProgram, "", dicRegistry, strStart)}
@@ -505,7 +505,7 @@ Public Class StartTests
                 objWatcher.OnModal = Function(f) ChooseFile(f, objOther.ProjectTemplatePath.Replace("\", "/"))
                 ClickMenu(frm, "mnuOpenProject")
             End Using
-            Dim objFirst As clsEpiphinyProject = G("modSystem", "MyProject")
+            Dim objFirst As clsEpiphinyProject = GetGlobal("modSystem", "MyProject")
             Assert.Equal("Kettle", objFirst.ProjectName)
             Dim strListed As String = File.ReadAllLines(strLock).Last()
             ' The second copy is refused it.
@@ -527,8 +527,8 @@ Public Class StartTests
     <Fact>
     Public Sub PrintLogTaskWritesThePrintableLog()
         Dim objProject As clsEpiphinyProject = NewProject("Heath")
-        SetG("modSystem", "MyProject", objProject)
-        M("modLog", "InsertLogItem", New clsLogItem With {.LogType = "Test", .LogEvent = "Heath was printed"})
+        SetGlobal("modSystem", "MyProject", objProject)
+        CallModule("modLog", "InsertLogItem", New clsLogItem With {.LogType = "Test", .LogEvent = "Heath was printed"})
         Using frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Print Log"))
         End Using
@@ -538,7 +538,7 @@ Public Class StartTests
     <Fact>
     Public Sub ValidValueListTaskOpensTheEditorOnTheProjectsList()
         Dim objProject As clsEpiphinyProject = NewProject("Marsh")
-        SetG("modSystem", "MyProject", objProject)
+        SetGlobal("modSystem", "MyProject", objProject)
         Using objWatcher As New DialogWatcher, frm As New frmMain
             Assert.True(frm.SendCommendToTaskPool("Open Valid Value List Editor"), String.Join(" / ", objWatcher.Messages))
             Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith(" Valid Value List Editor"))
@@ -549,7 +549,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub SensorDataFastLaneTaskOpensItOnTheProjectFolders()
-        Dim objFolder As EltaTix.clsAiFolder = G("modSystem", "g_objAiFolder")
+        Dim objFolder As EltaTix.clsAiFolder = GetGlobal("modSystem", "g_objAiFolder")
         objFolder.ProjectFolder = NewFolder()
         Dim strDb As String = Path.Combine(objFolder.ProjectFolder, "target.mdb")
         File.WriteAllBytes(strDb, New Byte() {})
@@ -568,7 +568,7 @@ Public Class StartTests
     <Fact>
     Public Sub CheckForUpdatesTaskWritesTheVersionFileIntoTheShippedSystemFolder()
         ' The download site is not reached here; the version file is written before that.
-        Dim strVersion As String = Path.Combine(CStr(G("modSystem", "g_strApplPath")), "System", "OBVIRO.version")
+        Dim strVersion As String = Path.Combine(CStr(GetGlobal("modSystem", "g_strApplPath")), "System", "OBVIRO.version")
         Using objWatcher As New DialogWatcher, frm As New frmMain
             Try
                 Assert.False(frm.SendCommendToTaskPool("Check for Updates"))
@@ -591,11 +591,11 @@ Public Class StartTests
         Dim strTalneLio As String = Path.Combine(strFolder, "TalneLio.exe")
         File.WriteAllText(strTalneLio, "#!/bin/sh" & vbLf & "echo started >> """ & strFolder & "/started.txt""" & vbLf & "while :; do sleep 1; done" & vbLf)
         Process.Start("chmod", "+x """ & strTalneLio & """").WaitForExit()
-        Dim strApplPath As String = G("modSystem", "g_strApplPath")
+        Dim strApplPath As String = GetGlobal("modSystem", "g_strApplPath")
         Dim objRunning As Process = Process.Start(New ProcessStartInfo("/bin/sh", """" & strTalneLio & """") With {.UseShellExecute = False})
         Try
             Threading.Thread.Sleep(1000)
-            SetG("modSystem", "g_strApplPath", strFolder)
+            SetGlobal("modSystem", "g_strApplPath", strFolder)
             Using objWatcher As New DialogWatcher, frm As New frmMain
                 ClickMenu(frm, "cmnuRunTalneLio")
                 Threading.Thread.Sleep(2000)
@@ -603,7 +603,7 @@ Public Class StartTests
             End Using
             Assert.Equal("started" & vbLf, File.ReadAllText(Path.Combine(strFolder, "started.txt")))
         Finally
-            SetG("modSystem", "g_strApplPath", strApplPath)
+            SetGlobal("modSystem", "g_strApplPath", strApplPath)
             objRunning.Kill()
             objRunning.WaitForExit()
         End Try
@@ -612,7 +612,7 @@ Public Class StartTests
     <Fact>
     Public Sub TaskLinksOpenTheQueryResultScreensSqlViewAndNewParameterGroup()
         Dim objProject As clsEpiphinyProject = OpenProjectWithDatabase("Ridge")
-        Assert.True(M("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate))
+        Assert.True(CallModule("modGroup", "MakeCopyFromLatestTemplate_ParameterGroupMeta", objProject.MetaParameterTemplate))
         Dim strGroup As String = Path.Combine(NewFolder(), "Metals.xml")
         ' The screens the tasks open are kept in the module; fresh ones here, as the main window
         ' closed at the end takes its screens with it.
@@ -621,8 +621,8 @@ Public Class StartTests
             {"frmMyQueryCriteria", New frmQueryMainNew2}, {"frmMyQuerySqlView", New frmQuerySqlView}}
         Dim aKept As New Dictionary(Of String, Object)
         For Each strName As String In aScreens.Keys
-            aKept(strName) = G("modSystem", strName)
-            SetG("modSystem", strName, aScreens(strName))
+            aKept(strName) = GetGlobal("modSystem", strName)
+            SetGlobal("modSystem", strName, aScreens(strName))
         Next
         Try
             Using objWatcher As New DialogWatcher("Yes"), frm As frmMain = ShowMainWindow()
@@ -653,7 +653,7 @@ Public Class StartTests
         Finally
             For Each strName As String In aKept.Keys
                 aScreens(strName).Dispose()
-                SetG("modSystem", strName, aKept(strName))
+                SetGlobal("modSystem", strName, aKept(strName))
             Next
         End Try
     End Sub
