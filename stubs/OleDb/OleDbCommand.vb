@@ -482,8 +482,7 @@ Namespace Global.System.Data.OleDb
             Try
                 p = JetSql.Prepare(conn, strText, m_aParameters)
                 If p.Done Then Return Nothing
-                Dim cmd As DbCommand = conn.InnerCommand(p.Sql, m_aParameters, p.ParameterCount)
-                Return cmd
+                Return conn.InnerCommand(p.Sql, m_aParameters, p.ParameterCount)
             Catch ex As OleDbException
                 Throw
             Catch ex As Exception
