@@ -13,8 +13,7 @@ Partial Public Class ValiTestTests
         Dim tLibrary As Type = GetType(ValiTest.frmReport).Assembly.GetType("ValiTest.modLibrary")
         Assert.True(CBool(tLibrary.GetMethod("SaveParameterGroupSingle").Invoke(Nothing, New Object() {New ArrayList(aobjParameters), True, strLibrary})))
         objPV.LibraryParameterTemplatePath = strLibrary
-        Dim frm As ValiTest.frmReport = ShowReport(strDB, "tData")
-        Return frm
+        Return ShowReport(strDB, "tData")
     End Function
 
     ' Answers Yes to the message box of that title.
