@@ -77,22 +77,22 @@ Public Class frmJobList
                 Case 1
                     Return UpdateParameterInList(objTask.NeededFilePath, objTask.NeededOriginalParameter, objTask.NeededParameter, strReturnMsg)
                 Case 2
-                    Return RunJobInDataset(objTask.NeededFilePath, "UPDATE [" & gTDATA & "] SET [" & astrReservedFieldTranslated_tData(3) & "] = ? WHERE [" & astrReservedFieldTranslated_tData(3) & "] = ?", _
+                    Return RunJobInDataset(objTask.NeededFilePath, "UPDATE [" & gTDATA & "] SET [" & astrReservedFieldTranslated_tData(tData.ParameterName) & "] = ? WHERE [" & astrReservedFieldTranslated_tData(tData.ParameterName) & "] = ?", _
                                            strReturnMsg, objTask.NeededParameter.ParameterName, objTask.NeededOriginalParameter.ParameterName)
                 Case 3
                     Return UpdateLocationInList(objTask.NeededFilePath, objTask.NeededOriginalLocation, objTask.NeededLocation, strReturnMsg)
                 Case 4
-                    Return RunJobInDataset(objTask.NeededFilePath, "UPDATE [" & gTDATA & "] SET [" & astrReservedFieldTranslated_tData(2) & "] = ? WHERE [" & astrReservedFieldTranslated_tData(2) & "] = ?", _
+                    Return RunJobInDataset(objTask.NeededFilePath, "UPDATE [" & gTDATA & "] SET [" & astrReservedFieldTranslated_tData(tData.LocationName) & "] = ? WHERE [" & astrReservedFieldTranslated_tData(tData.LocationName) & "] = ?", _
                                            strReturnMsg, objTask.NeededLocation.LocationName, objTask.NeededOriginalLocation.LocationName)
                 Case 5
                     Return RemoveParameterFromList(objTask.NeededFilePath, objTask.NeededParameter.ParameterName, strReturnMsg)
                 Case 6
-                    Return RunJobInDataset(objTask.NeededFilePath, "DELETE FROM [" & gTDATA & "] WHERE [" & astrReservedFieldTranslated_tData(3) & "] = ?", _
+                    Return RunJobInDataset(objTask.NeededFilePath, "DELETE FROM [" & gTDATA & "] WHERE [" & astrReservedFieldTranslated_tData(tData.ParameterName) & "] = ?", _
                                            strReturnMsg, objTask.NeededParameter.ParameterName)
                 Case 7
                     Return RemoveLocationFromList(objTask.NeededFilePath, objTask.NeededLocation.LocationName, strReturnMsg)
                 Case 8
-                    Return RunJobInDataset(objTask.NeededFilePath, "DELETE FROM [" & gTDATA & "] WHERE [" & astrReservedFieldTranslated_tData(2) & "] = ?", _
+                    Return RunJobInDataset(objTask.NeededFilePath, "DELETE FROM [" & gTDATA & "] WHERE [" & astrReservedFieldTranslated_tData(tData.LocationName) & "] = ?", _
                                            strReturnMsg, objTask.NeededLocation.LocationName)
                 Case 9
                     Return InsertNewParameterToGroupList(objTask.NeededFilePath, objTask.NeededParameter, strReturnMsg)
