@@ -213,7 +213,7 @@ Namespace Global.Gigasoft.ProEssentials
         Friend Sub New(ByVal objChart As PeChartBase)
             m_Chart = objChart
         End Sub
-        Protected ReadOnly Property S() As ChartState
+        Protected ReadOnly Property State() As ChartState
             Get
                 Return m_Chart.State
             End Get
@@ -227,94 +227,94 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Subsets() As Integer
             Get
-                Return S.Subsets
+                Return State.Subsets
             End Get
             Set(ByVal value As Integer)
-                S.Subsets = value
+                State.Subsets = value
             End Set
         End Property
         Public Property Points() As Integer
             Get
-                Return S.Points
+                Return State.Points
             End Get
             Set(ByVal value As Integer)
-                S.Points = value
+                State.Points = value
             End Set
         End Property
         Public Property Precision() As DataPrecision
             Get
-                Return S.Precision
+                Return State.Precision
             End Get
             Set(ByVal value As DataPrecision)
-                S.Precision = value
+                State.Precision = value
             End Set
         End Property
         Public Property DateTimeMode() As Boolean
             Get
-                Return S.DateTimeMode
+                Return State.DateTimeMode
             End Get
             Set(ByVal value As Boolean)
-                S.DateTimeMode = value
+                State.DateTimeMode = value
             End Set
         End Property
         Public Property UsingXDataii() As Boolean
             Get
-                Return S.UsingXDataii
+                Return State.UsingXDataii
             End Get
             Set(ByVal value As Boolean)
-                S.UsingXDataii = value
+                State.UsingXDataii = value
             End Set
         End Property
         Public Property UsingYDataii() As Boolean
             Get
-                Return S.UsingYDataii
+                Return State.UsingYDataii
             End Get
             Set(ByVal value As Boolean)
-                S.UsingYDataii = value
+                State.UsingYDataii = value
             End Set
         End Property
         Public Property NullDataValue() As Double
             Get
-                Return S.NullDataValue
+                Return State.NullDataValue
             End Get
             Set(ByVal value As Double)
-                S.NullDataValue = value
+                State.NullDataValue = value
             End Set
         End Property
         Public Property ScaleForYData() As Integer
             Get
-                Return S.ScaleForYData
+                Return State.ScaleForYData
             End Get
             Set(ByVal value As Integer)
-                S.ScaleForYData = value
+                State.ScaleForYData = value
             End Set
         End Property
         Public Property SubsetByPoint() As Boolean
             Get
-                Return S.SubsetByPoint
+                Return State.SubsetByPoint
             End Get
             Set(ByVal value As Boolean)
-                S.SubsetByPoint = value
+                State.SubsetByPoint = value
             End Set
         End Property
         Public ReadOnly Property X() As DataArray
             Get
-                Return S.X
+                Return State.X
             End Get
         End Property
         Public ReadOnly Property Y() As DataArray
             Get
-                Return S.Y
+                Return State.Y
             End Get
         End Property
         Public ReadOnly Property Xii() As DataArray
             Get
-                Return S.Xii
+                Return State.Xii
             End Get
         End Property
         Public ReadOnly Property Yii() As DataArray
             Get
-                Return S.Yii
+                Return State.Yii
             End Get
         End Property
     End Class
@@ -326,53 +326,53 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property MainTitle() As String
             Get
-                Return S.MainTitle
+                Return State.MainTitle
             End Get
             Set(ByVal value As String)
-                S.MainTitle = value
+                State.MainTitle = value
             End Set
         End Property
         Public Property SubTitle() As String
             Get
-                Return S.SubTitle
+                Return State.SubTitle
             End Get
             Set(ByVal value As String)
-                S.SubTitle = value
+                State.SubTitle = value
             End Set
         End Property
         Public Property XAxisLabel() As String
             Get
-                Return S.XAxisLabel
+                Return State.XAxisLabel
             End Get
             Set(ByVal value As String)
-                S.XAxisLabel = value
+                State.XAxisLabel = value
             End Set
         End Property
         ''' <summary>The label of the axis PeGrid.WorkingAxis names.</summary>
         Public Property YAxisLabel() As String
             Get
-                Return S.YAxisLabel.GetValue(S.WorkingAxis)
+                Return State.YAxisLabel.GetValue(State.WorkingAxis)
             End Get
             Set(ByVal value As String)
-                S.YAxisLabel.SetValue(S.WorkingAxis, value)
+                State.YAxisLabel.SetValue(State.WorkingAxis, value)
             End Set
         End Property
         Public Property RYAxisLabel() As String
             Get
-                Return S.RYAxisLabel.GetValue(S.WorkingAxis)
+                Return State.RYAxisLabel.GetValue(State.WorkingAxis)
             End Get
             Set(ByVal value As String)
-                S.RYAxisLabel.SetValue(S.WorkingAxis, value)
+                State.RYAxisLabel.SetValue(State.WorkingAxis, value)
             End Set
         End Property
         Public ReadOnly Property SubsetLabels() As ValueList(Of String)
             Get
-                Return S.SubsetLabels
+                Return State.SubsetLabels
             End Get
         End Property
         Public ReadOnly Property PointLabels() As ValueList(Of String)
             Get
-                Return S.PointLabels
+                Return State.PointLabels
             End Get
         End Property
     End Class
@@ -384,28 +384,28 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public ReadOnly Property SubsetColors() As ValueList(Of Color)
             Get
-                Return S.SubsetColors
+                Return State.SubsetColors
             End Get
         End Property
         Public ReadOnly Property SubsetShades() As ValueList(Of Color)
             Get
-                Return S.SubsetShades
+                Return State.SubsetShades
             End Get
         End Property
         Public Property BitmapGradientMode() As Boolean
             Get
-                Return S.BitmapGradientMode
+                Return State.BitmapGradientMode
             End Get
             Set(ByVal value As Boolean)
-                S.BitmapGradientMode = value
+                State.BitmapGradientMode = value
             End Set
         End Property
         Public Property QuickStyle() As QuickStyle
             Get
-                Return S.QuickStyle
+                Return State.QuickStyle
             End Get
             Set(ByVal value As QuickStyle)
-                S.QuickStyle = value
+                State.QuickStyle = value
             End Set
         End Property
     End Class
@@ -434,33 +434,33 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property FontSize() As FontSize
             Get
-                Return S.FontSize
+                Return State.FontSize
             End Get
             Set(ByVal value As FontSize)
-                S.FontSize = value
+                State.FontSize = value
             End Set
         End Property
         Public Property Fixed() As Boolean
             Get
-                Return S.FontFixed
+                Return State.FontFixed
             End Get
             Set(ByVal value As Boolean)
-                S.FontFixed = value
+                State.FontFixed = value
             End Set
         End Property
         Public ReadOnly Property MainTitle() As FontStyleItem
             Get
-                Return New FontStyleItem(Function() S.MainTitleBold, Sub(v) S.MainTitleBold = v)
+                Return New FontStyleItem(Function() State.MainTitleBold, Sub(v) State.MainTitleBold = v)
             End Get
         End Property
         Public ReadOnly Property SubTitle() As FontStyleItem
             Get
-                Return New FontStyleItem(Function() S.SubTitleBold, Sub(v) S.SubTitleBold = v)
+                Return New FontStyleItem(Function() State.SubTitleBold, Sub(v) State.SubTitleBold = v)
             End Get
         End Property
         Public ReadOnly Property Label() As FontStyleItem
             Get
-                Return New FontStyleItem(Function() S.LabelBold, Sub(v) S.LabelBold = v)
+                Return New FontStyleItem(Function() State.LabelBold, Sub(v) State.LabelBold = v)
             End Get
         End Property
     End Class
@@ -472,34 +472,34 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property PrepareImages() As Boolean
             Get
-                Return S.PrepareImages
+                Return State.PrepareImages
             End Get
             Set(ByVal value As Boolean)
-                S.PrepareImages = value
+                State.PrepareImages = value
             End Set
         End Property
         Public Property CacheBmp() As Boolean
             Get
-                Return S.CacheBmp
+                Return State.CacheBmp
             End Get
             Set(ByVal value As Boolean)
-                S.CacheBmp = value
+                State.CacheBmp = value
             End Set
         End Property
         Public Property TextShadows() As TextShadows
             Get
-                Return S.TextShadows
+                Return State.TextShadows
             End Get
             Set(ByVal value As TextShadows)
-                S.TextShadows = value
+                State.TextShadows = value
             End Set
         End Property
         Public Property BorderTypes() As TABorder
             Get
-                Return S.BorderTypes
+                Return State.BorderTypes
             End Get
             Set(ByVal value As TABorder)
-                S.BorderTypes = value
+                State.BorderTypes = value
             End Set
         End Property
     End Class
@@ -511,26 +511,26 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property GradientBars() As Integer
             Get
-                Return S.GradientBars
+                Return State.GradientBars
             End Get
             Set(ByVal value As Integer)
-                S.GradientBars = value
+                State.GradientBars = value
             End Set
         End Property
         Public Property LineShadows() As Boolean
             Get
-                Return S.LineShadows
+                Return State.LineShadows
             End Get
             Set(ByVal value As Boolean)
-                S.LineShadows = value
+                State.LineShadows = value
             End Set
         End Property
         Public Property GraphDataLabels() As Boolean
             Get
-                Return S.GraphDataLabels
+                Return State.GraphDataLabels
             End Get
             Set(ByVal value As Boolean)
-                S.GraphDataLabels = value
+                State.GraphDataLabels = value
             End Set
         End Property
     End Class
@@ -542,7 +542,7 @@ Namespace Global.Gigasoft.ProEssentials
             MyBase.New(c)
         End Sub
         Private Function GetAllow(ByVal strName As String) As Boolean
-            If S.AllowedMethods.ContainsKey(strName) Then Return S.AllowedMethods(strName)
+            If State.AllowedMethods.ContainsKey(strName) Then Return State.AllowedMethods(strName)
             Return True
         End Function
         Public Property Line() As Boolean
@@ -550,7 +550,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Line")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Line") = value
+                State.AllowedMethods("Line") = value
             End Set
         End Property
         Public Property Point() As Boolean
@@ -558,7 +558,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Point")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Point") = value
+                State.AllowedMethods("Point") = value
             End Set
         End Property
         Public Property Bar() As Boolean
@@ -566,7 +566,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Bar")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Bar") = value
+                State.AllowedMethods("Bar") = value
             End Set
         End Property
         Public Property Area() As Boolean
@@ -574,7 +574,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Area")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Area") = value
+                State.AllowedMethods("Area") = value
             End Set
         End Property
         Public Property Spline() As Boolean
@@ -582,7 +582,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Spline")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Spline") = value
+                State.AllowedMethods("Spline") = value
             End Set
         End Property
         Public Property PointsPlusLine() As Boolean
@@ -590,7 +590,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("PointsPlusLine")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("PointsPlusLine") = value
+                State.AllowedMethods("PointsPlusLine") = value
             End Set
         End Property
         Public Property PointsPlusSpline() As Boolean
@@ -598,7 +598,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("PointsPlusSpline")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("PointsPlusSpline") = value
+                State.AllowedMethods("PointsPlusSpline") = value
             End Set
         End Property
         Public Property BestFitLine() As Boolean
@@ -606,7 +606,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("BestFitLine")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("BestFitLine") = value
+                State.AllowedMethods("BestFitLine") = value
             End Set
         End Property
         Public Property BestFitCurve() As Boolean
@@ -614,7 +614,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("BestFitCurve")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("BestFitCurve") = value
+                State.AllowedMethods("BestFitCurve") = value
             End Set
         End Property
         Public Property Stick() As Boolean
@@ -622,7 +622,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("Stick")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("Stick") = value
+                State.AllowedMethods("Stick") = value
             End Set
         End Property
         Public Property ContourLines() As Boolean
@@ -630,7 +630,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("ContourLines")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("ContourLines") = value
+                State.AllowedMethods("ContourLines") = value
             End Set
         End Property
         Public Property ContourColors() As Boolean
@@ -638,7 +638,7 @@ Namespace Global.Gigasoft.ProEssentials
                 Return GetAllow("ContourColors")
             End Get
             Set(ByVal value As Boolean)
-                S.AllowedMethods("ContourColors") = value
+                State.AllowedMethods("ContourColors") = value
             End Set
         End Property
     End Class
@@ -651,54 +651,54 @@ Namespace Global.Gigasoft.ProEssentials
         ''' <summary>Per-subset methods; a value of 1000 or more marks the subset's own method (value - 1000).</summary>
         Public ReadOnly Property Methods() As ValueList(Of Integer)
             Get
-                Return S.Methods
+                Return State.Methods
             End Get
         End Property
         Public Property MethodII() As Integer
             Get
-                Return S.MethodII
+                Return State.MethodII
             End Get
             Set(ByVal value As Integer)
-                S.MethodII = value
+                State.MethodII = value
             End Set
         End Property
         Public ReadOnly Property SubsetColors() As ValueList(Of Color)
             Get
-                Return S.PlotSubsetColors
+                Return State.PlotSubsetColors
             End Get
         End Property
         Public ReadOnly Property SubsetLineTypes() As ValueList(Of Integer)
             Get
-                Return S.SubsetLineTypes
+                Return State.SubsetLineTypes
             End Get
         End Property
         Public ReadOnly Property SubsetPointTypes() As ValueList(Of Integer)
             Get
-                Return S.SubsetPointTypes
+                Return State.SubsetPointTypes
             End Get
         End Property
         Public Property DataShadows() As DataShadows
             Get
-                Return S.DataShadows
+                Return State.DataShadows
             End Get
             Set(ByVal value As DataShadows)
-                S.DataShadows = value
+                State.DataShadows = value
             End Set
         End Property
         Public Property MarkDataPoints() As Boolean
             Get
-                Return S.MarkDataPoints
+                Return State.MarkDataPoints
             End Get
             Set(ByVal value As Boolean)
-                S.MarkDataPoints = value
+                State.MarkDataPoints = value
             End Set
         End Property
         Public Property ComparisonSubsets() As Integer
             Get
-                Return S.ComparisonSubsets
+                Return State.ComparisonSubsets
             End Get
             Set(ByVal value As Integer)
-                S.ComparisonSubsets = value
+                State.ComparisonSubsets = value
             End Set
         End Property
         Public ReadOnly Property [Option]() As PlotOptionItems
@@ -721,10 +721,10 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Method() As GraphPlottingMethod
             Get
-                Return CType(S.Method.GetValue(S.WorkingAxis), GraphPlottingMethod)
+                Return CType(State.Method.GetValue(State.WorkingAxis), GraphPlottingMethod)
             End Get
             Set(ByVal value As GraphPlottingMethod)
-                S.Method.SetValue(S.WorkingAxis, CInt(value))
+                State.Method.SetValue(State.WorkingAxis, CInt(value))
             End Set
         End Property
     End Class
@@ -737,10 +737,10 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Method() As SGraphPlottingMethod
             Get
-                Return CType(S.Method.GetValue(S.WorkingAxis), SGraphPlottingMethod)
+                Return CType(State.Method.GetValue(State.WorkingAxis), SGraphPlottingMethod)
             End Get
             Set(ByVal value As SGraphPlottingMethod)
-                S.Method.SetValue(S.WorkingAxis, CInt(value))
+                State.Method.SetValue(State.WorkingAxis, CInt(value))
             End Set
         End Property
     End Class
@@ -752,18 +752,18 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property MultiAxisStyle() As MultiAxisStyle
             Get
-                Return S.MultiAxisStyle
+                Return State.MultiAxisStyle
             End Get
             Set(ByVal value As MultiAxisStyle)
-                S.MultiAxisStyle = value
+                State.MultiAxisStyle = value
             End Set
         End Property
         Public Property MultiAxesSeparators() As MultiAxesSeparators
             Get
-                Return S.MultiAxesSeparators
+                Return State.MultiAxesSeparators
             End Get
             Set(ByVal value As MultiAxesSeparators)
-                S.MultiAxesSeparators = value
+                State.MultiAxesSeparators = value
             End Set
         End Property
     End Class
@@ -776,42 +776,42 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property ManualScaleControlY() As ManualScaleControl
             Get
-                Return S.ManualScaleControlY.GetValue(S.WorkingAxis)
+                Return State.ManualScaleControlY.GetValue(State.WorkingAxis)
             End Get
             Set(ByVal value As ManualScaleControl)
-                S.ManualScaleControlY.SetValue(S.WorkingAxis, value)
+                State.ManualScaleControlY.SetValue(State.WorkingAxis, value)
             End Set
         End Property
         Public Property ManualMinY() As Double
             Get
-                Return S.ManualMinY.GetValue(S.WorkingAxis)
+                Return State.ManualMinY.GetValue(State.WorkingAxis)
             End Get
             Set(ByVal value As Double)
-                S.ManualMinY.SetValue(S.WorkingAxis, value)
+                State.ManualMinY.SetValue(State.WorkingAxis, value)
             End Set
         End Property
         Public Property ManualMaxY() As Double
             Get
-                Return S.ManualMaxY.GetValue(S.WorkingAxis)
+                Return State.ManualMaxY.GetValue(State.WorkingAxis)
             End Get
             Set(ByVal value As Double)
-                S.ManualMaxY.SetValue(S.WorkingAxis, value)
+                State.ManualMaxY.SetValue(State.WorkingAxis, value)
             End Set
         End Property
         Public Property ManualZAxisLine() As Double
             Get
-                Return S.ManualZAxisLine
+                Return State.ManualZAxisLine
             End Get
             Set(ByVal value As Double)
-                S.ManualZAxisLine = value
+                State.ManualZAxisLine = value
             End Set
         End Property
         Public Property AutoMinMaxPadding() As Integer
             Get
-                Return S.AutoMinMaxPadding
+                Return State.AutoMinMaxPadding
             End Get
             Set(ByVal value As Integer)
-                S.AutoMinMaxPadding = value
+                State.AutoMinMaxPadding = value
             End Set
         End Property
     End Class
@@ -823,41 +823,41 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property WorkingAxis() As Integer
             Get
-                Return S.WorkingAxis
+                Return State.WorkingAxis
             End Get
             Set(ByVal value As Integer)
-                S.WorkingAxis = value
+                State.WorkingAxis = value
             End Set
         End Property
         Public ReadOnly Property MultiAxesSubsets() As ValueList(Of Integer)
             Get
-                Return S.MultiAxesSubsets
+                Return State.MultiAxesSubsets
             End Get
         End Property
         Public ReadOnly Property MultiAxesProportions() As ValueList(Of Double)
             Get
-                Return S.MultiAxesProportions
+                Return State.MultiAxesProportions
             End Get
         End Property
         Public ReadOnly Property OverlapMultiAxes() As ValueList(Of Integer)
             Get
-                Return S.OverlapMultiAxes
+                Return State.OverlapMultiAxes
             End Get
         End Property
         Public Property LineControl() As GridLineControl
             Get
-                Return S.GridLineControl
+                Return State.GridLineControl
             End Get
             Set(ByVal value As GridLineControl)
-                S.GridLineControl = value
+                State.GridLineControl = value
             End Set
         End Property
         Public Property InFront() As Boolean
             Get
-                Return S.GridInFront
+                Return State.GridInFront
             End Get
             Set(ByVal value As Boolean)
-                S.GridInFront = value
+                State.GridInFront = value
             End Set
         End Property
         Public ReadOnly Property [Option]() As GridOptionItems
@@ -879,34 +879,34 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Zooming() As AllowZooming
             Get
-                Return S.AllowZooming
+                Return State.AllowZooming
             End Get
             Set(ByVal value As AllowZooming)
-                S.AllowZooming = value
+                State.AllowZooming = value
             End Set
         End Property
         Public Property ZoomStyle() As ZoomStyle
             Get
-                Return S.ZoomStyle
+                Return State.ZoomStyle
             End Get
             Set(ByVal value As ZoomStyle)
-                S.ZoomStyle = value
+                State.ZoomStyle = value
             End Set
         End Property
         Public Property FocalRect() As Boolean
             Get
-                Return S.FocalRect
+                Return State.FocalRect
             End Get
             Set(ByVal value As Boolean)
-                S.FocalRect = value
+                State.FocalRect = value
             End Set
         End Property
         Public Property Customization() As Boolean
             Get
-                Return S.AllowCustomization
+                Return State.AllowCustomization
             End Get
             Set(ByVal value As Boolean)
-                S.AllowCustomization = value
+                State.AllowCustomization = value
             End Set
         End Property
     End Class
@@ -918,50 +918,50 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Subset() As Integer
             Get
-                Return S.CursorSubset
+                Return State.CursorSubset
             End Get
             Set(ByVal value As Integer)
-                S.CursorSubset = value
+                State.CursorSubset = value
             End Set
         End Property
         Public Property Point() As Integer
             Get
-                Return S.CursorPoint
+                Return State.CursorPoint
             End Get
             Set(ByVal value As Integer)
-                S.CursorPoint = value
+                State.CursorPoint = value
             End Set
         End Property
         Public Property Mode() As CursorMode
             Get
-                Return S.CursorMode
+                Return State.CursorMode
             End Get
             Set(ByVal value As CursorMode)
-                S.CursorMode = value
+                State.CursorMode = value
             End Set
         End Property
         Public Property PromptStyle() As CursorPromptStyle
             Get
-                Return S.CursorPromptStyle
+                Return State.CursorPromptStyle
             End Get
             Set(ByVal value As CursorPromptStyle)
-                S.CursorPromptStyle = value
+                State.CursorPromptStyle = value
             End Set
         End Property
         Public Property PromptTracking() As Boolean
             Get
-                Return S.CursorPromptTracking
+                Return State.CursorPromptTracking
             End Get
             Set(ByVal value As Boolean)
-                S.CursorPromptTracking = value
+                State.CursorPromptTracking = value
             End Set
         End Property
         Public Property MouseCursorControl() As Boolean
             Get
-                Return S.MouseCursorControl
+                Return State.MouseCursorControl
             End Get
             Set(ByVal value As Boolean)
-                S.MouseCursorControl = value
+                State.MouseCursorControl = value
             End Set
         End Property
     End Class
@@ -973,26 +973,26 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Axis() As Boolean
             Get
-                Return S.DialogAxis
+                Return State.DialogAxis
             End Get
             Set(ByVal value As Boolean)
-                S.DialogAxis = value
+                State.DialogAxis = value
             End Set
         End Property
         Public Property Style() As Boolean
             Get
-                Return S.DialogStyle
+                Return State.DialogStyle
             End Get
             Set(ByVal value As Boolean)
-                S.DialogStyle = value
+                State.DialogStyle = value
             End Set
         End Property
         Public Property Subsets() As Boolean
             Get
-                Return S.DialogSubsets
+                Return State.DialogSubsets
             End Get
             Set(ByVal value As Boolean)
-                S.DialogSubsets = value
+                State.DialogSubsets = value
             End Set
         End Property
     End Class
@@ -1005,28 +1005,28 @@ Namespace Global.Gigasoft.ProEssentials
         ''' <summary>Texts of the custom menu; "|" is a separator. A click raises PeCustomMenu with the index.</summary>
         Public ReadOnly Property CustomMenuText() As ValueList(Of String)
             Get
-                Return S.CustomMenuText
+                Return State.CustomMenuText
             End Get
         End Property
         Public ReadOnly Property CustomMenuLocation() As ValueList(Of CustomMenuLocation)
             Get
-                Return S.CustomMenuLocation
+                Return State.CustomMenuLocation
             End Get
         End Property
         Public Property Help() As MenuControl
             Get
-                Return S.MenuHelp
+                Return State.MenuHelp
             End Get
             Set(ByVal value As MenuControl)
-                S.MenuHelp = value
+                State.MenuHelp = value
             End Set
         End Property
         Public Property MultiAxisStyle() As MenuControl
             Get
-                Return S.MenuMultiAxisStyle
+                Return State.MenuMultiAxisStyle
             End Get
             Set(ByVal value As MenuControl)
-                S.MenuMultiAxisStyle = value
+                State.MenuMultiAxisStyle = value
             End Set
         End Property
     End Class
@@ -1038,26 +1038,26 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property ScrollingHorzZoom() As Boolean
             Get
-                Return S.ScrollingHorzZoom
+                Return State.ScrollingHorzZoom
             End Get
             Set(ByVal value As Boolean)
-                S.ScrollingHorzZoom = value
+                State.ScrollingHorzZoom = value
             End Set
         End Property
         Public Property ScrollingVertZoom() As Boolean
             Get
-                Return S.ScrollingVertZoom
+                Return State.ScrollingVertZoom
             End Get
             Set(ByVal value As Boolean)
-                S.ScrollingVertZoom = value
+                State.ScrollingVertZoom = value
             End Set
         End Property
         Public Property ScrollingScaleControl() As Boolean
             Get
-                Return S.ScrollingScaleControl
+                Return State.ScrollingScaleControl
             End Get
             Set(ByVal value As Boolean)
-                S.ScrollingScaleControl = value
+                State.ScrollingScaleControl = value
             End Set
         End Property
     End Class
@@ -1069,10 +1069,10 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Data() As Boolean
             Get
-                Return S.HotSpotData
+                Return State.HotSpotData
             End Get
             Set(ByVal value As Boolean)
-                S.HotSpotData = value
+                State.HotSpotData = value
             End Set
         End Property
     End Class
@@ -1121,26 +1121,26 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Show() As Boolean
             Get
-                Return S.LegendShow
+                Return State.LegendShow
             End Get
             Set(ByVal value As Boolean)
-                S.LegendShow = value
+                State.LegendShow = value
             End Set
         End Property
         Public Property Location() As LegendLocation
             Get
-                Return S.LegendLocation
+                Return State.LegendLocation
             End Get
             Set(ByVal value As LegendLocation)
-                S.LegendLocation = value
+                State.LegendLocation = value
             End Set
         End Property
         Public Property ContourStyle() As Boolean
             Get
-                Return S.LegendContourStyle
+                Return State.LegendContourStyle
             End Get
             Set(ByVal value As Boolean)
-                S.LegendContourStyle = value
+                State.LegendContourStyle = value
             End Set
         End Property
     End Class
@@ -1152,47 +1152,47 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public ReadOnly Property XAxis() As ValueList(Of Double)
             Get
-                Return S.LineXAxis
+                Return State.LineXAxis
             End Get
         End Property
         Public ReadOnly Property XAxisType() As ValueList(Of LineAnnotationType)
             Get
-                Return S.LineXAxisType
+                Return State.LineXAxisType
             End Get
         End Property
         Public ReadOnly Property XAxisColor() As ValueList(Of Color)
             Get
-                Return S.LineXAxisColor
+                Return State.LineXAxisColor
             End Get
         End Property
         Public ReadOnly Property XAxisText() As ValueList(Of String)
             Get
-                Return S.LineXAxisText
+                Return State.LineXAxisText
             End Get
         End Property
         Public ReadOnly Property YAxis() As ValueList(Of Double)
             Get
-                Return S.LineYAxis
+                Return State.LineYAxis
             End Get
         End Property
         Public ReadOnly Property YAxisType() As ValueList(Of LineAnnotationType)
             Get
-                Return S.LineYAxisType
+                Return State.LineYAxisType
             End Get
         End Property
         Public ReadOnly Property YAxisColor() As ValueList(Of Color)
             Get
-                Return S.LineYAxisColor
+                Return State.LineYAxisColor
             End Get
         End Property
         Public ReadOnly Property YAxisText() As ValueList(Of String)
             Get
-                Return S.LineYAxisText
+                Return State.LineYAxisText
             End Get
         End Property
         Public ReadOnly Property YAxisAxis() As ValueList(Of Integer)
             Get
-                Return S.LineYAxisAxis
+                Return State.LineYAxisAxis
             End Get
         End Property
     End Class
@@ -1204,10 +1204,10 @@ Namespace Global.Gigasoft.ProEssentials
         End Sub
         Public Property Show() As Boolean
             Get
-                Return S.AnnotationShow
+                Return State.AnnotationShow
             End Get
             Set(ByVal value As Boolean)
-                S.AnnotationShow = value
+                State.AnnotationShow = value
             End Set
         End Property
         Public ReadOnly Property Line() As LineAnnotationItems
