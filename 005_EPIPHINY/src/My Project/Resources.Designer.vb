@@ -4,7 +4,7 @@ Option Explicit On
 Namespace My.Resources
 
     ''' <summary>
-    ''' The program's resources (My.Resources). The art of the first commit is not in the repository:
+    ''' The program's resources (My.Resources). The program's own images are not in the repository:
     ''' each image is a blank placeholder of its size.
     ''' </summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
