@@ -704,34 +704,34 @@ Namespace Global.System.Data.OleDb
             s = s.Replace(" COLLATE NOCASE", "").Trim()
             Select Case True
                 Case s.Contains("MEMO") OrElse s.Contains("LONGTEXT")
-                    intType = 130 : intLength = 0
+                    intType = OleDbType.WChar : intLength = 0
                 Case s.Contains("CHAR") OrElse s.Contains("TEXT") OrElse s = "STRING" OrElse s.Length = 0
-                    intType = 130
+                    intType = OleDbType.WChar
                     intLength = If(strSize.Length > 0, CInt(Val(strSize)), 255)
                 Case s = "BIT" OrElse s.Contains("BOOL") OrElse s = "YESNO" OrElse s = "LOGICAL"
-                    intType = 11
+                    intType = OleDbType.Boolean
                 Case s = "TINYINT" OrElse s = "BYTE"
-                    intType = 17
+                    intType = OleDbType.UnsignedTinyInt
                 Case s = "SMALLINT" OrElse s = "SHORT"
-                    intType = 2
+                    intType = OleDbType.SmallInt
                 Case s.Contains("INT") OrElse s = "LONG" OrElse s = "COUNTER" OrElse s = "AUTOINCREMENT"
-                    intType = 3
+                    intType = OleDbType.Integer
                 Case s = "REAL" OrElse s = "SINGLE"
-                    intType = 4
+                    intType = OleDbType.Single
                 Case s.Contains("DOUBLE") OrElse s.Contains("FLOAT") OrElse s = "NUMBER"
-                    intType = 5
+                    intType = OleDbType.Double
                 Case s = "CURRENCY" OrElse s = "MONEY"
-                    intType = 6
+                    intType = OleDbType.Currency
                 Case s.Contains("DATE") OrElse s.Contains("TIME")
-                    intType = 7
+                    intType = OleDbType.Date
                 Case s = "DECIMAL" OrElse s = "NUMERIC"
-                    intType = 131
+                    intType = OleDbType.Numeric
                 Case s = "GUID" OrElse s = "UNIQUEIDENTIFIER"
-                    intType = 72
+                    intType = OleDbType.Guid
                 Case s.Contains("BLOB") OrElse s.Contains("BINARY") OrElse s = "OLEOBJECT"
-                    intType = 128
+                    intType = OleDbType.Binary
                 Case Else
-                    intType = 130 : intLength = 255
+                    intType = OleDbType.WChar : intLength = 255
             End Select
         End Sub
 
@@ -753,19 +753,19 @@ Namespace Global.System.Data.OleDb
                     row("COLUMN_DEFAULT") = If(JetValues.IsNull(c(4)), CObj(DBNull.Value), CStr(c(4)))
                     row("IS_NULLABLE") = Not CBool(c(3))
                     row("DATA_TYPE") = intType
-                    row("COLUMN_FLAGS") = If(intType = 130 AndAlso intLength = 0, 234L, If(intType = 130, 106L, 90L))
-                    If intType = 130 Then
+                    row("COLUMN_FLAGS") = If(intType = OleDbType.WChar AndAlso intLength = 0, 234L, If(intType = OleDbType.WChar, 106L, 90L))
+                    If intType = OleDbType.WChar Then
                         row("CHARACTER_MAXIMUM_LENGTH") = CLng(intLength)
                         row("CHARACTER_OCTET_LENGTH") = CLng(intLength) * 2
                     End If
                     Select Case intType
-                        Case 2 : row("NUMERIC_PRECISION") = 5
-                        Case 3 : row("NUMERIC_PRECISION") = 10
-                        Case 4 : row("NUMERIC_PRECISION") = 7
-                        Case 5 : row("NUMERIC_PRECISION") = 15
-                        Case 6 : row("NUMERIC_PRECISION") = 19
-                        Case 17 : row("NUMERIC_PRECISION") = 3
-                        Case 131 : row("NUMERIC_PRECISION") = 18 : row("NUMERIC_SCALE") = CShort(0)
+                        Case OleDbType.SmallInt : row("NUMERIC_PRECISION") = 5
+                        Case OleDbType.Integer : row("NUMERIC_PRECISION") = 10
+                        Case OleDbType.Single : row("NUMERIC_PRECISION") = 7
+                        Case OleDbType.Double : row("NUMERIC_PRECISION") = 15
+                        Case OleDbType.Currency : row("NUMERIC_PRECISION") = 19
+                        Case OleDbType.UnsignedTinyInt : row("NUMERIC_PRECISION") = 3
+                        Case OleDbType.Numeric : row("NUMERIC_PRECISION") = 18 : row("NUMERIC_SCALE") = CShort(0)
                     End Select
                     dt.Rows.Add(row)
                 Next
