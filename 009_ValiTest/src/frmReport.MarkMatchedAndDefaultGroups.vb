@@ -403,7 +403,7 @@ Partial Public Class frmReport
     ''' database and requires the file to exist. Index 1 or more means a dataset folder entry of the
     ''' form name@... A negative index returns False with no message.
     ''' </summary>
-    Public Function GetDefaultAllGroupPath(ByVal strGivenDBPath As String, ByVal strGivenDdTypeIndex As Integer, ByVal strGivenGroupAsParameter As Boolean, _
+    Public Function GetDefaultAllGroupPath(ByVal strGivenDBPath As String, ByVal intGivenDbTypeIndex As Integer, ByVal blnGivenGroupAsParameter As Boolean, _
                                     ByRef strReturnPath As String, ByRef strReturnName As String) As Boolean
         Try
             Dim strDefNameSuffix As String
@@ -416,7 +416,7 @@ Partial Public Class frmReport
             strReturnPath = ""
             strReturnName = ""
 
-            If strGivenGroupAsParameter Then
+            If blnGivenGroupAsParameter Then
                 strDefNameSuffix = "_AllParameter"
             Else
                 strDefNameSuffix = "_AllLocation"
@@ -424,7 +424,7 @@ Partial Public Class frmReport
 
             strReturnFilename = ""
 
-            If strGivenDdTypeIndex = 0 Then
+            If intGivenDbTypeIndex = 0 Then
                 If Not IO.File.Exists(strGivenDBPath) Then
                     MessageBox.Show("Access database path is invalid: " & vbCrLf & strGivenDBPath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     GetDefaultAllGroupPath = False
@@ -444,7 +444,7 @@ Partial Public Class frmReport
 
                 strReturnPath = IO.Path.GetDirectoryName(strGivenDBPath) & "\" & strReturnFilename & ".xml"
                 GetDefaultAllGroupPath = True
-            ElseIf strGivenDdTypeIndex >= 1 Then
+            ElseIf intGivenDbTypeIndex >= 1 Then
                 ' Takes the text before the first "@". Without an "@", InStr returns 0 and Mid
                 ' gets length -1, which throws. The Catch then shows a message and returns False.
                 strDBFilename = Mid(strGivenDBPath, 1, InStr(strGivenDBPath, "@") - 1)
