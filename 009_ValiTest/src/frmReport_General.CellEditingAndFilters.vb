@@ -531,14 +531,14 @@ Partial Public Class frmReport_General
         End Try
 
     End Sub
-    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal strGivenSelectedItem As EltaTix.clsValidValueList) As Boolean
+    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal objGivenSelectedItem As EltaTix.clsValidValueList) As Boolean
         Dim frmVVFile As EltaTix.frmValidValueListManagement
 
         Try
             frmVVFile = New EltaTix.frmValidValueListManagement()
             frmVVFile.UserOpenAsSingle = True
             frmVVFile.UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
-            frmVVFile.SelectedValidValueListItem = strGivenSelectedItem
+            frmVVFile.SelectedValidValueListItem = objGivenSelectedItem
             frmVVFile.SelectedDialogueTitle = EPI_ProductName_VT
             frmVVFile.SelectedLocalAiFolder = g_objAiFolder
             frmVVFile.ShowDialog()

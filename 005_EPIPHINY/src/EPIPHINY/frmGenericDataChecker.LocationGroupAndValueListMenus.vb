@@ -261,14 +261,14 @@ Partial Public Class frmGenericDataChecker
       End Try
    End Sub
 
-   Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal strGivenSelectedItem As clsValidValueList) As Boolean
+   Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal objGivenSelectedItem As clsValidValueList) As Boolean
       ' Use instance solution to open this form.
       Try
          Dim frmValueListManagementv As New EltaTix.frmValidValueListManagement
          With frmValueListManagementv
             .UserOpenAsSingle = True
             .UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
-            .SelectedValidValueListItem = strGivenSelectedItem    ' Highlight selected item.
+            .SelectedValidValueListItem = objGivenSelectedItem    ' Highlight selected item.
             .SelectedDialogueTitle = g_objPublic.EPI_PRODUCTNAME
             .SelectedLocalAiFolder = g_objAiFolder
             .ShowDialog()

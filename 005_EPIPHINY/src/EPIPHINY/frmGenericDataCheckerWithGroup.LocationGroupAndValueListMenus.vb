@@ -350,12 +350,12 @@ Partial Public Class frmGenericDataCheckerWithGroup
         End Try
     End Sub
 
-    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal strGivenSelectedItem As clsValidValueList) As Boolean
+    Private Function EditSelectedLibraryAsVVL(ByVal strGivenFilePath As String, ByVal objGivenSelectedItem As clsValidValueList) As Boolean
         Try
             Dim objVV As New frmValidValueListManagement
             objVV.UserOpenAsSingle = True
             objVV.UserCurrentWorkingOnTemplateFilePath = strGivenFilePath
-            objVV.SelectedValidValueListItem = strGivenSelectedItem
+            objVV.SelectedValidValueListItem = objGivenSelectedItem
             objVV.SelectedDialogueTitle = g_objPublic.EPI_PRODUCTNAME
             objVV.SelectedLocalAiFolder = g_objAiFolder
             objVV.ShowDialog()
