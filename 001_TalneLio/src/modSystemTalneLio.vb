@@ -525,8 +525,8 @@ Module modSystemTalneLio
         End Try
     End Function
 
-    Private Function cSpecialBooleanToOnOff(ByVal strGivenBoolean As Boolean) As String
-        If strGivenBoolean = True Then
+    Private Function cSpecialBooleanToOnOff(ByVal blnGivenValue As Boolean) As String
+        If blnGivenValue = True Then
             Return "ON"
         End If
 
