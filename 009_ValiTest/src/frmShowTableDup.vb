@@ -290,7 +290,7 @@ Public Class frmShowTableDup
 				Return False
 			End If
 			' Item 0 of DupCheckingFields is never listed by name. The first column is always
-			' astrReservedFieldTranslated_tData(1), and items 1 onward follow it.
+			' the SampleDate field, and items 1 onward follow it.
 			strSQL = "SELECT [" & astrReservedFieldTranslated_tData(frmReport.enuReportReservedFieldName_tData.SampleDate) & "]"
 			For i = 1 To DupCheckingFields.Count - 1
 				strSQL = strSQL & ", [" & DupCheckingFields.Item(i).ToString & "]"
