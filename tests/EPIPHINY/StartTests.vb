@@ -677,4 +677,30 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>A join setup saved with two joined-field pairs loads back both pairs.</summary>
+    <Fact>
+    Public Sub JoinSetupTemplateLoadsBackEachSavedPair()
+        OpenProjectWithDatabase("Ford")
+        Using objWatcher As New DialogWatcher, frm As New frmJoinFieldSetup
+            frm.JoinFieldA = "tData"
+            frm.Show()
+            Dim SelectText As Action(Of String, String) =
+                Sub(strCombo, strText)
+                    Dim cbo As ComboBox = Ctl(frm, strCombo)
+                    cbo.SelectedIndex = cbo.Items.Cast(Of Object).ToList().FindIndex(Function(o) o.ToString = strText)
+                End Sub
+            SelectText("cboTableB", "tSampleLocation")
+            For Each astrPair() As String In {New String() {"tData.SampleLocation", "tSampleLocation.SiteID"}, New String() {"tData.Medium", "tSampleLocation.EastCoordinate"}}
+                SelectText("cboJoinFieldA", astrPair(0))
+                SelectText("cboJoinFieldB", astrPair(1))
+                Click(frm, "btnSetJoinFields_Click")
+            Next
+            Dim aSaved As New ArrayList
+            Assert.True(CallForm(frm, "ScanSetup", aSaved))
+            Assert.True(CallForm(frm, "ApplySetup", aSaved), String.Join(" / ", objWatcher.Messages))
+            Assert.Equal({"tData.SampleLocation : tSampleLocation.SiteID", "tData.Medium : tSampleLocation.EastCoordinate"},
+                         CType(Ctl(frm, "lstJoinFields"), ListBox).Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray())
+        End Using
+    End Sub
+
 End Class

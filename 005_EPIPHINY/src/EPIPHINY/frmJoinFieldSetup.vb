@@ -942,15 +942,18 @@ Public Class frmJoinFieldSetup
             ' loading replaces rather than merges.
             JoinedTableFields.Clear()
             Dim regTableField As clsTableField
+            Dim astrJoin() As String
             ''get (Joined Fields)s
             For i = 0 To aSavedVVLCollection.Count - 1
                 objValidValueList = aSavedVVLCollection(i)
                 If objValidValueList.FieldTableName = "JoinTableSetup" AndAlso objValidValueList.FieldName = "JoinedFields" Then
                     regTableField = New clsTableField()
-                    regTableField.TableName = cboTableA.Items(cboTableA.SelectedIndex).ToString
-                    regTableField.FieldName = cboJoinFieldA.Items(cboJoinFieldA.SelectedIndex).FieldName.ToString
-                    regTableField.JoinedTableName = cboTableB.Items(cboTableB.SelectedIndex).ToString
-                    regTableField.JoinedFieldName = cboJoinFieldB.Items(cboJoinFieldB.SelectedIndex).FieldName.ToString
+                    ' Each entry was saved as its join text, "TableA.FieldA : TableB.FieldB" (see ScanSetup).
+                    astrJoin = Split(objValidValueList.FieldValidValue.ToString, " : ")
+                    regTableField.TableName = Split(astrJoin(0), ".", 2)(0)
+                    regTableField.FieldName = Split(astrJoin(0), ".", 2)(1)
+                    regTableField.JoinedTableName = Split(astrJoin(1), ".", 2)(0)
+                    regTableField.JoinedFieldName = Split(astrJoin(1), ".", 2)(1)
                     regTableField.ShowAsJoinRelation = True
                     JoinedTableFields.Add(regTableField)
                     lstJoinFields.Items.Add(regTableField)
