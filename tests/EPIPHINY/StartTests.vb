@@ -703,4 +703,19 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>The name card's first address line, edited and applied, becomes the address; the name stays.</summary>
+    <Fact>
+    Public Sub NameCardAddressEditUpdatesTheAddress()
+        Using objWatcher As New DialogWatcher, frm As New frmProjectPeopleNameCard
+            frm.SelectedPerson.PersonName = "Ann Lee"
+            frm.SelectedPerson.SimpleAddr = "1 Old Rd"
+            frm.Show()
+            Click(frm, "lblAddress_DoubleClick")
+            CType(Ctl(frm, "txtInput"), TextBox).Text = "12 Pier Rd"
+            Click(frm, "btnSet_Click")
+            Assert.Equal("12 Pier Rd", frm.SelectedPerson.SimpleAddr)
+            Assert.Equal("Ann Lee", frm.SelectedPerson.PersonName)
+        End Using
+    End Sub
+
 End Class

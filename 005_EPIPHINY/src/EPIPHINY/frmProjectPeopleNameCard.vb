@@ -27,7 +27,7 @@ Partial Public Class frmProjectPeopleNameCard
         PersonEmail = 7
         CompanyType = 8
         CompanyWebsite = 9
-        AddrLine1 = 10
+        AddrLine1 = 15
         AddrZip = 11
         AddrCity = 12
         AddrState = 13
@@ -289,7 +289,7 @@ Partial Public Class frmProjectPeopleNameCard
     Private Sub lblAddress_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAddress.DoubleClick
         If MyStatus = WindowsState.Done Then
             MyStatus = WindowsState.Editing
-            CurrentEditingItem = EditingItem.PersonName
+            CurrentEditingItem = EditingItem.AddrLine1
             txtInput.Text = lblAddress.Text
         End If
     End Sub
@@ -379,6 +379,11 @@ Partial Public Class frmProjectPeopleNameCard
                     If Len(txtInput.Text) <> 0 Then
                         SelectedPerson.PersonTitle = txtInput.Text
                         lblTitle.Text = SelectedPerson.PersonTitle
+                    End If
+                Case EditingItem.AddrLine1
+                    If Len(txtInput.Text) <> 0 Then
+                        SelectedPerson.SimpleAddr = txtInput.Text
+                        lblAddress.Text = SelectedPerson.SimpleAddr
                     End If
                 Case EditingItem.AddrLine2
                     If Len(txtInput.Text) <> 0 Then
