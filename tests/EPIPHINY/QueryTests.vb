@@ -1236,4 +1236,28 @@ Public Class QueryTests
     End Sub
 #End Region
 
+    ''' <summary>Run in phase view, a query with a HAVING clause keeps HAVING and ORDER BY apart.</summary>
+    <Fact>
+    Public Sub SqlView_RunKeepsTheHavingClause()
+        MakeDataset("SqlViewHaving")
+        CType(GetGlobal("modSystem", "g_aFrmResult"), ArrayList).Clear()
+        Using objWatcher As New DialogWatcher, frmSql As New EPIPHINY.frmQuerySqlView
+            Try
+                frmSql.QueryReview.SQL_Select = "SELECT [tData].[SampleLocation], Count(*) AS N"
+                frmSql.QueryReview.SQL_From = " FROM [tData]"
+                frmSql.QueryReview.SQL_Where = " GROUP BY [tData].[SampleLocation]"
+                frmSql.QueryReview.SQL_Having = " HAVING Count(*) > 3"
+                frmSql.QueryReview.SQL_Order = " ORDER BY [tData].[SampleLocation]"
+                frmSql.QueryReview.SQL_GenerateSQLFromPahse()
+                frmSql.Show()
+                Click(frmSql, "btnRunQuery_Click")
+                Dim objRun As EPIPHINY.clsQuerySqlStatement = ResultWindows().Single().QueryCurrent
+                Assert.Equal(" HAVING Count(*) > 3", objRun.SQL_Having)
+                Assert.Equal(" ORDER BY [tData].[SampleLocation]", objRun.SQL_Order)
+            Finally
+                CloseResultWindows()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -340,11 +340,12 @@ Public Class frmQuerySqlView
         Me.QueryReview.SQL_Select = Me.rtfSQLselect.Text
         Me.QueryReview.SQL_From = Me.rtfSQLfrom.Text
         Me.QueryReview.SQL_Where = Me.rtfSQLwhere.Text
-        ' The single ORDER / HAVING box is written back entirely into SQL_Order and SQL_Having is
-        ' cleared. A HAVING clause loaded with UI_Refresh therefore comes back as part of
-        ' SQL_Order.
-        Me.QueryReview.SQL_Order = Me.rtfSQLhaving.Text
-        Me.QueryReview.SQL_Having = ""
+        ' The single HAVING / ORDER box is split back at its last " ORDER BY ": the text before it
+        ' goes into SQL_Having, the rest into SQL_Order (all of it into SQL_Having when there is none).
+        Dim intOrder As Integer = InStrRev(Me.rtfSQLhaving.Text, " ORDER BY ", , CompareMethod.Text)
+        If intOrder = 0 Then intOrder = Len(Me.rtfSQLhaving.Text) + 1
+        Me.QueryReview.SQL_Order = Mid(Me.rtfSQLhaving.Text, intOrder)
+        Me.QueryReview.SQL_Having = Mid(Me.rtfSQLhaving.Text, 1, intOrder - 1)
         QueryReview.SQL_GenerateSQLFromPahse()
 
     End Sub
