@@ -58,8 +58,9 @@ Public Class frmPanelViewQueries
             aAllQueryNames.Clear()
 
             '
-            '   If the lstQueryName exists, clear it
+            '   If the lstQueryName exists, unbind and clear it (a bound list's Items cannot be changed)
             '
+            Me.lstQueryName.DataSource = Nothing
             lstQueryName.Items.Clear()
 
             For inttcnt = 0 To dtabProcedures.Rows.Count - 1
