@@ -166,6 +166,7 @@ Partial Class frmPanelLocation
                 MessageBox.Show("The selected location group was exported successfully." & vbNewLine & strAbsFileName, "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' The rename back to the full name happens only when the shapefile was created.
                 ' After a failure the truncated DBF stays behind.
+                If blnDBFNameNeedTruncation = True AndAlso File.Exists(strInitialShapeFilePath) Then File.Delete(strInitialShapeFilePath)
                 If blnDBFNameNeedTruncation = True Then File.Move(strTruncateDBFName, strInitialShapeFilePath)
                 frmMyDataMain.InsertMessage("The selected location group was exported as a shapefile successfully.   " & strAbsFileName, False)
             End If
