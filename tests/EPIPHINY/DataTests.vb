@@ -963,6 +963,16 @@ Public Class DataTests
         Assert.Equal({"MW-1 100/200", "MW-2 150/180"}, ShapefileRecords(strShape))
     End Sub
 
+    ''' <summary>A location group west and south of the origin (negative coordinates) gets a
+    ''' shapefile whose extent spans its points.</summary>
+    <Fact>
+    Public Sub LocationGroupShapefileWithNegativeCoordinatesSpansThePoints()
+        Dim objProject As clsEpiphinyProject = NewWellsGroup({"MW-1", -100.0, -200.0}, {"MW-2", -150.0, -180.0})
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "west.shp")
+        ExportWellsGroupAsShapefile(strShape)
+        Dim aShp() As Byte = File.ReadAllBytes(strShape)
+        Assert.Equal(New Double() {-150, -200, -100, -180}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
+    End Sub
     ''' <summary>On a new project (its location meta made from the shipped template, as the new
     ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
     ''' message; a location property set added there is listed with its fields when the panel

@@ -121,7 +121,7 @@ Partial Class frmPanelLocation
                     lngCounter = lngCounter + 1
                     Continue For
                 End If
-                If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast > dblMinX Then dblMinX = Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast
+                If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast > dblMinX OrElse blnInitialMaxX = True Then dblMinX = Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast
 
                 If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast < dblMaxX OrElse blnInitialMaxX = True Then
                     ' get min & Max X 
@@ -129,7 +129,7 @@ Partial Class frmPanelLocation
                     dblMaxX = Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationEast
                 End If
 
-                If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationNorth > dblMinY Then dblMinY = Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationNorth
+                If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationNorth > dblMinY OrElse blnInitialMaxY = True Then dblMinY = Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationNorth
                 If Me.aAllLocationGroupList(locationGroupIndex).item(i).LocationNorth < dblMaxY OrElse blnInitialMaxY = True Then
                     ' get min & Max Y 
                     blnInitialMaxY = False
