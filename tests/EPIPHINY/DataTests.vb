@@ -473,6 +473,28 @@ Public Class DataTests
         Assert.Equal(2L, CLng(Scalar(strDB, "SELECT Count(*) FROM tBoringLog WHERE QAFlag = ''")))
     End Sub
 
+    ''' <summary>The lithology query's boring logs exported again to a shapefile whose name is over 8
+    ''' characters (the .DBF of the earlier export still there) show only the success, and the new
+    ''' .DBF holds the logs.</summary>
+    <Fact>
+    Public Sub LithologyQueryExportedAgainToALongShapefileNameReplacesItsTable()
+        Dim strDB As String = NewDataset()
+        For Each aRow() As Object In {New Object() {"B-1", 0.0, 2.0, "SAND"}, New Object() {"B-2", 0.0, 3.0, "CLAY"}}
+            Exec(strDB, "INSERT INTO tBoringLog (SiteID, Type, LayerTop, LayerBottom, Major) VALUES (@p0, 'Boring', @p1, @p2, @p3)", aRow)
+        Next
+        Exec(strDB, "INSERT INTO tSampleLocation (SiteID, EastCoordinate, NorthCoordinate) VALUES ('B-1', 100, 200), ('B-2', 150, 180)")
+        Dim strShape As String = Path.Combine(Path.GetDirectoryName(strDB), "boringlogs.shp")
+        File.WriteAllBytes(Path.ChangeExtension(strShape, ".DBF"), New Byte(31) {})
+        Using frm As New frmGemsLithologyQuery, objWatcher As New DialogWatcher
+            CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
+            Click(frm, "frmGemsLithologyQuery_Load")
+            objWatcher.Files.Enqueue(strShape)
+            Click(frm, "cmnuExportToArc_Click")
+            Assert.True(objWatcher.Messages.Count = 1 AndAlso objWatcher.Messages(0).Contains("exported successfully"), String.Join(" / ", objWatcher.Messages))
+        End Using
+        Assert.Equal(2, BitConverter.ToInt32(File.ReadAllBytes(Path.ChangeExtension(strShape, ".DBF")), 4))
+    End Sub
+
     ''' <summary>In edit mode under a day-first, decimal-comma culture (French) a new layer goes in
     ''' below the last with its depths and its sample date (05/03/2020 is 5 March); a position typed
     ''' without Enter does not take the shown fields when the user moves to the last record.</summary>

@@ -1393,7 +1393,6 @@ Public Class frmGemsLithologyQuery
             strDBFFullPath = strSHPFolder & "\" & strSHPFileName & ".DBF"
 
             strSHPFilePath = strDBFFullPath
-            strDBFFilePath = System.IO.Path.GetFileName(strSHPFilePath)
 
             ' dBase IV file names are limited to eight characters before the extension, so the
             ' driver's output is expected under the shortened name. For example, "BoringLogs2" is
@@ -1405,6 +1404,7 @@ Public Class frmGemsLithologyQuery
                 blnIsSHPNameLongerThan8 = False
                 strSHPFilePath = strDBFFullPath
             End If
+            strDBFFilePath = System.IO.Path.GetFileName(strSHPFilePath)
 
             ' Removes an earlier file with the shortened name, so the new export can create it.
             If File.Exists(strSHPFilePath) Then
@@ -1453,6 +1453,7 @@ Public Class frmGemsLithologyQuery
                 MessageBox.Show("The query result was exported successfully.", "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Call InsertMessage("The query result was exported to ESRI shapefile at " & strSHPFullPath, False)
                 If blnIsSHPNameLongerThan8 = True Then
+                    If File.Exists(strDBFFullPath) Then File.Delete(strDBFFullPath)
                     System.IO.File.Move(strSHPFilePath, strDBFFullPath)
                 End If
             End If
