@@ -723,6 +723,22 @@ Public Class QueryTests
             Assert.Contains(objWatcher.Messages, Function(m) m.StartsWith("DialogForm: Print"))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' An axis that breaks the rules (sub-chart 3 on LEFT 1, below sub-chart 2's LEFT 2) is refused
+    ''' and the box goes back to the last accepted choice, LEFT 3.
+    ''' </summary>
+    <Fact>
+    Public Sub Graph_RefusedAxisGoesBackToTheAcceptedChoice()
+        Using objWatcher As New DialogWatcher, frmGraph As EPIPHINY.frmGraphView_Normal = MakeGraphWindow(MakeDataset("GraphAxis"))
+            ' The end of frmGraphView_Load: the axis boxes now react to the user.
+            frmGraph.GetType().GetField("blnReactNow", Flags).SetValue(frmGraph, True)
+            Dim cbo As ComboBox = CType(Ctl(frmGraph, "cboAxis3"), ComboBox)
+            cbo.SelectedItem = "LEFT 1"
+            Assert.Equal("LEFT 3", CStr(cbo.SelectedItem))
+            Assert.True(objWatcher.Messages.Count = 0, String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
 #End Region
 
 #Region "Records of a data point"
@@ -1234,6 +1250,7 @@ Public Class QueryTests
             End Try
         End Using
     End Sub
+
 #End Region
 
     ''' <summary>Run in phase view, a query with a HAVING clause keeps HAVING and ORDER BY apart.</summary>

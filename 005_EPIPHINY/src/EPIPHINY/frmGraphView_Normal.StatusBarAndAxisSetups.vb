@@ -396,14 +396,14 @@ Partial Public Class frmGraphView_Normal
                     If intPosition < intLastLeftAxisSetups Then 'not ok
                         Me.ErrorProvider1.SetError(Me.cboAxis3, "The last left axis is set as LEFT(" & CType(intLastLeftAxisSetups, String) & "), sub-chart 3 can not be set as LEFT(" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                             "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
-                        SetComboBoxToReservedPosition(Me.cboAxis3)
+                        SetComboBoxToReservedPosition(Me.cboAxis3, Me.lblAxis3)
                         Return False
                     End If
                 Else 'right axis
                     If intPosition < intLastRightAxisSetups Then 'not ok
                         Me.ErrorProvider1.SetError(Me.cboAxis3, "The last right axis is set as RIGHT(" & CType(intLastRightAxisSetups, String) & "), sub-chart 3 can not be set as RIGHT(" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                             "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
-                        SetComboBoxToReservedPosition(Me.cboAxis3)
+                        SetComboBoxToReservedPosition(Me.cboAxis3, Me.lblAxis3)
                         Return False
                     End If
                 End If
@@ -417,7 +417,7 @@ Partial Public Class frmGraphView_Normal
                     'not ok
                     Me.ErrorProvider1.SetError(Me.cboAxis3, "The last axis is set as (" & CType(Math.Max(intLastLeftAxisSetups, intLastRightAxisSetups), String) & "), sub-chart 3 can not be set as (" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                     "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom, one after another.")
-                    SetComboBoxToReservedPosition(Me.cboAxis3)
+                    SetComboBoxToReservedPosition(Me.cboAxis3, Me.lblAxis3)
                     Return False
                 End If
 
@@ -467,14 +467,14 @@ Partial Public Class frmGraphView_Normal
                     If intPosition < intLastLeftAxisSetups Then 'not ok
                         Me.ErrorProvider1.SetError(Me.cboAxis4, "The last left axis is set as LEFT(" & CType(intLastLeftAxisSetups, String) & "), sub-chart 4 can not be set as LEFT(" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                             "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
-                        SetComboBoxToReservedPosition(Me.cboAxis4)
+                        SetComboBoxToReservedPosition(Me.cboAxis4, Me.lblAxis4)
                         Return False
                     End If
                 Else 'right axis
                     If intPosition < intLastRightAxisSetups Then 'not ok
                         Me.ErrorProvider1.SetError(Me.cboAxis4, "The last right axis is set as RIGHT(" & CType(intLastRightAxisSetups, String) & "), sub-chart 4 can not be set as RIGHT(" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                             "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
-                        SetComboBoxToReservedPosition(Me.cboAxis4)
+                        SetComboBoxToReservedPosition(Me.cboAxis4, Me.lblAxis4)
                         Return False
                     End If
                 End If
@@ -484,7 +484,7 @@ Partial Public Class frmGraphView_Normal
                     'not ok
                     Me.ErrorProvider1.SetError(Me.cboAxis4, "The last axis is set as (" & CType(Math.Max(intLastLeftAxisSetups, intLastRightAxisSetups), String) & "), sub-chart 4 can not be set as (" & CType(intPosition, String) & ")." & ControlChars.NewLine & _
                     "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom, one after another.")
-                    SetComboBoxToReservedPosition(Me.cboAxis4)
+                    SetComboBoxToReservedPosition(Me.cboAxis4, Me.lblAxis4)
                     Return False
                 End If
 

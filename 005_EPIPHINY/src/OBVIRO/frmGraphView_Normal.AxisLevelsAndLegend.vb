@@ -34,7 +34,7 @@ Partial Public Class frmGraphView_Normal
                                                "sub-chart 5 can not be set as LEFT(" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                                "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
 
-                        SetComboBoxToReservedPosition(cboAxis5)
+                        SetComboBoxToReservedPosition(cboAxis5, lblAxis5)
                         Return False
                     End If
                 Else
@@ -43,7 +43,7 @@ Partial Public Class frmGraphView_Normal
                                                "sub-chart 5 can not be set as RIGHT(" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                                "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
 
-                        SetComboBoxToReservedPosition(cboAxis5)
+                        SetComboBoxToReservedPosition(cboAxis5, lblAxis5)
                         Return False
                     End If
                 End If
@@ -56,7 +56,7 @@ Partial Public Class frmGraphView_Normal
                                            "sub-chart 5 can not be set as (" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                            "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom, one after another.")
 
-                    SetComboBoxToReservedPosition(cboAxis5)
+                    SetComboBoxToReservedPosition(cboAxis5, lblAxis5)
                     Return False
                 End If
 
@@ -122,7 +122,7 @@ Partial Public Class frmGraphView_Normal
                                                "sub-chart 6 can not be set as LEFT(" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                                "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
 
-                        SetComboBoxToReservedPosition(cboAxis6)
+                        SetComboBoxToReservedPosition(cboAxis6, lblAxis6)
                         Return False
                     End If
                 Else
@@ -131,7 +131,7 @@ Partial Public Class frmGraphView_Normal
                                                "sub-chart 6 can not be set as RIGHT(" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                                "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom.")
 
-                        SetComboBoxToReservedPosition(cboAxis6)
+                        SetComboBoxToReservedPosition(cboAxis6, lblAxis6)
                         Return False
                     End If
                 End If
@@ -142,7 +142,7 @@ Partial Public Class frmGraphView_Normal
                                            "sub-chart 6 can not be set as (" & iCurrentAxis & ")." & ControlChars.NewLine & _
                                            "Please follow the rules to set up the Axis properly:  from left to right, from top to bottom, one after another.")
 
-                    SetComboBoxToReservedPosition(cboAxis6)
+                    SetComboBoxToReservedPosition(cboAxis6, lblAxis6)
                     Return False
                 End If
 
@@ -200,14 +200,15 @@ Partial Public Class frmGraphView_Normal
     End Sub
 
     ''' <summary>
-    ''' Puts the selection back to the index held in the Tag without running the change check.
+    ''' Puts the selection back to the index held in the axis label's Tag (the last accepted
+    ''' choice) without running the change check.
     ''' </summary>
-    Private Sub SetComboBoxToReservedPosition(ByRef objGivenCombox As ComboBox)
+    Private Sub SetComboBoxToReservedPosition(ByRef objGivenCombox As ComboBox, ByVal lblGivenAxis As Label)
         Try
             blnReactNow = False
 
-            ' The Tag must hold a valid index of this combo box, or the assignment throws.
-            objGivenCombox.SelectedIndex = CInt(objGivenCombox.Tag.ToString)
+            ' The label Tag must hold a valid index of this combo box, or the assignment throws.
+            objGivenCombox.SelectedIndex = CInt(lblGivenAxis.Tag.ToString)
 
             blnReactNow = True
         Catch objException As Exception
