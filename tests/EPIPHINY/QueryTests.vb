@@ -1251,6 +1251,36 @@ Public Class QueryTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' In the trends window of OBVIRO (frmTrendsAnalysis_Temp) a location's link adds the rank sums
+    ''' of the default date groups, each row labelled by its own group: a rising well sums 10 in
+    ''' N1 (the early dates) and 26 in N2.
+    ''' </summary>
+    <Fact>
+    Public Sub TrendsTemp_RankSumRowsAreLabelledByTheirGroup()
+        Dim strPath As String = MakeDataset("TrendsTemp")
+        For i As Integer = 0 To 7
+            Exec(strPath, "INSERT INTO tData (SampleDate, SampleLocation, Parameter, TextResult) VALUES (@p0, 'BH-01', 'Arsenic', @p1)",
+                 New Date(2019, 1, 15).AddMonths(3 * i).ToString("yyyy-MM-dd HH:mm:ss"), CStr(i + 1))
+        Next
+        Using objWatcher As New DialogWatcher, frmTrends As New EPIPHINY.frmTrendsAnalysis_Temp
+            frmTrends.UserLocationCollection = New ArrayList From {"BH-01"}
+            frmTrends.UserTrendsDataTableName = "tData"
+            frmTrends.strConnection_localPublic = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath
+            frmTrends.Show()
+            Try
+                ' (Its load draws the chart before the grid has its columns here, and says so.)
+                objWatcher.Messages.Clear()
+                CallForm(frmTrends, "LinkLabel_LinkClicked", CType(Ctl(frmTrends, "aLinkLabelsCollection"), ArrayList)(0), Nothing)
+                Assert.DoesNotContain(objWatcher.Messages, Function(m) m.Contains("Error: "))
+                Dim dtb As DataTable = CType(CType(Ctl(frmTrends, "aDatagridViewCollection"), ArrayList)(0), DataGridView).DataSource
+                Assert.Equal({"RANK SUM of N1 (4) 10", "RANK SUM of N2 (4) 26"}, {dtb.Rows(8)(0).ToString & " " & dtb.Rows(8)(1).ToString, dtb.Rows(9)(0).ToString & " " & dtb.Rows(9)(1).ToString})
+                Application.OpenForms.OfType(Of EPIPHINY.frmTrendsAnalysisLookupTable).First().Close()
+            Finally
+                frmTrends.Close()
+            End Try
+        End Using
+    End Sub
 #End Region
 
     ''' <summary>Run in phase view, a query with a HAVING clause keeps HAVING and ORDER BY apart.</summary>

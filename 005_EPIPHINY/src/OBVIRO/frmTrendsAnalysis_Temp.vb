@@ -421,8 +421,8 @@ Public Class frmTrendsAnalysis_Temp
             Next col
 
             ' fill up the first column of the two rank sum rows 
-            drRankSumGroup1(0) = "RANK SUM of N2 (" & intN2 & ")"
-            drRankSumGroup2(0) = "RANK SUM of N1 (" & intN1 & ")"
+            drRankSumGroup1(0) = "RANK SUM of N1 (" & intN1 & ")"
+            drRankSumGroup2(0) = "RANK SUM of N2 (" & intN2 & ")"
             ' Both rows are appended after the data rows. Reset removes the last two rows, and the
             ' chart drops the last two rows when blnDataGridViewHasExtraRows is set, so these rows
             ' must stay at the end.
@@ -432,7 +432,7 @@ Public Class frmTrendsAnalysis_Temp
             sender.LinkVisited = True
             blnLinkHasBeenClicked(sender.tag.ToString) = True
             frmShowInfo.Show()
-            ' Passes the count labelled N2 on the first sum row to the lookup form.
+            ' Passes the count labelled N2 on the second sum row to the lookup form.
             frmShowInfo.SetSelectedTabFromOutside(intN2)
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Error)
