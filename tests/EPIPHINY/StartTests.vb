@@ -312,6 +312,33 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub LimitsEditorSavedOnCloseDropsAnAddedRowWithoutParameterName()
+        ' The user edits a value, adds a grid row, leaves its parameter name empty and saves on close.
+        Dim strLimits As String = Path.Combine(NewFolder(), "Drinking.xml")
+        Dim objItem As New EltaTix.clsLimitsItem
+        objItem.RegulationName = "Drinking"
+        objItem.ParameterName = "Benzene"
+        objItem.LimitsValue = "5"
+        Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupSingle", New ArrayList({objItem}), True, strLimits)))
+        Using objWatcher As New DialogWatcher("Yes"), frm As New frmEditLimits
+            frm.SelectedLimitsFile = New EltaTix.clsLimitsFile("Drinking", strLimits)
+            frm.EditingItemPosition = -1
+            frm.Show()
+            Dim grd As DataGrid = CType(Ctl(frm, "grdLimitsItem"), DataGrid)
+            Dim tbl As DataTable = CType(grd.DataSource, DataSet).Tables(grd.DataMember)
+            tbl.Rows(0)("LimitsValue") = "7"
+            tbl.Rows.Add(tbl.NewRow())
+            CallForm(frm, "grdLimitsItem_KeyPress", grd, New KeyPressEventArgs("7"c))
+            frm.Close()
+            Assert.True(objWatcher.Messages.Count = 1, String.Join(" / ", objWatcher.Messages))
+        End Using
+        Dim ds As New DataSet
+        ds.ReadXml(strLimits)
+        Assert.Equal(1, ds.Tables("LimitsItem").Rows.Count)
+        Assert.Equal("7", ds.Tables("LimitsItem").Rows(0)("LimitsValue"))
+    End Sub
+
+    <Fact>
     Public Sub ValidValueListGroupIsRecordedInTheShippedMeta()
         ' A project's valid value list meta starts as a copy of the shipped template (frmInitial's
         ' temporary project), and the valid value list panel records its groups in it.

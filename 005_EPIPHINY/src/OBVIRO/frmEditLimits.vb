@@ -188,10 +188,12 @@ Public Class frmEditLimits
             Dim drRow As DataRow
 
             ' it DB ParameterName fields are empty, just remove them from DB
-            For Each drRow In dtbLimits.Rows
+            ' Select() walks a copy of the live rows, as deleting a row added in the grid
+            ' removes it from Rows at once.
+            For Each drRow In dtbLimits.Select()
                 ' Rows with no parameter name are marked deleted, so WriteXml leaves them out of
                 ' the file.
-                If Len(drRow("ParameterName")) = 0 Then
+                If Len(drRow("ParameterName").ToString) = 0 Then
                     drRow.Delete()
                 End If
             Next
