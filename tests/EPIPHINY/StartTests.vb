@@ -339,6 +339,21 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub DatasetMetaReadFromAGivenFileListsThatFilesDatasets()
+        ' The project's own dataset meta lists another dataset than the file the caller gives.
+        Dim objProject As clsEpiphinyProject = NewProject("Marsh")
+        SetGlobal("modSystem", "MyProject", objProject)
+        Dim strMeta As String = Path.Combine(NewFolder(), "MetaDataset.xml")
+        Using objWatcher As New DialogWatcher
+            Assert.True(CBool(CallModule("modGroup", "InsertAndSaveDatasetMeta", New clsDataset("Project", Path.Combine(NewFolder(), "Project.mdb")), objProject.MetaDatasetTemplate)))
+            Assert.True(CBool(CallModule("modGroup", "InsertAndSaveDatasetMeta", New clsDataset("Wells", Path.Combine(NewFolder(), "Wells.mdb")), strMeta)))
+            Dim aArgs() As Object = {strMeta, New ArrayList}
+            Assert.True(CBool(CallModule("modGroup", "ReadMetaDataSetInfoAndPopulateArrayList", aArgs)), String.Join(" / ", objWatcher.Messages))
+            Assert.Equal(New String() {"Wells"}, CType(aArgs(1), ArrayList).Cast(Of clsDataset).Select(Function(d) d.DatasetName).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ValidValueListGroupIsRecordedInTheShippedMeta()
         ' A project's valid value list meta starts as a copy of the shipped template (frmInitial's
         ' temporary project), and the valid value list panel records its groups in it.

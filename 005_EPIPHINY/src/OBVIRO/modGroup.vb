@@ -231,7 +231,7 @@ Partial Module modGroup
     End Function
     ''' <summary>
     ''' Fills aReturnArrayList with every non-blank entry in file order and rewrites
-    ''' MyProject.MetaDatasetTemplate without the blank rows. It shows a message and returns False
+    ''' the given file without the blank rows. It shows a message and returns False
     ''' on an empty or missing given path, on a file without DatasetMeta rows, or on any read error.
     ''' </summary>
     Public Function ReadMetaDataSetInfoAndPopulateArrayList(ByVal strGivenTemplatePath As String, ByRef aReturnArrayList As ArrayList) As Boolean
@@ -250,8 +250,8 @@ Partial Module modGroup
             Dim DatasetMeta As clsDataset
             Dim DatasetMetaDataRow As DataRow
             Dim AllDatasetMeta As ArrayList
-            ' XML file always in application path 
-            DatasetMetaReader = New XmlTextReader(MyProject.MetaDatasetTemplate)
+            ' XML file given by the caller
+            DatasetMetaReader = New XmlTextReader(strGivenTemplatePath)
             Try
                 ' Reads XML into Dataset
                 MyReadDatasetSet.Clear()
@@ -261,7 +261,7 @@ Partial Module modGroup
                 DatasetMetaReader.Close()
             End Try
             If DatasetMetaTable Is Nothing Then
-                MessageBox.Show("Format error." & vbNewLine & MyProject.MetaDatasetTemplate, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Format error." & vbNewLine & strGivenTemplatePath, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return False
             End If
             AllDatasetMeta = New ArrayList
@@ -380,7 +380,7 @@ Partial Module modGroup
 
             ' Write into file, with its schema, so a list left with no rows still reads back
             ' as the DatasetMeta table.
-            MyReadDatasetSet.WriteXml(MyProject.MetaDatasetTemplate, System.Data.XmlWriteMode.WriteSchema)
+            MyReadDatasetSet.WriteXml(strGivenTemplatePath, System.Data.XmlWriteMode.WriteSchema)
             DatasetMetaTable.Dispose()
             MyReadDatasetSet.Dispose()
             Return True
