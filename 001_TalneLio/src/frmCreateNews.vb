@@ -450,8 +450,9 @@ Public Class frmCreateNews
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Stores the form's edits in the current item before writing, otherwise they would not be
-        ' saved. Add and Remove are re-enabled only when the write succeeds.
-        ReadNewsFromInput(aWebNews.Item(intGlobalCurrentIndex))
+        ' saved. With no item selected (-1, the list is empty) SaveWebNews reports the empty list.
+        ' Add and Remove are re-enabled only when the write succeeds.
+        If intGlobalCurrentIndex <> -1 Then ReadNewsFromInput(aWebNews.Item(intGlobalCurrentIndex))
         If SaveWebNews(g_strLocalWebNewsPath) Then
             btnAdd.Enabled = True
             btnRemove.Enabled = True

@@ -28,6 +28,8 @@ Public Module Driver
                 Return TalneLioSetup()
             Case "TalneLio-Browse", "TalneLio-Link", "TalneLio-W"
                 Return TalneLioMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
+            Case "TalneLio-EditRemoveAndSave", "TalneLio-EditRefreshAndSave"
+                Return TalneLioEdit(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(13))
             Case "EPIPHINY-RunTalneLio", "EPIPHINY-CheckForUpdates"
                 Return EpiphinyMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
         End Select
@@ -101,20 +103,8 @@ Public Module Driver
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Private Function TalneLioMain(ByVal strJob As String) As Integer
         ' TalneLio's window as its start opens it (the command line "True" of a user's start), then
-        ' the user's clicks; each step writes what the window shows. Message boxes are answered
-        ' and their text written.
-        Dim tmrAnswer As New Timer With {.Interval = 200}
-        AddHandler tmrAnswer.Tick,
-            Sub()
-                For Each frmOpen As Form In Application.OpenForms
-                    If frmOpen.GetType().Name.Contains("MessageBox") Then
-                        Console.WriteLine("message: " & CStr(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOpen)))
-                        frmOpen.Close()
-                        Exit For
-                    End If
-                Next
-            End Sub
-        tmrAnswer.Start()
+        ' the user's clicks; each step writes what the window shows.
+        Dim tmrAnswer As Timer = AnswerMessageBoxes()
         Dim frmNews As New TalneLio.frmEpiLiveMain
         frmNews.Show()
         Application.DoEvents()
@@ -145,6 +135,48 @@ Public Module Driver
                     fnClick(strName)
                 Next
         End Select
+        tmrAnswer.Stop()
+        Return 0
+    End Function
+
+    ''' <summary>Answers the message boxes that come up and writes their text.</summary>
+    Private Function AnswerMessageBoxes() As Timer
+        Dim tmrAnswer As New Timer With {.Interval = 200}
+        AddHandler tmrAnswer.Tick,
+            Sub()
+                For Each frmOpen As Form In Application.OpenForms
+                    If frmOpen.GetType().Name.Contains("MessageBox") Then
+                        Console.WriteLine("message: " & CStr(frmOpen.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmOpen)))
+                        frmOpen.Close()
+                        Exit For
+                    End If
+                Next
+            End Sub
+        tmrAnswer.Start()
+        Return tmrAnswer
+    End Function
+
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Function TalneLioEdit(ByVal strJob As String) As Integer
+        ' TalneLio's news editor (frmCreateNews) on the WebNews.xml beside the program: the user
+        ' removes the item shown, or steps back to the first item and, after WebNewsChanged.xml has
+        ' replaced the file, presses Refresh; then Save. Message boxes are answered and written.
+        Dim tmrAnswer As Timer = AnswerMessageBoxes()
+        Dim frmEdit As New TalneLio.frmCreateNews
+        frmEdit.Show()
+        Application.DoEvents()
+        Dim fnPress As Action(Of String) = Sub(strName As String) CType(frmEdit.Controls.Find(strName, True)(0), Button).PerformClick()
+        If strJob = "RemoveAndSave" Then
+            fnPress("btnRemove")
+        Else
+            fnPress("btnOptionsBackward")
+            fnPress("btnOptionsBackward")
+            Dim strFolder As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
+            IO.File.Copy(IO.Path.Combine(strFolder, "WebNewsChanged.xml"), IO.Path.Combine(strFolder, "WebNews.xml"), True)
+            fnPress("btnRefresh")
+        End If
+        fnPress("btnSave")
+        Console.WriteLine("saved")
         tmrAnswer.Stop()
         Return 0
     End Function
