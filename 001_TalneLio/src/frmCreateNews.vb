@@ -190,9 +190,11 @@ Public Class frmCreateNews
                 Return False
             End If
 
-            ' From here on a CDate or CBool that fails on a row goes to the Catch. aWebNews is
-            ' then left holding only the rows read before it.
+            ' From here on a CDate or CBool that fails on a row, or a missing column, goes to the
+            ' Catch. aWebNews is then emptied and no item is selected, so no part of the file is
+            ' saved over it.
             aWebNews.Clear()
+            intGlobalCurrentIndex = -1
             For intRowIndex = 0 To objDt.Rows.Count - 1
                 objDr = objDt.Rows(intRowIndex)
 
@@ -221,6 +223,7 @@ Public Class frmCreateNews
             Return True
 
         Catch ex As Exception
+            If intGlobalCurrentIndex = -1 Then aWebNews.Clear()
             MessageBox.Show(Err.Description, Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try

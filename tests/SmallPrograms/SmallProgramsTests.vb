@@ -136,6 +136,20 @@ Public Class SmallProgramsTests
     End Sub
 
     <Fact>
+    Public Sub TalneLioNewsEditorRefreshOfAFileWithABadRowLeavesNothingToSaveOverIt()
+        ' The user steps back to the oldest of three items; the file is then changed on disk, its
+        ' second item's red-alert flag no boolean, and Refresh fails on that row. Save then writes
+        ' no part of the list over the file.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Dim strChanged As String = EditorNewsFile("20260101120000", "20260201120000", "20260301120000").Replace(
+            "20260201120000.html</NewsLink><NewsAsRedAlert>false", "20260201120000.html</NewsLink><NewsAsRedAlert>maybe")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNewsChanged.xml"), strChanged)
+        Dim strOut As String = RunTalneLioEditor("RefreshAndSave", strFolder, EditorNewsFile("20260101120000", "20260201120000", "20260301120000"))
+        Assert.Contains("message: Empty webNews." & vbLf & "saved" & vbLf, strOut)
+        Assert.Equal(strChanged, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")))
+    End Sub
+
+    <Fact>
     Public Sub TalneLioStartedByEpiphinyQuitsWhenItsOptionIsOff()
         Dim strFolder As String = NewProgramFolder("TalneLio.exe", "EltaTix.dll")
         Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "TalneLio.exe"), "False", New Dictionary(Of String, String) From {
