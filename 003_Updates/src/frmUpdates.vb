@@ -75,6 +75,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (EltaTix.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 1.5)
@@ -99,6 +100,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (RapidReport.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 2.5)
@@ -123,6 +125,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (ValiTest.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 3.5)
@@ -147,6 +150,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (SensorDataFastLane.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 4.5)
@@ -173,6 +177,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (Gigasoft.ProEssentials.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 5.3)
@@ -193,6 +198,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (PEGRP32C.dll). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 5.6)
@@ -219,6 +225,7 @@ Partial Public Class frmUpdates
                             MessageBox.Show("System fatal error (Obviro.exe). Please contact " + g_strSupportEmail + " for help.", "Obviro Updates Error: 5", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             CleanDownloadedTrashAtUpdateWindow(False, False)
                             Me.Close()
+                            Exit Sub
                         Else
                             ' (ii) change the progress bar
                             ProgressBar1.Value = CInt(ProcessCounter * 6.5)

@@ -22,6 +22,9 @@ Public Module Driver
                 Return UpdatesPress("btnCancel")
             Case "Updates-OK"
                 Return UpdatesPress("btnClose")
+            Case "Updates-OK-Answering"
+                AnswerMessageBoxes()
+                Return UpdatesPress("btnClose")
             Case "Search"
                 Return Search()
             Case "TalneLio-Setup"

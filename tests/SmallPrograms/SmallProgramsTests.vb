@@ -348,6 +348,40 @@ Public Class SmallProgramsTests
     End Sub
 
     <Fact>
+    Public Sub UpdatesOkStopsAtAFileItCannotReplace()
+        ' RapidReport's download came, but RapidReport.dll is not installed: the update stops
+        ' there with its error (the downloads are deleted), and does not go on to ValiTest.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe", "EltaTix.dll")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "WebObviro.version"), "2")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "RapidReport.web"), "new")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.web"), "new")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.dll"), "old")
+        ' The running OBVIRO is a copy of the driver that has opened a project.
+        IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.exe"))
+        Dim strProjects As String = NewProgramFolder()
+        Dim strProject As String = IO.Path.Combine(strProjects, "Test.epi")
+        IO.File.WriteAllText(strProject, "")
+        Dim objObviro As Process = StartMono(IO.Path.Combine(strFolder, "OBVIRO.exe"), strProject, New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Opened"}})
+        Try
+            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(strProjects, "OBVIRO.exe.opened")), 30))
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "System", "OBVIRO.version"),
+                                              New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK-Answering"}})
+            Dim strOut As String = objRun.StandardOutput.ReadToEnd()
+            Dim blnEnded As Boolean = objRun.WaitForExit(60000)
+            StopProgram(objRun)
+            Assert.True(blnEnded)
+            Assert.Contains("message: System fatal error (RapidReport.dll).", strOut)
+            Assert.DoesNotContain("ValiTest.dll", strOut)
+            Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(strFolder, "ValiTest.dll")))
+            Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version")))
+        Finally
+            StopProgram(objObviro)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WowRegCopiesTheProductIdToTheWow6432NodeKey()
         ' A registry of its own (Mono keeps it as files under MONO_REGISTRY_PATH).
         Dim strRegistry As String = IO.Path.Combine(IO.Path.GetTempPath(), "registry-" & Guid.NewGuid().ToString("N").Substring(0, 10))
