@@ -402,6 +402,15 @@ Partial Public Class frmFieldMatching
 
         Catch ex As Exception
             OpenSuccessful = False
+            ' The report window, whose loading ends the progress window, did not open: the
+            ' progress window is closed here, on its own thread, and that thread left to end.
+            For Each frmOpen As Form In Application.OpenForms
+                If TypeOf frmOpen Is frmProcessing Then
+                    frmOpen.Invoke(New MethodInvoker(AddressOf frmOpen.Close))
+                    Exit For
+                End If
+            Next
+            If thread1.IsAlive AndAlso Not thread1.Join(5000) Then thread1.Abort()
 
             MessageBox.Show(strTemp & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
