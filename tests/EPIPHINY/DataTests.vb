@@ -937,14 +937,17 @@ Public Class DataTests
         Assert.Equal(New Double() {100, 180, 150, 200}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
         Assert.Equal(2L, CLng(Scalar(strGems, "SELECT Count(*) FROM tSystem WHERE Category = 'LocationGroups' AND Data = '_Wells'")))
     End Sub
-    ''' <summary>A location group "Wells" of the given (site, east, north) points, in the project's
-    ''' meta, as SaveLocationGroupSingle and the group meta keep it.</summary>
-    Private Shared Function NewWellsGroup(ByVal ParamArray aPoints()() As Object) As clsEpiphinyProject
+
+    ''' <summary>A location group west and south of the origin (negative coordinates), exported
+    ''' again to a shapefile whose name is over 8 characters (the .DBF of the earlier export still
+    ''' there), shows only its success; the new .DBF holds the group and the extent spans its points.</summary>
+    <Fact>
+    Public Sub LocationGroupExportedAgainToALongShapefileNameReplacesItsTableAndSpansItsPoints()
         NewDataset()
         Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
         Dim aList As New ArrayList
-        For Each aPoint() As Object In aPoints
+        For Each aPoint() As Object In {New Object() {"MW-1", -100.0, -200.0}, New Object() {"MW-2", -150.0, -180.0}}
             Dim objLocation As New EltaTix.clsLocation(CStr(aPoint(0)))
             objLocation.LocationEast = CDbl(aPoint(1))
             objLocation.LocationNorth = CDbl(aPoint(2))
@@ -955,12 +958,8 @@ Public Class DataTests
         objGroup.GroupListPath = strGroup
         Assert.True(CBool(CallModule("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
         Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
-        Return objProject
-    End Function
-
-    ''' <summary>The location panel exports the group "Wells" as the given shapefile; the messages
-    ''' shown.</summary>
-    Private Shared Function ExportWellsGroupAsShapefile(ByVal strShape As String) As List(Of String)
+        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wellgroup.shp")
+        File.WriteAllBytes(Path.ChangeExtension(strShape, ".DBF"), New Byte(31) {})
         Using frm As New frmPanelLocation, objWatcher As New DialogWatcher
             CallModule("modGroup", "ExamDatasetAndLoadupData", True, False, True, True, New clsResultStatistics, New Form)
             Click(frm, "frmPanelLocation_Load")
@@ -968,33 +967,13 @@ Public Class DataTests
             tre.SelectedNode = tre.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Wells")
             objWatcher.Files.Enqueue(strShape)
             Click(frm, "cmnuExportToArcShape_Click")
-            Return objWatcher.Messages
+            Assert.True(objWatcher.Messages.Count = 1 AndAlso objWatcher.Messages(0).Contains("exported successfully"), String.Join(" / ", objWatcher.Messages))
         End Using
-    End Function
-
-    ''' <summary>A location group exported again to a shapefile whose name is over 8 characters (the
-    ''' .DBF of the earlier export still there) shows only its success, and the new .DBF holds the
-    ''' group.</summary>
-    <Fact>
-    Public Sub LocationGroupExportedAgainToALongShapefileNameReplacesItsTable()
-        Dim objProject As clsEpiphinyProject = NewWellsGroup({"MW-1", 100.0, 200.0}, {"MW-2", 150.0, 180.0})
-        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wellgroup.shp")
-        File.WriteAllBytes(Path.ChangeExtension(strShape, ".DBF"), New Byte(31) {})
-        Dim aMessages As List(Of String) = ExportWellsGroupAsShapefile(strShape)
-        Assert.True(aMessages.Count = 1 AndAlso aMessages(0).Contains("exported successfully"), String.Join(" / ", aMessages))
-        Assert.Equal({"MW-1 100/200", "MW-2 150/180"}, ShapefileRecords(strShape))
-    End Sub
-
-    ''' <summary>A location group west and south of the origin (negative coordinates) gets a
-    ''' shapefile whose extent spans its points.</summary>
-    <Fact>
-    Public Sub LocationGroupShapefileWithNegativeCoordinatesSpansThePoints()
-        Dim objProject As clsEpiphinyProject = NewWellsGroup({"MW-1", -100.0, -200.0}, {"MW-2", -150.0, -180.0})
-        Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "west.shp")
-        ExportWellsGroupAsShapefile(strShape)
+        Assert.Equal({"MW-1 -100/-200", "MW-2 -150/-180"}, ShapefileRecords(strShape))
         Dim aShp() As Byte = File.ReadAllBytes(strShape)
         Assert.Equal(New Double() {-150, -200, -100, -180}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
     End Sub
+
     ''' <summary>On a new project (its location meta made from the shipped template, as the new
     ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
     ''' message; a location property set added there is listed with its fields when the panel
