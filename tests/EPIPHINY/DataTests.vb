@@ -896,15 +896,13 @@ Public Class DataTests
             Next
         End Using
     End Sub
-    ''' <summary>The location panel exports a group with coordinates to an Access library, a
-    ''' shapefile (whose extent spans the points) and a GEMS database's tSystem.</summary>
-    <Fact>
-    Public Sub LocationGroupGoesToAccessShapefileAndGems()
-        Dim strGems As String = NewDataset()
+    ''' <summary>Saves the location group "Wells" of the given (site, east, north) points and enters it
+    ''' in the project's location meta; returns the project.</summary>
+    Private Shared Function SaveWellsGroup(ByVal ParamArray aPoints()() As Object) As clsEpiphinyProject
         Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
         Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
         Dim aList As New ArrayList
-        For Each aPoint() As Object In {New Object() {"MW-1", 100.0, 200.0}, New Object() {"MW-2", 150.0, 180.0}}
+        For Each aPoint() As Object In aPoints
             Dim objLocation As New EltaTix.clsLocation(CStr(aPoint(0)))
             objLocation.LocationEast = CDbl(aPoint(1))
             objLocation.LocationNorth = CDbl(aPoint(2))
@@ -915,6 +913,15 @@ Public Class DataTests
         objGroup.GroupListPath = strGroup
         Assert.True(CBool(CallModule("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
         Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
+        Return objProject
+    End Function
+
+    ''' <summary>The location panel exports a group with coordinates to an Access library, a
+    ''' shapefile (whose extent spans the points) and a GEMS database's tSystem.</summary>
+    <Fact>
+    Public Sub LocationGroupGoesToAccessShapefileAndGems()
+        Dim strGems As String = NewDataset()
+        Dim objProject As clsEpiphinyProject = SaveWellsGroup({"MW-1", 100.0, 200.0}, {"MW-2", 150.0, 180.0})
         Dim strLibrary As String = Path.Combine(objProject.DirectoryOfProjectRoot, "Loc.mdb")
         Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wells.shp")
 
@@ -944,20 +951,7 @@ Public Class DataTests
     <Fact>
     Public Sub LocationGroupExportedAgainToALongShapefileNameReplacesItsTableAndSpansItsPoints()
         NewDataset()
-        Dim objProject As clsEpiphinyProject = CType(GetGlobal("modSystem", "MyProject"), clsEpiphinyProject)
-        Dim strGroup As String = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
-        Dim aList As New ArrayList
-        For Each aPoint() As Object In {New Object() {"MW-1", -100.0, -200.0}, New Object() {"MW-2", -150.0, -180.0}}
-            Dim objLocation As New EltaTix.clsLocation(CStr(aPoint(0)))
-            objLocation.LocationEast = CDbl(aPoint(1))
-            objLocation.LocationNorth = CDbl(aPoint(2))
-            aList.Add(objLocation)
-        Next
-        Dim objGroup As New EltaTix.clsGeneralGroup
-        objGroup.GroupListName = "Wells"
-        objGroup.GroupListPath = strGroup
-        Assert.True(CBool(CallModule("modGroup", "SaveLocationGroupSingle", aList, True, strGroup, objGroup, False)))
-        Assert.True(CBool(CallModule("modGroup", "InsertAndSaveSingleGroupListToMeta", "LocationListMeta", objGroup, objProject.MetaLocationTemplate)))
+        Dim objProject As clsEpiphinyProject = SaveWellsGroup({"MW-1", -100.0, -200.0}, {"MW-2", -150.0, -180.0})
         Dim strShape As String = Path.Combine(objProject.DirectoryOfProjectRoot, "wellgroup.shp")
         File.WriteAllBytes(Path.ChangeExtension(strShape, ".DBF"), New Byte(31) {})
         Using frm As New frmPanelLocation, objWatcher As New DialogWatcher

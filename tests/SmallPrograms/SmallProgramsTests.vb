@@ -108,20 +108,6 @@ Public Class SmallProgramsTests
         End Using
     End Sub
 
-    ''' <summary>Runs TalneLio's news editor in the driver (SMALLPROGRAMS_DRIVER TalneLio-Edit<job>)
-    ''' from a folder holding the given WebNews.xml, which the editor reads with a provider for
-    ''' each item; returns what it wrote.</summary>
-    Private Shared Function RunTalneLioEditor(ByVal strJob As String, ByVal strFolder As String, ByVal strLocalNews As String) As String
-        IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNews.xml"), strLocalNews)
-        Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), "", New Dictionary(Of String, String) From {
-            {"SMALLPROGRAMS_DRIVER", "TalneLio-Edit" & strJob}, {"HOME", HomeWithOptions("OFF")}})
-        Dim strOut As String = objRun.StandardOutput.ReadToEnd()
-        Dim blnEnded As Boolean = objRun.WaitForExit(30000)
-        StopProgram(objRun)
-        Assert.True(blnEnded, strOut)
-        Return strOut.Replace(vbCr, "")
-    End Function
-
     Private Shared Function EditorNewsFile(ByVal ParamArray strIDs() As String) As String
         Return NewsFile(strIDs).Replace("<NewsTitle>", "<NewsProvider>Vendor</NewsProvider><NewsTitle>")
     End Function
@@ -130,7 +116,7 @@ Public Class SmallProgramsTests
     Public Sub TalneLioNewsEditorSaveAfterTheOnlyItemIsRemovedReportsTheEmptyList()
         Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
         Dim strNews As String = EditorNewsFile("20260101120000")
-        Dim strOut As String = RunTalneLioEditor("RemoveAndSave", strFolder, strNews)
+        Dim strOut As String = RunTalneLioWindow("EditRemoveAndSave", strFolder, strNews, "")
         Assert.Contains("message: Empty webNews." & vbLf & "saved" & vbLf, strOut)
         Assert.Equal(strNews, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")))
     End Sub
@@ -144,7 +130,7 @@ Public Class SmallProgramsTests
         Dim strChanged As String = EditorNewsFile("20260101120000", "20260201120000", "20260301120000").Replace(
             "20260201120000.html</NewsLink><NewsAsRedAlert>false", "20260201120000.html</NewsLink><NewsAsRedAlert>maybe")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "WebNewsChanged.xml"), strChanged)
-        Dim strOut As String = RunTalneLioEditor("RefreshAndSave", strFolder, EditorNewsFile("20260101120000", "20260201120000", "20260301120000"))
+        Dim strOut As String = RunTalneLioWindow("EditRefreshAndSave", strFolder, EditorNewsFile("20260101120000", "20260201120000", "20260301120000"), "")
         Assert.Contains("message: Empty webNews." & vbLf & "saved" & vbLf, strOut)
         Assert.Equal(strChanged, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNews.xml")))
     End Sub
