@@ -279,6 +279,8 @@ Partial Public Class frmEpiLiveMain
         ' 2 h × 3600 s × 1000 = 7,200,000 ms. The first timed check comes two hours after load;
         ' load runs one check directly.
         timer1.Interval = 7200000 '2 hours. mSecs 
+        ' The check changes the window, so Elapsed is raised on the window's thread.
+        timer1.SynchronizingObject = Me
         timer1.Enabled = True
         AddHandler timer1.Elapsed, AddressOf Timer1_Elapsed
 
