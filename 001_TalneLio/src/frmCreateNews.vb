@@ -432,12 +432,12 @@ Public Class frmCreateNews
         End With
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' The chosen path becomes the global path, so later Save, Refresh and the save on
-            ' close all use this file.
-            lblLocalPath.Text = Path.GetFullPath(OpenFileDialog1.FileName)
-            g_strLocalWebNewsPath = lblLocalPath.Text
-
-            If LoadUpWebNews(g_strLocalWebNewsPath) Then
+            ' Once its news are loaded, the chosen path becomes the global path, so later Save,
+            ' Refresh and the save on close all use this file. A file that fails to load leaves
+            ' the path as it was.
+            If LoadUpWebNews(Path.GetFullPath(OpenFileDialog1.FileName)) Then
+                lblLocalPath.Text = Path.GetFullPath(OpenFileDialog1.FileName)
+                g_strLocalWebNewsPath = lblLocalPath.Text
                 intGlobalCurrentIndex = aWebNews.Count - 1
                 DisplayWebNews()
             End If

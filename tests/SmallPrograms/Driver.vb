@@ -31,7 +31,7 @@ Public Module Driver
                 Return TalneLioSetup()
             Case "TalneLio-Browse", "TalneLio-Link", "TalneLio-W"
                 Return TalneLioMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
-            Case "TalneLio-EditRemoveAndSave", "TalneLio-EditRefreshAndSave"
+            Case "TalneLio-EditRemoveAndSave", "TalneLio-EditRefreshAndSave", "TalneLio-EditOpenAndSave"
                 Return TalneLioEdit(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(13))
             Case "EPIPHINY-RunTalneLio", "EPIPHINY-CheckForUpdates"
                 Return EpiphinyMain(Environment.GetEnvironmentVariable("SMALLPROGRAMS_DRIVER").Substring(9))
@@ -162,8 +162,9 @@ Public Module Driver
     <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
     Private Function TalneLioEdit(ByVal strJob As String) As Integer
         ' TalneLio's news editor (frmCreateNews) on the WebNews.xml beside the program: the user
-        ' removes the item shown, or steps back to the first item and, after WebNewsChanged.xml has
-        ' replaced the file, presses Refresh; then Save. Message boxes are answered and written.
+        ' removes the item shown, or opens another file, or steps back to the first item and, after
+        ' WebNewsChanged.xml has replaced the file, presses Refresh; then Save. Message boxes are
+        ' answered and written.
         Dim tmrAnswer As Timer = AnswerMessageBoxes()
         Dim frmEdit As New TalneLio.frmCreateNews
         frmEdit.Show()
@@ -171,6 +172,16 @@ Public Module Driver
         Dim fnPress As Action(Of String) = Sub(strName As String) CType(frmEdit.Controls.Find(strName, True)(0), Button).PerformClick()
         If strJob = "RemoveAndSave" Then
             fnPress("btnRemove")
+        ElseIf strJob = "OpenAndSave" Then
+            ' Open picks WebNewsOther.xml in the file dialog.
+            Dim tmrChoose As New Timer With {.Interval = 200}
+            AddHandler tmrChoose.Tick, Sub()
+                                           For Each frmOpen As Form In Application.OpenForms
+                                               If frmOpen.Visible AndAlso ChooseFile(frmOpen, IO.Path.Combine(Environment.CurrentDirectory, "WebNewsOther.xml")) Then tmrChoose.Stop() : Exit For
+                                           Next
+                                       End Sub
+            tmrChoose.Start()
+            fnPress("btnOpen")
         Else
             fnPress("btnOptionsBackward")
             fnPress("btnOptionsBackward")

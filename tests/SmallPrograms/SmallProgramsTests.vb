@@ -384,4 +384,19 @@ Public Class SmallProgramsTests
         Assert.True(blnEnded, "WowReg did not end by itself")
         Assert.Contains("00000-11111-22222", IO.File.ReadAllText(IO.Path.Combine(strTarget, "values.xml")))
     End Sub
+
+    <Fact>
+    Public Sub TalneLioNewsEditorOpenOfAFileWithoutNewsLeavesThatFileUnsaved()
+        ' Open picks a news file holding its schema and no news: it fails to load, the list of
+        ' WebNews.xml stays, and Save writes it to WebNews.xml, not over the file without news.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "TalneLio.exe", "EltaTix.dll")
+        Dim dsEmpty As New DataSet
+        dsEmpty.ReadXml(New IO.StringReader(EditorNewsFile("20260101120000")))
+        dsEmpty.Tables(0).Rows.Clear()
+        dsEmpty.WriteXml(IO.Path.Combine(strFolder, "WebNewsOther.xml"), XmlWriteMode.WriteSchema)
+        Dim strEmpty As String = IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNewsOther.xml"))
+        Dim strOut As String = RunTalneLioWindow("EditOpenAndSave", strFolder, EditorNewsFile("20260101120000"), "")
+        Assert.Contains("message: Empty template file", strOut)
+        Assert.Equal(strEmpty, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNewsOther.xml")))
+    End Sub
 End Class
