@@ -21,6 +21,7 @@ Partial Public Class frmUpdates
     Dim blnUpdateDll_RR As Boolean
     Dim blnUpdateDll_TDFL As Boolean
     Dim blnUpdateDll_Gigasoft As Boolean
+    Dim blnUpdateDll_PEGRP32C As Boolean
 
     Public g_strSupportEmail As String = "support@vendor.example"
 
@@ -188,10 +189,12 @@ Partial Public Class frmUpdates
                             End If
                         End If
                         rtfStatus.Text = rtfStatus.Text + vbCrLf + "Gigasoft.ProEssentials.dll is updated."
+                    End If
 
+                    If blnUpdateDll_PEGRP32C Then
                         ' Update PEGRP32C.dll
-                        dllFile = Path.GetDirectoryName(Application.ExecutablePath) + "\PEGRP32C.dll"
-                        webFile = Path.GetDirectoryName(Application.ExecutablePath) + "\PEGRP32C.web"
+                        Dim dllFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\PEGRP32C.dll"
+                        Dim webFile As String = Path.GetDirectoryName(Application.ExecutablePath) + "\PEGRP32C.web"
 
                         '    (i) check all dll file exists
                         If Not (File.Exists(dllFile)) Or Not (File.Exists(webFile)) Then
@@ -405,7 +408,7 @@ Partial Public Class frmUpdates
             webFile = Path.GetDirectoryName(Application.ExecutablePath) + "\PEGRP32C.web"
             If File.Exists(webFile) Then
 
-                blnUpdateDll_Gigasoft = True
+                blnUpdateDll_PEGRP32C = True
 
                 strList = strList + intCounter.ToString + ". PEGRP32C.DLL" + vbCrLf
                 intCounter += 1

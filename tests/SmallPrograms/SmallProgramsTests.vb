@@ -399,4 +399,31 @@ Public Class SmallProgramsTests
         Assert.Contains("message: Empty template file", strOut)
         Assert.Equal(strEmpty, IO.File.ReadAllText(IO.Path.Combine(strFolder, "WebNewsOther.xml")))
     End Sub
+
+    <Fact>
+    Public Sub UpdatesOkInstallsTheSecondChartingLibraryDownloadedAlone()
+        ' Only PEGRP32C's download came (Gigasoft.ProEssentials' failed): it is installed.
+        Dim strFolder As String = NewProgramFolder("SmallPrograms.Tests.exe", "Updates.exe", "EltaTix.dll")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "System"))
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "PEGRP32C.web"), "new")
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "PEGRP32C.dll"), "old")
+        ' The running OBVIRO is a copy of the driver that has opened a project.
+        IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.exe"))
+        Dim strProject As String = IO.Path.Combine(NewProgramFolder(), "Test.epi")
+        IO.File.WriteAllText(strProject, "")
+        Dim objObviro As Process = StartMono(IO.Path.Combine(strFolder, "OBVIRO.exe"), strProject, New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Opened"}})
+        Try
+            Assert.True(WaitFor(Function() IO.File.Exists(strProject.Replace("Test.epi", "OBVIRO.exe.opened")), 30))
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "System", "OBVIRO.version"),
+                                              New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK-Answering"}})
+            Dim strOut As String = objRun.StandardOutput.ReadToEnd()
+            Assert.True(objRun.WaitForExit(60000), strOut)
+            StopProgram(objRun)
+            Assert.DoesNotContain("message:", strOut)
+            Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "PEGRP32C.dll")))
+        Finally
+            StopProgram(objObviro)
+        End Try
+    End Sub
 End Class
