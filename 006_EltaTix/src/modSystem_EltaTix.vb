@@ -578,7 +578,7 @@ Module modSystem_EltaTix
             aReturnDownloads.Item(idx).PreSetValues("Template", "File", "Location Layer Property Definition View Template", g_strWebDownloadUrl & "Templates/MetaLocationProperty.xslt", strTplPath & "\MetaLocationProperty.xslt")
 
             idx = idx + 1 'Project - SAMS template database
-            aReturnDownloads.Item(idx).PreSetValues("Project", "Database", "SAMS Access Database template", g_strWebDownloadUrl & "Templates/template_sams.zip", strTplPath & "\template.mdb", "ProjectSAMS")
+            aReturnDownloads.Item(idx).PreSetValues("Project", "Database", "SAMS Access Database template", g_strWebDownloadUrl & "Templates/template_sams.zip", strTplPath & "\template_sams.mdb", "ProjectSAMS")
             idx = idx + 1 'Project - SAMS config
             aReturnDownloads.Item(idx).PreSetValues("Project", "File", "SAMS project configuration template", g_strWebDownloadUrl & "Templates/SamsConfig.xml", strTplPath & "\SamsConfig.xml")
             idx = idx + 1 'Project - SAMS log

@@ -8,8 +8,9 @@ Imports System.Windows.Forms
 Public Module Driver
     Public Function Main() As Integer
         Select Case Environment.GetEnvironmentVariable("ELTATIX_DRIVER")
-            Case "Download"
-                ' As modGroup of EPIPHINY does when a template is missing.
+            Case "Download", "Download-SAMS"
+                ' As modGroup of EPIPHINY does when a template is missing; the user may pick
+                ' another item of the list (Download-SAMS: the SAMS database template).
                 Dim frmDl As New EltaTix.frmDownload
                 Dim objItem As New EltaTix.clsDownloadItem
                 objItem.SetValuesByLocalPath(IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Templates\Connection.xml", "")
@@ -17,6 +18,8 @@ Public Module Driver
                 frmDl.StatusMessage = "SQL Connection template (xml file) is missing, please download it from our web site."
                 frmDl.Show()
                 Application.DoEvents()
+                Dim cboSource As ComboBox = CType(frmDl.Controls.Find("cboSource", True)(0), ComboBox)
+                If Environment.GetEnvironmentVariable("ELTATIX_DRIVER") = "Download-SAMS" Then cboSource.SelectedIndex = cboSource.FindStringExact("SAMS Access Database template")
                 CType(frmDl.Controls.Find("btnOK", True)(0), Button).PerformClick()
                 Return If(frmDl.SuccessfullyDone, 0, 1)
             Case "ValidValueList"

@@ -522,4 +522,24 @@ Public Class EltaTixTests
             frmOne.Dispose()
         Next
     End Sub
+
+    <Fact>
+    Public Sub SamsDatabaseTemplateDownloadKeepsTheInternalDatabaseTemplate()
+        ' The user picks the SAMS database template in the download dialog; Templates\template.mdb,
+        ' the internal database template the parts read, stays as it was.
+        Dim strSite As String = NewProgramFolder()
+        IO.Directory.CreateDirectory(IO.Path.Combine(strSite, "Templates"))
+        IO.File.WriteAllText(IO.Path.Combine(strSite, "Templates", "template_sams.zip"), "sams")
+        Dim strFolder As String = NewProgramFolder("EltaTix.Tests.exe", "EltaTix.dll")
+        IO.Directory.CreateDirectory(IO.Path.Combine(strFolder, "Templates"))
+        IO.File.WriteAllText(IO.Path.Combine(strFolder, "Templates", "template.mdb"), "internal")
+        Using objServer As New LocalWebServer(strSite)
+            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "EltaTix.Tests.exe"), "", New Dictionary(Of String, String) From {
+                {"ELTATIX_DRIVER", "Download-SAMS"}, {"EltaTix_WebDownloadUrl", objServer.BaseUrl}, {"EltaTix_InternetCheckUrl", objServer.BaseUrl}})
+            Dim blnEnded As Boolean = objRun.WaitForExit(60000)
+            StopProgram(objRun)
+            Assert.True(blnEnded AndAlso objRun.ExitCode = 0, "the SAMS template was not downloaded")
+        End Using
+        Assert.Equal("internal", IO.File.ReadAllText(IO.Path.Combine(strFolder, "Templates", "template.mdb")))
+    End Sub
 End Class
