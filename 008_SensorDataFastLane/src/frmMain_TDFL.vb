@@ -248,7 +248,7 @@ Public Class frmMain_TDFL
 
     ''' <summary>
     ''' Adds the dialog selection below the header item. All files must share item 1's extension,
-    ''' and duplicates (compared ignoring case) are refused with a message. An .mdb or .mde selected
+    ''' and duplicates (compared ignoring case) are refused with a message. An .mdb, .mde or .accdb selected
     ''' while the list already holds a file ends the loop, and the remaining selected files are not
     ''' added. Returns False only when the dialog is cancelled or an error occurs.
     ''' </summary>
@@ -296,7 +296,7 @@ Public Class frmMain_TDFL
                 blnAllGo = True
                 Select Case strTempExtension
                     Case ".xls", ".xlsx", ".csv", ".mdb", ".accdb", ".mde"
-                        If (strTempExtension = ".mdb" Or strTempExtension = ".mde") And lstFiles.Items.Count >= 2 Then
+                        If (strTempExtension = ".mdb" Or strTempExtension = ".mde" Or strTempExtension = ".accdb") And lstFiles.Items.Count >= 2 Then
                             MessageBox.Show("You can add only one GEMS database each time." & vbCrLf & "The rest of files you selected will not be added to the list.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             Return True
                         ElseIf lstFiles.Items.Count > 1 Then
@@ -355,7 +355,7 @@ Public Class frmMain_TDFL
                 ' it will be the same process as the excel handling process
                 WorkOnTargetAccessDatabase()
 
-            ElseIf Path.GetExtension(lstFiles.Items(1)).ToLower = ".mdb" Or Path.GetExtension(lstFiles.Items(1)).ToLower = ".mde" Then
+            ElseIf Path.GetExtension(lstFiles.Items(1)).ToLower = ".mdb" Or Path.GetExtension(lstFiles.Items(1)).ToLower = ".mde" Or Path.GetExtension(lstFiles.Items(1)).ToLower = ".accdb" Then
                 ImportOneAccessDbToRealFlow()
             Else
                 ImportExcelFilesToRealFlow()

@@ -464,4 +464,24 @@ Public Class SensorDataFastLaneTests
         End Try
     End Sub
 
+    ''' <summary>An .accdb chosen through Add Files is a GEMS database like an .mdb: Run appends its readings to tData.</summary>
+    <Fact>
+    Public Sub RunWithAnAccdbFromAddFilesAppendsItsReadings()
+        Dim strWork As String = NewWorkFolder("accdb")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb"), strSource As String = Path.Combine(strWork, "logger.accdb")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 2, 800)
+        MakeGemsDatabase(strSource, FAS, "MW-1", 6, 10)
+        Dim messages As New List(Of String)
+        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+            WithModalDriver(Driver(messages, Sub(st As SensorDataFastLane.frmShowTable) CallPrivate(st, "btnClose_Click", st, EventArgs.Empty),
+                                   Sub(f As Form) ChooseFile(GetControl(Of OpenFileDialog)(frm, "OpenFileDialog1"), strSource)),
+                Sub()
+                    CallPrivate(frm, "btnAddFiles_Click", frm, EventArgs.Empty)
+                    CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty)
+                End Sub)
+        End Using
+        Assert.Empty(messages)
+        Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'"))
+    End Sub
+
 End Class
