@@ -1033,7 +1033,8 @@ Public Class frmMain_TDFL
                 ProgressBar1.PerformStep()
                 ' Each file contributes one pass per entry GetTotalWorkSheetNumber counted. Each
                 ' pass needs two fresh names: TDFL_ for the raw sheet and Excel_ for the final
-                ' table. Both names are recorded for removal only when OpenExcelSheet succeeds.
+                ' table. Both names are recorded for removal when OpenExcelSheet succeeds; when it
+                ' fails, only the TDFL_ name, as the raw table may have been left behind.
                 If (GetTotalWorkSheetNumber(lstFiles.Items(i), intTotalSheetsNumber)) Then
 
                     For j = 0 To intTotalSheetsNumber - 1
@@ -1075,6 +1076,9 @@ Public Class frmMain_TDFL
                             _dtrTempTableInfo.Item(0) = strFirstPrintTable
                             dtbTempWellShouldRemove.Rows.Add(_dtrTempTableInfo)
 
+                        Else
+                            _dtrTempTableInfo.Item(0) = strFirstPrintTable
+                            dtbTempWellShouldRemove.Rows.Add(_dtrTempTableInfo)
                         End If
 
                     Next

@@ -484,4 +484,22 @@ Public Class SensorDataFastLaneTests
         Assert.Equal(8L, CountRows(strDb, "SELECT COUNT(*) FROM tData WHERE Parameter = '" & GWE & "'"))
     End Sub
 
+    ''' <summary>A sheet of one column fails the column checks after its raw import; cancelling the setup leaves no raw TDFL_ table in the target.</summary>
+    <Fact>
+    Public Sub RunWithABadSheetLeavesNoRawTableInTheTarget()
+        Dim strWork As String = NewWorkFolder("badsheet")
+        Dim strDb As String = Path.Combine(strWork, "target.mdb"), strCsv As String = Path.Combine(strWork, "MW-1.csv")
+        MakeGemsDatabase(strDb, GWE, "MW-1", 2, 800)
+        File.WriteAllLines(strCsv, New String() {"MW-1", "Date", "05/01/2020"})
+        Dim messages As New List(Of String)
+        Using frm As SensorDataFastLane.frmMain_TDFL = OpenMainWindow(strDb, strWork)
+            GetControl(Of ListBox)(frm, "lstFiles").Items.Add(strCsv)
+            Dim drive As Action(Of Form) = Driver(messages, Nothing)
+            WithModalDriver(Sub(f As Form) If TypeOf f Is SensorDataFastLane.frmSetup Then f.Close() Else drive(f),
+                Sub() CallPrivate(frm, "btnOK_Click", frm, EventArgs.Empty))
+        End Using
+        Assert.Contains("invalid data format", messages)
+        Assert.Equal(0L, CountRows(strDb, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'TDFL%'"))
+    End Sub
+
 End Class
