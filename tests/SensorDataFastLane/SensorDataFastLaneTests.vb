@@ -502,4 +502,20 @@ Public Class SensorDataFastLaneTests
         Assert.Equal(0L, CountRows(strDb, "SELECT COUNT(*) FROM sqlite_master WHERE name LIKE 'TDFL%'"))
     End Sub
 
+    ''' <summary>Closing a shown table first ends its edits; an edit that cannot be ended (a required cell left empty) still counts as a change to save.</summary>
+    <Fact>
+    Public Sub ClosingScanCountsAnEditItCouldNotEnd()
+        Dim dtb As New DataTable("CurrentTable")
+        dtb.Columns.Add("SiteID").AllowDBNull = False
+        dtb.Rows.Add("MW-1")
+        dtb.AcceptChanges()
+        dtb.Rows(0).BeginEdit()
+        dtb.Rows(0)("SiteID") = DBNull.Value
+        Dim args As Object() = {New DataGridView, dtb, False}
+        Dim messages As New List(Of String)
+        WithModalDriver(Driver(messages, Nothing), Sub() Assert.True(CBool(CallModule("FinalScanDatagrid", args))))
+        Assert.True(CBool(args(2)))
+        Assert.Single(messages)
+    End Sub
+
 End Class
