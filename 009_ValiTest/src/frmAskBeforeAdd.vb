@@ -467,6 +467,11 @@ Public Class frmAskBeforeAdd
         If Len(NewTargetDatabase.SelectedTableName) = 0 Then
           Exit Sub
         End If
+        UserSelectedTableName_Target = NewTargetDatabase.SelectedTableName
+        UserTargetDataset.ConnectionTypeIndex = 1
+        UserTargetDataset.EpiSqlDatabase.ConnectionTypeIndex = 1
+        UserTargetDataset.EpiSqlDatabase.ServerName = ServerName
+        UserTargetDataset.EpiSqlDatabase.DatabaseName = DatabaseName
         End Using
 
 

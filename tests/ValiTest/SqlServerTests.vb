@@ -71,4 +71,26 @@ Partial Public Class ValiTestTests
         Assert.Empty(lstMessages)
     End Sub
 
+    ' The append dialog's SQL Server preview: the table picked there becomes the target, on that server's database.
+    <Fact>
+    Public Sub AppendDialogKeepsTheSqlServerTablePicked()
+        StartWatch()
+        Dim frm As New ValiTest.frmAskBeforeAdd With {.UserSelectedTableName_Target = "tData"}
+        frm.Show()
+        Find(Of RadioButton)(frm, "optSQLServer").Checked = True
+        Find(Of TextBox)(frm, "txtInput2").Text = NewSqlServerDatabase()
+        Find(Of TextBox)(frm, "txtInput3").Text = "Results"
+        actOnForm = Function(f As Form)
+                        If Not TypeOf f Is ValiTest.frmOpenSQLAndSelectTable OrElse Not f.Visible Then Return False
+                        Find(Of ListBox)(f, "lstLinkTables").SelectedItem = "tLab"
+                        Find(Of Button)(f, "btnOK").PerformClick()
+                        Return True
+                    End Function
+        CallPrivate(frm, "btnPreview_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("tLab", frm.UserSelectedTableName_Target)
+        Assert.Equal("Results@LabServer", frm.UserTargetDataset.EpiDatasetPath)
+        frm.Dispose()
+        Assert.Empty(lstMessages)
+    End Sub
+
 End Class
