@@ -411,6 +411,7 @@ Partial Public Class frmFieldMatching
                 End If
             Next
             If thread1.IsAlive AndAlso Not thread1.Join(5000) Then thread1.Abort()
+            Me.Visible = True
 
             MessageBox.Show(strTemp & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
