@@ -557,6 +557,7 @@ Partial Public Class frmFieldMatching
 
         Catch ex As Exception
             OpenSuccessful = False
+            Me.Visible = True
 
             MessageBox.Show(strTemp & vbCrLf & Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
