@@ -968,6 +968,18 @@ Public Class DataTests
         Assert.Equal(New Double() {-150, -200, -100, -180}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToDouble(aShp, 36 + 8 * i)).ToArray())
     End Sub
 
+    ''' <summary>The location table editor loads the rows of the location group it is given.</summary>
+    <Fact>
+    Public Sub LocationTableEditorLoadsItsGroup()
+        NewProject()
+        Dim objProject As clsEpiphinyProject = SaveWellsGroup({"MW-1", 100.0, 200.0}, {"MW-2", 150.0, 180.0})
+        Using frm As New frmDataEditLocationAsTable
+            frm.SelectedGroupPath = Path.Combine(objProject.DirectoryOfMetaLocation, "Wells.xml")
+            CallForm(frm, "PopulateLocationPropertiesTable")
+            Assert.Equal(2, CType(CType(Ctl(frm, "grdLocationProperties"), DataGrid).DataSource, DataSet).Tables("Location").Rows.Count)
+        End Using
+    End Sub
+
     ''' <summary>On a new project (its location meta made from the shipped template, as the new
     ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
     ''' message; a location property set added there is listed with its fields when the panel

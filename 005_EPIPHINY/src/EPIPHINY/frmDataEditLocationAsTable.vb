@@ -134,7 +134,7 @@ Public Class frmDataEditLocationAsTable
 
     Private Sub PopulateLocationPropertiesTable()
         Dim blnClear As Boolean
-        Dim strSupportXMLPath As String = ""
+        Dim strSupportXMLPath As String = Me.SelectedGroupPath
         Dim xtrProjectTable As XmlTextReader
 
         xtrProjectTable = New XmlTextReader(strSupportXMLPath)
