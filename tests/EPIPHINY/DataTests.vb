@@ -980,6 +980,19 @@ Public Class DataTests
         End Using
     End Sub
 
+    ''' <summary>A table without coordinate columns exported as a shapefile after one with them
+    ''' (tWell, then tData) is refused for want of those columns.</summary>
+    <Fact>
+    Public Sub ShapefileOfATableWithoutCoordinatesAfterOneWithThemIsRefused()
+        Dim strDB As String = WellsDataset()
+        Dim strFolder As String = Path.GetDirectoryName(strDB)
+        Using objWatcher As New DialogWatcher
+            Assert.True(CBool(CallModule("modShapeFileWriter", "Table2Arc", strDB, strFolder, "wells", "tWell")), String.Join(" / ", objWatcher.Messages))
+            Assert.False(CBool(CallModule("modShapeFileWriter", "Table2Arc", strDB, strFolder, "results", "tData")))
+            Assert.True(objWatcher.Messages.Count = 1 AndAlso objWatcher.Messages(0).Contains("coordinate columns"), String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+
     ''' <summary>On a new project (its location meta made from the shipped template, as the new
     ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
     ''' message; a location property set added there is listed with its fields when the panel

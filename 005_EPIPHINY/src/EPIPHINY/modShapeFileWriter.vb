@@ -129,11 +129,12 @@ Module modShapeFileWriter
     End Function
 
     ''' <summary>
-    ''' Appends one clsDbfField per schema row to aobjFields. Any conversion or lookup error shows a
-    ''' message and returns False.
+    ''' Fills aobjFields with one clsDbfField per schema row, emptied first of an earlier table's
+    ''' fields. Any conversion or lookup error shows a message and returns False.
     ''' </summary>
     Private Function GetFieldInfo(ByVal dtTable As DataTable) As Boolean
         Try
+            aobjFields.Clear()
 
             Dim cnt As Integer
             Dim intPosition As Integer = 0
