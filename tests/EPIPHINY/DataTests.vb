@@ -993,6 +993,18 @@ Public Class DataTests
         End Using
     End Sub
 
+    ''' <summary>A shapefile export of a table whose coordinates are text, one of them "n/a", shows
+    ''' the read error and fails.</summary>
+    <Fact>
+    Public Sub ShapefileOfATableWithATextCoordinateFails()
+        Dim strDB As String = NewDataset()
+        Exec(strDB, "CREATE TABLE tWellImport (SiteID TEXT(255), EastCoordinate TEXT(255), NorthCoordinate TEXT(255))")
+        Exec(strDB, "INSERT INTO tWellImport VALUES ('MW-1', '100', '200'), ('MW-2', 'n/a', 'n/a')")
+        Using objWatcher As New DialogWatcher
+            Assert.False(CBool(CallModule("modShapeFileWriter", "Table2Arc", strDB, Path.GetDirectoryName(strDB), "wells", "tWellImport")), String.Join(" / ", objWatcher.Messages))
+        End Using
+    End Sub
+
     ''' <summary>On a new project (its location meta made from the shipped template, as the new
     ''' project wizard makes it) the data window's Sample Location Properties panel opens with no
     ''' message; a location property set added there is listed with its fields when the panel

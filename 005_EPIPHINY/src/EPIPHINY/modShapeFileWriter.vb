@@ -501,7 +501,8 @@ Module modShapeFileWriter
 
     ''' <summary>
     ''' Same layout as the public overload, but the extents and points come from
-    ''' strSelectedTableName through the module fields set by Table2Arc.
+    ''' strSelectedTableName through the module fields set by Table2Arc. A failed coordinate query
+    ''' or read shows the error and returns False once both files are closed.
     ''' </summary>
     Private Function CreateShapeFile() As Boolean
         Try
@@ -596,6 +597,7 @@ Module modShapeFileWriter
             ' The header has been written up to the shape type. The extents must be known before
             ' the next write at byte 36, so the queries run here.
             Dim cmdAux As New OleDb.OleDbCommand
+            Dim blnCoordinatesRead As Boolean = True
 
             g_objConnString.ConnectionFilePath = strDBPath
             strConnectionString = g_objConnString.ConnectionString
@@ -635,6 +637,7 @@ Module modShapeFileWriter
                 End If
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                blnCoordinatesRead = False
                 ' Any query failure sets all four bounds to 0, including those already read.
                 dblx_Max = 0
                 dbly_Max = 0
@@ -784,6 +787,7 @@ Module modShapeFileWriter
 
             Catch ex As Exception
                 MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                blnCoordinatesRead = False
             Finally
                 cnAux.Close()
             End Try
@@ -808,7 +812,7 @@ Module modShapeFileWriter
             shxBinary.Flush()
             shxBinary.Close()
 
-            Return True
+            Return blnCoordinatesRead
         Catch ex As Exception
             MessageBox.Show(Err.Description, "Error: " & Err.Number.ToString, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
