@@ -760,4 +760,32 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>Options on an item of the limits panel opens the regulation menu: Move Up moves the item's
+    ''' regulation.</summary>
+    <Fact>
+    Public Sub LimitsPanelOptionsOnAnItemActsOnItsRegulation()
+        Dim objProject As clsEpiphinyProject = NewProject("Brook")
+        SetGlobal("modSystem", "MyProject", objProject)
+        Dim aFiles As New ArrayList
+        For Each strName As String In {"Drinking", "Surface"}
+            Dim objItem As New EltaTix.clsLimitsItem With {.RegulationName = strName, .ParameterName = "Benzene", .LimitsValue = "5"}
+            Dim strFile As String = Path.Combine(NewFolder(), strName & ".xml")
+            Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupSingle", New ArrayList({objItem}), True, strFile)))
+            aFiles.Add(New EltaTix.clsLimitsFile(strName, strFile))
+        Next
+        Assert.True(CBool(CallModule("modGroup", "SaveLimitsGroupMeta", aFiles, True, objProject.MetaLimitsTemplate)))
+        Using objWatcher As New DialogWatcher, frm As New frmPanelLimits
+            frm.Show()
+            Dim tre As TreeView = Ctl(frm, "treShowAll")
+            Dim strSecond As String = tre.Nodes(0).Nodes(1).Text
+            tre.SelectedNode = tre.Nodes(0).Nodes(1).Nodes(0)
+            ' The menu waits for a choice: it is closed once shown, then Move Up is chosen.
+            Dim ctx As ContextMenu = Ctl(frm, "ctxLimitsFile")
+            AddHandler ctx.Popup, Sub() frm.BeginInvoke(New MethodInvoker(Sub() CallForm(ctx, "Hide")))
+            CallForm(frm, "btnOptions_MouseDown", Ctl(frm, "btnOptions"), New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            CType(Ctl(frm, "cmnuMoveUp"), MenuItem).PerformClick()
+            Assert.Equal(strSecond, tre.Nodes(0).Nodes(0).Text)
+        End Using
+    End Sub
+
 End Class

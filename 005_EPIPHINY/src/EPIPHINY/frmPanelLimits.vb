@@ -178,10 +178,11 @@ Public Class frmPanelLimits
         Try
             btnOptions.Focus()
             If e.Button = MouseButtons.Left Then
-                ' The menu opens only when a non-root node is selected. It also opens for an item
-                ' node, which ctxLimitsFile_Popup handles through the parent's Tag.
+                ' The menu opens only when a non-root node is selected. For an item node its
+                ' limits file node is selected first, so the menu acts on the item's file.
                 If treShowAll.SelectedNode Is Nothing Then Exit Sub
                 If treShowAll.SelectedNode.Parent Is Nothing Then Exit Sub
+                If treShowAll.SelectedNode.Parent.Parent IsNot Nothing Then treShowAll.SelectedNode = treShowAll.SelectedNode.Parent
                 Dim X As Integer, Y As Integer
                 X = e.X : Y = e.Y
                 ctxLimitsFile.Show(btnOptions, New Point(X + 1, Y + 1))
@@ -460,8 +461,7 @@ Public Class frmPanelLimits
     ''' <remarks></remarks>
     Private Sub ctxLimitsFile_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctxLimitsFile.Popup
         Try
-            ' The menu can open on any non-root node. File nodes show their own path and folder.
-            ' Item nodes show the path of their parent file.
+            ' The menu opens on file nodes, which show their own path and folder.
             If treShowAll.SelectedNode.Parent Is Nothing Then
                 cmnuViewPath.Text = MyProject.MetaLimitsTemplate
             ElseIf treShowAll.SelectedNode.Parent.Parent Is Nothing Then
