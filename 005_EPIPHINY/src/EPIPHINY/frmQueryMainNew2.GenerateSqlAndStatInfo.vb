@@ -364,7 +364,7 @@ Partial Public Class frmQueryMainNew2
 
                 ' Collect date numbers
                 pObjOleDbCommand.CommandText = "SELECT Count([SampleDate]) AS Expr1 " & _
-                    " FROM (select distinct format([" & gTRESULT_Dynamic & "." & astrReservedFieldTranslated_tData(1) & "] , 'short date')  AS SampleDate FROM " & gTRESULT_Dynamic & ")"
+                    " FROM (select distinct format([" & gTRESULT_Dynamic & "].[" & astrReservedFieldTranslated_tData(1) & "] , 'short date')  AS SampleDate FROM " & gTRESULT_Dynamic & ")"
                 MyQueryResultTable.DateNumbers = pObjOleDbCommand.ExecuteScalar
 
 
