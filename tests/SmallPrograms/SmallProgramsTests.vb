@@ -344,7 +344,19 @@ Public Class SmallProgramsTests
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "RapidReport.web"), "new")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.web"), "new")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "ValiTest.dll"), "old")
-        ' The running OBVIRO is a copy of the driver that has opened a project.
+        Dim strOut As String = RunUpdatesOkBesideObviro(strFolder)
+        Assert.Contains("message: System fatal error (RapidReport.dll).", strOut)
+        Assert.DoesNotContain("ValiTest.dll", strOut)
+        Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(strFolder, "ValiTest.dll")))
+        Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version")))
+    End Sub
+
+    ''' <summary>
+    ''' Updates.exe of strFolder, its OK pressed and its message boxes answered and written, while
+    ''' OBVIRO runs from the folder (a copy of the driver that has opened a project); returns what
+    ''' it wrote once it has ended.
+    ''' </summary>
+    Private Shared Function RunUpdatesOkBesideObviro(ByVal strFolder As String) As String
         IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.exe"))
         Dim strProjects As String = NewProgramFolder()
         Dim strProject As String = IO.Path.Combine(strProjects, "Test.epi")
@@ -357,15 +369,12 @@ Public Class SmallProgramsTests
             Dim strOut As String = objRun.StandardOutput.ReadToEnd()
             Dim blnEnded As Boolean = objRun.WaitForExit(60000)
             StopProgram(objRun)
-            Assert.True(blnEnded)
-            Assert.Contains("message: System fatal error (RapidReport.dll).", strOut)
-            Assert.DoesNotContain("ValiTest.dll", strOut)
-            Assert.Equal("old", IO.File.ReadAllText(IO.Path.Combine(strFolder, "ValiTest.dll")))
-            Assert.Equal("1", IO.File.ReadAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version")))
+            Assert.True(blnEnded, strOut)
+            Return strOut
         Finally
             StopProgram(objObviro)
         End Try
-    End Sub
+    End Function
 
     <Fact>
     Public Sub WowRegCopiesTheProductIdToTheWow6432NodeKey()
@@ -408,22 +417,7 @@ Public Class SmallProgramsTests
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "System", "OBVIRO.version"), "1")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "PEGRP32C.web"), "new")
         IO.File.WriteAllText(IO.Path.Combine(strFolder, "PEGRP32C.dll"), "old")
-        ' The running OBVIRO is a copy of the driver that has opened a project.
-        IO.File.Copy(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "OBVIRO.exe"))
-        Dim strProject As String = IO.Path.Combine(NewProgramFolder(), "Test.epi")
-        IO.File.WriteAllText(strProject, "")
-        Dim objObviro As Process = StartMono(IO.Path.Combine(strFolder, "OBVIRO.exe"), strProject, New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Opened"}})
-        Try
-            Assert.True(WaitFor(Function() IO.File.Exists(strProject.Replace("Test.epi", "OBVIRO.exe.opened")), 30))
-            Dim objRun As Process = StartMono(IO.Path.Combine(strFolder, "SmallPrograms.Tests.exe"), IO.Path.Combine(strFolder, "System", "OBVIRO.version"),
-                                              New Dictionary(Of String, String) From {{"SMALLPROGRAMS_DRIVER", "Updates-OK-Answering"}})
-            Dim strOut As String = objRun.StandardOutput.ReadToEnd()
-            Assert.True(objRun.WaitForExit(60000), strOut)
-            StopProgram(objRun)
-            Assert.DoesNotContain("message:", strOut)
-            Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "PEGRP32C.dll")))
-        Finally
-            StopProgram(objObviro)
-        End Try
+        Assert.DoesNotContain("message:", RunUpdatesOkBesideObviro(strFolder))
+        Assert.Equal("new", IO.File.ReadAllText(IO.Path.Combine(strFolder, "PEGRP32C.dll")))
     End Sub
 End Class
